@@ -1,0 +1,473 @@
+Partial Public Class MainForm
+    Inherits Form
+
+    ''' <summary>
+    ''' Loads a shortcut's target, arguments, description, hotkey, window style, working directory
+    ''' and icon into AppState. The icon is returned without its index.
+    ''' </summary>
+    Public Sub ReadShortcut(ByVal ショート元フルパス As String, ByRef ショートファイル名 As String, ByRef ショート先アイコン As String, ByRef ショートディレクトリだった As Boolean) 'この関数lib
+
+        Dim Shell As Object = CreateObject("WScript.Shell") 'シェル開始
+        Dim 詳細 As Object = Nothing
+        Dim ショート先 As String
+        Dim 解析ショートフルパス As String = ショート元フルパス
+        Try
+            詳細 = Shell.createshortcut(解析ショートフルパス) 'ショートカット詳細を取得し、オブジェクト（ショートカットファイル)を取得
+        Catch ex As Exception
+
+        End Try
+
+        Try
+            ショート先 = 詳細.targetpath 'ショートカットされている先はターゲットパス
+            ショートファイル名 = ショート先 'このファイル名はラベル表示に利用される
+        Catch ex As Exception
+            ショート先 = ""
+            ショートファイル名 = ""
+            ' Without a readable target, every field is reset and the status falls back to the
+            ' shortcut's own folder.
+            AppState.Filter = ""
+            AppState.Category = ""
+            AppState.Owner = ""
+            AppState.Revision = 1
+            AppState.Status = IO.Path.GetDirectoryName(ショート元フルパス)
+            ショート先アイコン = ""
+            AppState.SortKey = ""
+            Exit Sub
+        End Try
+
+        Try
+            AppState.Filter = 詳細.arguments '属性文字列を取得する
+        Catch ex As Exception
+            AppState.Filter = ""
+        End Try
+
+        Try
+            AppState.Category = 詳細.Description 'ディスクリプションを取得
+        Catch ex As Exception
+            AppState.Category = ""
+        End Try
+
+        Try
+            AppState.Owner = 詳細.Hotkey 'ホットキーを取得
+        Catch ex As Exception
+            AppState.Owner = ""
+        End Try
+
+        Try
+            AppState.Revision = 詳細.windowstyle
+        Catch ex As Exception
+            AppState.Revision = 1
+        End Try
+
+        Try
+            AppState.Status = 詳細.WorkingDirectory
+        Catch ex As Exception
+            AppState.Status = IO.Path.GetDirectoryName(ショート先)
+        End Try
+
+        ショートディレクトリだった = False
+        ' True whenever the target exists, whether file or folder.
+        If IO.File.Exists(ショートファイル名) = True Then ショートディレクトリだった = True
+        If IO.Directory.Exists(ショートファイル名) = True Then ショートディレクトリだった = True
+
+        ショート先アイコン = 詳細.Iconlocation.ToString
+        ' SortKey keeps the full icon location, index included.
+        AppState.SortKey = ショート先アイコン
+
+        'ショート先アイコンは 0の場合に困るため、カンマまで取り出し
+        Dim かんままので As String = 詳細.Iconlocation.ToString
+        Dim 最後の位置 As Integer = Len(かんままので)
+        ' Scans from the end for the last comma. Setting lo to 1 ends the loop. With no comma the
+        ' whole string is kept, so "C:\a.exe,0" becomes "C:\a.exe".
+        For lo As Integer = Len(かんままので) To 1 Step -1
+            If Mid(かんままので, lo, 1) = "," Then
+                最後の位置 = lo - 1
+                lo = 1
+            End If
+        Next
+        かんままので = Mid(かんままので, 1, 最後の位置)
+        ショート先アイコン = かんままので
+
+    End Sub
+
+
+    ''' <summary>
+    ''' Each property is set in its own Try, so one rejected value does not stop the rest.
+    ''' </summary>
+    Public Sub WriteShortcut(ByVal ショート保存フルパス As Object, ByVal ショート先 As Object, ByVal ショート表示アイコン As Object) 'この関数lib
+
+        Dim Shell As Object = CreateObject("WScript.Shell") 'シェル開始
+
+        Dim BaseName As String = IO.Path.GetFileName(ショート先)
+        Dim ExtName As String = IO.Path.GetFileNameWithoutExtension(ショート先)
+
+        Dim ファイルフルパス As String = ショート保存フルパス
+
+        Dim ショート先設定ファイル As Object
+        Try
+            ショート先設定ファイル = Shell.createshortcut(ファイルフルパス)
+        Catch ex As Exception
+            Exit Sub
+        End Try
+
+
+        Try
+            ショート先設定ファイル.iconlocation = ショート表示アイコン
+        Catch ex As Exception
+
+        End Try
+
+        Try
+            ショート先設定ファイル.Description = AppState.Category
+        Catch ex As Exception
+
+        End Try
+        Try
+            ショート先設定ファイル.Hotkey = AppState.Owner
+        Catch ex As Exception
+
+        End Try
+        Try
+            ショート先設定ファイル.windowstyle = AppState.Revision
+        Catch ex As Exception
+
+        End Try
+
+        Try
+            ショート先設定ファイル.WorkingDirectory = AppState.Status
+        Catch ex As Exception
+
+        End Try
+
+        ' Save sits in the same Try as the target, so a rejected target means nothing is written.
+        Try
+            ショート先設定ファイル.targetpath = ショート先
+            ' An empty Filter leaves any arguments already stored in an existing shortcut.
+            If AppState.Filter <> "" Then
+                ショート先設定ファイル.arguments = AppState.Filter
+            End If
+            ショート先設定ファイル.save() 'セーブ
+        Catch ex As Exception
+
+        End Try
+
+        ショート先設定ファイル = Nothing
+
+    End Sub
+
+
+    Private Function HandleFileDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) As Boolean 'この関数lib
+
+        '1つだけドロップされても複数ファイル取得する
+
+        Dim filename() As String = CType(e.Data.GetData(DataFormats.FileDrop), String())
+        Dim en As String = ""
+        Dim FN As String = filename(0) & vbCrLf
+
+        Dim X As String 'ファイル名ではなくフルパスです
+        ' Removes the two characters just appended, giving back the first dropped path.
+        X = Mid(FN, 1, Len(FN) - 2)
+        en = X
+
+        Dim E2 As String = IO.Path.GetExtension(X)
+        If E2.ToLower = ".lnk" Then ' lnk はディレクトリを得ようとしたら属性自体を得られるのでそれを脱却してやらにゃいかん
+            ' Only en receives a result; the literal arguments discard theirs.
+            ReadShortcut(X, en, "", False)
+            E2 = IO.Path.GetExtension(en)
+        End If
+
+        ' The function always returns True.
+        HandleFileDrop = False
+
+        Return True
+    End Function
+
+    Private Sub SelectMatchingItem()
+        Static _nextScanIndex As Integer = 0 '次に検索を始める項目の番号
+
+        Dim 探す番号 As Integer = AppState.MissCount
+        Dim 見つかった位置 As Integer = -1
+
+        For 件 As Integer = 0 To AppState.LinkItems.Length - 1
+            ' Starts after the previous hit and wraps around, so repeated double clicks step
+            ' through every entry with the same number.
+            Dim 位置 As Integer = 件 + _nextScanIndex
+            Do While 位置 > AppState.LinkItems.Length - 1
+                位置 = 位置 - AppState.LinkItems.Length
+            Loop
+
+            Dim 番号 As Integer = AppState.LinkItems(位置).ItemNumber
+            If 番号 = 探す番号 Then
+                見つかった位置 = 位置
+                _nextScanIndex = 位置 + 1
+                If _nextScanIndex > AppState.LinkItems.Length - 1 Then
+                    _nextScanIndex = 0
+                End If
+                件 = 100000
+            End If
+        Next
+
+        If 見つかった位置 < 0 Then '見つからなかった場合
+            My.Computer.Audio.PlaySystemSound(System.Media.SystemSounds.Beep)
+            Exit Sub
+        End If
+
+        Dim 表示位置 As Integer
+        ' Maps the found list index to its display position. If it is not found, the position
+        ' stays 0.
+        For 並び As Integer = 0 To AppState.LinkItems.Length - 1
+            Dim 並び値 As Integer = GetSortValue(並び)
+            If 並び値 = 見つかった位置 Then
+                表示位置 = 並び
+                並び = 100000
+            End If
+        Next
+
+        Dim 移動元 As Integer = AppState.Width
+        AppState.Top = 見つかった位置
+        AppState.Left = 表示位置
+        ' Display position 7 with 5 visible rows gives 35.
+        AppState.Width = 表示位置 * AppState.MaxVisibleRows
+        Dim 移動先 As Integer = AppState.Width
+        AnimateVerticalScroll(移動元, 移動先)
+        RefreshPathStatus()
+
+    End Sub
+
+    Private Sub HandleMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxCanvas.MouseDown
+
+        _mouseDownX = e.X '現在のマウス位置を記録
+        _mouseDownY = e.Y
+
+        AppState.ShowPaths = False
+        _isLinkMode = False
+        _isBusy = True
+
+        If AppState.Height <> 0 Then '押し込められていた場合
+            ' Floors Width to a multiple of MaxVisibleRows, so 37 with 5 rows becomes 35.
+            AppState.Width = Int(AppState.Width / AppState.MaxVisibleRows) * AppState.MaxVisibleRows ' 押し込みをリセット
+            AppState.Height = 0
+
+            PictureBoxPreview.Refresh()
+        End If
+
+        If e.Button = Windows.Forms.MouseButtons.Left Then
+
+            ' Presses in the rightmost _scrollBarWidth pixels drive the scroll thumb.
+            If e.X > PictureBoxCanvas.Width - _scrollBarWidth Then
+                _isLinkMode = True
+            End If
+
+            Static _lastClickTime As Date = DateAdd(DateInterval.Minute, -1, Now) '前回左クリックした時間
+
+            'ダブルクリックかを調べるため
+            '前回左クリックした時間と比較して500ミリ秒以内ならダブルクリック
+            Dim 今 As Date = Now
+            ' Times are reduced to milliseconds since midnight. A click at 12:00:01.200 after one
+            ' at 12:00:00.900 gives 300, which counts as a double click. The static starts one
+            ' minute back so that the first click never counts.
+            Dim 開始 As Long = _lastClickTime.Millisecond + _lastClickTime.Second * 1000 + _lastClickTime.Minute * 1000 * 60 + _lastClickTime.Hour * 1000 * 3600 '開始 ＝時間でかく
+            Dim 終了 As Long = 今.Millisecond + 今.Second * 1000 + 今.Minute * 1000 * 60 + 今.Hour * 1000 * 3600
+            Dim 差 As Long = 終了 - 開始
+
+            _lastClickTime = 今 '内容を更新
+
+            If 差 < 500 Then 'ダブルクリック間隔であった場合
+                SelectMatchingItem()
+            End If
+
+            If Math.Abs(AppState.WarningCount) > 10 Then
+
+                AppState.WarningCount = 10
+
+            End If
+
+        End If
+
+        If e.Button = Windows.Forms.MouseButtons.Right Then
+
+            If AppState.WarningCount <> 0 Then
+                AppState.ErrorCount = Int(AppState.ErrorCount / AppState.ItemsPerPage) * AppState.ItemsPerPage
+                AppState.WarningCount = 0
+            End If
+            If AppState.WarningCount = 0 Then
+
+                ' Row under the pointer is (scroll offset + y) divided by the row height. Offset
+                ' 120, y 45 and ItemsPerPage 30 give row 5, which is then clamped to the folder
+                ' range.
+                Dim R下った数 As Integer = Int((AppState.ErrorCount + _mouseDownY) / AppState.ItemsPerPage)
+                If R下った数 < 0 Then R下った数 = 0
+                If R下った数 > AppState.Folders.Length - 1 Then R下った数 = AppState.Folders.Length - 1
+                AppState.HitCount = R下った数
+                AppState.MissCount = Me.GetItemValue(R下った数)
+                Dim Name As String = AppState.Folders(R下った数).DisplayName
+
+                PictureBoxCanvas.Refresh()
+                RefreshPathStatus()
+
+            End If
+        End If
+
+
+    End Sub
+
+    ''' <summary>
+    ''' Runs when the pointer enters the canvas, not on form load.
+    ''' </summary>
+    Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxCanvas.MouseEnter
+
+        ContentPanel03.AutoScroll = False
+        ContentPanel03.Refresh()
+        AppState.ShowIcons = True
+        PictureBoxCanvas.Focus()
+
+    End Sub
+
+    Private Sub HandleFormDeactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxCanvas.MouseLeave
+
+        AppState.ShowIcons = False
+
+    End Sub
+
+    Private Sub HandleMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxCanvas.MouseMove
+
+        Dim CNOW_X As Integer = e.X
+        Dim CNOW_Y As Integer = e.Y
+
+
+        ' While connected, mouse moves are ignored.
+        If AppState.IsConnected = True Then
+        Else
+
+            If e.Button = Windows.Forms.MouseButtons.Left Then
+
+                If _isLinkMode = True Then
+
+                    If _isBusy = True And AppState.IsEnabled = True Then
+                        ' VB "/" divides as Double. y 150 on a 600-pixel canvas with 20 folders
+                        ' and 30 per row gives 0.25 × 600 = 150, which is then floored to a row
+                        ' boundary.
+                        Dim top As Integer = e.Y / PictureBoxCanvas.Height * AppState.Folders.Length * AppState.ItemsPerPage  '上から何番目に行くか
+
+                        top = Int(top / AppState.ItemsPerPage) * AppState.ItemsPerPage
+
+                        If top < 0 Then top = 0
+                        ' The upper clamp keeps the scroll three rows short of the last folder.
+                        If top > (AppState.Folders.Length - 3) * AppState.ItemsPerPage Then top = (AppState.Folders.Length - 3) * AppState.ItemsPerPage
+
+                        AnimateHorizontalScroll(AppState.ErrorCount, top)
+
+                    End If
+
+                Else
+                    If _mouseDownY - CNOW_Y <> 0 Then
+
+                        Dim scale As Integer = 1 '一回の移動で何件動くか
+                        If Math.Abs(_mouseDownY - CNOW_Y) > 250 Then scale = 32
+                        ' Eight pixels of drag make one step, so a 40-pixel drag gives 5. Beyond
+                        ' 250 pixels each step counts 32 times.
+                        AppState.WarningCount = -(CNOW_Y - _mouseDownY) / 2 / 4 * scale
+
+                        If AppState.WarningCount > AppState.ListWidth Then
+                            AppState.WarningCount = AppState.ListWidth
+                        End If
+                        If AppState.WarningCount < -AppState.ListWidth Then AppState.WarningCount = -AppState.ListWidth
+
+                    End If
+
+
+                End If
+
+            End If
+
+        End If
+
+
+    End Sub
+
+    Private Sub HandleMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxCanvas.MouseUp
+        _isBusy = False
+
+        ' A release at the press point with the list still drifting snaps it instead of selecting.
+        If e.X = _mouseDownX And e.Y = _mouseDownY Then
+            If Math.Abs(AppState.WarningCount) >= 1 Then
+
+                ' A snap already in progress ends this release without another one.
+                If _isSnapping = True Then
+                    Exit Sub
+
+                End If
+
+                Do While _isAnimating = True ' this is in yor UI thread class so it will hang the UI but it won't go on until the thread is done
+                    System.Threading.Thread.Sleep(10)
+                Loop
+
+                _isSnapping = True
+
+                ' Rounds to the nearest page boundary. With ItemsPerPage 30, an offset of 130
+                ' becomes 120 and 140 becomes 150.
+                AppState.ErrorCount = Fix((AppState.ErrorCount + AppState.ItemsPerPage / 2) / AppState.ItemsPerPage) * AppState.ItemsPerPage
+                AppState.WarningCount = 0
+                PictureBoxCanvas.Refresh()
+
+                _isSnapping = False
+
+                Exit Sub
+            End If
+        End If
+
+
+        If e.X > PictureBoxCanvas.Width - _scrollBarWidth Then 'つまみエリアがクリック
+
+            If AppState.IsEnabled = True Then '何もしない
+
+            Else
+
+                Dim top As Integer = e.Y / PictureBoxCanvas.Height * AppState.Folders.Length * AppState.ItemsPerPage  '上から何番目に行くか
+
+                top = Int(top / AppState.ItemsPerPage) * AppState.ItemsPerPage
+
+                If top < 0 Then top = 0
+                If top > (AppState.Folders.Length - 3) * AppState.ItemsPerPage Then top = (AppState.Folders.Length - 3) * AppState.ItemsPerPage
+
+                AnimateHorizontalScroll(AppState.ErrorCount, top)
+                AppState.WarningCount = 0
+
+                Exit Sub
+
+            End If
+
+            '範囲内クリックならば
+        ElseIf _mouseDownX = e.X And _mouseDownY = e.Y Then 'クリック処理
+
+            If AppState.WarningCount = 0 Then ' 動いていない場合
+
+                Dim R下った数 As Integer = Int((AppState.ErrorCount + _mouseDownY) / AppState.ItemsPerPage)
+                If R下った数 < 0 Then R下った数 = 0
+                If R下った数 > AppState.Folders.Length - 1 Then R下った数 = AppState.Folders.Length - 1
+                AppState.HitCount = R下った数
+                AppState.MissCount = Me.GetItemValue(R下った数)
+                Dim Name As String = AppState.Folders(R下った数).DisplayName
+                PictureBoxCanvas.Refresh()
+
+            End If
+            If AppState.WarningCount <> 0 Then '動いていた場合
+                ' A moving list is not selected. Its drift is cut to one step in the same
+                ' direction.
+                AppState.WarningCount = Math.Sign(AppState.WarningCount)
+                Exit Sub
+            End If
+
+            Exit Sub
+
+        ElseIf AppState.WarningCount <> 0 Then '動いていた場合
+
+            ' A release after a drag turns path display back on.
+            AppState.ShowPaths = True
+
+
+        End If
+
+    End Sub
+
+End Class

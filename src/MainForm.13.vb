@@ -1,0 +1,1075 @@
+Partial Public Class MainForm
+    Inherits Form
+
+    Private Sub OnViewStyle6Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionO.CheckedChanged
+        ' Unchecking a button also raises CheckedChanged, and only the newly checked button runs
+        ' the rest.
+        If RadioOptionO.Checked = False Then Exit Sub
+
+        Dim i2, i, j As Integer
+        Dim gid As Integer
+        i2 = AppState.Width
+        gid = AppState.Left
+
+        'グループID本一覧
+        gid = GetSortValue(AppState.Left)
+
+        ' Finds the index whose SortOrder6 equals the sort value of the current page and makes it
+        ' current. If nothing matches, Left keeps its old value and the view scrolls there.
+        ' SavedBounds must hold at least LinkItems.Length entries.
+        For j = 0 To AppState.LinkItems.Length - 1 '並び番号が指定されているページを探す。
+            Dim ID As Integer = AppState.SavedBounds(j).SortOrder6
+            If gid = ID Then
+                AppState.Left = j
+                ' Setting the counter past the bound ends the loop after Next, so the first match
+                ' wins. This holds while the list has at most 1,000,001 entries.
+                j = 1000000
+            End If
+        Next
+        ' The scroll target is the page's row offset: with MaxVisibleRows 20, page 3 starts at 60.
+        AppState.Width = AppState.Left * AppState.MaxVisibleRows
+        i = AppState.Width
+        ' ItemCount records which sort order is shown, 6 here. Each sort handler writes its own
+        ' number.
+        AppState.ItemCount = 6
+        AnimateVerticalScroll(i2, i)
+    End Sub
+
+    Private Sub OnViewStyle7Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionS.CheckedChanged
+
+
+        If RadioOptionS.Checked = False Then Exit Sub
+        Dim i2 As Integer
+        Dim gid As Integer
+        i2 = AppState.Width
+        OptionCheckBox02.Checked = False
+        Dim i, j As Integer
+        gid = AppState.Left
+
+
+        gid = GetSortValue(AppState.Left)
+
+        For j = 0 To AppState.LinkItems.Length - 1 '並び番号が指定されているページを探す。
+            Dim ID As Integer = AppState.SavedBounds(j).SortOrder7
+            If gid = ID Then
+                AppState.Left = j
+                j = 1000000
+            End If
+        Next
+        AppState.Width = AppState.Left * AppState.MaxVisibleRows
+        i = AppState.Width
+        AppState.ItemCount = 7
+        AnimateVerticalScroll(i2, i)
+    End Sub
+
+    '短切り＿＿＿＿
+
+    Private Sub OnShortcutSortClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionQ.CheckedChanged
+
+        ' This runs before the Checked test, so SelectedPath changes even when RadioOptionQ is
+        ' being unchecked.
+        AppState.SelectedPath = "短切順並び替え"
+        If RadioOptionQ.Checked = False Then Exit Sub
+        Dim i2 As Integer
+        Dim gid As Integer
+        i2 = AppState.Width
+        OptionCheckBox02.Checked = True
+        Dim i, j As Integer
+        gid = AppState.Left
+
+        gid = GetSortValue(AppState.Left)
+
+        For j = 0 To AppState.LinkItems.Length - 1 '並び番号が指定されているページを探す。
+            Dim ID As Integer = AppState.SavedBounds(j).SortOrder8
+            If gid = ID Then
+                AppState.Left = j
+                j = 1000000
+            End If
+        Next
+        AppState.Width = AppState.Left * AppState.MaxVisibleRows
+        i = AppState.Width
+        AppState.ItemCount = 8
+        AnimateVerticalScroll(i2, i)
+    End Sub
+    Private Sub OnViewStyle10Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionP.CheckedChanged
+
+        If RadioOptionP.Checked = False Then Exit Sub
+        Dim i2 As Integer
+        Dim gid As Integer
+        i2 = AppState.Width
+
+        OptionCheckBox09.Checked = True
+        OptionCheckBox08.Checked = False
+
+        Dim i, j As Integer
+        gid = AppState.Left
+
+        gid = GetSortValue(AppState.Left)
+
+
+        For j = 0 To AppState.LinkItems.Length - 1
+            Dim ID As Integer = AppState.SavedBounds(j).SortOrder10
+            If gid = ID Then
+                AppState.Left = j
+                j = 1000000
+            End If
+        Next
+        AppState.Width = AppState.Left * AppState.MaxVisibleRows
+        i = AppState.Width
+        AppState.ItemCount = 10
+        AnimateVerticalScroll(i2, i)
+    End Sub
+    Private Sub OnViewStyle11Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChoiceRadioButton.CheckedChanged
+
+        If ChoiceRadioButton.Checked = False Then Exit Sub
+
+
+        Dim i2 As Integer
+        Dim gid As Integer
+        i2 = AppState.Width
+
+        OptionCheckBox02.Checked = True
+        Dim i, j As Integer
+        gid = AppState.Left
+
+        gid = GetSortValue(AppState.Left)
+
+        For j = 0 To AppState.LinkItems.Length - 1
+            Dim ID As Integer = AppState.SavedBounds(j).SortOrder11
+            If gid = ID Then
+                AppState.Left = j
+                j = 1000000
+            End If
+        Next
+        AppState.Width = AppState.Left * AppState.MaxVisibleRows
+        i = AppState.Width
+        AppState.ItemCount = 11
+        AnimateVerticalScroll(i2, i)
+
+    End Sub
+    Private Sub OnViewStyle9Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionR.CheckedChanged
+        If RadioOptionR.Checked = False Then Exit Sub
+        Dim i2 As Integer
+        Dim gid As Integer
+        i2 = AppState.Width
+        OptionCheckBox08.Checked = True
+        Dim i, j As Integer
+        gid = AppState.Left
+        gid = GetSortValue(AppState.Left)
+
+        For j = 0 To AppState.LinkItems.Length - 1
+            Dim ID As Integer = AppState.SavedBounds(j).SortOrder9
+            If gid = ID Then
+                AppState.Left = j
+                j = 1000000
+            End If
+        Next
+        AppState.Width = AppState.Left * AppState.MaxVisibleRows
+        i = AppState.Width
+        AppState.ItemCount = 9
+        AnimateVerticalScroll(i2, i)
+    End Sub
+    Private Sub OnPageIndex0Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionH.CheckedChanged
+        If RadioOptionH.Checked = False Then Exit Sub
+        ' IsDirty picks the data set. False uses Folders, Bounds, HitCount and ErrorCount with
+        ' AnimateHorizontalScroll. True uses FolderCache, BoundsCache, DisplayMode and Total with
+        ' AnimateScrollTo.
+        Dim i2, i, j As Integer
+        Dim rid As Integer
+
+
+        'ソート表示中
+        If AppState.IsDirty = False Then
+            i2 = AppState.ErrorCount
+            rid = AppState.HitCount
+            rid = GetItemValue(AppState.HitCount)
+            ' The loop runs over Folders.Length but reads Bounds, so Bounds must be at least as
+            ' long. A missing match leaves HitCount unchanged.
+            For j = 0 To AppState.Folders.Length - 1
+                Dim ID As Integer = AppState.Bounds(j).SortOrder0
+                If rid = ID Then
+                    AppState.HitCount = j
+                    j = 1000000
+                End If
+            Next
+            AppState.ErrorCount = AppState.HitCount * AppState.ItemsPerPage
+            i = AppState.ErrorCount
+            ' SelectedIndex already holds 0 while the animation repaints. It and LastError are set
+            ' again after the If, so both end at 0 on either branch.
+            AppState.SelectedIndex = 0
+            AnimateHorizontalScroll(i2, i)
+        Else
+            i2 = AppState.Total
+            Dim rid2 As Integer
+            rid2 = AppState.DisplayMode
+            rid2 = GetSortValue2(AppState.DisplayMode)
+            ' Same search over the cache set, so BoundsCache must be at least as long as
+            ' FolderCache.
+            For j = 0 To AppState.FolderCache.Length - 1
+                Dim ID As Integer = AppState.BoundsCache(j).SortOrder0
+                If rid2 = ID Then
+                    AppState.DisplayMode = j
+                    j = 1000000
+                End If
+            Next
+            AppState.Total = AppState.DisplayMode * AppState.ItemsPerPage
+            i = AppState.Total
+            AppState.LastError = 0
+            AnimateScrollTo(i2, i)
+        End If
+
+        AppState.SelectedIndex = 0
+        AppState.LastError = 0
+    End Sub
+    Private Sub OnPageIndex1Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionG.CheckedChanged
+
+
+        If RadioOptionG.Checked = False Then Exit Sub
+        Dim i2 As Integer
+        Dim i, j As Integer
+        Dim rid As Integer
+
+        'ソート表示中
+        If AppState.IsDirty = False Then
+            i2 = AppState.ErrorCount
+            rid = GetItemValue(AppState.HitCount)
+            For j = 0 To AppState.Folders.Length - 1
+                Dim ID As Integer = AppState.Bounds(j).SortOrder1
+                If rid = ID Then
+                    AppState.HitCount = j
+                    j = 1000000
+                End If
+            Next
+
+            AppState.SelectedIndex = 1
+            AppState.ErrorCount = AppState.HitCount * AppState.ItemsPerPage
+            i = AppState.ErrorCount
+            AnimateHorizontalScroll(i2, i)
+        Else 'ソート表示中
+            i2 = AppState.Total
+            Dim rid2 As Integer
+            rid2 = AppState.DisplayMode
+            rid2 = GetSortValue2(AppState.DisplayMode)
+            For j = 0 To AppState.FolderCache.Length - 1
+                Dim ID As Integer = AppState.BoundsCache(j).SortOrder1
+                If rid2 = ID Then
+                    AppState.DisplayMode = j
+                    j = 1000000
+                End If
+            Next
+            AppState.Total = AppState.DisplayMode * AppState.ItemsPerPage
+            i = AppState.Total
+
+            AppState.LastError = 1
+            AnimateScrollTo(i2, i)
+        End If
+
+        AppState.SelectedIndex = 1
+        AppState.LastError = 1
+
+    End Sub
+    Private Sub OnPageIndex2Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionF.CheckedChanged
+
+        If RadioOptionF.Checked = False Then Exit Sub
+
+        Dim i2 As Integer
+        Dim i, j As Integer
+        Dim rid As Integer
+        If AppState.IsDirty = False Then
+            i2 = AppState.ErrorCount
+            rid = AppState.HitCount
+            rid = GetItemValue(AppState.HitCount)
+            For j = 0 To AppState.Folders.Length - 1
+                Dim ID As Integer = AppState.Bounds(j).SortOrder2
+                If rid = ID Then
+                    AppState.HitCount = j
+                    j = 1000000
+                End If
+            Next
+            AppState.ErrorCount = AppState.HitCount * AppState.ItemsPerPage
+            i = AppState.ErrorCount
+            AppState.SelectedIndex = 2
+            AnimateHorizontalScroll(i2, i)
+        Else
+            Dim rid2 As Integer
+            i2 = AppState.Total
+            rid2 = AppState.DisplayMode
+            rid2 = GetSortValue2(AppState.DisplayMode)
+            For j = 0 To AppState.FolderCache.Length - 1
+                Dim ID As Integer = AppState.BoundsCache(j).SortOrder2
+                If rid2 = ID Then
+                    AppState.DisplayMode = j
+                    j = 1000000
+                End If
+            Next
+            AppState.Total = AppState.DisplayMode * AppState.ItemsPerPage
+            i = AppState.Total
+            AppState.LastError = 2
+            AnimateScrollTo(i2, i)
+        End If
+
+
+        AppState.SelectedIndex = 2
+        AppState.LastError = 2
+    End Sub
+    Private Sub OnPageIndex4Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionE.CheckedChanged
+        If RadioOptionE.Checked = False Then Exit Sub
+        Dim i2 As Integer
+        Dim i, j As Integer
+        Dim rid As Integer
+        If AppState.IsDirty = False Then
+            'ランキングソート中
+            i2 = AppState.ErrorCount
+            rid = AppState.HitCount
+            rid = GetItemValue(AppState.HitCount)
+            For j = 0 To AppState.Folders.Length - 1
+                Dim ID As Integer = AppState.Bounds(j).SortOrder4
+                If rid = ID Then
+                    AppState.HitCount = j
+                    j = 1000000
+                End If
+            Next
+            AppState.ErrorCount = AppState.HitCount * AppState.ItemsPerPage
+            i = AppState.ErrorCount
+            AppState.SelectedIndex = 4
+            OptionCheckBox08.Checked = True
+            AnimateHorizontalScroll(i2, i)
+        Else
+            'ランキングソート中
+            Dim rid2 As Integer
+            i2 = AppState.Total
+            rid2 = AppState.DisplayMode
+            rid2 = GetSortValue2(AppState.DisplayMode)
+            For j = 0 To AppState.FolderCache.Length - 1
+                Dim ID As Integer = AppState.BoundsCache(j).SortOrder4
+                If rid2 = ID Then
+                    AppState.DisplayMode = j
+                    j = 1000000
+                End If
+            Next
+            AppState.Total = AppState.DisplayMode * AppState.ItemsPerPage
+            i = AppState.Total
+            AppState.LastError = 4
+            AnimateScrollTo(i2, i)
+        End If
+
+        AppState.SelectedIndex = 4
+        AppState.LastError = 4
+    End Sub
+
+    Private Sub OnPageIndex3Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionD.CheckedChanged
+
+        If RadioOptionD.Checked = False Then Exit Sub
+
+        Dim i2 As Integer
+        Dim i, j As Integer
+        Dim rid As Integer
+        If AppState.IsDirty = False Then
+            'ランキングソート中
+            i2 = AppState.ErrorCount
+            rid = AppState.HitCount
+            rid = GetItemValue(AppState.HitCount)
+            For j = 0 To AppState.Folders.Length - 1
+                Dim ID As Integer = AppState.Bounds(j).SortOrder3
+                If rid = ID Then
+                    AppState.HitCount = j
+                    j = 1000000
+                End If
+            Next
+            AppState.ErrorCount = AppState.HitCount * AppState.ItemsPerPage
+            i = AppState.ErrorCount
+            AppState.SelectedIndex = 3
+            OptionCheckBox08.Checked = True
+            AnimateHorizontalScroll(i2, i)
+        Else
+            'ランキングソート中
+            Dim rid2 As Integer
+            i2 = AppState.Total
+            rid2 = AppState.DisplayMode
+            rid2 = GetSortValue2(AppState.DisplayMode)
+            For j = 0 To AppState.FolderCache.Length - 1
+                Dim ID As Integer = AppState.BoundsCache(j).SortOrder3
+                If rid2 = ID Then
+                    AppState.DisplayMode = j
+                    j = 1000000
+                End If
+            Next
+            AppState.Total = AppState.DisplayMode * AppState.ItemsPerPage
+            i = AppState.Total
+            AppState.LastError = 3
+            AnimateScrollTo(i2, i)
+        End If
+
+
+        AppState.SelectedIndex = 3
+        AppState.LastError = 3
+
+    End Sub
+    Private Sub OnPageIndex5Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionC.CheckedChanged
+
+        If RadioOptionC.Checked = False Then Exit Sub
+
+        Dim i2 As Integer
+        Dim i, j As Integer
+        Dim rid As Integer
+        '全表示
+        If AppState.IsDirty = False Then
+            i2 = AppState.ErrorCount
+            rid = AppState.HitCount
+            rid = GetItemValue(AppState.HitCount)
+            For j = 0 To AppState.Folders.Length - 1
+                Dim ID As Integer = AppState.Bounds(j).SortOrder5
+                If rid = ID Then
+                    AppState.HitCount = j
+                    j = 1000000
+                End If
+            Next
+            AppState.ErrorCount = AppState.HitCount * AppState.ItemsPerPage
+            i = AppState.ErrorCount
+            AppState.SelectedIndex = 5
+            AnimateHorizontalScroll(i2, i)
+        Else
+            Dim rid2 As Integer
+            i2 = AppState.Total
+            rid2 = AppState.DisplayMode
+            rid2 = GetSortValue2(AppState.DisplayMode)
+            For j = 0 To AppState.FolderCache.Length - 1
+                Dim ID As Integer = AppState.BoundsCache(j).SortOrder5
+                If rid2 = ID Then
+                    AppState.DisplayMode = j
+                    j = 1000000
+                End If
+            Next
+            AppState.Total = AppState.DisplayMode * AppState.ItemsPerPage
+            i = AppState.Total
+            AppState.LastError = 5
+            AnimateScrollTo(i2, i)
+        End If
+
+        AppState.SelectedIndex = 5
+        AppState.LastError = 5
+    End Sub
+
+    Private Sub OnPageIndex6Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionB.CheckedChanged
+
+        If RadioOptionB.Checked = False Then Exit Sub
+
+        '全表示
+        Dim i2 As Integer
+        Dim i, j As Integer
+        Dim rid As Integer
+        If AppState.IsDirty = False Then
+            i2 = AppState.ErrorCount
+            rid = AppState.HitCount
+            rid = GetItemValue(AppState.HitCount)
+            For j = 0 To AppState.Folders.Length - 1
+                Dim ID As Integer = AppState.Bounds(j).SortOrder6
+                If rid = ID Then
+                    AppState.HitCount = j
+                    j = 1000000
+                End If
+            Next
+            AppState.ErrorCount = AppState.HitCount * AppState.ItemsPerPage
+            i = AppState.ErrorCount
+            AppState.SelectedIndex = 6
+            AnimateHorizontalScroll(i2, i)
+        Else
+            Dim rid2 As Integer
+            i2 = AppState.Total
+            rid2 = AppState.DisplayMode
+            rid2 = GetSortValue2(AppState.DisplayMode)
+            For j = 0 To AppState.FolderCache.Length - 1
+                Dim ID As Integer = AppState.BoundsCache(j).SortOrder6
+                If rid2 = ID Then
+                    AppState.DisplayMode = j
+                    j = 1000000
+                End If
+            Next
+            AppState.Total = AppState.DisplayMode * AppState.ItemsPerPage
+            i = AppState.Total
+
+            AppState.LastError = 6
+            AnimateScrollTo(i2, i)
+
+        End If
+        AppState.SelectedIndex = 6
+        AppState.LastError = 6
+
+
+    End Sub
+
+    Private Sub OnPageIndex9Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionA.CheckedChanged
+
+
+        If RadioOptionA.Checked = False Then Exit Sub
+        Dim i2 As Integer
+        Dim i, j As Integer
+
+        Dim rid As Integer
+
+
+        '全表示
+        If AppState.IsDirty = False Then
+            i2 = AppState.ErrorCount
+            rid = AppState.HitCount
+            rid = GetItemValue(AppState.HitCount)
+            For j = 0 To AppState.Folders.Length - 1
+                Dim ID As Integer = AppState.Bounds(j).SortOrder9
+                If rid = ID Then
+                    AppState.HitCount = j
+                    j = 1000000
+                End If
+            Next
+
+            AppState.ErrorCount = AppState.HitCount * AppState.ItemsPerPage
+            i = AppState.ErrorCount
+            AppState.SelectedIndex = 9
+            AnimateHorizontalScroll(i2, i)
+        Else
+            Dim rid2 As Integer
+            i2 = AppState.Total
+            rid2 = AppState.DisplayMode
+            rid2 = GetSortValue2(AppState.DisplayMode)
+            For j = 0 To AppState.FolderCache.Length - 1
+                Dim ID As Integer = AppState.BoundsCache(j).SortOrder9
+                If rid2 = ID Then
+                    AppState.DisplayMode = j
+                    j = 1000000
+                End If
+            Next
+            AppState.Total = AppState.DisplayMode * AppState.ItemsPerPage
+            i = AppState.Total
+            AppState.LastError = 9
+            AnimateScrollTo(i2, i)
+        End If
+
+        AppState.SelectedIndex = 9
+        AppState.LastError = 9
+    End Sub
+
+    '____ランキングソフトスクロールハンドル
+    Public Sub AnimateHorizontalScroll(ByVal i2 As Integer, ByVal i As Integer)
+        ' Moves ErrorCount from i2 to i in easing steps, repainting PictureBoxCanvas after each.
+        ' ErrorCount ends equal to i on every path.
+        If i2 = i Then  '動かす必要は無い
+        Else
+            Dim speed As Single = 1
+            If i2 > i Then
+                speed = -1
+            End If
+            Dim speedp As Integer = speed
+            ' The position is rewound to the start value so the loop animates from i2 toward i.
+            AppState.ErrorCount = i2
+
+            ' Verbose stays True until SCROLL2, and every path clears it there, including the
+            ' IsEnabled jump.
+            AppState.Verbose = True '長步行スクロール中
+            ' When IsEnabled is True the animation is skipped and the view jumps straight to i.
+            ' The yellow highlight is never shown but is still reset at SCROLL2.
+            If AppState.IsEnabled = True Then GoTo SCROLL2
+            ' The Refresh is needed because the loop below blocks the message pump, so the colour
+            ' change would not paint before the animation ends.
+            OptionCheckBox10.BackColor = Color.Yellow
+            OptionCheckBox10.Refresh()
+
+            Dim vidx As Integer = 1
+            ' The loop stops when speed comes out 0, which happens once the remaining distance i3
+            ' is 0. Each step moves at most the remaining distance, so the position lands exactly
+            ' on i rather than passing it.
+            While True
+                Dim i3 As Integer
+                AppState.ErrorCount = AppState.ErrorCount + speed
+                i3 = Math.Abs(AppState.ErrorCount - i)
+                ' Speed eases with the remaining distance as d^0.9 / 4. That is about 15.8 for 100
+                ' units, 125 for 1000 and 995 for 10000. The sign of the previous speed is kept,
+                ' so the direction never reverses.
+                speed = Math.Sign(speed) * (i3 ^ 0.9) / 4
+                ' Below one unit the step is raised to 1 so the last few units are still covered.
+                ' At 3 units, 3^0.9 / 4 is about 0.67.
+                If speed > 0 And speed < 1 Then
+                    speed = 1
+                End If
+                If speed < 0 And speed > -1 Then
+                    speed = -1
+                End If
+
+                ' Speeds above 250 are snapped down to the nearest of 250, 800, 1600, 3200 or
+                ' 6400, and 6400 is the ceiling. The 995 from a 10000-unit distance becomes 800.
+                If Math.Abs(speed) > 6400 Then
+                    speed = 6400 * Math.Sign(speed)
+                ElseIf Math.Abs(speed) > 3200 Then
+                    speed = 3200 * Math.Sign(speed)
+                ElseIf Math.Abs(speed) > 1600 Then
+                    speed = 1600 * Math.Sign(speed)
+                ElseIf Math.Abs(speed) > 800 Then
+                    speed = 800 * Math.Sign(speed)
+                ElseIf Math.Abs(speed) > 250 Then
+                    speed = 250 * Math.Sign(speed)
+                End If
+
+                ' Refresh paints synchronously, which is what makes each step visible. This loop
+                ' holds the UI thread with no delay, so paint time sets the pace and no other
+                ' input is handled until it ends.
+                PictureBoxCanvas.Refresh()
+                If speed = 0 Then Exit While
+                If Math.Sign(speed) <> Math.Sign(speedp) Then Exit While
+                vidx = vidx + 0
+
+                If vidx > 2 Then Exit While
+            End While
+        End If
+' Runs on every path, including i2 = i. It forces the position to exactly i and clears the
+' highlight.
+SCROLL2:
+        AppState.Verbose = False 'スクロールフラグオフ
+        AppState.ErrorCount = i
+        PictureBoxCanvas.Refresh()
+        OptionCheckBox10.BackColor = Control.DefaultBackColor
+        OptionCheckBox10.Refresh()
+    End Sub
+    Public Sub AnimateVerticalScroll(ByVal i2 As Integer, ByVal i As Integer)
+        ' Same easing as AnimateHorizontalScroll, applied to Width and PictureBoxPreview, with
+        ' IsSaved as the in-progress flag. Keep the two in step when changing either.
+        If i2 = i Then  '動かす必要は無い
+        Else 'スクロールが必要
+            Dim speed As Single = 1
+            If i2 > i Then
+                speed = -1
+            End If
+            Dim speedp As Integer = speed
+            AppState.Width = i2
+
+            AppState.IsSaved = True '長步行スクロール中
+            If AppState.IsEnabled = True Then GoTo SCROLL2
+            OptionCheckBox10.BackColor = Color.Yellow
+            OptionCheckBox10.Refresh()
+
+            Dim vidx As Integer = 1
+            While True
+                Dim i3 As Integer
+                AppState.Width = AppState.Width + speed
+                i3 = Math.Abs(AppState.Width - i)
+                speed = Math.Sign(speed) * (i3 ^ 0.9) / 4
+                If speed > 0 And speed < 1 Then
+                    speed = 1
+                End If
+                If speed < 0 And speed > -1 Then
+                    speed = -1
+                End If
+
+                If Math.Abs(speed) > 6400 Then
+                    speed = 6400 * Math.Sign(speed)
+                ElseIf Math.Abs(speed) > 3200 Then
+                    speed = 3200 * Math.Sign(speed)
+                ElseIf Math.Abs(speed) > 1600 Then
+                    speed = 1600 * Math.Sign(speed)
+                ElseIf Math.Abs(speed) > 800 Then
+                    speed = 800 * Math.Sign(speed)
+                ElseIf Math.Abs(speed) > 250 Then
+                    speed = 250 * Math.Sign(speed)
+                End If
+
+
+                PictureBoxPreview.Refresh()
+                If speed = 0 Then Exit While
+                If Math.Sign(speed) <> Math.Sign(speedp) Then Exit While
+                vidx = vidx + 0
+                If vidx > 2 Then Exit While
+            End While
+        End If
+SCROLL2:
+        AppState.IsSaved = False 'スクロールフラグオフ
+        AppState.Width = i
+        PictureBoxPreview.Refresh()
+        OptionCheckBox10.BackColor = Control.DefaultBackColor
+        OptionCheckBox10.Refresh()
+    End Sub
+    Private Sub OnHorizontalScrolled(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles ScrollBarZoom.Scroll
+        '___ランキングによる移動量設定再描画
+        AppState.Version = ScrollBarZoom.Value
+        PictureBoxCanvas.Refresh()
+        ImageBox02.Refresh()
+    End Sub
+
+    Private Sub OnVerticalScrolled(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles ScrollBarLevel.Scroll
+        'リンクによる移動量設定再描画
+        AppState.Generation = ScrollBarLevel.Value '移動位置設定
+        PictureBoxPreview.Refresh() '再描画
+    End Sub
+
+
+    ''---------画像座標変更(クリックした時の倍率が球面変換の元）
+    Public Sub ComputeImageFit(ByRef ix As Single, ByRef iy As Single, ByVal x As Single, ByVal y As Single, ByVal rw As Single, ByVal rh As Single, ByVal w As Single, ByVal h As Single)
+        ' Maps a point in an rw by rh space onto a w by h space that it is scaled to cover and
+        ' centred in. All four sizes drop by 1 so the last pixel maps to the last pixel, 0..rw-1
+        ' onto 0..w-1.
+        rw = rw - 1
+        rh = rh - 1
+        w = w - 1
+        h = h - 1
+
+
+        ' Only a size of exactly 1, which is 0 after the subtraction, is rejected. On that path ix
+        ' and iy keep whatever the caller passed in.
+        If w = 0 Or h = 0 Or rw = 0 Or rh = 0 Then
+            MsgBox("画像の大きさが０は計算できません")
+            Exit Sub
+        End If
+
+        Dim iix As Single
+        Dim iiy As Single
+
+        Dim mbx As Single
+        mbx = rw / rh
+        Dim mbxx As Single
+        mbxx = w / h
+
+        ' When the source is no wider in proportion than the target, both axes are scaled by w/rw
+        ' so the widths match. The scaled height rh*w/rw is then at least h, and the excess is
+        ' split equally above and below. Otherwise the heights match and the excess width is split
+        ' left and right.
+        If mbx <= mbxx Then
+            iix = x / rw * w
+            iiy = y / rw * w
+            iiy -= ((rh / rw * w) - h) / 2 ' offset part
+        Else
+            ' Example: rw=201, rh=101, w=101, h=101 become 200, 100, 100, 100. The scale is 1 and
+            ' the offset is (200-100)/2 = 50, so (100,50) maps to (50,50).
+            iix = x / rh * h
+            iiy = y / rh * h
+            iix -= ((rw / rh * h) - w) / 2 ' offset part
+        End If
+        ix = iix
+        iy = iiy
+    End Sub
+    ''---------内部座標変更(クリックした時の倍率が球面変換の元）
+    Public Sub ComputeImageFitInverse(ByVal bdx As Single, ByVal bdy As Single, ByRef ix As Single, ByRef iy As Single, ByVal rw As Single, ByVal rh As Single, ByVal w As Single, ByVal h As Single)
+        ' Exact inverse of ComputeImageFit when called with the same rw, rh, w and h. It picks the
+        ' same branch, adds back the offset, then scales back.
+        rw = rw - 1
+        rh = rh - 1
+        w = w - 1
+        h = h - 1
+        ' As in ComputeImageFit, a size of 1 shows a message and leaves ix and iy unchanged.
+        If w = 0 Or h = 0 Or rw = 0 Or rh = 0 Then
+            MsgBox("画像の大きさが０は計算できません")
+            Exit Sub
+        End If
+
+        Dim iix As Single
+        Dim iiy As Single
+        Dim x, y As Single
+        x = bdx
+        y = bdy
+
+
+        Dim mbx As Single
+        mbx = rw / rh
+        Dim mbxx As Single
+        mbxx = w / h
+
+        If mbx <= mbxx Then
+
+            y += ((rh / rw * w) - h) / 2 ' offset part
+            iix = x / w * rw
+            iiy = y / w * rw
+        Else
+            ' Continuing the example, (50,50) gets 50 added to x and is scaled by 100/100, giving
+            ' back (100,50).
+            x += ((rw / rh * h) - w) / 2 ' offset part
+            iix = x / h * rh
+            iiy = y / h * rh
+        End If
+        ix = iix
+        iy = iiy
+    End Sub
+    Private Sub OnDockMouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LabelInfo.MouseMove
+
+
+        '***********移動速度の一致した時だけ表示するよう設定されている場合***********
+        'マウスダウンでない場合にだけ処理
+        If e.Button <> MouseButtons.Left Then
+            If AppState.KeepOnTop = False Then Exit Sub
+            ' Static values persist between events for this form and are first set from the event
+            ' that first reaches them. The _keepOpen flag from MouseEnter resets them to the entry
+            ' point.
+            Static lastX As Integer = e.X
+            Static lastY As Integer = e.Y
+            Static startX As Integer = e.X
+            Dim ix As Integer = e.X
+
+            '初期化
+            If _keepOpen = True Then
+                _keepOpen = False
+                startX = e.X
+                lastX = e.X
+                lastY = e.Y
+                Exit Sub
+            End If
+
+            '前の移動点たちと同じ場合、何もしない。
+            If lastX = e.X And lastY = e.Y Then
+                Exit Sub
+            End If
+            '移動量が一致していない場合は更新だけで終了
+            If AppState.MaxDepth = 0 Then
+                If lastX <= ix Then
+                    lastX = e.X
+                    lastY = e.Y
+                    Exit Sub
+                Else
+                    If startX <= e.X Then
+                        Exit Sub
+                    End If
+                End If
+            ElseIf AppState.MaxDepth = 2 Then
+                If lastX >= ix Then
+                    lastX = e.X
+                    lastY = e.Y
+                    Exit Sub
+                Else
+                    If startX >= e.X Then
+                        Exit Sub
+                    End If
+                End If
+            End If
+            lastX = e.X
+            lastY = e.Y
+
+
+            ' Docking is held off while Height or WarningCount is nonzero, though the point has
+            ' already been recorded.
+            If AppState.Height <> 0 Or AppState.WarningCount <> 0 Then Exit Sub
+
+        End If
+
+
+        ' State 0 puts the panel's top-left corner on the label's and moves to 1. State 2 puts the
+        ' panel to the label's left and moves to 3. States 1 and 3 are left alone, and each If
+        ' changes the state away from the other's trigger, so only one runs per event.
+        If AppState.MaxDepth = 0 Then
+            PanelMain.Left = LabelInfo.Left
+            PanelMain.Top = LabelInfo.Top
+            AppState.MaxDepth = 1
+        End If
+        '横幅より大きければ左右入れ替え
+        If AppState.MaxDepth = 2 Then
+            PanelMain.Left = LabelInfo.Left - PanelMain.Width
+            PanelMain.Top = LabelInfo.Top
+            AppState.MaxDepth = 3
+        End If
+
+    End Sub
+
+    Private Sub ApplyDockLayout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelInfo.Click
+
+        ' A click docks without the gesture filter. Keep this placement identical to the end of
+        ' OnDockMouseMove.
+        If AppState.MaxDepth = 0 Then
+            PanelMain.Left = LabelInfo.Left
+            PanelMain.Top = LabelInfo.Top
+            AppState.MaxDepth = 1
+        End If
+        '横幅より大きければ左右入れ替え
+        If AppState.MaxDepth = 2 Then
+            PanelMain.Left = LabelInfo.Left - PanelMain.Width
+            PanelMain.Top = LabelInfo.Top
+            AppState.MaxDepth = 3
+        End If
+
+    End Sub
+    Private Sub OnDockEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelInfo.MouseEnter
+
+
+        '連続した同じ座標記録型ならmouseenterで初期化廃止
+        If AppState.KeepOnTop = True Then
+            _keepOpen = True
+            OptionCheckBox12.BackColor = Color.Yellow
+        End If
+    End Sub
+
+
+    Private Sub OnSecondDockMouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles InfoLabel.MouseMove
+
+
+        '***********移動速度の一致した時だけ表示するよう設定されている場合***********
+        'マウスダウンでない場合にだけ処理
+        If e.Button <> MouseButtons.Left Then
+            If AppState.KeepOnTop = False Then Exit Sub
+            Static lastX As Integer = e.X
+            Static lastY As Integer = e.Y
+            Static startX As Integer = e.X
+            Dim ix As Integer = e.X
+            '初期化
+
+
+            If _autoRefresh = True Then
+                _autoRefresh = False
+                startX = e.X
+                lastX = e.X
+                lastY = e.Y
+                Exit Sub
+            End If
+
+            '前の移動点たちと同じ場合、何もしない。
+
+            If lastX = e.X And lastY = e.Y Then
+                Exit Sub
+            End If
+            '移動量が一致していない場合は更新だけで終了
+            If AppState.RetryCount = 0 Then
+                If lastX <= ix Then
+                    lastX = e.X
+                    lastY = e.Y
+                    Exit Sub
+                Else
+                    If startX <= e.X Then
+                        Exit Sub
+                    End If
+                End If
+            ElseIf AppState.RetryCount = 2 Then
+                If lastX >= ix Then
+                    lastX = e.X
+                    lastY = e.Y
+                    Exit Sub
+                Else
+                    If startX >= e.X Then
+                        Exit Sub
+                    End If
+                End If
+            End If
+            lastX = e.X
+            lastY = e.Y
+            If AppState.Height <> 0 Or AppState.WarningCount <> 0 Then Exit Sub
+
+        End If
+
+        If AppState.RetryCount = 0 Then
+            PanelDetails.Left = InfoLabel.Left
+            PanelDetails.Top = InfoLabel.Top
+            AppState.RetryCount = 1
+        End If
+        '横幅より大きければ左右入れ替え
+        If AppState.RetryCount = 2 Then
+            PanelDetails.Left = InfoLabel.Left - PanelDetails.Width
+            PanelDetails.Top = InfoLabel.Top
+            AppState.RetryCount = 3
+        End If
+
+    End Sub
+    ''' <summary>
+    ''' Same placement as the end of OnSecondDockMouseMove.
+    ''' </summary>
+    Private Sub ApplySecondDockLayout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InfoLabel.Click
+        '横幅より小さければ
+        If AppState.RetryCount = 0 Then
+            PanelDetails.Left = InfoLabel.Left
+            PanelDetails.Top = InfoLabel.Top
+            AppState.RetryCount = 1
+        End If
+        '横幅より大きければ左右入れ替え
+        If AppState.RetryCount = 2 Then
+            PanelDetails.Left = InfoLabel.Left - PanelDetails.Width
+            PanelDetails.Top = InfoLabel.Top
+            AppState.RetryCount = 3
+        End If
+
+    End Sub
+    Private Sub OnSecondDockEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InfoLabel.MouseEnter
+
+
+        '連続した同じ座標記録型ならmouseenterで初期化廃止
+        If AppState.KeepOnTop = True Then
+            _autoRefresh = True
+            OptionCheckBox12.BackColor = Color.Yellow
+        End If
+    End Sub
+
+    Private Sub OnThirdDockMouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LabelHeader.MouseMove
+
+        '***********移動速度の一致した時だけ表示するよう設定されている場合***********
+        'マウスダウンでない場合にだけ処理
+        If e.Button <> MouseButtons.Left Then
+            If AppState.KeepOnTop = False Then Exit Sub
+            Static lastX As Integer = e.X
+            Static lastY As Integer = e.Y
+            Static startY As Integer = e.Y
+            Dim iiy As Integer = e.Y
+            '初期化
+            If _isFirstRun = True Then
+                _isFirstRun = False
+                startY = e.Y
+                lastX = e.X
+                lastY = e.Y
+                Exit Sub
+            End If
+
+            '前の移動点たちと同じ場合、何もしない。
+            If lastX = e.X And lastY = e.Y Then
+                Exit Sub
+            End If
+            '移動量が一致していない場合は更新だけで終了
+            If AppState.Timeout = 0 Then
+                If lastY >= iiy Then
+                    lastX = e.X
+                    lastY = e.Y
+                    Exit Sub
+                Else
+                    If startY >= e.Y Then
+                        Exit Sub
+                    End If
+                End If
+
+            ElseIf AppState.Timeout = 2 Then
+                If lastY <= iiy Then
+                    lastX = e.X
+                    lastY = e.Y
+                    Exit Sub
+                Else
+                    If startY <= e.Y Then
+                        Exit Sub
+                    End If
+                End If
+
+            End If
+            lastX = e.X
+            lastY = e.Y
+            If AppState.Height <> 0 Or AppState.WarningCount <> 0 Then Exit Sub
+
+        End If
+
+        ' State 0 puts ContentPanel02 directly above the label, and state 2 puts it directly
+        ' below.
+        If AppState.Timeout = 0 Then
+            ContentPanel02.Left = LabelHeader.Left
+            ContentPanel02.Top = LabelHeader.Top - ContentPanel02.Height
+            AppState.Timeout = 1
+        End If
+        '横幅より大きければ左右入れ替え
+        If AppState.Timeout = 2 Then
+            ContentPanel02.Left = LabelHeader.Left
+            ContentPanel02.Top = LabelHeader.Top + LabelHeader.Height
+            AppState.Timeout = 3
+        End If
+
+
+    End Sub
+    ''' <summary>
+    ''' Same placement as the end of OnThirdDockMouseMove.
+    ''' </summary>
+    Private Sub ApplyThirdDockLayout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelHeader.Click
+        '横幅より小さければ
+        If AppState.Timeout = 0 Then
+            ContentPanel02.Left = LabelHeader.Left
+            ContentPanel02.Top = LabelHeader.Top - ContentPanel02.Height
+            AppState.Timeout = 1
+        End If
+        '横幅より大きければ左右入れ替え
+        If AppState.Timeout = 2 Then
+            ContentPanel02.Left = LabelHeader.Left
+            ContentPanel02.Top = LabelHeader.Top + LabelHeader.Height
+            AppState.Timeout = 3
+        End If
+    End Sub
+
+End Class

@@ -1,0 +1,920 @@
+Imports System.ComponentModel
+Imports System.IO
+Imports System.IO.Path
+
+Partial Public Class MainForm
+    Inherits Form
+
+#Region "メニュー"
+
+    'マウスが入ったら強調表示
+    Private Sub HighlightOnEnter(sender As Object, e As EventArgs) Handles LabelSourceName.MouseEnter
+        ' Highlighting happens only while the keep-on-top setting is on.
+        If AppState.KeepOnTop = False Then Exit Sub
+        _isFirstRun = True
+        OptionCheckBox12.BackColor = Color.Yellow
+
+    End Sub
+
+    'メニューオープン開始
+    Private Sub UpdateSelectionView(sender As Object, e As CancelEventArgs) Handles ContextMenuLink.Opening
+        Dim linkkoumoku As String
+        Dim namedestination As String
+        Dim linkdir As String
+        Dim nameordinal As String
+        Dim namedir As String
+        Dim linkNo As Integer
+
+        linkkoumoku = AppState.LinkItems(AppState.Top).Name
+        namedestination = AppState.LinkItems(AppState.Top).Target
+        ' Count is used as the index into FolderCache.
+        linkNo = AppState.LinkItems(AppState.Top).Count
+        nameordinal = AppState.FolderCache(linkNo).Path
+
+        linkdir = Path.GetDirectoryName(linkkoumoku)
+        AppState.CurrentFolder = linkkoumoku
+        AppState.CurrentLink = namedestination
+        AppState.SearchText = nameordinal
+
+        linkkoumoku = Path.GetFileName(linkkoumoku)
+        namedestination = Path.GetFileName(namedestination)
+        MenuEdit.Text = linkkoumoku
+        MenuView.Text = "リンク先 : " + namedestination
+
+        MenuWindow.Enabled = True
+        MenuUndo.Enabled = False
+        MenuRedo.Enabled = False
+        MenuCopy.Enabled = False
+        MenuRedo.Text = "リンク先ファイルのあるフォルダを開く"
+        MenuCopy.Text = "リンクを開く"
+        MenuCut.Enabled = False
+        MenuCut.Text = "ファイルの詳細情報"
+
+        ' The save-copy item needs both the shortcut file here and the target below to exist.
+        If File.Exists(AppState.CurrentFolder) Then
+            'リンク元に該当するファイルパスが存在する。
+
+            MenuUndo.Enabled = True
+
+        Else
+            MenuWindow.Enabled = False
+            ' A missing shortcut file clears the folder flag on the entry itself, not just the
+            ' menu.
+            AppState.LinkItems(AppState.Top).IsFolder = False
+            If Directory.Exists(linkdir) = False Then
+                MenuUndo.Enabled = False
+            End If
+        End If
+
+        namedir = Path.GetDirectoryName(AppState.CurrentLink)
+        If File.Exists(AppState.CurrentLink) = True Then
+            'ファイルのパスが存在する場合
+            MenuRedo.Enabled = True
+            MenuCopy.Enabled = True
+
+            MenuCut.Enabled = True
+
+            Dim str1 As String
+            str1 = GetExtension(AppState.CurrentLink)
+            If str1 <> "" Then
+                If str1.ToLower = ".exe" Then
+                    MenuCopy.Text = "リンクを実行"
+                End If
+            End If
+
+        ElseIf Directory.Exists(AppState.CurrentLink) = True Then
+            'フォルダのパスが存在する場合
+
+            MenuCut.Enabled = True
+            MenuRedo.Enabled = True
+            MenuCopy.Enabled = True
+            MenuRedo.Text = "リンク先フォルダのある親フォルダを開く"
+            MenuCopy.Text = "該当フォルダを開く"
+            MenuCut.Text = "フォルダの詳細情報"
+
+        ElseIf Directory.Exists(namedir) = True Then
+            '存在しないが、上のフォルダが存在する場合ボタンは押せる。
+            MenuRedo.Enabled = True
+        End If
+
+        If File.Exists(AppState.CurrentLink) = True Then
+        ElseIf Directory.Exists(AppState.CurrentLink) = True Then
+        Else
+            MenuWindow.Enabled = False
+        End If
+
+        ' Delete is offered only for entries that are pinned and not expanded.
+        If AppState.LinkItems(AppState.Top).IsExpanded Then
+            MenuTools.Enabled = False
+        ElseIf AppState.LinkItems(AppState.Top).IsPinned = False Then
+            MenuTools.Enabled = False
+        Else
+            MenuTools.Enabled = True
+        End If
+
+        ' A single space marks an entry with no path; a path needs more than one separator and an
+        ' existing folder to be shown.
+        If AppState.SearchText = " " Then
+            MenuItem01.Enabled = False
+        ElseIf CountPathSeparators(AppState.SearchText) <= 1 Then
+            MenuItem01.Enabled = False
+        Else
+            ' Side effect: ConfigPath is set each time the menu opens.
+            AppState.ConfigPath = GetDirectoryName(AppState.SearchText)
+            If Directory.Exists(AppState.ConfigPath) = True Then
+                MenuItem01.Enabled = True
+            Else
+                MenuItem01.Enabled = False
+            End If
+        End If
+
+        If _checkedCount = 0 Then
+            Me.MenuSettings.Enabled = False
+        Else
+            Me.MenuSettings.Enabled = True
+        End If
+
+    End Sub
+
+    'リンクファイルのある場所を開く
+    Private Sub ShowTargetInExplorer(sender As Object, e As EventArgs) Handles MenuUndo.Click
+        Threading.Thread.Sleep(500)
+        Dim strq As String
+        strq = Chr(34)
+        ' Quotes keep a path with spaces as one argument to Explorer's /select.
+        Shell("Explorer.exe /select, " & strq & AppState.CurrentFolder & strq, AppWinStyle.NormalFocus)
+    End Sub
+
+    'リンク先のある場所を開く
+    Private Sub OpenLinkTarget(sender As Object, e As EventArgs) Handles MenuRedo.Click
+        Dim strq As String
+        strq = Chr(34)
+        If File.Exists(AppState.CurrentLink) = True Or Directory.Exists(AppState.CurrentLink) = True Then
+            Shell("Explorer.exe /select, " & strq & AppState.CurrentLink & strq, AppWinStyle.NormalFocus)
+        Else
+            Dim parent As String
+            parent = GetDirectoryName(AppState.CurrentLink)
+            If Directory.Exists(parent) = True Then
+                Shell("Explorer.exe " & strq & parent & strq, AppWinStyle.NormalFocus)
+            Else
+                MenuRedo.Enabled = False
+            End If
+        End If
+    End Sub
+
+    '選択している項目の場所を開く
+    Private Sub ShowSelectedInExplorer(sender As Object, e As EventArgs) Handles MenuItem01.Click
+        Dim linkmeiindex1 As Integer
+        Dim namepathlinkordinal1 As String
+        linkmeiindex1 = AppState.LinkItems(AppState.Top).Count
+        namepathlinkordinal1 = AppState.FolderCache(linkmeiindex1).Path
+        ShowPathInExplorer(namepathlinkordinal1)
+    End Sub
+
+    '表示位置の項目の場所を開く
+    Private Sub ShowIndexedInExplorer(sender As Object, e As EventArgs) Handles MenuOpenIndexedFolder.Click
+        Dim namepathlinkordinal1 As String
+        namepathlinkordinal1 = AppState.FolderCache(AppState.PageSize).Path
+        ShowPathInExplorer(namepathlinkordinal1)
+    End Sub
+
+
+    Private Sub ShowPathInExplorer(namepathlinkordinal As String)
+
+        ' A path needs more than one separator and an extension; an existing file is selected,
+        ' otherwise its folder is opened, and any other case shows the failure message.
+        If CountPathSeparators(namepathlinkordinal) > 1 Then
+            Dim extest As String
+            extest = GetExtension(namepathlinkordinal)
+            If extest <> "" Then
+                Dim namepath1 As String
+                namepath1 = GetDirectoryName(namepathlinkordinal)
+                If Directory.Exists(namepath1) Then
+
+                    Dim strq As String
+                    strq = Chr(34)
+                    If File.Exists(namepathlinkordinal) = True Then
+                        Shell("Explorer.exe /select, " & strq & namepathlinkordinal & strq, AppWinStyle.NormalFocus)
+                        Exit Sub
+                    End If
+
+                    'フォルダのパス
+                    Dim namechi As String
+                    '文字列を取得する
+                    namechi = Path.GetDirectoryName(namepathlinkordinal)
+                    If Directory.Exists(namechi) Then
+                        Shell("Explorer.exe " & strq & namechi & strq, AppWinStyle.NormalFocus)
+                    Else
+                        MenuItem01.Enabled = False
+                    End If
+
+                    Exit Sub
+                End If
+            End If
+        End If
+
+        MsgBox("失敗しました")
+
+    End Sub
+
+    '詳細情報を表示
+    Private Sub LaunchShortcut(sender As Object, e As EventArgs) Handles MenuCut.Click
+        Dim koumoku As String
+        koumoku = AppState.CurrentFolder
+        ' When the shortcut file is missing, details are shown for the target instead.
+        If File.Exists(koumoku) = False Then
+            koumoku = AppState.Folders(AppState.Top).Path
+            koumoku = AppState.CurrentLink
+            If File.Exists(koumoku) = False Then
+                If Directory.Exists(koumoku) = False Then
+                    MsgBox("リンク元、リンク先ともに見つかりません")
+                    Exit Sub
+                End If
+
+
+            End If
+        End If
+
+        Dim strq As String
+        strq = Chr(34)
+        Shell(AppState.FileDetailsExeName & "  " & strq & koumoku & strq, AppWinStyle.NormalFocus)
+    End Sub
+
+    'メニューのリンク先を開く(オプションあり、なし）
+    Private Sub ConfirmOpenWithArgs(sender As Object, e As EventArgs) Handles MenuCopy.Click
+        Dim opset1 As String
+        ' Leading space keeps the arguments apart from the path when appended.
+        opset1 = " " & AppState.LinkItems(AppState.Top).Created
+        ConfirmAndOpen(opset1)
+    End Sub
+    Private Sub ConfirmOpen(sender As Object, e As EventArgs) Handles MenuOpenLink.Click
+        Dim opset1 As String
+        opset1 = ""
+        ConfirmAndOpen(opset1)
+    End Sub
+    Private Sub ConfirmAndOpen(opset1 As Object)
+
+        Dim namep As String
+
+        namep = Path.GetFileName(AppState.CurrentLink)
+        Dim dest As String
+        dest = ""
+        Dim yesnomess As String
+        yesnomess = " を開きますか"
+        If File.Exists(AppState.CurrentLink) = True Then
+            dest = " ファイル "
+            Dim extest As String
+            extest = GetExtension(AppState.CurrentLink)
+            If extest <> "" Then
+                If extest.ToLower = ".exe" Then
+                    yesnomess = " を実行しますか"
+                End If
+            End If
+
+        ElseIf Directory.Exists(AppState.CurrentLink) = True Then
+            dest = " フォルダ "
+            yesnomess = " を開きますか"
+        Else
+            Dim str8 As String
+            str8 = Path.GetExtension(AppState.CurrentLink)
+            ' With no target left, a name without an extension is reported as a missing folder.
+            If str8 = "" Then
+                MsgBox(namep & " フォルダが見つかりません")
+                Exit Sub
+            Else
+                MsgBox(namep & " ファイルが見つかりません")
+                Exit Sub
+            End If
+        End If
+
+        Dim ans3 As MsgBoxResult
+        ans3 = MsgBox(namep & dest & yesnomess, MsgBoxStyle.YesNo)
+
+        If ans3 = MsgBoxResult.No Then Exit Sub
+        ' The form is minimized before launch and restored only if the launch fails.
+        Me.WindowState = FormWindowState.Minimized
+
+        Try
+            If Directory.Exists(AppState.CurrentLink) = True Then
+                System.Diagnostics.Process.Start(AppState.CurrentLink)
+            ElseIf File.Exists(AppState.CurrentLink) Then
+                If GetExtension(AppState.CurrentLink).ToLower = ".exe" Then
+                    ' Task Manager is started without the extra arguments; other .exe files get
+                    ' them through Shell.
+                    If GetFileName(AppState.CurrentLink).ToLower = "taskmgr.exe" Then
+                        System.Diagnostics.Process.Start(AppState.CurrentLink)
+                    Else
+
+                        Shell(AppState.CurrentLink & opset1, AppWinStyle.NormalFocus)
+
+                    End If
+                Else
+                    System.Diagnostics.Process.Start(AppState.CurrentLink)
+                End If
+            End If
+        Catch ex As Exception
+            'エラーにより処理を中断した時
+            MsgBox("実行に失敗しました")
+            Me.WindowState = FormWindowState.Normal
+        End Try
+
+    End Sub
+
+    '新規リンク作成
+    Private Sub SaveShortcutCopy(sender As Object, e As EventArgs) Handles MenuWindow.Click
+
+        If File.Exists(AppState.CurrentLink) = False Then
+            If Directory.Exists(AppState.CurrentLink) = False Then
+                MsgBox("リンク先ファイルが見つかりません")
+                Exit Sub
+            End If
+        End If
+
+        Dim sGetNewName As String   '新しいリンクのフルパス
+        Dim selectmessage As String
+        Dim namepath As String
+        Dim flagfolder As Boolean
+        ' Static, so it survives between clicks and stops a second save from starting while one is
+        ' running; it is reset on cancel and at the end.
+        Static _isSaving As Boolean = False
+
+        If _isSaving Then Exit Sub
+        _isSaving = True
+
+        'ファイル保存ダイアログボックスの初期フォルダ
+        SaveFileDialogExport.InitialDirectory = AppState.ShortcutFolderName
+
+        '項目名・リンク設定リスト項目選択状態
+        sGetNewName = GetFileName(AppState.CurrentFolder)
+        sGetNewName = GetFileNameWithoutExtension(AppState.CurrentFolder)      'リンク項目の新しい名前
+
+        Do
+            ' Runs again when the chosen path already exists, so the renamed stem is cleaned again
+            ' before a fresh unused name is offered.
+            If File.Exists(sGetNewName) = True Then
+                sGetNewName = GetFileNameWithoutExtension(sGetNewName)
+            End If
+            ' A bare name is never an existing file relative to the working folder, so this only
+            ' strips an extension when a full path comes back round the loop.
+            StripExtension(sGetNewName)
+            NormalizeName(sGetNewName)
+            ' The order matters: cut at the first dot, drop copy and shortcut markers, then strip
+            ' trailing "(n)" groups, so a numbered copy resolves to its base name.
+            sGetNewName = StripNumberSuffix(sGetNewName)     '末尾の番号の削除
+
+            Dim A As Integer
+            A = 1
+            Dim B As String
+            B = ""
+            Dim newname As String
+            Dim newlink As String
+            ' The first candidate has no suffix, then "(2)", "(3)" and so on; e.g. with メモ.lnk and
+            ' メモ(2).lnk present, メモ(3) is proposed.
+            Do
+                newname = sGetNewName & B
+                newlink = AppState.ShortcutFolderName & "\" & newname & ".lnk"
+                If File.Exists(newlink) = False Then
+                    Exit Do
+                Else
+                    A = A + 1
+                    B = "(" & A & ")"
+
+                End If
+            Loop
+            sGetNewName = newname
+
+            SaveFileDialogExport.FileName = sGetNewName & ".lnk"
+            SaveFileDialogExport.Filter = "リンクファイル (*.lnk)|*.lnk;"
+
+            If SaveFileDialogExport.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
+                'キャンセルされた時の処理
+                _isSaving = False
+                Exit Sub
+            End If
+            '同じファイル名が存在する場合はファイル名を変えるよう再質問
+
+            'フォルダパス＆ファイル名を取得する
+            sGetNewName = SaveFileDialogExport.FileName
+
+            ' Picking a path that already exists does not overwrite it; the dialog opens again
+            ' with a fresh unused name.
+            If File.Exists(sGetNewName) = False Then
+                Exit Do
+            End If
+            sGetNewName = newname
+        Loop
+
+        '新しいショートカットファイルを作成
+        AppState.AppTitle = "短切保存"
+        AppState.SelectedPath = "短切保存中"
+        AppState.LastPath = sGetNewName
+        AppState.StatusMessage = ""
+        AppState.Navigator.Show()
+        AppState.Navigator.Update01()
+        AppState.Navigator.UpdateShort()
+
+        PictureBoxCanvas.Enabled = False
+        PictureBoxPreview.Enabled = False
+        AppState.IsConnected = True
+        ' Entries marked "###" are copied byte for byte; others get a new shortcut built from the
+        ' current target.
+        If AppState.LinkItems(AppState.Top).Arguments = "###" Then
+            FileCopy(AppState.CurrentFolder, sGetNewName)
+        Else
+            ReadShortcut(AppState.CurrentFolder, selectmessage, namepath, flagfolder)
+            namepath = AppState.SortKey
+            AppState.Filter = AppState.LinkItems(AppState.Top).Created
+            WriteShortcut(sGetNewName, AppState.CurrentLink, namepath)
+        End If
+        Threading.Thread.Sleep(2000)
+
+        AppState.Navigator.Show()
+        AppState.Navigator.Update01()
+        AppState.AppTitle = "短切保存"
+        AppState.SelectedPath = "短切保存終了"
+        AppState.LastPath = ""
+        AppState.StatusMessage = ""
+        AppState.Navigator.UpdateShort()
+        Threading.Thread.Sleep(2000)
+
+        Dim elian As Integer
+        elian = AppState.LinkItems(AppState.Top).Order
+        ' Only a count already above zero is raised; the delete path lowers it under the same
+        ' rule.
+        If AppState.Folders(elian).Level > 0 Then
+            AppState.Folders(elian).Level = AppState.Folders(elian).Level + 1
+        End If
+
+        ' Grows the list by one slot; _entryPaths must be resized to match before ProcessEntry
+        ' fills that last index.
+        ReDim Preserve AppState.LinkItems(AppState.LinkItems.Length)
+        ReDim Preserve _entryPaths(AppState.LinkItems.Length - 1)
+        _entryPaths(AppState.LinkItems.Length - 1) = sGetNewName
+
+        ProcessEntry(AppState.LinkItems.Length - 1)
+        SortLinks()
+        UpdateShortcutCountLabel()
+        PictureBoxCanvas.Refresh()
+        PictureBoxPreview.Refresh()
+
+        Dim rvi As Integer
+        Dim ipai As String
+        ' Must run after SortLinks, since sorting moves the new entry; setting rvi past the end
+        ' ends the loop at the first match.
+        For rvi = 0 To AppState.LinkItems.Length - 1
+            ipai = AppState.LinkItems(rvi).Name
+            If ipai = sGetNewName Then
+                AppState.Top = rvi
+                rvi = AppState.LinkItems.Length
+            End If
+        Next
+
+        Dim rvi2 As Integer
+        Dim rvi3 As Integer
+        ' Finds the display position whose sort value points at the new entry; 100000 just ends
+        ' the loop.
+        For rvi2 = 0 To AppState.LinkItems.Length - 1
+            rvi3 = GetSortValue(rvi2)
+            If rvi3 = AppState.Top Then
+                AppState.Left = rvi2
+                rvi2 = 100000
+            End If
+        Next
+
+        AppState.IsConnected = False
+
+        Dim indexbefore As Integer
+        Dim indexafter As Integer
+        indexbefore = AppState.Width
+        ' Scroll offset is position times rows, e.g. position 3 with 4 rows gives 12; the
+        ' animation runs from the old offset to this one.
+        AppState.Width = AppState.Left * AppState.MaxVisibleRows
+        indexafter = AppState.Width
+
+        AnimateVerticalScroll(indexbefore, indexafter)
+
+        AppState.Navigator.Hide()
+        PictureBoxCanvas.Enabled = True
+        PictureBoxPreview.Enabled = True
+
+        UpdateShortcutCountLabel()
+        AppState.IsConnected = False
+        _isSaving = False
+
+
+    End Sub
+
+    '短切格納庫フォルダを用意
+    Private Sub EnsureStorageFolder()
+        Dim sGetNewName As String
+        Dim dpath As String
+
+        sGetNewName = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
+        dpath = ""
+
+        ' Uses the folder above Desktop; if that is OneDrive, goes up one more, e.g.
+        ' C:\Users\name\OneDrive\Desktop gives C:\Users\name\短切格納庫.
+        sGetNewName = GetDirectoryName(sGetNewName)
+        dpath = GetFileName(sGetNewName)
+        If dpath.ToLower = "onedrive" Then
+            sGetNewName = GetDirectoryName(sGetNewName)
+            dpath = GetFileName(sGetNewName)
+        End If
+        sGetNewName = sGetNewName & "\" & "短切格納庫"
+        AppState.ShortcutFolderName = sGetNewName
+        If Directory.Exists(sGetNewName) = False Then
+            Directory.CreateDirectory(sGetNewName)
+        End If
+
+    End Sub
+
+    '最初の「.」以降を削除
+    Private Sub StripExtension(ByRef namefilecopy As String)
+        Dim A As Integer
+        Dim dhoge As String
+        Dim B As String
+        A = 1
+        ' Keeps text before the first dot only, e.g. "a.b.lnk" gives "a"; 100000 ends the loop.
+        For A = 1 To Len(namefilecopy)
+            dhoge = Mid(namefilecopy, A, 1)
+            If dhoge <> "." Then
+                B = B & dhoge
+            Else
+                A = 100000
+            End If
+        Next
+        namefilecopy = B
+    End Sub
+
+    '「コピー」「ショートカット」「の短切」を消す
+    Private Sub NormalizeName(ByRef namefilecopy As String)
+
+        Dim sbefore As String
+
+        sbefore = namefilecopy
+        ' Repeats until nothing changes, so stacked markers such as a copy of a copy are all
+        ' removed.
+        Do
+            sbefore = namefilecopy
+            namefilecopy = RemoveCopySuffix(namefilecopy)
+        Loop Until sbefore = namefilecopy
+        Do
+            sbefore = namefilecopy
+            namefilecopy = RemoveShortcutSuffix(namefilecopy)
+        Loop Until sbefore = namefilecopy
+
+        ' At least 4 characters, so a name that is only "の短切" is kept.
+        If Len(namefilecopy) >= 4 Then
+            If Mid(namefilecopy, Len(namefilecopy) - 2, 3) = "の短切" Then
+                namefilecopy = Mid(namefilecopy, 1, Len(namefilecopy) - 3)
+            End If
+
+        End If
+
+
+    End Sub
+
+    '「コピー」を削除
+    Private Function RemoveCopySuffix(ByVal namefilecopy As String) As String
+        Dim A As Integer
+        Dim namehere As String
+
+        namehere = namefilecopy
+        Dim A1, A2 As Integer
+        Dim tx As String
+        '「コピー」の場所を特定
+        For A = Len(namefilecopy) To 2 Step -1
+            tx = Mid(namefilecopy, A, 1)
+            If tx = "ー" Then
+                If A >= 4 Then
+                    tx = Mid(namefilecopy, A - 2, 3)
+                    If tx = "コピー" Then
+                        A1 = A - 2
+                        A2 = A
+                        ' Widens the cut to "- コピー" and then " - コピー" when those precede it.
+                        If A >= 6 Then
+                            tx = Mid(namefilecopy, A - 2 - 2, 5)
+                            If tx = "- コピー" Then
+                                A1 = A - 2 - 2
+                                A2 = A
+                                If A >= 7 Then
+                                    tx = Mid(namefilecopy, A - 2 - 2 - 1, 6)
+                                    If tx = " - コピー" Then
+                                        A1 = A - 2 - 2 - 1
+                                        A2 = A
+                                    End If
+                                End If
+                            End If
+                        End If
+                    End If
+                End If
+            End If
+        Next A
+
+        '「コピー」削除
+        If A1 <> 0 Then
+            '後ろに番号がある場合は番号も消去
+            Dim flag2 As Boolean
+            flag2 = False
+            Dim idsfirst As Integer
+            Dim idslast As Integer
+            FindNumberSuffix(namefilecopy, idsfirst, idslast)
+            ' A number after the removed word is dropped too. E.g. "資料 - コピー (2)" becomes "資料
+            ' (2)", then "資料 ".
+            If idsfirst > A1 Then
+                flag2 = True
+            End If
+            namehere = Mid(namefilecopy, 1, A1 - 1) & _
+                    Mid(namefilecopy, A2 + 1, Len(namefilecopy) - A2)
+            If flag2 Then
+                FindNumberSuffix(namehere, idsfirst, idslast)
+                namehere = Mid(namehere, 1, idsfirst - 1) & _
+                        Mid(namehere, idslast + 1, Len(namehere) - idslast)
+            End If
+        End If
+
+        Return namehere
+    End Function
+
+    '「ショートカット」を削除
+    Private Function RemoveShortcutSuffix(ByVal namefilecopy As String) As String
+        Dim A As Integer
+        Dim namehere As String
+
+        namehere = namefilecopy
+        Dim A1, A2 As Integer
+        Dim tx As String
+        '「ショートカット」の場所を特定
+        For A = Len(namefilecopy) To 2 Step -1
+            tx = Mid(namefilecopy, A, 1)
+            If tx = "ト" Then
+                ' Same scheme as RemoveCopySuffix for the 7-character word; A >= 8 keeps a name
+                ' that starts with it.
+                If A >= 8 Then
+                    tx = Mid(namefilecopy, A - 2 - 4, 7)
+                    If tx = "ショートカット" Then
+                        A1 = A - 2 - 4
+                        A2 = A
+                        If A >= 10 Then
+                            tx = Mid(namefilecopy, A - 2 - 2 - 4, 9)
+                            If tx = "- ショートカット" Then
+                                A1 = A - 2 - 2 - 4
+                                A2 = A
+                                If A >= 11 Then
+                                    tx = Mid(namefilecopy, A - 2 - 2 - 1 - 4, 10)
+                                    If tx = " - ショートカット" Then
+                                        A1 = A - 2 - 2 - 1 - 4
+                                        A2 = A
+                                    End If
+                                End If
+                            End If
+                        End If
+                    End If
+                End If
+            End If
+        Next A
+
+        'ショートカット削除
+        If A1 <> 0 Then
+            '後ろに番号がある場合は番号も消去
+            Dim flag2 As Boolean
+            flag2 = False
+            Dim idsfirst As Integer
+            Dim idslast As Integer
+            FindNumberSuffix(namefilecopy, idsfirst, idslast)
+            ' A number after the removed word is dropped too, as in RemoveCopySuffix.
+            If idsfirst > A1 Then
+                flag2 = True
+            End If
+            namehere = Mid(namefilecopy, 1, A1 - 1) & _
+                    Mid(namefilecopy, A2 + 1, Len(namefilecopy) - A2)
+            If flag2 Then
+                FindNumberSuffix(namehere, idsfirst, idslast)
+                namehere = Mid(namehere, 1, idsfirst - 1) & _
+                        Mid(namehere, idslast + 1, Len(namehere) - idslast)
+            End If
+        End If
+
+        Return namehere
+    End Function
+
+    'ファイル名末尾の(数字)部分削除
+    Private Function StripNumberSuffix(namehozon As String) As String
+        Dim jstatus As Integer
+        Dim namepath As String
+        Dim namehere As String
+        Dim ix As Integer
+        Dim x As String
+        Dim last1 As Integer
+
+        namepath = namehozon
+
+        ' Repeats while a group ends the name, e.g. "報告(2)(3)" becomes "報告(2)" then "報告"; "()"
+        ' with no digits is removed too. The scan stops at position 2, so a name that is only
+        ' "(3)" is kept.
+        Do
+            ' States: 3 expects ")" at the very end, 2 reads digits back toward "(", 0 found a
+            ' group, 1 not a group. Setting ix to 1 ends the scan.
+            jstatus = 3
+            last1 = -1
+            For ix = Len(namehozon) To 2 Step -1
+                x = Mid(namehozon, ix, 1)
+                If jstatus = 3 Then
+                    If x = ")" Then
+                        jstatus = 2
+                    Else
+                        If ix = Len(namehozon) Then
+                            ix = 1
+                        End If
+                    End If
+                ElseIf jstatus = 2 Then
+                    If "0" <= x And x <= "9" Then
+                    ElseIf x = "(" Then
+                        jstatus = 0
+                        last1 = ix - 1
+                        ix = 1
+                    Else
+                        jstatus = 1
+                        ix = 1
+
+                    End If
+                End If
+            Next
+            If last1 > 0 Then
+                namepath = Mid(namehozon, 1, last1)
+                namehozon = namepath
+            Else
+                Exit Do
+            End If
+        Loop
+        namehere = namepath
+
+        Return namehere
+
+    End Function
+    'idsfirstは数の(の位置、idslastは)の位置
+    Private Sub FindNumberSuffix(ByVal namehozon As String, ByRef idsfirst As Integer, ByRef idslast As Integer)
+        Dim ix As Integer
+        Dim iy As Integer
+        Dim x As String
+        idsfirst = 0
+        idslast = 0
+        ' Returns the first ")" from the end that closes "(digits)"; both stay 0 when none is
+        ' found. E.g. "a(12)" gives idsfirst 2 and idslast 5.
+        For ix = Len(namehozon) To 3 Step -1
+            x = Mid(namehozon, ix, 1)
+            If x = ")" Then
+                For iy = ix - 1 To 1 Step -1
+                    x = Mid(namehozon, iy, 1)
+                    If "0" <= x And x <= "9" Then
+                    ElseIf x = "(" Then
+                        idslast = ix
+                        idsfirst = iy
+                        Exit Sub
+                    Else
+                        Exit Sub
+                    End If
+                Next
+            End If
+        Next
+    End Sub
+
+    '選択をすべて解除
+    Private Sub ClearSelection(sender As Object, e As EventArgs) Handles OptionCheckBox03.CheckedChanged
+        If OptionCheckBox03.Checked Then Exit Sub
+        Dim i As Integer
+        For i = 0 To AppState.LinkItems.Length - 1
+            AppState.LinkItems(i).IsSelected = False
+        Next
+        UpdateShortcutCountLabel()
+        PictureBoxPreview.Refresh()
+        ' The box works as a button: unchecking clears all selections, then re-checking fires this
+        ' handler again, which returns at the top.
+        OptionCheckBox03.Checked = True
+    End Sub
+
+    'チェックマークを描画
+    Private Sub PaintCheckMark(sender As Object, e As PaintEventArgs) Handles OptionCheckBox03.Paint
+        If OptionCheckBox03.Checked Then
+            Dim brushgray As SolidBrush
+            Dim mark As String
+            Dim x As Integer
+            Dim y As Integer
+            mark = "✔"
+            x = -1
+            y = 2
+            ' Gray copies at small offsets under the red mark give it an outline.
+            brushgray = New SolidBrush(Color.LightGray)
+            e.Graphics.DrawString(mark, DefaultFont, brushgray, x - 2, y - 0)
+            e.Graphics.DrawString(mark, DefaultFont, brushgray, x - 1, y - 0)
+            e.Graphics.DrawString(mark, DefaultFont, brushgray, x + 1, y - 0)
+            e.Graphics.DrawString(mark, DefaultFont, brushgray, x - 0, y - 1)
+            e.Graphics.DrawString(mark, DefaultFont, brushgray, x - 0, y + 1)
+            e.Graphics.DrawString(mark, DefaultFont, Brushes.Red, x, y)
+        End If
+    End Sub
+
+    '選択項目を削除
+    Private Sub DeleteSelected(sender As Object, e As EventArgs) Handles MenuTools.Click
+        If MsgBox("この項目を削除しますか", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Sub
+
+        Dim failed As Boolean
+        Dim linkfile As String
+        linkfile = AppState.LinkItems(AppState.Top).Name
+        AppState.AppTitle = "短切削除"
+        AppState.SelectedPath = "短切削除中"
+        AppState.LastPath = linkfile
+        AppState.StatusMessage = ""
+        AppState.Navigator.Show()
+        AppState.Navigator.Update01()
+        AppState.Navigator.UpdateShort()
+        failed = False
+
+        Dim elian As Integer
+        Dim rvi As Integer
+        If File.Exists(linkfile) Then
+            Try
+                ' The shortcut file on disk is removed only when this flag is set; otherwise the
+                ' entry leaves the list only.
+                If _deleteTargetFiles Then
+                    AppState.Linker.Delete(linkfile)
+                End If
+            Catch ex As Exception
+                failed = True
+            End Try
+            elian = AppState.LinkItems(AppState.Top).Order
+            ' Lowered only when the shortcut file existed and the count is above zero, mirroring
+            ' the raise on save.
+            If AppState.Folders(elian).Level > 0 Then
+                AppState.Folders(elian).Level = AppState.Folders(elian).Level - 1
+            End If
+        End If
+
+        PictureBoxCanvas.Enabled = False
+        PictureBoxPreview.Enabled = False
+        ApplySelection()
+        AppState.IsConnected = True
+        AppState.Navigator.Show()
+        AppState.Navigator.Update01()
+
+        ' Shifts every later entry down one place over the removed one; the last slot is then a
+        ' duplicate that the ReDim below drops.
+        For rvi = AppState.Top To AppState.LinkItems.Length - 2
+            AppState.LinkItems(rvi) = AppState.LinkItems(rvi + 1)
+        Next
+        _linkCount = _linkCount - 1
+        ' Overwrites the line above: the new upper bound is the old length minus two, e.g. 5
+        ' entries give 3, leaving 4.
+        _linkCount = AppState.LinkItems.Length - 2
+        Threading.Thread.Sleep(2000)
+
+        AppState.Navigator.Show()
+        AppState.Navigator.Update01()
+        AppState.AppTitle = "短切削除"
+        AppState.SelectedPath = "短切削除終了"
+        AppState.LastPath = ""
+        AppState.StatusMessage = ""
+        AppState.Navigator.UpdateShort()
+        Threading.Thread.Sleep(2000)
+
+        ' Zero here means a single entry remains.
+        If _linkCount <= 0 Then
+            PictureBoxPreview.Enabled = False
+        End If
+        ' With one entry before the delete the bound is -1, giving an empty array, and the program
+        ' then ends.
+        ReDim Preserve AppState.LinkItems(_linkCount)
+        If _linkCount < 0 Then
+            Threading.Thread.Sleep(2000)
+            StartDelayedTimer()
+            MsgBox("初期設定選択フォルダ内のリンクが全て削除されたので強制終了します")
+            End
+        End If
+
+        SortLinks()
+        SortFiles()
+        If AppState.LoggingEnabled Then
+            ApplyAllSortOrders()
+        End If
+        AppState.IsConnected = False
+        SelectMatchingItem()
+        ApplySelection()
+        SelectMatchingItem()
+        PictureBoxPreview.Refresh()
+        PictureBoxCanvas.Refresh()
+        UpdateShortcutCountLabel()
+        PictureBoxCanvas.Enabled = True
+        PictureBoxPreview.Enabled = True
+        AppState.IsConnected = False
+        AppState.Navigator.Hide()
+
+        If failed Then
+            MsgBox("削除に失敗しました")
+        Else
+            MsgBox("削除しました")
+        End If
+    End Sub
+
+#End Region
+
+End Class

@@ -1,0 +1,409 @@
+Imports System.IO
+Imports System.Media
+Imports System.Threading
+
+Partial Public Class MainForm
+    Inherits Form
+
+    ''' <summary>
+    ''' Writes 短切一覧.csv and リンク先一覧.csv to the desktop, plus アイコン一覧.csv when logging is on, and shows
+    ''' progress in the navigator window.
+    ''' </summary>
+    Private Sub ExportCsvFiles(ByVal sender As Object, ByVal e As EventArgs) Handles ExportCsvButton.Click
+        If MsgBox("ショートカット一覧をEXCELで読み込める形式で出力しますか", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
+            Exit Sub
+        End If
+        Dim fileNumber As Integer
+        Dim filePath As String
+        filePath = Environment.GetFolderPath(Environment.SpecialFolder.Desktop) + "\" + "短切一覧.csv"
+        ' One file number serves all three files; each file is closed before the same number is
+        ' opened again.
+        fileNumber = FreeFile()
+        Try
+            ' Output mode replaces any existing file. If the open fails, the export stops here and
+            ' files written earlier stay as they are.
+            FileOpen(fileNumber, filePath, OpenMode.Output)
+        Catch ex As Exception
+            MsgBox("ＣＳＶファイルが開いているので保存できません")
+            Exit Sub
+        End Try
+        _exporting = True
+        AppState.Navigator.Show()
+        Dim quote As String
+        Dim line, status As String
+        Dim index, itemIndex, targetIndex As Integer
+        Dim extension, iconExtension As String
+        quote = Chr(34)
+        line = ""
+        status = ""
+        line += quote + "番号" + quote
+        line += "," + quote + "短切名" + quote
+        line += "," + quote + "拡張子" + quote
+        line += "," + quote + "ファイル名" + quote
+        line += "," + quote + "サイズ短" + quote
+        line += "," + quote + "サイズ" + quote
+        line += "," + quote + "\の数" + quote
+        line += "," + quote + "使用回数" + quote
+        line += "," + quote + "作成日時" + quote
+        line += "," + quote + "更新日時" + quote
+        line += "," + quote + "オプション" + quote
+        line += "," + quote + "短切名SC" + quote
+        line += "," + quote + "フルパス" + quote
+        PrintLine(fileNumber, line)
+        For index = 0 To AppState.LinkItems.Length - 1
+            ' Rows follow the order GetSortValue returns. The 番号 column is the row position plus
+            ' one, not the item index.
+            itemIndex = GetSortValue(index)
+            targetIndex = AppState.LinkItems(itemIndex).TargetIndex
+            extension = AppState.Folders(targetIndex).Extension
+            ' The checks run in this order, so a missing target shows 存在せず even when it is a
+            ' folder.
+            If AppState.Folders(targetIndex).IsFolder = True Then
+                extension = "フォルダ"
+            End If
+            If AppState.LinkItems(itemIndex).TargetExists = False Then
+                extension = "存在せず"
+            End If
+            line = ""
+            status = ""
+            line += quote & (index + 1) & quote
+            line += "," + quote + AppState.LinkItems(itemIndex).ShortcutName + quote
+            line += "," + quote + extension + quote
+            line += "," + quote + Path.GetFileName(AppState.Folders(targetIndex).FullPath) + quote
+            line += "," + quote + AppState.Folders(targetIndex).SizeText + quote
+            line += "," & quote & AppState.Folders(targetIndex).Size & quote
+            ' Numbers get a suffix (\ for depth, 回 for use count) and dates get a 作成 or 更新 prefix,
+            ' so these cells are not plain numbers or dates.
+            line += "," & quote & AppState.LinkItems(itemIndex).Depth & "\" & quote
+            line += "," & quote & AppState.Folders(targetIndex).UseCount & "回" & quote
+            line += "," + quote + "作成" + AppState.LinkItems(itemIndex).Created + quote
+            line += "," + quote + "更新" + AppState.LinkItems(itemIndex).Modified + quote
+            line += "," + quote + FormatCsvField(AppState.LinkItems(itemIndex).Arguments) + quote
+            line += "," + quote + Path.GetFileName(AppState.LinkItems(itemIndex).FullPath) + quote
+            line += "," + quote + AppState.LinkItems(itemIndex).FullPath + quote
+            status = index & " " & AppState.Folders(targetIndex).DisplayName
+            PrintLine(fileNumber, line)
+            ' The counter is zero-based, so with 100 items the last shown value is 99/100.
+            AppState.AppTitle = "短切　ＣＳＶ出力中　" & index & "/" & AppState.LinkItems.Length
+            AppState.SelectedPath = status
+            AppState.LastPath = ""
+            AppState.Navigator.UpdateProgress()
+            ' DoEvents lets the progress window repaint during the loop.
+            Application.DoEvents()
+        Next index
+        FileClose(fileNumber)
+        AppState.Navigator.UpdateProgress()
+        Application.DoEvents()
+        My.Computer.Audio.PlaySystemSound(SystemSounds.Asterisk)
+        ' Cleared between files and set again once the next file opens.
+        _exporting = False
+        filePath = Environment.GetFolderPath(Environment.SpecialFolder.Desktop) + "\" + "リンク先一覧.csv"
+        Try
+            FileOpen(fileNumber, filePath, OpenMode.Output)
+        Catch ex As Exception
+            MsgBox("ＣＳＶファイルが開いているので保存できません")
+            Exit Sub
+        End Try
+        _exporting = True
+        line = ""
+        status = ""
+        line += quote + "番号" + quote
+        line += "," + quote + "拡張子" + quote
+        line += "," + quote + "ファイル名" + quote
+        line += "," + quote + "サイズ" + quote
+        line += "," + quote + "\の数" + quote
+        line += "," + quote + "使用回数" + quote
+        line += "," + quote + "作成日時" + quote
+        line += "," + quote + "更新日時" + quote
+        line += "," + quote + "フルパス" + quote
+        PrintLine(fileNumber, line)
+        For index = 0 To AppState.Folders.Length - 1
+            targetIndex = CInt(GetItemValue(index))
+            extension = AppState.Folders(targetIndex).Extension
+            If AppState.Folders(targetIndex).IsFolder = True Then
+                extension = "フォルダ"
+            End If
+            If AppState.Folders(targetIndex).Exists = False Then
+                extension = "存在せず"
+            End If
+            line = ""
+            status = ""
+            line += quote & (index + 1) & quote
+            line += "," + quote + extension + quote
+            line += "," + quote + Path.GetFileName(AppState.Folders(targetIndex).FullPath) + quote
+            line += "," + quote + AppState.Folders(targetIndex).SizeText + quote
+            line += "," & quote & AppState.Folders(targetIndex).Depth & "\" & quote
+            line += "," & quote & AppState.Folders(targetIndex).UseCount & "回" & quote
+            line += "," + quote + "作成" + AppState.Folders(targetIndex).Created + quote
+            line += "," + quote + "更新" + AppState.Folders(targetIndex).Modified + quote
+            line += "," + quote + AppState.Folders(targetIndex).FullPath + quote
+            status = index & " " & AppState.Folders(targetIndex).DisplayName
+            PrintLine(fileNumber, line)
+            AppState.AppTitle = "リンク先　ＣＳＶ出力中　" & index & "/" & AppState.Folders.Length
+            AppState.SelectedPath = status
+            AppState.LastPath = ""
+            AppState.Navigator.UpdateProgress()
+            Application.DoEvents()
+        Next index
+        FileClose(fileNumber)
+        ' The icon list is written only when LoggingEnabled is set; otherwise the export ends
+        ' after the second file.
+        If AppState.LoggingEnabled = False Then
+        Else
+            AppState.Navigator.UpdateProgress()
+            Application.DoEvents()
+            My.Computer.Audio.PlaySystemSound(SystemSounds.Asterisk)
+            filePath = Environment.GetFolderPath(Environment.SpecialFolder.Desktop) + "\" + "アイコン一覧.csv"
+            Try
+                FileOpen(fileNumber, filePath, OpenMode.Output)
+            Catch ex As Exception
+                MsgBox("ＣＳＶファイルが開いているので保存できません")
+                Exit Sub
+            End Try
+            _exporting = True
+            line = ""
+            status = ""
+            line += quote + "番号" + quote
+            line += "," + quote + "拡張子" + quote
+            line += "," + quote + "ファイル名" + quote
+            line += "," + quote + "サイズ" + quote
+            line += "," + quote + "\の数" + quote
+            line += "," + quote + "使用回数" + quote
+            line += "," + quote + "作成日時" + quote
+            line += "," + quote + "更新日時" + quote
+            line += "," + quote + "フルパス" + quote
+            PrintLine(fileNumber, line)
+            For index = 0 To AppState.FolderCache.Length - 1
+                targetIndex = CInt(GetSortValue2(index))
+                iconExtension = AppState.FolderCache(targetIndex).Extension
+                If AppState.FolderCache(targetIndex).Exists = False Then
+                    iconExtension = "存在せず"
+                End If
+                line = ""
+                status = ""
+                line += quote & (index + 1) & quote
+                line += "," + quote + iconExtension + quote
+                line += "," + quote + Path.GetFileName(AppState.FolderCache(targetIndex).FullPath) + quote
+                line += "," + quote + AppState.FolderCache(targetIndex).SizeText + quote
+                line += "," & quote & AppState.FolderCache(targetIndex).Depth & "\" & quote
+                line += "," & quote & AppState.FolderCache(targetIndex).UseCount & "回" & quote
+                line += "," + quote + "作成" + AppState.FolderCache(targetIndex).Created + quote
+                line += "," + quote + "更新" + AppState.FolderCache(targetIndex).Modified + quote
+                line += "," + quote + AppState.FolderCache(targetIndex).FullPath + quote
+                status = index & " " & AppState.FolderCache(targetIndex).DisplayName
+                PrintLine(fileNumber, line)
+                AppState.AppTitle = "アイコン　ＣＳＶ出力中　" & index & "/" & AppState.FolderCache.Length
+                AppState.SelectedPath = status
+                AppState.LastPath = ""
+                AppState.Navigator.UpdateProgress()
+                Application.DoEvents()
+            Next index
+            FileClose(fileNumber)
+        End If
+        AppState.AppTitle = "ＣＳＶ出力終了"
+        AppState.SelectedPath = "保存終了"
+        AppState.Navigator.UpdateProgress()
+        Application.DoEvents()
+        My.Computer.Audio.PlaySystemSound(SystemSounds.Asterisk)
+        ' The two-second pause blocks the UI thread so the final status stays readable before the
+        ' progress window hides.
+        Thread.Sleep(2000)
+        _exporting = False
+        AppState.Navigator.Hide()
+        Application.DoEvents()
+    End Sub
+
+    Private Function FormatCsvField(ByVal field As Object) As String
+        ' An empty value gives a single space, so the quoted cell is never empty.
+        If field = "" Then Return " "
+        Dim result As String = ""
+        Dim quote As String
+        Dim position As Integer
+        Dim character As String
+        quote = Chr(34)
+        ' One pair of enclosing quotes is removed first, so "C:\a b" becomes C:\a b instead of
+        ' gaining extra doubled quotes.
+        If Mid(CStr(field), 1, 1) = quote And Mid(CStr(field), Len(field), 1) = quote Then
+            field = Mid(CStr(field), 2, Len(field) - 2)
+        End If
+        ' While an export runs, a value that starts with a minus sign gets a leading space, so
+        ' Excel does not read the cell as a formula or a negative number. Outside an export the
+        ' value is left as it is.
+        If _exporting Then If Mid(CStr(field), 1, 1) = "-" Then field = " " & field
+        ' Each double quote is doubled for CSV, and the caller adds the enclosing quotes. For
+        ' example, say "hi" becomes say ""hi"".
+        For position = 1 To Len(field)
+            character = Mid(CStr(field), position, 1)
+            result = result & character
+            If character = quote Then
+                result = result & quote
+            End If
+        Next position
+        Return result
+    End Function
+
+    ''' <summary>
+    ''' Each option checkbox copies its state into AppState and repaints the views that use it.
+    ''' </summary>
+    Private Sub OnOptionOneCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OptionCheckBox02.CheckedChanged
+        AppState.IsSorted = OptionCheckBox02.Checked
+        PictureBoxPreview.Refresh()
+        PictureBoxCanvas.Refresh()
+    End Sub
+
+    Private Sub OnOptionTwoCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OptionCheckBox09.CheckedChanged
+        AppState.AutoRefresh = OptionCheckBox09.Checked
+        PictureBoxPreview.Refresh()
+    End Sub
+
+    Private Sub OnOptionThreeCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OptionCheckBox08.CheckedChanged
+        AppState.ConfirmDelete = OptionCheckBox08.Checked
+        PictureBoxPreview.Refresh()
+        PictureBoxCanvas.Refresh()
+    End Sub
+
+    Private Sub OnOptionFourCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OptionCheckBox12.CheckedChanged
+        AppState.KeepOnTop = OptionCheckBox12.Checked
+        OptionCheckBox12.BackColor = Control.DefaultBackColor
+    End Sub
+
+    Private Sub OnOptionsClick(ByVal sender As Object, ByVal e As EventArgs) Handles OptionsButton.Click
+        Me.Hide()
+        Dim infoForm As New LinkInfoForm
+        infoForm.ShowDialog()
+        ' ShowDialog does not dispose the form when it closes, so it is disposed here. The main
+        ' form stays hidden while the dialog is open.
+        infoForm.Dispose()
+        Me.Show()
+    End Sub
+
+    Private Sub ApplyInitialLayout()
+        Static firstRun As Boolean = True
+
+        ' The Static flag survives between calls, so the client size is set only on the first
+        ' layout and later calls keep the window's current size. With ScaleY 1.25 the size becomes
+        ' 1008 by 714.
+        If firstRun Then
+            firstRun = False
+            SetControlGeometry(SizeLabel, "-", "-", 806, 571, "-", "-", "-")
+        End If
+
+        InitializeControls()
+        LayoutControls()
+    End Sub
+
+    Private Sub LayoutControls()
+        Dim edgeGap, rightOffset As Integer
+        Dim arrows As String
+        ' Builds 24 arrows, each followed by a blank line: 8 copies, then tripled.
+        arrows = "←" + vbNewLine + vbNewLine
+        arrows = arrows + arrows + arrows + arrows + arrows + arrows + arrows + arrows
+        arrows = arrows + arrows + arrows
+        LabelInfo.Text = " " + arrows
+        InfoLabel.Text = " " + arrows
+        edgeGap = 2
+        rightOffset = Me.Width - ClientSize.Width + edgeGap
+        ' The right-hand edge line sits _borderWidth plus 2 pixels in from the form's outer width.
+        ' The labels end at this line and the panels start at it.
+        rightOffset = _borderWidth + edgeGap
+        TitleLabel16.Left = Me.Width - rightOffset
+        InfoLabel.Left = Me.Width - rightOffset - InfoLabel.Width
+        LabelInfo.Left = Me.Width - rightOffset - LabelInfo.Width
+        PanelDetails.Left = Me.Width - rightOffset
+        PanelMain.Left = Me.Width - rightOffset
+        LabelHeader.Left = LabelInfo.Left - PanelMain.Width - LabelHeader.Width
+        ContentPanel03.Width = Me.Width - rightOffset - InfoLabel.Width
+        ContentPanel02.Left = LabelHeader.Left
+        ' Setting Top to minus the panel's height puts it fully above the visible area.
+        ContentPanel02.Top = 0 - ContentPanel02.Height
+        ContentPanel01.Width = ContentPanel03.Width
+        ' ContentPanel04 moves only while its right edge is inside the client area. Half the gap
+        ' between the two buttons is added, and CInt rounds the result.
+        If ContentPanel04.Width + ContentPanel04.Left < ClientSize.Width Then
+            Dim buttonGap As Integer
+            buttonGap = ActionButton03.Left - ActionButton02.Left - ActionButton02.Width
+            ContentPanel04.Left = CInt(LabelHeader.Left + LabelHeader.Width - ContentPanel04.Width + ActionButton03.Width + buttonGap / 2)
+            ContentPanel04.Refresh()
+        End If
+        PictureBoxPreview.Width = ContentPanel03.Width
+        PictureBoxCanvas.Width = ContentPanel03.Width
+        PictureBoxPreview.Refresh()
+        PictureBoxCanvas.Refresh()
+        If AppState.LoggingEnabled = True Then
+            ImageBox02.Width = ContentPanel03.Width
+            ImageBox02.Refresh()
+        End If
+        AppState.Timeout = 0
+        AppState.RetryCount = 0
+        AppState.MaxDepth = 0
+        ' Each scroll bar keeps its left edge and ends where ContentPanel03's width ends.
+        ScrollBarZoom.Width = ContentPanel03.Width - ScrollBarZoom.Left
+        ScrollBarLevel.Width = ContentPanel03.Width - ScrollBarLevel.Left
+    End Sub
+
+    Private Sub ComputeFontScale()
+        Dim precision As Single
+        Dim measured As SizeF
+        Dim measureBitmap As New Bitmap(96, 96)
+        Dim referenceWidth As Single
+        Dim measuredWidth As Single
+        Dim measureGraphics As Graphics = Graphics.FromImage(measureBitmap)
+        measured = measureGraphics.MeasureString("■", New Font(" ", 80))
+        referenceWidth = 156.3542
+        measuredWidth = measured.Width
+        precision = 1000000
+        ' ScaleFactor is a fixed reference width divided by the measured width of "■" at size 80.
+        ' It is cut, not rounded, to six decimals, so 1.2345678 becomes 1.234567.
+        ScaleFactor = referenceWidth / measuredWidth
+        ScaleFactor = Int(ScaleFactor * precision) / precision
+        measuredWidth = Control.DefaultFont.Size * ScaleFactor * ScaleY
+    End Sub
+
+    Public Sub SetControlGeometry(ByVal target As Object, ByVal posX As String, ByVal posY As String,
+                   ByVal sizeW As String, ByVal sizeH As String,
+                   ByVal fontName As String, ByVal fontSize As String, ByVal fontStyle As String)
+        Dim scaledX, scaledY As Single
+        Dim resolvedFont As Font
+        ' For SizeLabel the sizes go to the form's ClientSize instead of to a control, and nothing
+        ' else is applied.
+        If target.Equals(SizeLabel) Then
+            If sizeW = "-" And sizeH = "-" Then
+            Else
+                scaledX = Val(sizeW) * ScaleY
+                scaledY = Val(sizeH) * ScaleY
+                Me.ClientSize = New Size(CInt(scaledX), CInt(scaledY))
+            End If
+            Me.Refresh()
+            Exit Sub
+        End If
+        If target.Equals(FontLabel) Then
+            resolvedFont = ResolveFont(fontName, fontSize, fontStyle, True)
+            Exit Sub
+        End If
+        ' Members are bound late, so target must expose Location, Size and Font, or the call fails
+        ' at run time.
+        With target
+            ' A pair is skipped only when both values are "-". A lone "-" reads as 0 through Val,
+            ' so that coordinate becomes 0.
+            If posX = "-" And posY = "-" Then
+            Else
+                scaledX = Val(posX) * ScaleY
+                scaledY = Val(posY) * ScaleY
+                .Location = New Point(CInt(scaledX), CInt(scaledY))
+            End If
+            If sizeW = "-" And sizeH = "-" Then
+            Else
+                ' Positions and sizes are multiplied by ScaleY. CInt rounds halves to even, so 5 ×
+                ' 1.5 = 7.5 gives 8.
+                scaledX = Val(sizeW) * ScaleY
+                scaledY = Val(sizeH) * ScaleY
+                .Size = New Point(CInt(scaledX), CInt(scaledY))
+            End If
+            If fontName = "-" And fontSize = "-" And fontStyle = "-" Then
+            Else
+                .font = ResolveFont(fontName, fontSize, fontStyle, False)
+            End If
+        End With
+    End Sub
+
+End Class

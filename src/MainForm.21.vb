@@ -1,0 +1,635 @@
+Imports System.IO
+
+Partial Public Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Acts on the current entry at index AppState.PageSize and opens it with its associated
+    ''' program only for .ico or .icon files. Every rejection shows the same failure message.
+    ''' </summary>
+    Private Sub OpenIconFile(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles MenuItem03.Click
+        Dim I_Path As String
+        Dim I_Ext As String
+        I_Path = AppState.FolderCache(AppState.PageSize).FilePath 'ファイルパス
+        ' Paths with at most one separator are rejected before any file system call.
+        If CountPathSeparators(I_Path) <= 1 Then
+            MsgBox("失敗しました")
+            Exit Sub
+        End If
+        If Not File.Exists(I_Path) Then
+            MsgBox("失敗しました")
+            Exit Sub
+        End If
+        I_Ext = Path.GetExtension(I_Path)
+        If I_Ext = "" Then
+            MsgBox("失敗しました")
+            Exit Sub
+        End If
+        ' ToLower makes the extension check case-insensitive, so ".ICO" is accepted too.
+        If (I_Ext.ToLower = ".ico") Or (I_Ext.ToLower = ".icon") Then
+            Try
+                System.Diagnostics.Process.Start(I_Path)
+            Catch ex As Exception
+                MsgBox("失敗しました")
+                Exit Sub
+            End Try
+        Else
+            MsgBox("失敗しました")
+            Exit Sub
+        End If
+
+
+    End Sub
+
+
+    ''' <summary>
+    ''' Returns silently when Note is "XP"; ShowSelectedInfo hides this menu item in that case.
+    ''' </summary>
+    Private Sub OpenIconWithApp(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles MenuItem04.Click
+        Dim I_Path As String
+        Dim I_Ext As String
+        If AppState.Note = "XP" Then Exit Sub
+        I_Path = AppState.FolderCache(AppState.PageSize).FilePath 'ファイルパス
+        If CountPathSeparators(I_Path) <= 1 Then
+            MsgBox("失敗しました")
+            Exit Sub
+        End If
+        I_Ext = Path.GetExtension(I_Path)
+        If I_Ext = "" Then
+            MsgBox("失敗しました")
+            Exit Sub
+        End If
+        If Not File.Exists(I_Path) Then
+            MsgBox("失敗しました")
+            Exit Sub
+        End If
+
+        Try
+            ' The path is wrapped in quotes so a path with spaces reaches the viewer as one
+            ' argument.
+            System.Diagnostics.Process.Start(AppState.FileDetailsExeName, """" & I_Path & """")
+        Catch ex As Exception
+            MsgBox("失敗しました")
+            Exit Sub
+        End Try
+
+
+    End Sub
+
+    ''' <summary>
+    ''' Ticks only existing entries that are not folders and have LinkCount 0. While the filter is
+    ''' on, hidden items are left unticked. Entries that were ticked earlier but no longer qualify
+    ''' keep their tick.
+    ''' </summary>
+    Private Sub SelectAll(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles MenuItem05.Click
+        Dim I_CntH As Integer
+
+        '表示チェックON
+        For I_CntH = 0 To AppState.FolderCache.Length - 1
+            If AppState.FolderCache(I_CntH).FileExists = True Then
+                If (AppState.FolderCache(I_CntH).IsFolder = False) And (AppState.FolderCache(I_CntH).LinkCount = 0) Then
+                    If Me._filterChecked = True Then
+                        If AppState.FolderCache(I_CntH).IsHiddenItem = False Then
+                            AppState.FolderCache(I_CntH).IsChecked = True
+                        End If
+                    Else
+                        AppState.FolderCache(I_CntH).IsChecked = True
+                    End If
+                End If
+
+            End If
+
+        Next
+
+        UpdateIconCountLabel()
+        ImageBox02.Refresh()
+
+    End Sub
+
+    ''' <summary>
+    ''' Clears every tick, whether the entry is eligible or not.
+    ''' </summary>
+    Private Sub ClearSelection2(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles MenuItem06.Click
+        Dim I_CntH As Integer
+
+        '表示チェックOFF
+        For I_CntH = 0 To AppState.FolderCache.Length - 1
+            AppState.FolderCache(I_CntH).IsChecked = False
+        Next
+
+        ImageBox02.Refresh()
+        UpdateIconCountLabel()
+
+    End Sub
+
+    ''' <summary>
+    ''' Turning the filter on clears ticks on hidden items so a batch delete cannot reach them.
+    ''' Turning it off does not restore those ticks.
+    ''' </summary>
+    Private Sub ToggleCheckFilter(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles MenuItem07.Click
+        Dim I_CntH As Integer
+
+        Me._filterChecked = Not Me._filterChecked
+        Me.MenuItem07.Checked = Me._filterChecked
+        If Me._filterChecked = True Then
+            For I_CntH = 0 To AppState.FolderCache.Length - 1
+                If AppState.FolderCache(I_CntH).IsHiddenItem = True Then
+                    AppState.FolderCache(I_CntH).IsChecked = False
+                End If
+            Next
+        End If
+
+        UpdateIconCountLabel()
+        ImageBox02.Refresh()
+        UpdateIconCountLabel()
+
+
+    End Sub
+
+    ''' <summary>
+    ''' The four "cannot delete" rules here match DeleteCheckedIcons and the MenuItem10 enabling in
+    ''' ShowSelectedInfo, so a change must be made in all three places.
+    ''' </summary>
+    Private Sub DeleteIcon(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles MenuItem10.Click
+        Dim bl As Boolean
+        Dim I_FilePath As String
+
+        '出来ないのチェック
+        bl = False
+        If AppState.FolderCache(AppState.PageSize).FileExists = False Then bl = True
+        If AppState.FolderCache(AppState.PageSize).IsFolder = True Then bl = True
+        If AppState.FolderCache(AppState.PageSize).IsHiddenItem = True And Me._filterChecked = True Then bl = True
+        If AppState.FolderCache(AppState.PageSize).LinkCount >= 1 Then bl = True
+        If bl = True Then
+            MsgBox("この行は削除できません")
+            Exit Sub
+        End If
+
+        '今選択しているアイコンを削除する
+        If MsgBox("この項目を削除しますか", MsgBoxStyle.YesNo, Nothing) = MsgBoxResult.Yes Then
+            '継続
+
+        Else
+            Exit Sub
+        End If
+
+        I_FilePath = AppState.FolderCache(AppState.PageSize).FilePath
+
+        AppState.AppTitle = "アイコン削除"
+        AppState.SelectedPath = "アイコン削除中"
+        AppState.LastPath = I_FilePath
+        AppState.StatusMessage = ""
+        AppState.Navigator.Show()
+        AppState.Navigator.CenterOnScreen()
+        AppState.Navigator.UpdateElapsedTime()
+
+        bl = False
+        If File.Exists(I_FilePath) = True Then
+
+            Dim I_Idx As Integer
+            ' The index is taken once, so the entry marked as deleted is the one whose path was
+            ' passed to DeleteLink.
+            I_Idx = AppState.PageSize
+            Try
+                If Me._deleteTargetFiles = True Then
+                    AppState.Linker.DeleteLink(I_FilePath)
+                    ' Waits 200 ms, then marks the entry as deleted only if the file is actually
+                    ' gone.
+                    System.Threading.Thread.Sleep(200)
+                    If Not File.Exists(I_FilePath) Then
+                        ' Each entry gets its own clone, so disposing one entry's image leaves the
+                        ' shared DefaultIcon intact.
+                        AppState.FolderCache(I_Idx).IconImage = CType(Me.DefaultIcon.Clone(), Bitmap)
+                        AppState.FolderCache(I_Idx).FileExists = False
+                        AppState.FolderCache(I_Idx).IsChecked = False
+                    End If
+
+                End If
+            Catch ex As Exception
+                bl = True
+            End Try
+
+        End If
+
+        ' The list and preview stay disabled until the reload below finishes, so clicks cannot act
+        ' on the cache while it is being rebuilt.
+        ImageBox02.Enabled = False
+        PictureBoxPreview.Enabled = False
+
+        '短切する
+        Me.SelectNextMatch()
+
+        '読込中にする
+        AppState.IsConnected = True
+
+        AppState.Navigator.Show()
+        AppState.Navigator.CenterOnScreen()
+        ' Sleep blocks the UI thread for 2 s, so the timer does not tick and the progress window
+        ' shows what was last painted.
+        System.Threading.Thread.Sleep(2000)
+        AppState.Navigator.Show()
+        AppState.Navigator.CenterOnScreen()
+
+        AppState.AppTitle = "短切削除"
+        AppState.SelectedPath = "短切削除終了"
+        AppState.LastPath = ""
+        AppState.StatusMessage = ""
+        AppState.Navigator.UpdateElapsedTime()
+        System.Threading.Thread.Sleep(2000)
+
+        '一覧表の再取得
+        Me.ApplyAllSortOrders()
+        ' The loading flag set above is cleared here, before the selection and repaint run.
+        AppState.IsConnected = False
+        Me.SelectNextMatch()
+        ImageBox02.Refresh()
+        Me.UpdateIconCountLabel()
+        ImageBox02.Enabled = True
+        PictureBoxPreview.Enabled = True
+        AppState.IsConnected = False
+        AppState.Navigator.Hide()
+
+        If bl Then
+            MsgBox("削除に失敗しました")
+        Else
+            MsgBox("削除しました")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The first pass counts eligible ticked entries for the confirmation prompt. The second pass
+    ''' applies the same rules again, so I_MoveCnt is the denominator shown in progress.
+    ''' </summary>
+    Private Sub DeleteCheckedIcons(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles MenuItem08.Click
+        Dim I_CntH As Integer
+        Dim I_CntF As Integer
+        Dim I_MoveCnt As Integer
+        I_MoveCnt = 0
+        Dim I_MosCnt As Integer
+        I_MosCnt = 0
+        Dim bl As Boolean
+
+
+        '出来ないのチェック
+        For I_CntH = 0 To AppState.FolderCache.Length - 1
+            If AppState.FolderCache(I_CntH).IsChecked = True Then
+
+                bl = False
+                If AppState.FolderCache(I_CntH).FileExists = False Then bl = True
+                If AppState.FolderCache(I_CntH).IsFolder = True Then bl = True
+                If AppState.FolderCache(I_CntH).IsHiddenItem = True And Me._filterChecked = True Then bl = True
+                If AppState.FolderCache(I_CntH).LinkCount >= 1 Then bl = True
+                If bl = False Then
+                    I_MoveCnt = I_MoveCnt + 1
+                End If
+
+            End If
+        Next
+
+        If I_MoveCnt = 0 Then
+            MsgBox("選択項目のアイコンがないので削除できません")
+            Exit Sub
+        End If
+
+        If MsgBox("選択項目のアイコン" & I_MoveCnt & " 個を全て削除しますか", MsgBoxStyle.YesNo, Nothing) = MsgBoxResult.Yes Then
+            '継続
+
+        Else
+            Exit Sub
+        End If
+
+        PictureBoxCanvas.Enabled = False
+        ImageBox02.Enabled = False
+        PictureBoxPreview.Enabled = False
+
+        AppState.AppTitle = "アイコン削除"
+        AppState.SelectedPath = "アイコン削除中"
+        AppState.LastPath = ""
+        AppState.StatusMessage = ""
+        AppState.Navigator.Show()
+        AppState.Navigator.CenterOnScreen()
+        AppState.Navigator.UpdateElapsedTime()
+
+
+        Dim bl_Err As Boolean
+        bl_Err = False
+
+        I_MosCnt = 0
+        Dim I_ErrCnt As Integer
+
+        I_ErrCnt = 0
+        ' I_FilePath is read for every entry but used only for ticked ones.
+        For I_CntF = 0 To AppState.FolderCache.Length - 1
+
+            Dim I_FilePath As String
+            I_FilePath = AppState.FolderCache(I_CntF).FilePath
+
+            If AppState.FolderCache(I_CntF).IsChecked = True Then
+
+                bl = False
+                If AppState.FolderCache(I_CntF).FileExists = False Then bl = True
+                If AppState.FolderCache(I_CntF).IsFolder = True Then bl = True
+                If AppState.FolderCache(I_CntF).IsHiddenItem = True And Me._filterChecked = True Then bl = True
+                If AppState.FolderCache(I_CntF).LinkCount >= 1 Then bl = True
+
+                If bl = False Then
+
+                    If File.Exists(I_FilePath) = True Then
+
+                        Try
+
+
+                            If Me._deleteTargetFiles = True Then
+                                AppState.Linker.DeleteLink(I_FilePath)
+
+                                If Not File.Exists(I_FilePath) Then
+                                    AppState.FolderCache(I_CntF).IconImage = CType(Me.DefaultIcon.Clone(), Bitmap)
+                                    AppState.FolderCache(I_CntF).FileExists = False
+                                    AppState.FolderCache(I_CntF).IsChecked = False
+                                    ' I_MosCnt counts only entries whose file is gone after
+                                    ' DeleteLink. I_ErrCnt counts only exceptions. A file that
+                                    ' survives without an exception adds to neither.
+                                    I_MosCnt = I_MosCnt + 1
+                                End If
+                            End If
+
+                        Catch ex As Exception
+                            I_ErrCnt = I_ErrCnt + 1
+                            bl_Err = True
+                        End Try
+
+
+                    End If
+
+                End If
+
+                ' With 2 deleted and 1 failed out of 10 eligible entries, the title shows "+3/10".
+                AppState.StatusMessage = "+" & (I_MosCnt + I_ErrCnt)
+                AppState.StatusMessage = AppState.StatusMessage & "/" & I_MoveCnt
+                AppState.SelectedPath = I_FilePath
+                AppState.LastPath = ""
+                AppState.Navigator.UpdateElapsedTime()
+                ' DoEvents lets the progress window repaint between files. Canvas, list and
+                ' preview are disabled above, so clicks on them are ignored meanwhile.
+                Application.DoEvents()
+            End If
+
+        Next
+
+
+        System.Threading.Thread.Sleep(2000)
+
+        AppState.Navigator.Show()
+        AppState.Navigator.CenterOnScreen()
+
+        AppState.AppTitle = "アイコン削除"
+        AppState.SelectedPath = "アイコン削除終了"
+        AppState.LastPath = ""
+        AppState.StatusMessage = ""
+        AppState.Navigator.UpdateElapsedTime()
+
+        '短切する
+        System.Threading.Thread.Sleep(2000)
+        Me.LoadFileList()
+        Me.SortLinks()
+
+        ' ApplyAllSortOrders runs here only when LoggingEnabled is True.
+        If AppState.LoggingEnabled = True Then
+            Me.ApplyAllSortOrders()
+        End If
+
+
+        AppState.Navigator.Hide()
+
+        'アイコン一覧作成
+        Me.UpdateIconCountLabel()
+
+        PictureBoxCanvas.Enabled = True
+        ImageBox02.Enabled = True
+        PictureBoxPreview.Enabled = True
+        AppState.IsConnected = False
+
+        '順序も作成
+        Me.SelectMatchingItem()
+        Me.ApplySelection()
+        Me.SelectMatchingItem()
+
+
+        Dim s_Msg As String
+        ' When any deletion failed, the message reports _checkedCount alongside the success and
+        ' failure counts. With no failures, it reports successes only.
+        s_Msg = "チェックの入った " & Me._checkedCount & " 個の内 " & I_MosCnt & " 個の削除に成功し、" & I_ErrCnt & " 個の削除に失敗しました"
+        If I_ErrCnt = 0 Then
+            s_Msg = I_MosCnt & "個のアイコンを削除しました"
+        End If
+        MsgBox(s_Msg)
+
+    End Sub
+
+    ''' <summary>
+    ''' Rebuilds the context menu's caption and enabled states for the current entry each time the
+    ''' menu opens.
+    ''' </summary>
+    Private Sub ShowSelectedInfo(ByVal 送り主 As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles IconContextMenu.Opening
+        Dim I_FileP As String
+        Dim I_FileN As String
+        Dim I_FileExt As String
+
+        I_FileP = AppState.FolderCache(AppState.PageSize).FilePath
+        I_FileN = AppState.FolderCache(AppState.PageSize).ItemName
+        ' An empty name, a single-space name, or a single-space Extension all show the "no name"
+        ' caption.
+        If I_FileN = "" Then
+            I_FileN = "アイコン名なし"
+        ElseIf I_FileN = " " Then
+            I_FileN = "アイコン名なし"
+        ElseIf AppState.FolderCache(AppState.PageSize).Extension = " " Then
+            I_FileN = "アイコン名なし"
+        Else
+            I_FileN = I_FileN & AppState.FolderCache(AppState.PageSize).Extension
+        End If
+        MenuItem09.Text = I_FileN
+
+        ' Batch delete is enabled only when _pageCount is non-zero.
+        If Me._pageCount = 0 Then
+            MenuItem08.Enabled = False
+        Else
+            MenuItem08.Enabled = True
+        End If
+
+        If AppState.FolderCache(AppState.PageSize).FileExists = False Then
+            MenuItem10.Enabled = False
+        ElseIf AppState.FolderCache(AppState.PageSize).IsFolder = True Then
+            MenuItem10.Enabled = False
+        ElseIf AppState.FolderCache(AppState.PageSize).LinkCount >= 1 Then
+            MenuItem10.Enabled = False
+        ElseIf AppState.FolderCache(AppState.PageSize).IsHiddenItem = True And Me._filterChecked = True Then
+            MenuItem10.Enabled = False
+        Else
+            MenuItem10.Enabled = True
+        End If
+
+        ' MenuItem02 starts disabled and is enabled only when the path has an extension and its
+        ' directory exists.
+        MenuItem02.Enabled = False
+
+
+        '拡張子を取得する
+        I_FileExt = ""
+        If CountPathSeparators(I_FileP) <= 1 Then
+
+            MenuItem04.Enabled = False
+        Else
+
+            I_FileExt = Path.GetExtension(I_FileP)
+            Dim I_FileD As String
+            I_FileD = ""
+            ' GetDirectoryName can throw on a malformed path; the empty fallback makes
+            ' Directory.Exists return False.
+            Try
+                I_FileD = Path.GetDirectoryName(I_FileP)
+
+            Catch ex As Exception
+                I_FileD = ""
+            End Try
+
+            If I_FileExt = "" Then
+                MenuItem04.Enabled = False
+            Else
+                If File.Exists(I_FileP) = False Then
+                    MenuItem04.Enabled = False
+                Else
+                    MenuItem04.Enabled = True
+                End If
+                If Directory.Exists(I_FileD) = True Then
+                    MenuItem02.Enabled = True
+                End If
+            End If
+
+        End If
+
+        If AppState.Note = "XP" Then
+            MenuItem04.Visible = False
+        Else
+
+
+            ' Runs after the checks above and overrides them: with IconCount of 1 or less the
+            ' viewer item is disabled even when the file exists.
+            If AppState.FolderCache(AppState.PageSize).IconCount <= 1 Then
+                MenuItem04.Enabled = False
+            ElseIf AppState.FolderCache(AppState.PageSize).FileExists = False Then
+                MenuItem04.Enabled = False
+            End If
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Scans from AppState.Left forward when I_Y is below _hoverY, otherwise backward, while
+    ''' entries share the group key (sorted) or the folder name (unsorted). Setting I_Cnt to I_End
+    ''' makes the next step leave the loop.
+    ''' </summary>
+    Private Sub MoveSelection(ByVal I_Y As Integer)
+        Dim I_End As Integer
+        Dim I_Found As Integer
+        Dim I_Step As Integer
+        Dim I_NewY As Integer
+        Dim I_OldY As Integer
+        Dim I_Cnt As Integer
+        Dim I_Sort As Integer
+        Dim s_Name As String
+        Dim s_Key As String
+        Dim s_Key2 As String
+        Dim s_Name2 As String
+
+        s_Key = AppState.LinkItems(AppState.Top).GroupKey
+        s_Name = AppState.Folders(AppState.LinkItems(AppState.Top).FolderIndex).ItemName
+        I_Step = -1
+        I_End = 0
+        If I_Y > Me._hoverY Then
+            I_End = AppState.LinkItems.Length - 1
+            I_Step = 1
+        End If
+        I_Found = AppState.Left
+
+        For I_Cnt = AppState.Left To I_End Step I_Step
+            I_Sort = GetSortValue(I_Cnt)
+            If AppState.IsSorted Then
+                s_Key2 = AppState.LinkItems(I_Sort).GroupKey
+                If s_Key = s_Key2 Then
+                    I_Found = I_Cnt
+                Else
+                    I_Cnt = I_End
+                End If
+            Else
+                s_Name2 = AppState.Folders(AppState.LinkItems(I_Sort).FolderIndex).ItemName
+                If s_Name = s_Name2 Then
+                    I_Found = I_Cnt
+                Else
+                    I_Cnt = I_End
+                End If
+            End If
+        Next
+
+        ' No neighbour matched, so the view scrolls one MaxVisibleRows unit and Left moves by one.
+        If I_Found = AppState.Left Then
+            I_OldY = AppState.Width
+            If I_Step >= 1 Then
+                I_NewY = I_OldY + AppState.MaxVisibleRows
+                ' The scroll limit is (SavedBounds.Length - 3) * MaxVisibleRows; with 10 bounds
+                ' and 20 rows that is 140.
+                If I_NewY > (AppState.SavedBounds.Length - 1 - 2) * AppState.MaxVisibleRows Then
+                    I_NewY = (AppState.SavedBounds.Length - 1 - 2) * AppState.MaxVisibleRows
+                End If
+                AnimateVerticalScroll(I_OldY, I_NewY)
+                AppState.Left = I_Found + 1
+            Else
+                I_NewY = I_OldY - AppState.MaxVisibleRows
+                If I_NewY < 0 Then
+                    I_NewY = 0
+                End If
+                AnimateVerticalScroll(I_OldY, I_NewY)
+                AppState.Left = I_Found - 1
+            End If
+            If AppState.Left < 0 Then
+                AppState.Left = 0
+            End If
+            If AppState.Left > AppState.SavedBounds.Length - 1 Then
+                AppState.Left = AppState.SavedBounds.Length - 1
+            End If
+            ' Top is always re-derived from Left through GetSortValue so the two stay consistent.
+            AppState.Top = GetSortValue(AppState.Left)
+            PictureBoxPreview.Refresh()
+            Exit Sub
+        End If
+
+        I_OldY = AppState.Width
+        ' Both directions subtract one unit, so a match at index 5 with 20 rows scrolls to 80
+        ' before clamping.
+        I_NewY = I_Found * AppState.MaxVisibleRows
+        If I_Step = -1 Then
+            I_NewY = I_NewY - AppState.MaxVisibleRows
+        End If
+        If I_Step = 1 Then
+            I_NewY = I_NewY - AppState.MaxVisibleRows
+        End If
+        If I_NewY < 0 Then
+            I_NewY = 0
+        End If
+        If I_NewY > (AppState.SavedBounds.Length - 1 - 2) * AppState.MaxVisibleRows Then
+            I_NewY = (AppState.SavedBounds.Length - 1 - 2) * AppState.MaxVisibleRows
+        End If
+        AnimateVerticalScroll(I_OldY, I_NewY)
+        AppState.Left = I_Found
+        If AppState.Left < 0 Then
+            AppState.Left = 0
+        End If
+        If AppState.Left > AppState.SavedBounds.Length - 1 Then
+            AppState.Left = AppState.SavedBounds.Length - 1
+        End If
+        AppState.Top = GetSortValue(AppState.Left)
+        PictureBoxPreview.Refresh()
+
+    End Sub
+
+End Class

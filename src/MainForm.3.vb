@@ -1,0 +1,13 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' End stops the process at once. FormClosing and FormClosed handlers never run, and Dispose is
+    ''' not called on the form or its controls. Callers must save settings and finish file writes
+    ''' before calling this.
+    ''' </summary>
+    Public Sub EndApplication()
+        End
+    End Sub
+
+End Class

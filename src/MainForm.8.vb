@@ -1,0 +1,568 @@
+Partial Public Class MainForm
+    Inherits Form
+
+    ''' <summary>
+    ''' Builds eight display orders of AppState.FolderCache and stores them in
+    ''' AppState.BoundsCache. It runs on the UI thread and shows progress between and during the
+    ''' sorts.
+    ''' </summary>
+    Public Sub ApplyAllSortOrders()
+        Dim fullPaths() As String
+        Dim createdDates() As String
+        Dim modifiedDates() As String
+        Dim extensions() As String
+        Dim relativePaths() As String
+        Dim order() As Integer
+        Dim dateText As String
+        Dim century As String
+        Dim i As Integer
+        Dim pass As Integer
+        Dim j As Integer
+        Dim swap1 As Integer
+        Dim swap2 As Integer
+        Dim first As Integer
+        Dim second As Integer
+        Dim stepCount As Integer
+        Dim stepTotal As Integer
+        Dim progressCount As Integer
+        Dim progressInterval As Integer
+        Dim isFirstPass As Boolean
+        '順番を入れ替える番号の初期化
+        ReDim order(AppState.FolderCache.Length - 1)
+        ' 照合用フルパスと日付の初期化
+        ReDim fullPaths(AppState.FolderCache.Length - 1)
+        ReDim createdDates(AppState.FolderCache.Length - 1)
+        ReDim modifiedDates(AppState.FolderCache.Length - 1)
+        ReDim extensions(AppState.FolderCache.Length - 1)
+        ReDim relativePaths(AppState.FolderCache.Length - 1)
+        ' 照合用フルパスの取得
+        '   大文字小文字の区別をなくすために、小文字に統一
+        For i = 0 To AppState.FolderCache.Length - 1
+            order(i) = i
+            fullPaths(i) = AppState.FolderCache(i).FullPath
+            If fullPaths(i) = "" Then
+                ' フルパスはもともと小文字にしてあるのだが,ルートファイル類は小文字に変換されていないのを修正-05.03.28
+                fullPaths(i) = " "
+            Else
+                fullPaths(i) = fullPaths(i).ToLower
+            End If
+
+            dateText = AppState.FolderCache(i).CreatedDate
+            century = "20"
+            ' Only a leading "9" gives the 19 prefix; any other first character gives 20. Text
+            ' starting "98" becomes "1998…" and sorts before text starting "05", which becomes
+            ' "2005…". Plain text comparison of "98" and "05" would put them the other way
+            ' round.
+            If (Mid(dateText, 1, 1) = "9") Then
+                century = "19"
+            End If
+            createdDates(i) = century & dateText
+
+            dateText = AppState.FolderCache(i).ModifiedDate
+            century = "20"
+            If (Mid(dateText, 1, 1) = "9") Then
+                century = "19"
+            End If
+            modifiedDates(i) = century & dateText
+
+            extensions(i) = AppState.FolderCache(i).Extension
+            ' An empty extension becomes " ", so all items without an extension compare equal
+            ' and are then ordered by relative path.
+            If extensions(i) = "" Then
+                ' 拡張子もともと小文字にしてあるのだが,念のため処理しておく
+                extensions(i) = " "
+            Else
+                extensions(i) = extensions(i).ToLower
+            End If
+
+            relativePaths(i) = AppState.FolderCache(i).RelativePath
+            ' An empty relative path and "不定" both become " ", so they compare equal and keep
+            ' their previous relative order.
+            If relativePaths(i) = "" Then
+                relativePaths(i) = " "
+            ElseIf relativePaths(i) = "不定" Then
+                relativePaths(i) = " "
+            Else
+                relativePaths(i) = relativePaths(i).ToLower
+            End If
+        Next
+        stepCount = 0
+        ' There are twelve steps: four sorts per round times two rounds inside the loop, plus
+        ' the four after it. Adding or removing a sort changes this count.
+        stepTotal = 12
+        ' 順序データの初期化
+        ReDim AppState.BoundsCache(AppState.FolderCache.Length - 1)
+        AppState.AppTitle = "アイコン順番設定中"
+        AppState.SelectedPath = ""
+        AppState.LastPath = ""
+        AppState.StatusMessage = ""
+        progressCount = 0 ' *の出力頻度用
+        ' A star appears about every n²/32 comparisons. Each sort makes n×(n−1) comparisons,
+        ' so the twelve sorts give about 384 stars in all. With n = 100 the interval is 312
+        ' and each sort adds about 31 stars. With n below 6 the result is 0 and is raised to
+        ' 1. CInt throws OverflowException once n²/32 passes Integer.MaxValue, at about n =
+        ' 262,144.
+        progressInterval = CInt(Int(AppState.FolderCache.Length ^ 2 / 32)) : If progressInterval <= 0 Then progressInterval = 1
+        ' ---------------------------
+        '         基本並び順
+        ' ---------------------------
+        For i = 0 To order.Length - 1
+            order(i) = i
+        Next
+        Dim savedOrder(fullPaths.Length - 1) As Integer
+        'ソート順保存
+        savedOrder = order.Clone
+        isFirstPass = True
+        ' The body runs exactly twice. The second round starts the folder sort from the
+        ' extension order left by the first round, so full-path ties are broken by it. The
+        ' file, size and extension sorts are then redone on top.
+        Do
+            ' フォルダ
+            ' 待機のためのスリープ
+            System.Threading.Thread.Sleep(100)
+            ' カウント値の表示
+            stepCount += 1
+            AppState.StatusMessage = stepCount & "/" & stepTotal
+            ' ===
+            AppState.SelectedPath = "フォルダ順並び替え"
+            AppState.Navigator.ShowProgress()
+            ' DoEvents lets the progress text repaint while the sort holds the UI thread. It
+            ' also runs pending input handlers in the middle of the sort, and any change they
+            ' make to AppState.FolderCache or BoundsCache is seen here.
+            Application.DoEvents()
+            ' ========================
+            ' フォルダ順並び替え-フルパス順
+            ' ========================
+            For pass = 0 To fullPaths.Length - 1
+                ' Each sort is a full bubble sort: n passes of n−1 neighbour comparisons,
+                ' always n×(n−1) comparisons even when the list is already sorted. With an
+                ' empty FolderCache every array has length 0 and no loop body runs.
+                For j = 0 To fullPaths.Length - 1 - 1
+                    ' The swap happens only on strict less-than, so items with equal keys keep
+                    ' the order they had before this sort. Each sort starts from the previous
+                    ' result, so that earlier order breaks ties. Changing this to <=, or to
+                    ' Array.Sort (which is not stable), changes every tie.
+                    If fullPaths(order(j + 1)) < fullPaths(order(j)) Then
+                        swap1 = order(j)
+                        swap2 = order(j + 1)
+                        order(j + 1) = swap1
+                        order(j) = swap2
+                    End If
+                    ' ---------------------------------
+                    ' 処理中の表示ルーチン
+                    ' ---------------------------------
+                    progressCount += 1
+                    ' progressCount is not reset between sorts, so the first star of a sort
+                    ' may come early. The star string itself restarts with each step label.
+                    If progressCount > progressInterval Then
+                        progressCount = 0
+                        AppState.SelectedPath = AppState.SelectedPath & "*"
+                        AppState.Navigator.ShowProgress()
+                        Application.DoEvents()
+                    End If
+                    ' ---------------------
+                Next
+            Next
+            ' ---------------------------
+            ' ソート順序データの振り分け
+            ' ---------------------------
+            For i = 0 To fullPaths.Length - 1
+                ' Slot i receives the item index found at position i, not the position of item
+                ' i. Each sort writes a different field: Left is folder, Top is file,
+                ' MinHeight is size, Right is extension, Padding is creation, Bottom is
+                ' update, Width is depth and Height is use count. Readers of BoundsCache
+                ' depend on this mapping.
+                AppState.BoundsCache(i).Left = order(i)
+            Next
+            ' ファイル
+            ' 待機のためのスリープ
+            System.Threading.Thread.Sleep(100)
+            ' カウント値の表示
+            stepCount += 1
+            AppState.StatusMessage = stepCount & "/" & stepTotal
+            ' ===
+            AppState.SelectedPath = "ファイル順並び替え"
+            AppState.Navigator.ShowProgress()
+            Application.DoEvents()
+            ' ========================
+            ' ファイル順並び替え-相対パス順
+            ' ========================
+            For pass = 0 To fullPaths.Length - 1
+                For j = 0 To fullPaths.Length - 1 - 1
+                    If relativePaths(order(j + 1)) < relativePaths(order(j)) Then
+                        swap1 = order(j)
+                        swap2 = order(j + 1)
+                        order(j + 1) = swap1
+                        order(j) = swap2
+                    End If
+                    ' ---------------------------------
+                    ' 処理中の表示ルーチン
+                    ' ---------------------------------
+                    progressCount += 1
+                    If progressCount > progressInterval Then
+                        progressCount = 0
+                        AppState.SelectedPath = AppState.SelectedPath & "*"
+                        AppState.Navigator.ShowProgress()
+                        Application.DoEvents()
+                    End If
+                    ' ---------------------
+                Next
+            Next
+            ' ---------------------------
+            ' ソート順序データの振り分け
+            ' ---------------------------
+            For i = 0 To fullPaths.Length - 1
+                AppState.BoundsCache(i).Top = order(i)
+            Next
+            ' ファイルサイズ
+            ' 待機のためのスリープ
+            System.Threading.Thread.Sleep(100)
+            ' カウント値の表示
+            stepCount += 1
+            AppState.StatusMessage = stepCount & "/" & stepTotal
+            ' ===
+            AppState.SelectedPath = "ファイルサイズ順並び替え"
+            AppState.Navigator.ShowProgress()
+            Application.DoEvents()
+            ' 前回の状態復元
+            If isFirstPass = False Then
+                For i = 0 To fullPaths.Length - 1
+                    order(i) = savedOrder(i)
+                Next
+            End If
+            '========================
+            ' ファイルサイズ順並び替え
+            ' ========================
+            For pass = 0 To fullPaths.Length - 1
+                For j = 0 To fullPaths.Length - 1 - 1
+                    If AppState.FolderCache(order(j + 1)).FileSize < AppState.FolderCache(order(j)).FileSize Then
+                        swap1 = order(j)
+                        swap2 = order(j + 1)
+                        order(j + 1) = swap1
+                        order(j) = swap2
+                    End If
+                    ' ---------------------------------
+                    ' 処理中の表示ルーチン
+                    ' ---------------------------------
+                    progressCount += 1
+                    If progressCount > progressInterval Then
+                        progressCount = 0
+                        AppState.SelectedPath = AppState.SelectedPath & "*"
+                        AppState.Navigator.ShowProgress()
+                        Application.DoEvents()
+                    End If
+                    ' ---------------------
+                Next
+            Next
+            ' ---------------------------
+            ' ソート順序データの振り分け
+            ' ---------------------------
+            For i = 0 To fullPaths.Length - 1
+                AppState.BoundsCache(i).MinHeight = order(i)
+            Next
+            ' 拡張子
+            ' 待機のためのスリープ
+            System.Threading.Thread.Sleep(100)
+            ' カウント値の表示
+            stepCount += 1
+            AppState.StatusMessage = stepCount & "/" & stepTotal
+            ' ===
+            AppState.SelectedPath = "拡張子順並び替え"
+            AppState.Navigator.ShowProgress()
+            Application.DoEvents()
+            ' ========================
+            ' 拡張子順並び替え
+            ' ========================
+            For pass = 0 To fullPaths.Length - 1
+                For j = 0 To fullPaths.Length - 1 - 1
+                    first = order(j)
+                    second = order(j + 1)
+                    ' Equal extensions are ordered by relative path inside this comparison,
+                    ' not only by the previous order.
+                    If extensions(second) < extensions(first) OrElse (extensions(second) = extensions(first) AndAlso relativePaths(second) < relativePaths(first)) Then
+                        '---------------------------------
+                        ' 拡張子が同じならば相対パス順
+                        '---------------------------------
+                        swap1 = order(j)
+                        swap2 = order(j + 1)
+                        order(j + 1) = swap1
+                        order(j) = swap2
+                    End If
+                    ' ---------------------------------
+                    ' 処理中の表示ルーチン
+                    ' ---------------------------------
+                    progressCount += 1
+                    If progressCount > progressInterval Then
+                        progressCount = 0
+                        AppState.SelectedPath = AppState.SelectedPath & "*"
+                        AppState.Navigator.ShowProgress()
+                        Application.DoEvents()
+                    End If
+                    ' ---------------------
+                Next
+            Next
+            ' ---------------------------
+            ' ソート順序データの振り分け
+            ' ---------------------------
+            For i = 0 To fullPaths.Length - 1
+                AppState.BoundsCache(i).Right = order(i)
+            Next
+            ' ***************************************
+            ' 前回の状態を保存
+            ' ***************************************
+            savedOrder = order.Clone
+            ' 1回目ならば
+            If isFirstPass = True Then
+                ' 処理継続
+                isFirstPass = False
+            Else
+                ' savedOrder now holds the extension order of the second round. The creation,
+                ' update, depth and use-count sorts all start from it.
+                Exit Do
+            End If
+        Loop
+        ' *-作成-----------------------------------------------------------
+        ' 待機のためのスリープ
+        System.Threading.Thread.Sleep(100)
+        ' カウント値の表示
+        stepCount += 1
+        AppState.StatusMessage = stepCount & "/" & stepTotal
+        ' ===
+        AppState.SelectedPath = "作成順並び替え"
+        AppState.Navigator.ShowProgress()
+        Application.DoEvents()
+        ' ========================
+        ' 作成順並び替えーフルパス作成日付順
+        ' ========================
+        For pass = 0 To fullPaths.Length - 1
+            For j = 0 To fullPaths.Length - 1 - 1
+                ' No restore is needed before this sort, because order still equals savedOrder
+                ' here. It starts from the same base as the three sorts below.
+                If createdDates(order(j + 1)) < createdDates(order(j)) Then
+                    swap1 = order(j)
+                    swap2 = order(j + 1)
+                    order(j + 1) = swap1
+                    order(j) = swap2
+                End If
+                ' ---------------------------------
+                ' 処理中の表示ルーチン
+                ' ---------------------------------
+                progressCount += 1
+                If progressCount > progressInterval Then
+                    progressCount = 0
+                    AppState.SelectedPath = AppState.SelectedPath & "*"
+                    AppState.Navigator.ShowProgress()
+                    Application.DoEvents()
+                End If
+                ' ---------------------
+            Next
+        Next
+
+        ' ---------------------------
+        ' ソート順序データの振り分け
+        ' ---------------------------
+        For i = 0 To fullPaths.Length - 1
+            AppState.BoundsCache(i).Padding = order(i)
+        Next
+        ' 待機のためのスリープ
+        System.Threading.Thread.Sleep(100)
+        ' カウント値の表示
+        stepCount += 1
+        AppState.StatusMessage = stepCount & "/" & stepTotal
+        ' ===
+        AppState.SelectedPath = "更新順並び替え"
+        AppState.Navigator.ShowProgress()
+        Application.DoEvents()
+        ' 前回の状態復元
+        For i = 0 To fullPaths.Length - 1
+            ' Restoring makes the update, depth and use-count sorts each start from the saved
+            ' order, not from each other's result.
+            order(i) = savedOrder(i)
+        Next
+        ' -----------------------
+        ' 更新順並び替え-更新日付順
+        ' -----------------------
+        For pass = 0 To fullPaths.Length - 1
+            For j = 0 To fullPaths.Length - 1 - 1
+                If modifiedDates(order(j + 1)) < modifiedDates(order(j)) Then
+                    swap1 = order(j)
+                    swap2 = order(j + 1)
+                    order(j + 1) = swap1
+                    order(j) = swap2
+                End If
+                ' ---------------------------------
+                ' 処理中の表示ルーチン
+                ' ---------------------------------
+                progressCount += 1
+                If progressCount > progressInterval Then
+                    progressCount = 0
+                    AppState.SelectedPath = AppState.SelectedPath & "*"
+                    AppState.Navigator.ShowProgress()
+                    Application.DoEvents()
+                End If
+                ' ---------------------
+            Next
+        Next
+        ' ---------------------------
+        ' ソート順序データの振り分け
+        ' ---------------------------
+        For i = 0 To fullPaths.Length - 1
+            AppState.BoundsCache(i).Bottom = order(i)
+        Next
+        ' 待機のためのスリープ
+        System.Threading.Thread.Sleep(100)
+        ' カウント値の表示
+        stepCount += 1
+        AppState.StatusMessage = stepCount & "/" & stepTotal
+        ' ===
+        AppState.SelectedPath = "階層順並び替え"
+        AppState.Navigator.ShowProgress()
+        Application.DoEvents()
+        ' 前回の状態復元
+        For i = 0 To fullPaths.Length - 1
+            order(i) = savedOrder(i)
+        Next
+        '========================
+        'リンク階層順
+        ' ========================
+        For pass = 0 To fullPaths.Length - 1
+            For j = 0 To fullPaths.Length - 1 - 1
+                If AppState.FolderCache(order(j + 1)).LinkDepth < AppState.FolderCache(order(j)).LinkDepth Then
+                    swap1 = order(j)
+                    swap2 = order(j + 1)
+                    order(j + 1) = swap1
+                    order(j) = swap2
+                End If
+                ' ---------------------------------
+                ' 処理中の表示ルーチン
+                ' ---------------------------------
+                progressCount += 1
+                If progressCount > progressInterval Then
+                    progressCount = 0
+                    AppState.SelectedPath = AppState.SelectedPath & "*"
+                    AppState.Navigator.ShowProgress()
+                    Application.DoEvents()
+                End If
+                ' ---------------------
+            Next
+        Next
+        ' ---------------------------
+        ' ソート順序データの振り分け
+        ' ---------------------------
+        For i = 0 To fullPaths.Length - 1
+            AppState.BoundsCache(i).Width = order(i)
+        Next
+        ' 待機のためのスリープ
+        System.Threading.Thread.Sleep(100)
+        ' カウント値の表示
+        stepCount += 1
+        AppState.StatusMessage = stepCount & "/" & stepTotal
+        ' ===
+        AppState.SelectedPath = "使用回数順並び替え"
+        AppState.Navigator.ShowProgress()
+        Application.DoEvents()
+        ' 前回の状態復元
+        For i = 0 To fullPaths.Length - 1
+            order(i) = savedOrder(i)
+        Next
+        '========================
+        'リンク使用回数 (多数使用のより先に並び替え)
+        ' ========================
+        For pass = 0 To fullPaths.Length - 1
+            For j = 0 To fullPaths.Length - 1 - 1
+                ' Greater-than puts the highest use count first. Ties still keep the saved
+                ' order.
+                If AppState.FolderCache(order(j + 1)).UseCount > AppState.FolderCache(order(j)).UseCount Then
+                    swap1 = order(j)
+                    swap2 = order(j + 1)
+                    order(j + 1) = swap1
+                    order(j) = swap2
+                End If
+                ' ---------------------------------
+                ' 処理中の表示ルーチン
+                ' ---------------------------------
+                progressCount += 1
+                If progressCount > progressInterval Then
+                    progressCount = 0
+                    AppState.SelectedPath = AppState.SelectedPath & "*"
+                    AppState.Navigator.ShowProgress()
+                    Application.DoEvents()
+                End If
+                ' ---------------------
+            Next
+        Next
+        ' ---------------------------
+        ' ソート順序データの振り分け
+        ' ---------------------------
+        For i = 0 To fullPaths.Length - 1
+            AppState.BoundsCache(i).Height = order(i)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Sets the list's scroll range from the longest link text. It then fills per-link key
+    ''' arrays from AppState.LinkItems and from the folder each link belongs to.
+    ''' </summary>
+    Private Sub PrepareLinkOrder()
+        Dim maxLength As Integer
+        Dim sortbuf() As Integer
+        Dim fullPaths() As String
+        Dim fileNames() As String
+        Dim extensions() As String
+        Dim depths() As Integer
+        Dim createdDates() As String
+        Dim modifiedDates() As String
+        Dim useCounts() As Integer
+        Dim i As Integer
+        Dim itemLength As Integer
+        Dim folderIndex As Integer
+        Dim created As String
+        Dim modified As String
+        AppState.AppTitle = "link順番設定中"
+        AppState.SelectedPath = ""
+        AppState.LastPath = ""
+        ' 最大の長さを切り上げる
+        maxLength = 0
+        ReDim sortbuf(AppState.LinkItems.Length - 1)
+        ReDim AppState.SavedBounds(AppState.LinkItems.Length - 1)
+        ReDim fullPaths(AppState.LinkItems.Length - 1)
+        ReDim fileNames(AppState.LinkItems.Length - 1)
+        ReDim extensions(AppState.LinkItems.Length - 1)
+        ReDim createdDates(AppState.LinkItems.Length - 1)
+        ReDim modifiedDates(AppState.LinkItems.Length - 1)
+        ReDim depths(AppState.LinkItems.Length - 1)
+        ReDim useCounts(AppState.LinkItems.Length - 1)
+        For i = 0 To AppState.LinkItems.Length - 1
+            ' Len of Nothing is 0, so a missing path or name counts as zero characters.
+            itemLength = Len(AppState.LinkItems(i).FilePath) + Len(AppState.LinkItems(i).LinkName)
+            If maxLength < itemLength Then
+                maxLength = itemLength
+            End If
+        Next i
+        ' The sample string's length is added as room for the decoration shown after each path
+        ' and name. A wider decoration needs a longer sample here.
+        maxLength = maxLength + Len("( \10  重15回  作成 23/12/31 23:59:59  )")
+        ' The value is a character count. With no links it is just the sample length.
+        ScrollBarLevel.Maximum = maxLength
+        For i = 0 To AppState.LinkItems.Length - 1
+            fullPaths(i) = AppState.LinkItems(i).FilePath
+            fileNames(i) = System.IO.Path.GetFileName(AppState.LinkItems(i).FilePath)
+            ' GetExtension includes the leading dot and returns "" when there is no extension;
+            ' unlike in ApplyAllSortOrders, it is not lowercased. In .NET 4.0 GetFileName and
+            ' GetExtension throw ArgumentException for paths with invalid characters.
+            extensions(i) = System.IO.Path.GetExtension(AppState.LinkItems(i).FilePath)
+            ' FolderIndex must be a valid index into AppState.Folders. The dates and use count
+            ' are taken from the owning folder, not from the link itself.
+            folderIndex = AppState.LinkItems(i).FolderIndex
+            created = AppState.Folders(folderIndex).CreatedDate
+            modified = AppState.Folders(folderIndex).ModifiedDate
+            ' These dates are stored as given, without the century prefix that
+            ' ApplyAllSortOrders adds. They are not comparable with the prefixed dates built
+            ' there.
+            createdDates(i) = created
+            modifiedDates(i) = modified
+            depths(i) = AppState.LinkItems(i).LinkDepth
+            useCounts(i) = AppState.Folders(folderIndex).UseCount
+        Next
+    End Sub
+End Class
