@@ -70,7 +70,7 @@ Public Class FolderSelectionForm
         F0diim_調査初期値容率 = F0diim_調査初期値容率 * 1.5
 
         '------文字率---B用と共用-----
-        _fontScale = MainForm.F0sys_文字率
+        _fontScale = Global.App.My.Forms.MainForm.ScaleFactor
 
         'フォーム表示全体を２４インチに合わせた大きさで見る。
         Form_リサイズ()
@@ -124,8 +124,8 @@ Public Class FolderSelectionForm
     Private Sub Buttonフォルダ決定して続行_Click(sender As Object, e As System.EventArgs) Handles ConfirmButton.Click
         Dim Wチェックしたデスクトップの数 As Integer
         Dim W_Or条件 As Boolean = False
-        AppState.Navigator.T_処理開始時刻 = Now
-        AppState.Navigator.Timer_処理中.Enabled = True
+        AppState.Navigator._startTime = Now
+        AppState.Navigator.TickTimer.Enabled = True
         ' Starts at -1 so that the first checked item lands at index 0.
         Wチェックしたデスクトップの数 = -1 '-----カウンタースターと
         Dim Wあらかじめ取得している値() As String
@@ -176,9 +176,9 @@ Public Class FolderSelectionForm
         ' to "" with the = operator.
         If Wあらかじめ取得している値.Length <= 1 Then
             If Wあらかじめ取得している値(0) = "" Then
-                MainForm.F0ジョブ_オーナーフォルダは存在しません()
+                MainForm.StartDelayedTimer()
                 MsgBox("フォルダが選択されていないので強制終了します")
-                MainForm.F0_強制終了()
+                MainForm.EndApplication()
             End If
         End If
 

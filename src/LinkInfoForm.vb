@@ -740,10 +740,10 @@ Public Class LinkInfoForm
         AppState.StatusMessage = ""
 
         Call AppState.Navigator.Show()
-        Call AppState.Navigator.ResetProgress()
+        Call AppState.Navigator.CenterOnScreen()
 
         '短切替工程_表示内容書き換え
-        Call AppState.Navigator.RefreshMessage()
+        Call AppState.Navigator.UpdateElapsedTime()
 
         Dim at_ As String = Nothing
 
@@ -819,7 +819,7 @@ Public Class LinkInfoForm
             ' elements.
             ReDim Preserve AppState.Folders(AppState.ExcludedFolders.Length - 1)              'link先
 
-            Call My.Forms.MainForm.AddFolderItem(番号)
+            Call My.Forms.MainForm.LoadFileInfo(番号)
 
             '                   新しい番号を登録
             AppState.LinkItems(AppState.Top).Order = 番号
@@ -861,8 +861,8 @@ Public Class LinkInfoForm
         If AppState.LinkItems(AppState.Top).IsPinned = True Then
             Dim tangiri_short As String = path
             Try
-                AppState.LinkItems(AppState.Top).Icon = My.Forms.MainForm.GetShortcutIcon(tangiri_short)
-                My.Forms.MainForm.FitIcon(AppState.LinkItems(AppState.Top).Icon)
+                AppState.LinkItems(AppState.Top).Icon = My.Forms.MainForm.GetFileIcon(tangiri_short)
+                My.Forms.MainForm.ApplyOutlineEffect(AppState.LinkItems(AppState.Top).Icon)
             Catch ex As Exception
                 '           アイコン
                 AppState.LinkItems(AppState.Top).Icon = New Bitmap(16, 16)
@@ -873,7 +873,7 @@ Public Class LinkInfoForm
 
         End If
 
-        Call My.Forms.MainForm.UpdateLinkItem(AppState.Top)
+        Call My.Forms.MainForm.ProcessEntry(AppState.Top)
 
         '    Ini書き込み
         '   --------------------------
@@ -889,18 +889,19 @@ Public Class LinkInfoForm
         AppState.Navigator.Show()
 
         '短切替工程_表示内容書き換え
-        Call AppState.Navigator.RefreshMessage()
+        Call AppState.Navigator.UpdateElapsedTime()
 
         System.Threading.Thread.Sleep(1500)
 
         AppState.Navigator.Show()
 
-        ' The ini is saved only after the item and the counts are updated, so it holds the new
-        ' values.
-        My.Forms.MainForm.SaveIni()
+        ' The lists are sorted again only after the item and the counts are updated, so they hold
+        ' the new values.
+        My.Forms.MainForm.SortLinks()
+        My.Forms.MainForm.SortFiles()
 
         If AppState.LoggingEnabled = True Then
-            My.Forms.MainForm.WriteLog()
+            My.Forms.MainForm.ApplyAllSortOrders()
         End If
 
         AppState.Navigator.Hide()
@@ -914,8 +915,8 @@ Public Class LinkInfoForm
 
         AppState.IsHidden = False
 
-        My.Forms.MainForm.LinkListPanel.Refresh()
-        My.Forms.MainForm.FolderListPanel.Refresh()
+        My.Forms.MainForm.PictureBoxPreview.Refresh()
+        My.Forms.MainForm.PictureBoxCanvas.Refresh()
 
         ' Reloading resets the Edited fields and the validity flags to the rewritten shortcut. The
         ' check box is then cleared and the first-time message kept from showing again.
@@ -939,7 +940,7 @@ Public Class LinkInfoForm
 
             ' Finds the display row of the current item; setting the index past the end ends the
             ' loop. If no row matches, row 0 is used.
-            Dim 一時res As Integer = My.Forms.MainForm.GetLinkDisplayIndex(tangiri)
+            Dim 一時res As Integer = My.Forms.MainForm.GetSortValue(tangiri)
 
             If 一時res = 一時短切 Then
                 一時_バックで削除_結果 = tangiri
@@ -957,7 +958,7 @@ Public Class LinkInfoForm
 
         Dim 一時_y可変 As Integer = AppState.Width
 
-        Call My.Forms.MainForm.ScrollLinkList(一時_Y軸, 一時_y可変)
+        Call My.Forms.MainForm.AnimateVerticalScroll(一時_Y軸, 一時_y可変)
 
         '----------------------------------------------
         '前のリンク先の表示位置を決定
@@ -968,7 +969,7 @@ Public Class LinkInfoForm
         ' Positions the folder list on the target the item had before the edit, since tangiri番号
         ' was read before the change. If no row matches, tangiri2 stays 0.
         For tangiri1 As Integer = 0 To AppState.Folders.Length - 1
-            Dim 一時再現 As Integer = CInt(My.Forms.MainForm.GetFolderDisplayIndex(tangiri1))
+            Dim 一時再現 As Integer = CInt(My.Forms.MainForm.GetItemValue(tangiri1))
             If 一時再現 = 一時番号 Then
                 tangiri2 = tangiri1
                 tangiri1 = 100000
@@ -984,12 +985,12 @@ Public Class LinkInfoForm
         AppState.ErrorCount = tangiri2 * AppState.ItemsPerPage
         Dim win_Y可変 As Integer = AppState.ErrorCount
 
-        Call My.Forms.MainForm.ScrollFolderList(win_X定位, win_Y可変)            'main選択窓表示定位
+        Call My.Forms.MainForm.AnimateHorizontalScroll(win_X定位, win_Y可変)            'main選択窓表示定位
 
         '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
         'main表示更新
-        My.Forms.MainForm.LinkListPanel.Refresh()
-        My.Forms.MainForm.FolderListPanel.Refresh()
+        My.Forms.MainForm.PictureBoxPreview.Refresh()
+        My.Forms.MainForm.PictureBoxCanvas.Refresh()
 
         Me.Close()
 
@@ -1300,9 +1301,9 @@ Public Class LinkInfoForm
             Next
 
             Dim hani As Integer
-            hani = My.Forms.MainForm.CheckIconPath(アイコン)
+            hani = My.Forms.MainForm.CountPathSeparators(アイコン)
 
-            ' CheckIconPath results of 2 or below reject the icon.
+            ' CountPathSeparators results (the number of "\" in the icon path) of 2 or below reject the icon.
             If hani <= 2 Then
                 'ボタンFalseにする
                 OverwriteShortcutButton.Enabled = False
@@ -1756,10 +1757,10 @@ ExitTo:
     Public Sub SetControlLayout(ByVal target As Object, ByVal 位置x As String, ByVal y位置 As String, ByVal size_x As String, ByVal size_y As String, ByVal _fontフォント As String, ByVal _font As String, ByVal _fontRB As String)
 
         '倍率を一時的に切り替える
-        Dim MCcount As Single = My.Forms.MainForm.ScaleRate
-        ' MainForm.ScaleRate is swapped for this form's scale during the call, and every return
+        Dim MCcount As Single = My.Forms.MainForm.ScaleY
+        ' MainForm.ScaleY is swapped for this form's scale during the call, and every return
         ' path restores it.
-        My.Forms.MainForm.ScaleRate = layoutScale
+        My.Forms.MainForm.ScaleY = layoutScale
 
         Dim xx As Integer
         Dim yy As Integer
@@ -1782,12 +1783,12 @@ ExitTo:
             End If
 
             Me.Refresh()
-            My.Forms.MainForm.ScaleRate = MCcount
+            My.Forms.MainForm.ScaleY = MCcount
             Exit Sub
         ElseIf target.Equals(fontHolder) Then
 
-            Dim fontSample As Font = My.Forms.MainForm.CreateFont(_fontフォント, _font, _fontRB, True)
-            My.Forms.MainForm.ScaleRate = MCcount
+            Dim fontSample As Font = My.Forms.MainForm.ResolveFont(_fontフォント, _font, _fontRB, True)
+            My.Forms.MainForm.ScaleY = MCcount
             Exit Sub
         Else
 
@@ -1814,15 +1815,15 @@ ExitTo:
                 ' All three font values "-" give the default control font name and size in regular
                 ' style.
                 If _fontフォント = "-" And _font = "-" And _fontRB = "-" Then
-                    .font = My.Forms.MainForm.CreateFont(Control.DefaultFont.Name, CStr(Control.DefaultFont.Size), "R", False)
+                    .font = My.Forms.MainForm.ResolveFont(Control.DefaultFont.Name, CStr(Control.DefaultFont.Size), "R", False)
                 Else
-                    .font = My.Forms.MainForm.CreateFont(_fontフォント, _font, _fontRB, False)
+                    .font = My.Forms.MainForm.ResolveFont(_fontフォント, _font, _fontRB, False)
 
                 End If
 
             End With
         End If
-        My.Forms.MainForm.ScaleRate = MCcount
+        My.Forms.MainForm.ScaleY = MCcount
     End Sub
 
     '    フォームサイズ可変のため に使用

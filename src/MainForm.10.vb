@@ -196,7 +196,7 @@ Partial Public Class MainForm
                 位置 = 位置 - AppState.LinkItems.Length
             Loop
 
-            Dim 番号 As Integer = AppState.LinkItems(位置).ItemNumber
+            Dim 番号 As Integer = AppState.LinkItems(位置).Order
             If 番号 = 探す番号 Then
                 見つかった位置 = 位置
                 _nextScanIndex = 位置 + 1
@@ -300,7 +300,7 @@ Partial Public Class MainForm
                 If R下った数 > AppState.Folders.Length - 1 Then R下った数 = AppState.Folders.Length - 1
                 AppState.HitCount = R下った数
                 AppState.MissCount = Me.GetItemValue(R下った数)
-                Dim Name As String = AppState.Folders(R下った数).DisplayName
+                Dim Name As String = AppState.Folders(R下った数).Name
 
                 PictureBoxCanvas.Refresh()
                 RefreshPathStatus()
@@ -447,7 +447,7 @@ Partial Public Class MainForm
                 If R下った数 > AppState.Folders.Length - 1 Then R下った数 = AppState.Folders.Length - 1
                 AppState.HitCount = R下った数
                 AppState.MissCount = Me.GetItemValue(R下った数)
-                Dim Name As String = AppState.Folders(R下った数).DisplayName
+                Dim Name As String = AppState.Folders(R下った数).Name
                 PictureBoxCanvas.Refresh()
 
             End If

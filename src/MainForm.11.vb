@@ -176,30 +176,30 @@ Partial Public Class MainForm
                 Select Case AppState.SelectedIndex
 
                     Case 0
-                        n = AppState.Bounds(n).NameOrder
+                        n = AppState.Bounds(n).Left
                     Case 1
-                        n = AppState.Bounds(n).TypeOrder
+                        n = AppState.Bounds(n).Top
                     Case 2
-                        n = AppState.Bounds(n).GroupOrder
+                        n = AppState.Bounds(n).Right
                     Case 4
-                        n = AppState.Bounds(n).CategoryOrder
+                        n = AppState.Bounds(n).Padding
 
                     Case 3
-                        n = AppState.Bounds(n).UpdatedOrder
+                        n = AppState.Bounds(n).Bottom
 
                     Case 5
-                        n = AppState.Bounds(n).PriceOrder
+                        n = AppState.Bounds(n).Width
                     Case 6
-                        n = AppState.Bounds(n).UseCountOrder
+                        n = AppState.Bounds(n).Height
                     Case 9
-                        n = AppState.Bounds(n).LastUsedOrder
+                        n = AppState.Bounds(n).MinHeight
 
                 End Select
 
-                strS = "作成 " + AppState.Folders(n).CreatedText
+                strS = "作成 " + AppState.Folders(n).FolderOwner
                 '情報表示モードの時
                 If AppState.SelectedIndex = 3 Then
-                    strS = "更新 " + AppState.Folders(n).UpdatedText
+                    strS = "更新 " + AppState.Folders(n).Group
                 End If
 
                 ' This is the row's top edge in pixels. With row 2, a 25 px line height and
@@ -221,22 +221,22 @@ Partial Public Class MainForm
                 End If
 
                 '文字色 ディレクトに含まれる項目
-                If Not AppState.Folders(n).IsListed Then
-                    If Not AppState.Folders(n).Exists Then
+                If Not AppState.Folders(n).IsSystem Then
+                    If Not AppState.Folders(n).IsRoot Then
                         q7 = New SolidBrush(Color.Gray)
                     End If
                 End If
 
                 ' An unused entry is drawn blue even if it was grayed above. A selected row
                 ' still turns white.
-                If AppState.Folders(n).UseCount <= 0 Then
+                If AppState.Folders(n).Level <= 0 Then
                     q7 = New SolidBrush(Color.Blue)
                 End If
 
                 '選択している時
                 If n = AppState.MissCount Then
 
-                    If Not AppState.Folders(n).Exists Then
+                    If Not AppState.Folders(n).IsRoot Then
                         hgw = 1
                     End If
                     col = Color.Blue
@@ -250,34 +250,34 @@ Partial Public Class MainForm
                     q7 = New SolidBrush(Color.White)
                 End If
 
-                wwe = Len(AppState.Folders(n).BaseName)
+                wwe = Len(AppState.Folders(n).Name)
 
-                strAVt = "(" + AppState.Folders(n).Extension.ToLower + ")"
+                strAVt = "(" + AppState.Folders(n).Label.ToLower + ")"
 
-                hj = AppState.Folders(n).BaseName + AppState.Folders(n).Extension
+                hj = AppState.Folders(n).Name + AppState.Folders(n).Label
                 ' "###" marks an entry whose extension is not added to the name.
-                If AppState.Folders(n).Extension = "###" Then
-                    hj = AppState.Folders(n).BaseName
+                If AppState.Folders(n).Label = "###" Then
+                    hj = AppState.Folders(n).Name
                 End If
 
-                If AppState.Folders(n).IsFolder Then
+                If AppState.Folders(n).IsFolderReadOnly Then
                     strAVt = "(Dir)"
 
-                ElseIf Not AppState.Folders(n).Exists Then
+                ElseIf Not AppState.Folders(n).IsRoot Then
                     strAVt = "( - )"
                 End If
 
                 '使用回数
                 If AppState.SelectedIndex = 6 Then
-                    sig = AppState.Folders(n).UseCount.ToString
+                    sig = AppState.Folders(n).Level.ToString
                     strAVt = "(" + sig + "回)"
                 ElseIf AppState.SelectedIndex = 5 Then
-                    sat = AppState.Folders(n).Price.ToString
+                    sat = AppState.Folders(n).Rank.ToString
 
                     strAVt = "(" + sat + "\)"
                     '使用日
                 ElseIf AppState.SelectedIndex = 9 Then
-                    shig = AppState.Folders(n).LastUsedText
+                    shig = AppState.Folders(n).Extension
 
                     strAVt = "(" + shig + ")"
                 End If
@@ -291,9 +291,9 @@ Partial Public Class MainForm
 
                 If szSize.Width > wc1 Then
                     strT = ""
-                    strT = AppState.Folders(n).Extension
+                    strT = AppState.Folders(n).Label
 
-                    If AppState.Folders(n).IsFolder Then
+                    If AppState.Folders(n).IsFolderReadOnly Then
                         strT = " フォルダ"
                     End If
 
@@ -315,14 +315,14 @@ Partial Public Class MainForm
                 ' by ShortName, overriding the shortening above.
                 If _gridScale > 35 Then
                     If wwe > 22 Then
-                        hj = AppState.Folders(n).ShortName
-                        If AppState.Folders(n).Extension <> "###" Then
-                            hj = hj + AppState.Folders(n).Extension
+                        hj = AppState.Folders(n).Parent
+                        If AppState.Folders(n).Label <> "###" Then
+                            hj = hj + AppState.Folders(n).Label
                         End If
                     End If
                 End If
 
-                If AppState.Folders(n).IsFolder Then
+                If AppState.Folders(n).IsFolderReadOnly Then
                     hj = hj + " フォルダ"
                 End If
 
@@ -371,8 +371,8 @@ SrinkFont10:
                 x = x + 10
 
                 ' Icons 4 px wide or narrower are not drawn.
-                If AppState.Folders(n).Icon.Width > 4 Then
-                    e.Graphics.DrawImage(AppState.Folders(n).Icon, x + 1, y + 1, lineH - 2, lineH - 2)
+                If AppState.Folders(n).Thumbnail.Width > 4 Then
+                    e.Graphics.DrawImage(AppState.Folders(n).Thumbnail, x + 1, y + 1, lineH - 2, lineH - 2)
                 End If
 
                 x = x + xc2
@@ -385,8 +385,8 @@ SrinkFont10:
                 strT = ""
 
                 If AppState.ConfirmDelete Then
-                    wc5 = CStr(AppState.Folders(n).Price) + "\"
-                    wc7 = "使用" + CStr(AppState.Folders(n).UseCount) + "回"
+                    wc5 = CStr(AppState.Folders(n).Rank) + "\"
+                    wc7 = "使用" + CStr(AppState.Folders(n).Level) + "回"
 
                     If Len(wc5) = 2 Then
                         wc5 = wc5 + "  "
@@ -413,7 +413,7 @@ SrinkFont10:
                 szSize = e.Graphics.MeasureString("■", fontb)
 
                 hc1 = CInt((AppState.MaxVisibleRows - szSize.Height) / 2 + 1)
-                shi = AppState.Folders(n).Comment
+                shi = AppState.Folders(n).Path
 
                 ' In two-line mode the comment and the summary are each scrolled on their own,
                 ' and the summary goes on the second line. Otherwise the summary is put in
@@ -537,7 +537,7 @@ SrinkFont10:
         Dim vw As Integer
         Dim sw As Integer
 
-        sw = AppState.LinkItems(AppState.Top).ItemIndex
+        sw = AppState.LinkItems(AppState.Top).Order
         ' This finds the list position whose item value matches the selected link. If there is
         ' no match, vw stays 0.
         For i = 0 To AppState.Folders.Length - 1
@@ -555,7 +555,7 @@ SrinkFont10:
         Dim sc As Integer
 
         Dim index As Integer
-        sc = AppState.LinkItems(AppState.Top).FolderIndex
+        sc = AppState.LinkItems(AppState.Top).Count
 
         For i = 0 To AppState.FolderCache.Length - 1
             Dim fd As Integer
@@ -633,7 +633,7 @@ SrinkFont10:
             AppState.Left = hi
             AppState.Top = GetSortValue(hi)
             Dim hlk As String
-            hlk = AppState.LinkItems(AppState.Top).Path
+            hlk = AppState.LinkItems(AppState.Top).Name
             PictureBoxCanvas.Refresh()
 
             RefreshPathStatus()
@@ -757,8 +757,8 @@ SrinkFont10:
                 AppState.Left = hi
                 AppState.Top = GetSortValue(hi)
                 Dim hlk As String
-                hlk = AppState.LinkItems(AppState.Top).Path
-                AppState.SourcePath = AppState.LinkItems(AppState.Top).Path
+                hlk = AppState.LinkItems(AppState.Top).Name
+                AppState.SourcePath = AppState.LinkItems(AppState.Top).Name
 
                 If AppState.LoggingEnabled Then
                     AppState.TargetPath = AppState.LinkItems(AppState.Top).Target
@@ -993,10 +993,10 @@ SrinkFont10:
                     End If
                     AppState.Left = hi
                     AppState.Top = GetSortValue(hi)
-                    hlk = AppState.LinkItems(hi).Path
+                    hlk = AppState.LinkItems(hi).Name
 
-                    If AppState.LinkItems(AppState.Top).IsLocked = False Then
-                        If AppState.LinkItems(AppState.Top).IsPinnable Then
+                    If AppState.LinkItems(AppState.Top).IsExpanded = False Then
+                        If AppState.LinkItems(AppState.Top).IsPinned Then
 
                             If vw = AppState.Top Then
 
@@ -1007,10 +1007,10 @@ SrinkFont10:
                                     If _barLeft <= _mouseDownX And _mouseDownX <= _barLeft + (15 * hg) Then
 
                                         Dim gf As Boolean
-                                        gf = AppState.LinkItems(AppState.Top).IsPinned
+                                        gf = AppState.LinkItems(AppState.Top).IsSelected
                                         gf = Not gf
 
-                                        AppState.LinkItems(AppState.Top).IsPinned = gf
+                                        AppState.LinkItems(AppState.Top).IsSelected = gf
                                         OptionCheckBox03.Checked = True
 
                                         UpdateShortcutCountLabel()

@@ -182,65 +182,65 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                 Select Case AppState.ItemCount
 
                     Case 0
-                        itemIndex = AppState.SavedBounds(itemIndex).NameOrder
+                        itemIndex = AppState.SavedBounds(itemIndex).Left
 
                     Case 1
-                        itemIndex = AppState.SavedBounds(itemIndex).CreatedOrder
+                        itemIndex = AppState.SavedBounds(itemIndex).Top
 
                     Case 2
-                        itemIndex = AppState.SavedBounds(itemIndex).CategoryOrder
+                        itemIndex = AppState.SavedBounds(itemIndex).Right
 
                     Case 4
-                        itemIndex = AppState.SavedBounds(itemIndex).UsageOrder
+                        itemIndex = AppState.SavedBounds(itemIndex).Padding
 
                     Case 3
-                        itemIndex = AppState.SavedBounds(itemIndex).UpdatedOrder
+                        itemIndex = AppState.SavedBounds(itemIndex).Bottom
 
                     Case 5
-                        itemIndex = AppState.SavedBounds(itemIndex).CountOrder
+                        itemIndex = AppState.SavedBounds(itemIndex).Width
 
                     Case 6
-                        itemIndex = AppState.SavedBounds(itemIndex).UseCountOrder
+                        itemIndex = AppState.SavedBounds(itemIndex).Height
 
                     Case 7
-                        itemIndex = AppState.SavedBounds(itemIndex).KindOrder
+                        itemIndex = AppState.SavedBounds(itemIndex).MinWidth
 
                     Case 8
-                        itemIndex = AppState.SavedBounds(itemIndex).AccessOrder
+                        itemIndex = AppState.SavedBounds(itemIndex).MaxWidth
 
                     Case 10
-                        itemIndex = AppState.SavedBounds(itemIndex).SizeOrder
+                        itemIndex = AppState.SavedBounds(itemIndex).MaxHeight
 
                     Case 9
-                        itemIndex = AppState.SavedBounds(itemIndex).TypeOrder
+                        itemIndex = AppState.SavedBounds(itemIndex).MinHeight
 
                     Case 11
-                        itemIndex = AppState.SavedBounds(itemIndex).HotKeyOrder
+                        itemIndex = AppState.SavedBounds(itemIndex).Dpi
 
 
                 End Select
 
 
-                dateText = "作成 " & AppState.LinkItems(itemIndex).CreatedText
+                dateText = "作成 " & AppState.LinkItems(itemIndex).WorkingDir
                 ' The date shown switches to the update date only in sort mode 3. Otherwise the
                 ' creation date is shown.
-                If AppState.ItemCount = 3 Then dateText = "更新 " & AppState.LinkItems(itemIndex).UpdatedText
+                If AppState.ItemCount = 3 Then dateText = "更新 " & AppState.LinkItems(itemIndex).IconPath
 
                 If AppState.ItemCount = 8 Then
-                    accessedText = AppState.LinkItems(itemIndex).AccessedText
+                    accessedText = AppState.LinkItems(itemIndex).Hash
                 End If
 
-                folderIndex = AppState.LinkItems(itemIndex).FolderIndex
+                folderIndex = AppState.LinkItems(itemIndex).Order
 
                 folderName = AppState.Folders(folderIndex).Name
-                If AppState.IsSorted Then folderName = AppState.LinkItems(itemIndex).DisplayName
+                If AppState.IsSorted Then folderName = AppState.LinkItems(itemIndex).Hash
 
                 y = (row * rowHeight) + (Int(firstRow / rowHeight) * 0) - offset
                 x = 0
                 state = 0
 
                 textBrush = New SolidBrush(Color.Black)
-                If AppState.LinkItems(itemIndex).IsValid = False Then
+                If AppState.LinkItems(itemIndex).IsPinned = False Then
                     textBrush = New SolidBrush(Color.Gray)
                     textBrush = New SolidBrush(Color.Red)
 
@@ -253,14 +253,14 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                     e.Graphics.FillRectangle(stripeBrush, 0, y, PictureBoxPreview.Width, AppState.MaxVisibleRows)
                 End If
 
-                If AppState.LinkItems(itemIndex).IsValid = False Then
+                If AppState.LinkItems(itemIndex).IsPinned = False Then
                     state = 1
                 End If
 
                 ' A folder that is both disabled and missing sets state 2, overriding the invalid
                 ' state 1. The highlight colour below depends on this.
-                If AppState.Folders(folderIndex).IsEnabled = False Then
-                    If AppState.Folders(folderIndex).Exists = False Then
+                If AppState.Folders(folderIndex).IsSystem = False Then
+                    If AppState.Folders(folderIndex).IsRoot = False Then
                         textBrush = New SolidBrush(Color.Gray)
                         state = 2
                     End If
@@ -284,22 +284,22 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
 
 
                 folderNameLength = Len(AppState.Folders(folderIndex).Name)
-                displayNameLength = Len(AppState.LinkItems(itemIndex).DisplayName)
+                displayNameLength = Len(AppState.LinkItems(itemIndex).Hash)
 
-                fullLabel = "(" & AppState.Folders(folderIndex).Extension & ")  " & AppState.Folders(folderIndex).Name & AppState.Folders(folderIndex).Extension
-                categoryText = "(" & AppState.Folders(folderIndex).Extension & ")"
-                nameText = AppState.Folders(folderIndex).Name & AppState.Folders(folderIndex).Extension
+                fullLabel = "(" & AppState.Folders(folderIndex).Label & ")  " & AppState.Folders(folderIndex).Name & AppState.Folders(folderIndex).Label
+                categoryText = "(" & AppState.Folders(folderIndex).Label & ")"
+                nameText = AppState.Folders(folderIndex).Name & AppState.Folders(folderIndex).Label
 
                 ' An extension of "###" means no extension is appended to the name.
-                If AppState.Folders(folderIndex).Extension = "###" Then
-                    fullLabel = "(" & AppState.Folders(folderIndex).Extension & ")  " & AppState.Folders(folderIndex).Name
+                If AppState.Folders(folderIndex).Label = "###" Then
+                    fullLabel = "(" & AppState.Folders(folderIndex).Label & ")  " & AppState.Folders(folderIndex).Name
                     nameText = AppState.Folders(folderIndex).Name
                 End If
 
 
-                If AppState.Folders(folderIndex).IsDirectory Then
+                If AppState.Folders(folderIndex).IsFolderReadOnly Then
                     categoryText = "(Dir)"
-                ElseIf AppState.Folders(folderIndex).Exists = False Then
+                ElseIf AppState.Folders(folderIndex).IsRoot = False Then
                     categoryText = "( - )"
                 End If
 
@@ -307,17 +307,17 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                 ' In these sort modes the category column shows the value being sorted on,
                 ' replacing the Dir or missing marker.
                 If AppState.ItemCount = 6 Then
-                    useCountText = AppState.Folders(folderIndex).UseCount.ToString
+                    useCountText = AppState.Folders(folderIndex).Level.ToString
                     categoryText = "(" & useCountText & "回)"
                 ElseIf AppState.ItemCount = 5 Then
-                    amountText = AppState.LinkItems(itemIndex).Amount.ToString
+                    amountText = AppState.LinkItems(itemIndex).Depth.ToString
                     categoryText = "(" & amountText & "\)"
                 ElseIf AppState.ItemCount = 9 Then
-                    fileTypeText = AppState.Folders(folderIndex).FileType.ToString
+                    fileTypeText = AppState.Folders(folderIndex).Extension.ToString
                     categoryText = "(" & fileTypeText & ")"
                 ElseIf AppState.ItemCount = 11 Then
                     ' Only the last character of the hot key is shown. An empty key shows "( - )".
-                    Dim lastKey As String = Microsoft.VisualBasic.Right(AppState.LinkItems(itemIndex).HotKey, 1)
+                    Dim lastKey As String = Microsoft.VisualBasic.Right(AppState.LinkItems(itemIndex).Owner, 1)
                     If lastKey = "" Then
                         categoryText = "( - )"
                     Else
@@ -326,15 +326,15 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
 
                 End If
                 If Me._showIndex Then categoryText = itemIndex
-                If AppState.IsSorted Then nameText = AppState.LinkItems(itemIndex).DisplayName
+                If AppState.IsSorted Then nameText = AppState.LinkItems(itemIndex).Hash
 
 
                 measureFont = New Font(Control.DefaultFont.Name, 9)
                 nameMeasure = e.Graphics.MeasureString(nameText, measureFont)
                 If nameMeasure.Width > nameWidth Then
                     suffix = ""
-                    suffix = AppState.Folders(folderIndex).Extension
-                    If AppState.Folders(folderIndex).IsDirectory Then
+                    suffix = AppState.Folders(folderIndex).Label
+                    If AppState.Folders(folderIndex).IsFolderReadOnly Then
                         suffix = " フォルダ"
                     End If
                     ' Cutting starts five characters short and steps down one at a time until the
@@ -359,12 +359,12 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                 If Me._gridScale > 35 Then
                     If AppState.IsSorted = False Then
                         If folderNameLength > 22 Then
-                            nameText = AppState.Folders(folderIndex).ShortName
-                            If AppState.Folders(folderIndex).Extension <> "###" Then nameText = nameText & AppState.Folders(folderIndex).Extension
+                            nameText = AppState.Folders(folderIndex).Parent
+                            If AppState.Folders(folderIndex).Label <> "###" Then nameText = nameText & AppState.Folders(folderIndex).Label
                         End If
                     Else
                         If displayNameLength > 22 Then
-                            nameText = AppState.LinkItems(itemIndex).ShortName
+                            nameText = AppState.LinkItems(itemIndex).Comment
                         End If
                     End If
 
@@ -372,7 +372,7 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                 End If
 
 
-                If AppState.Folders(folderIndex).IsDirectory Then If AppState.IsSorted = False Then nameText = nameText & " フォルダ"
+                If AppState.Folders(folderIndex).IsFolderReadOnly Then If AppState.IsSorted = False Then nameText = nameText & " フォルダ"
 
 
                 indexSize = e.Graphics.MeasureString("100", indexFont)
@@ -423,12 +423,12 @@ ShrinkNameFont:
                 x += checkWidth
                 ' No icon is drawn when the folder icon is 4 px wide or less. In sorted mode the
                 ' item's own icon is used instead of the folder's.
-                If AppState.Folders(folderIndex).Icon.Width > 4 Then
+                If AppState.Folders(folderIndex).Thumbnail.Width > 4 Then
 
                     If AppState.IsSorted Then
                         e.Graphics.DrawImage(AppState.LinkItems(itemIndex).Icon, x + 1, y + 1, rowHeight - 2, rowHeight - 2)
 
-                        If AppState.LinkItems(itemIndex).TargetExists = False Then
+                        If AppState.LinkItems(itemIndex).IsPinned = False Then
 
                             ' The cross line scales with the row: a 25 px row gives 3 px.
                             Dim crossWidth As Integer = 3 * AppState.MaxVisibleRows / 25
@@ -439,7 +439,7 @@ ShrinkNameFont:
                         End If
 
                     Else
-                        e.Graphics.DrawImage(AppState.Folders(folderIndex).Icon, x + 1, y + 1, rowHeight - 2, rowHeight - 2)
+                        e.Graphics.DrawImage(AppState.Folders(folderIndex).Thumbnail, x + 1, y + 1, rowHeight - 2, rowHeight - 2)
                     End If
 
 
@@ -468,18 +468,18 @@ ShrinkNameFont:
                 Dim infoTop As Integer
                 infoTop = (AppState.MaxVisibleRows - markSize.Height) / 2 + 1
 
-                info = AppState.LinkItems(itemIndex).Description
+                info = AppState.LinkItems(itemIndex).Name
                 details = ""
                 If AppState.ConfirmDelete Then
-                    amountLabel = AppState.LinkItems(itemIndex).Amount & "\"
-                    useLabel = "使用" & AppState.Folders(folderIndex).UseCount & "回"
+                    amountLabel = AppState.LinkItems(itemIndex).Depth & "\"
+                    useLabel = "使用" & AppState.Folders(folderIndex).Level & "回"
                     keyLabel = ""
-                    fileType = AppState.Folders(folderIndex).FileType
+                    fileType = AppState.Folders(folderIndex).Extension
                     If AppState.ItemCount = 9 Then
-                        keyLabel = AppState.Folders(folderIndex).FileType & " "
+                        keyLabel = AppState.Folders(folderIndex).Extension & " "
                     ElseIf AppState.ItemCount = 11 Then
                         Dim keyText As String
-                        keyText = AppState.LinkItems(itemIndex).HotKey.ToString
+                        keyText = AppState.LinkItems(itemIndex).Owner.ToString
                         If keyText = "" Then
                             keyLabel = "[キーなし]"
                         Else
@@ -491,7 +491,7 @@ ShrinkNameFont:
                     details = keyLabel & " " & amountLabel & " " & useLabel & " " & dateText & " "
                 End If
 
-                commentText = "( " & AppState.LinkItems(itemIndex).Comment & " )"
+                commentText = "( " & AppState.LinkItems(itemIndex).Created & " )"
 
                 ' With three lines the layout is details, then info, then the comment. With two
                 ' lines, a comment is joined to the info on one line; without one, details go
@@ -507,7 +507,7 @@ ShrinkNameFont:
                     If fitsThreeLines Then
 
 
-                        If AppState.LinkItems(itemIndex).Comment <> "" Then
+                        If AppState.LinkItems(itemIndex).Created <> "" Then
                             If details <> "" Then
                                 commentText = Mid((commentText & spacer), AppState.Generation, Len(commentText) + Len(spacer) - AppState.Generation + 1)
                                 info = details & vbCrLf & info & vbCrLf & commentText
@@ -522,7 +522,7 @@ ShrinkNameFont:
                         End If
 
                     Else
-                        If AppState.LinkItems(itemIndex).Comment <> "" Then
+                        If AppState.LinkItems(itemIndex).Created <> "" Then
 
                             info = Mid((info & commentText & spacer), AppState.Generation, Len(info) + Len(commentText) + Len(spacer) - AppState.Generation + 1)
                         Else
@@ -542,7 +542,7 @@ ShrinkNameFont:
                     ' On a single line, AutoRefresh puts the comment before the info. Otherwise
                     ' the details are bracketed and the comment goes after the info.
                     If AppState.AutoRefresh Then
-                        If AppState.LinkItems(itemIndex).Comment <> "" Then
+                        If AppState.LinkItems(itemIndex).Created <> "" Then
                             info = details & " " & commentText & "  " & info
                         Else
                             info = details & " " & info
@@ -552,7 +552,7 @@ ShrinkNameFont:
                     Else
                         If details <> "" Then details = " ( " & details & " ) "
 
-                        If AppState.LinkItems(itemIndex).Comment <> "" Then
+                        If AppState.LinkItems(itemIndex).Created <> "" Then
                             info = details & info & "  " & commentText
 
                         Else
@@ -585,11 +585,11 @@ ShrinkNameFont:
 
                 ' Excluded or invalid items get a grey box with a diagonal stroke. Excluded items
                 ' also get a red cross.
-                If AppState.LinkItems(itemIndex).IsExcluded Then
+                If AppState.LinkItems(itemIndex).IsExpanded Then
                     boxBrush = Brushes.LightGray
                     isGrayed = True
                 Else
-                    If AppState.LinkItems(itemIndex).IsValid = False Then
+                    If AppState.LinkItems(itemIndex).IsPinned = False Then
                         boxBrush = Brushes.LightGray
                         isGrayed = True
                     End If
@@ -608,7 +608,7 @@ ShrinkNameFont:
                 End If
 
                 e.Graphics.DrawRectangle(Pens.Gray, x, y, boxSize, boxSize)
-                If AppState.LinkItems(itemIndex).IsExcluded Then
+                If AppState.LinkItems(itemIndex).IsExpanded Then
                     Dim markPen As New Pen(Color.Red, 2)
                     e.Graphics.DrawLine(markPen, x + 1, y + 1, x + boxSize - 2, y + boxSize - 2)
                     e.Graphics.DrawLine(markPen, x + 1, y + boxSize - 2, x + boxSize - 2, y + 1)
@@ -618,7 +618,7 @@ ShrinkNameFont:
 
                 ' The check mark is centred in a 17 unit square, larger than the 15 unit box, and
                 ' its font also scales with ScaleFactor.
-                If AppState.LinkItems(itemIndex).IsChecked Then
+                If AppState.LinkItems(itemIndex).IsSelected Then
                     Dim checkFontSize As Single = 11 * unit * Me.ScaleFactor
                     boxSize = 17 * unit
                     checkMark = "✔"
@@ -689,7 +689,7 @@ ShrinkNameFont:
 
 
     Private Sub OnSortByNameClick(ByVal sender As Object, ByVal e As System.EventArgs) _
-           Handles ButtonSortByName.Click
+           Handles ButtonApply.Click
 
         ' This changes only the order and repaints. Unlike the radio handlers, the selection and
         ' scroll position are not recalculated.
@@ -699,7 +699,7 @@ ShrinkNameFont:
     End Sub
 
     Private Sub OnSortByCreatedClick(ByVal sender As Object, ByVal e As System.EventArgs) _
-        Handles ButtonSortByCreated.Click
+        Handles ButtonCancel.Click
 
         AppState.ItemCount = 1
         PictureBoxPreview.Refresh()
@@ -707,13 +707,13 @@ ShrinkNameFont:
     End Sub
 
     Private Sub OnSortByCategoryClick(ByVal sender As Object, ByVal e As System.EventArgs) _
-        Handles ButtonSortByCategory.Click
+        Handles ButtonBrowse.Click
         AppState.ItemCount = 2
         PictureBoxPreview.Refresh()
     End Sub
 
     Private Sub OnSortByUsageClick(ByVal sender As Object, ByVal e As System.EventArgs) _
-        Handles ButtonSortByUsage.Click
+        Handles ButtonSave.Click
         AppState.ItemCount = 4
         PictureBoxPreview.Refresh()
     End Sub
@@ -733,28 +733,28 @@ ShrinkNameFont:
         Select Case AppState.SelectedIndex
 
             Case 1
-                result = AppState.Bounds(index).CreatedOrder
+                result = AppState.Bounds(index).Top
 
             Case 0
-                result = AppState.Bounds(index).NameOrder
+                result = AppState.Bounds(index).Left
 
             Case 2
-                result = AppState.Bounds(index).CategoryOrder
+                result = AppState.Bounds(index).Right
 
             Case 3
-                result = AppState.Bounds(index).UpdatedOrder
+                result = AppState.Bounds(index).Bottom
 
             Case 4
-                result = AppState.Bounds(index).UsageOrder
+                result = AppState.Bounds(index).Padding
 
             Case 5
-                result = AppState.Bounds(index).CountOrder
+                result = AppState.Bounds(index).Width
 
             Case 6
-                result = AppState.Bounds(index).UseCountOrder
+                result = AppState.Bounds(index).Height
 
             Case 9
-                result = AppState.Bounds(index).TypeOrder
+                result = AppState.Bounds(index).MinHeight
 
         End Select
 
@@ -771,40 +771,40 @@ ShrinkNameFont:
         Select Case AppState.ItemCount
 
             Case 1
-                result = AppState.SavedBounds(index).CreatedOrder
+                result = AppState.SavedBounds(index).Top
 
             Case 0
-                result = AppState.SavedBounds(index).NameOrder
+                result = AppState.SavedBounds(index).Left
 
             Case 2
-                result = AppState.SavedBounds(index).CategoryOrder
+                result = AppState.SavedBounds(index).Right
 
             Case 3
-                result = AppState.SavedBounds(index).UpdatedOrder
+                result = AppState.SavedBounds(index).Bottom
 
             Case 4
-                result = AppState.SavedBounds(index).UsageOrder
+                result = AppState.SavedBounds(index).Padding
 
             Case 5
-                result = AppState.SavedBounds(index).CountOrder
+                result = AppState.SavedBounds(index).Width
 
             Case 6
-                result = AppState.SavedBounds(index).UseCountOrder
+                result = AppState.SavedBounds(index).Height
 
             Case 7
-                result = AppState.SavedBounds(index).KindOrder
+                result = AppState.SavedBounds(index).MinWidth
 
             Case 8
-                result = AppState.SavedBounds(index).AccessOrder
+                result = AppState.SavedBounds(index).MaxWidth
 
             Case 10
-                result = AppState.SavedBounds(index).SizeOrder
+                result = AppState.SavedBounds(index).MaxHeight
 
             Case 9
-                result = AppState.SavedBounds(index).TypeOrder
+                result = AppState.SavedBounds(index).MinHeight
 
             Case 11
-                result = AppState.SavedBounds(index).HotKeyOrder
+                result = AppState.SavedBounds(index).Dpi
 
         End Select
         Return result
@@ -830,7 +830,7 @@ ShrinkNameFont:
         currentValue = Me.GetSortValue(AppState.Left)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
-            value = AppState.SavedBounds(index).NameOrder
+            value = AppState.SavedBounds(index).Left
             If currentValue = value Then AppState.Left = index : index = 1000000
         Next
         ' The scroll offset is the row number times the row height in pixels, so the selected row
@@ -853,7 +853,7 @@ ShrinkNameFont:
         currentValue = Me.GetSortValue(AppState.Left)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
-            value = AppState.SavedBounds(index).CreatedOrder
+            value = AppState.SavedBounds(index).Top
             If currentValue = value Then AppState.Left = index : index = 1000000
         Next
         AppState.Width = AppState.Left * AppState.MaxVisibleRows
@@ -872,7 +872,7 @@ ShrinkNameFont:
         currentValue = Me.GetSortValue(AppState.Left)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
-            value = AppState.SavedBounds(index).CategoryOrder
+            value = AppState.SavedBounds(index).Right
             If currentValue = value Then AppState.Left = index : index = 1000000
         Next
         AppState.Width = AppState.Left * AppState.MaxVisibleRows
@@ -893,7 +893,7 @@ ShrinkNameFont:
         currentValue = Me.GetSortValue(AppState.Left)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
-            value = AppState.SavedBounds(index).UsageOrder
+            value = AppState.SavedBounds(index).Padding
             If currentValue = value Then AppState.Left = index : index = 1000000
         Next
         AppState.Width = AppState.Left * AppState.MaxVisibleRows
@@ -917,7 +917,7 @@ ShrinkNameFont:
         currentValue = Me.GetSortValue(AppState.Left)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
-            value = AppState.SavedBounds(index).UpdatedOrder
+            value = AppState.SavedBounds(index).Bottom
             If currentValue = value Then AppState.Left = index : index = 1000000
         Next
         AppState.Width = AppState.Left * AppState.MaxVisibleRows
@@ -940,7 +940,7 @@ ShrinkNameFont:
         currentValue = Me.GetSortValue(AppState.Left)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
-            value = AppState.SavedBounds(index).CountOrder
+            value = AppState.SavedBounds(index).Width
             If currentValue = value Then AppState.Left = index : index = 1000000
         Next
         AppState.Width = AppState.Left * AppState.MaxVisibleRows

@@ -8,7 +8,7 @@ Partial Public Class MainForm
 #Region "メニュー"
 
     'マウスが入ったら強調表示
-    Private Sub HighlightOnEnter(sender As Object, e As EventArgs) Handles LabelSourceName.MouseEnter
+    Private Sub HighlightOnEnter(sender As Object, e As EventArgs) Handles LabelHeader.MouseEnter
         ' Highlighting happens only while the keep-on-top setting is on.
         If AppState.KeepOnTop = False Then Exit Sub
         _isFirstRun = True
@@ -17,7 +17,7 @@ Partial Public Class MainForm
     End Sub
 
     'メニューオープン開始
-    Private Sub UpdateSelectionView(sender As Object, e As CancelEventArgs) Handles ContextMenuLink.Opening
+    Private Sub UpdateSelectionView(sender As Object, e As CancelEventArgs) Handles ContextMenuPreview.Opening
         Dim linkkoumoku As String
         Dim namedestination As String
         Dim linkdir As String
@@ -172,7 +172,7 @@ Partial Public Class MainForm
     End Sub
 
     '表示位置の項目の場所を開く
-    Private Sub ShowIndexedInExplorer(sender As Object, e As EventArgs) Handles MenuOpenIndexedFolder.Click
+    Private Sub ShowIndexedInExplorer(sender As Object, e As EventArgs) Handles MenuItem02.Click
         Dim namepathlinkordinal1 As String
         namepathlinkordinal1 = AppState.FolderCache(AppState.PageSize).Path
         ShowPathInExplorer(namepathlinkordinal1)
@@ -247,7 +247,7 @@ Partial Public Class MainForm
         opset1 = " " & AppState.LinkItems(AppState.Top).Created
         ConfirmAndOpen(opset1)
     End Sub
-    Private Sub ConfirmOpen(sender As Object, e As EventArgs) Handles MenuOpenLink.Click
+    Private Sub ConfirmOpen(sender As Object, e As EventArgs) Handles MenuSaveAs.Click
         Dim opset1 As String
         opset1 = ""
         ConfirmAndOpen(opset1)
@@ -410,8 +410,8 @@ Partial Public Class MainForm
         AppState.LastPath = sGetNewName
         AppState.StatusMessage = ""
         AppState.Navigator.Show()
-        AppState.Navigator.Update01()
-        AppState.Navigator.UpdateShort()
+        AppState.Navigator.CenterOnScreen()
+        AppState.Navigator.UpdateElapsedTime()
 
         PictureBoxCanvas.Enabled = False
         PictureBoxPreview.Enabled = False
@@ -429,12 +429,12 @@ Partial Public Class MainForm
         Threading.Thread.Sleep(2000)
 
         AppState.Navigator.Show()
-        AppState.Navigator.Update01()
+        AppState.Navigator.CenterOnScreen()
         AppState.AppTitle = "短切保存"
         AppState.SelectedPath = "短切保存終了"
         AppState.LastPath = ""
         AppState.StatusMessage = ""
-        AppState.Navigator.UpdateShort()
+        AppState.Navigator.UpdateElapsedTime()
         Threading.Thread.Sleep(2000)
 
         Dim elian As Integer
@@ -826,8 +826,8 @@ Partial Public Class MainForm
         AppState.LastPath = linkfile
         AppState.StatusMessage = ""
         AppState.Navigator.Show()
-        AppState.Navigator.Update01()
-        AppState.Navigator.UpdateShort()
+        AppState.Navigator.CenterOnScreen()
+        AppState.Navigator.UpdateElapsedTime()
         failed = False
 
         Dim elian As Integer
@@ -837,7 +837,7 @@ Partial Public Class MainForm
                 ' The shortcut file on disk is removed only when this flag is set; otherwise the
                 ' entry leaves the list only.
                 If _deleteTargetFiles Then
-                    AppState.Linker.Delete(linkfile)
+                    AppState.Linker.MoveToRecycleBin(linkfile)
                 End If
             Catch ex As Exception
                 failed = True
@@ -855,7 +855,7 @@ Partial Public Class MainForm
         ApplySelection()
         AppState.IsConnected = True
         AppState.Navigator.Show()
-        AppState.Navigator.Update01()
+        AppState.Navigator.CenterOnScreen()
 
         ' Shifts every later entry down one place over the removed one; the last slot is then a
         ' duplicate that the ReDim below drops.
@@ -869,12 +869,12 @@ Partial Public Class MainForm
         Threading.Thread.Sleep(2000)
 
         AppState.Navigator.Show()
-        AppState.Navigator.Update01()
+        AppState.Navigator.CenterOnScreen()
         AppState.AppTitle = "短切削除"
         AppState.SelectedPath = "短切削除終了"
         AppState.LastPath = ""
         AppState.StatusMessage = ""
-        AppState.Navigator.UpdateShort()
+        AppState.Navigator.UpdateElapsedTime()
         Threading.Thread.Sleep(2000)
 
         ' Zero here means a single entry remains.

@@ -26,8 +26,8 @@ Partial Public Class MainForm
         AppState.LastPath = "削除数 " & checkedCount
         AppState.StatusMessage = ""
         AppState.Navigator.Show()
-        AppState.Navigator.BringToTop()
-        AppState.Navigator.RefreshMessages()
+        AppState.Navigator.CenterOnScreen()
+        AppState.Navigator.UpdateElapsedTime()
 
 
         Dim deletedFlags(AppState.LinkItems.Length - 1) As Boolean
@@ -71,7 +71,7 @@ Partial Public Class MainForm
                 AppState.StatusMessage = AppState.StatusMessage & "/" & checkedCount
                 AppState.SelectedPath = linkPath
                 AppState.LastPath = ""
-                AppState.Navigator.RefreshMessages()
+                AppState.Navigator.UpdateElapsedTime()
                 Application.DoEvents()
             End If
         Next
@@ -79,7 +79,7 @@ Partial Public Class MainForm
         ApplySelection()
         AppState.IsConnected = True
         AppState.Navigator.Show()
-        AppState.Navigator.BringToTop()
+        AppState.Navigator.CenterOnScreen()
 
         Dim removedCount As Integer = 0
         ' Walks backwards so that shifting later entries down never moves an entry whose flag has
@@ -108,12 +108,12 @@ Partial Public Class MainForm
 
 
         AppState.Navigator.Show()
-        AppState.Navigator.BringToTop()
+        AppState.Navigator.CenterOnScreen()
         AppState.AppTitle = "短切削除"
         AppState.SelectedPath = "短切削除終了"
         AppState.LastPath = ""
         AppState.StatusMessage = ""
-        AppState.Navigator.RefreshMessages()
+        AppState.Navigator.UpdateElapsedTime()
         Application.DoEvents()
         Threading.Thread.Sleep(2000)
 
@@ -237,7 +237,7 @@ Partial Public Class MainForm
     ''' matches are marked. MenuSettings is enabled when anything matched and is otherwise left as
     ''' it was.
     ''' </summary>
-    Private Sub SelectSameNameItems(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSelectSameName.Click
+    Private Sub SelectSameNameItems(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSelectAll.Click
         Dim matchCount As Integer
         Dim target As String
         target = AppState.LinkItems(AppState.Top).Target
@@ -260,7 +260,7 @@ Partial Public Class MainForm
     ''' Clears marks on every link with the same target, expanded or not. It then recounts all marks
     ''' so MenuSettings stays enabled only while at least one link is marked.
     ''' </summary>
-    Private Sub DeselectSameNameItems(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuDeselectSameName.Click
+    Private Sub DeselectSameNameItems(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuFind.Click
         Dim selectedCount As Integer
         Dim target As String
         target = AppState.LinkItems(AppState.Top).Target
@@ -310,15 +310,15 @@ Partial Public Class MainForm
     ''' <summary>
     ''' These menu items act by setting a checkbox; its CheckedChanged handler does the work.
     ''' </summary>
-    Private Sub CheckSelectAllFlag(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSelectAll.Click
+    Private Sub CheckSelectAllFlag(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuReplace.Click
         OptionCheckBox05.Checked = True
     End Sub
 
-    Private Sub UncheckDeselectFlag(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuDeselectAll.Click
+    Private Sub UncheckDeselectFlag(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuHelp.Click
         OptionCheckBox03.Checked = False
     End Sub
 
-    Private Sub CheckSelectCandidatesFlag(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSelectCandidates.Click
+    Private Sub CheckSelectCandidatesFlag(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuAbout.Click
         OptionCheckBox01.Checked = True
     End Sub
     Private Sub CheckDeleteFlag(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSettings.Click
@@ -328,7 +328,7 @@ Partial Public Class MainForm
     ''' The path comes from AppState.Folders(AppState.MissCount). It is stored in CurrentLink for
     ''' the details and reveal commands.
     ''' </summary>
-    Private Sub UpdateOpenMenuItems(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuFolder.Opening
+    Private Sub UpdateOpenMenuItems(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuMain.Opening
         Dim targetPath As String = AppState.Folders(AppState.MissCount).Path
         Dim fileName As String = System.IO.Path.GetFileName(targetPath)
         AppState.CurrentLink = targetPath
@@ -382,7 +382,7 @@ Partial Public Class MainForm
         ' Passes the path in double quotes so spaces in it stay one argument.
         Shell(AppState.FileDetailsExeName & "  " & quote & AppState.CurrentLink & quote, AppWinStyle.NormalFocus)
     End Sub
-    Private Sub MarkSameTargetDeletable(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuMarkSameTarget.Click
+    Private Sub MarkSameTargetDeletable(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuExport.Click
         Dim folderPath As String = AppState.Folders(AppState.MissCount).Path
         Dim index As Integer
         For index = 0 To AppState.LinkItems.Length - 1
@@ -393,7 +393,7 @@ Partial Public Class MainForm
         SelectMatchingItem()
     End Sub
 
-    Private Sub UnmarkSameTarget(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuUnmarkSameTarget.Click
+    Private Sub UnmarkSameTarget(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuImport.Click
         Dim folderPath As String = AppState.Folders(AppState.MissCount).Path
         Dim index As Integer
         For index = 0 To AppState.LinkItems.Length - 1

@@ -1,7 +1,7 @@
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub FindNextMatch(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bfx.Click
+    Private Sub FindNextMatch(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButton03.Click
         '検索の実行
         '       検索バーで検索をかけてヒットする行にカーソルを移動
         'この検索は現在表示されているデータのみを対象に検索
@@ -40,8 +40,8 @@ Partial Public Class MainForm
             Select Case AppState.SortColumn
                 Case 0
                     ItemSize = Len(AppState.DisplayName)
-                    LinID = AppState.LinkItems(ValID).FolderIndex
-                    Buf = AppState.Folders(LinID).Caption
+                    LinID = AppState.LinkItems(ValID).Order
+                    Buf = AppState.Folders(LinID).Name
 
                     ' Prefix match, ignoring case. A caption shorter than the search text never
                     ' matches.
@@ -53,8 +53,8 @@ Partial Public Class MainForm
 
                 Case 1
                     ItemSize = Len(AppState.Description)
-                    LinID = AppState.LinkItems(ValID).FolderIndex
-                    Buf = AppState.Folders(LinID).Note
+                    LinID = AppState.LinkItems(ValID).Order
+                    Buf = AppState.Folders(LinID).Label
 
                     ' An empty search text matches only empty notes. Otherwise it matches anywhere
                     ' in the note, ignoring case.
@@ -70,7 +70,7 @@ Partial Public Class MainForm
                     End If
 
                 Case 2  '日付,単一
-                    dl = AppState.LinkItems(ValID).DateText
+                    dl = AppState.LinkItems(ValID).WorkingDir
                     dl = Mid(dl, 1, 5)
                     ' Compared as strings, so the range works only while the first five characters
                     ' are fixed width and zero-padded.
@@ -79,7 +79,7 @@ Partial Public Class MainForm
                     End If
 
                 Case 3  '時刻
-                    dl = AppState.LinkItems(ValID).TimeText
+                    dl = AppState.LinkItems(ValID).IconPath
                     dl = Mid(dl, 1, 5)
                     If AppState.Separator <= dl And dl <= AppState.Prefix Then
                         IsHit = True
@@ -87,15 +87,15 @@ Partial Public Class MainForm
 
 
                 Case 5  '記録レベル(重要度)
-                    GroupID = AppState.LinkItems(ValID).Level
+                    GroupID = AppState.LinkItems(ValID).Depth
                     If AppState.Row = GroupID Then
                         IsHit = True
                     End If
 
                 Case 4  '評価
                     ItemSize = Len(AppState.DisplayName)
-                    LinID = AppState.LinkItems(ValID).FolderIndex
-                    Dim str As String = CStr(AppState.Folders(LinID).Rating)
+                    LinID = AppState.LinkItems(ValID).Order
+                    Dim str As String = CStr(AppState.Folders(LinID).Level)
                     ' Rating goes through a string to a Double before it is compared with Column.
                     If AppState.Column = CDbl(str) Then
                         IsHit = True
@@ -104,7 +104,7 @@ Partial Public Class MainForm
                 Case 6  'メモの検索
                     ItemSize = Len(AppState.Title)
 
-                    dl = AppState.LinkItems(ValID).Memo
+                    dl = AppState.LinkItems(ValID).Tag
 
                     ' CompareMethod.Text makes this match ignore case.
                     If Len(dl) >= ItemSize Then
@@ -117,7 +117,7 @@ Partial Public Class MainForm
                 Case 7  'コマンド部の検索ワード
                     ItemSize = Len(AppState.Footer)
 
-                    dl = AppState.LinkItems(ValID).Command
+                    dl = AppState.LinkItems(ValID).Created
 
                     ' Items with an empty command are skipped, even when the search text is empty.
                     If Len(dl) > 0 Then
@@ -184,29 +184,29 @@ Partial Public Class MainForm
         AppState.Height = 0
     End Sub
 
-    Private Sub ShowSelectedDetails(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bgx.Click
+    Private Sub ShowSelectedDetails(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButton04.Click
         'ヒット中の行を編集したいという
         Dim LinID As Integer
 
-        LinID = AppState.LinkItems(AppState.Top).FolderIndex
-        Dim Str0 As String = AppState.Folders(LinID).Caption
-        Dim Str1 As String = AppState.Folders(LinID).Note
-        Dim Str2 As String = AppState.LinkItems(AppState.Top).Memo
-        Dim Num0 As Integer = AppState.Folders(LinID).Rating
+        LinID = AppState.LinkItems(AppState.Top).Order
+        Dim Str0 As String = AppState.Folders(LinID).Name
+        Dim Str1 As String = AppState.Folders(LinID).Label
+        Dim Str2 As String = AppState.LinkItems(AppState.Top).Tag
+        Dim Num0 As Integer = AppState.Folders(LinID).Level
 
-        Dim Num1 As Integer = AppState.LinkItems(AppState.Top).Level
+        Dim Num1 As Integer = AppState.LinkItems(AppState.Top).Depth
 
-        Dim MRD As String = AppState.LinkItems(AppState.Top).DateText
+        Dim MRD As String = AppState.LinkItems(AppState.Top).WorkingDir
         ' Characters 1-2 are a two-digit year and 4-5 the month. Example: "24" gives 2024.
         ' Non-numeric text gives Val 0, so the year is 2000 and the month 0.
         Dim Y As Integer = CInt(Val(Mid(MRD, 1, 2)) + 2000)
         Dim M As Integer = CInt(Val(Mid(MRD, 4, 2)))
 
-        MRD = AppState.LinkItems(AppState.Top).TimeText
+        MRD = AppState.LinkItems(AppState.Top).IconPath
         Dim H As Integer = CInt(Val(Mid(MRD, 1, 2)))
         Dim N As Integer = CInt(Val(Mid(MRD, 4, 2)))
 
-        Dim Str3 As String = AppState.LinkItems(AppState.Top).Command
+        Dim Str3 As String = AppState.LinkItems(AppState.Top).Created
 
         InputTextBox01.Text = Str0
         InputTextBox02.Text = Str1
@@ -232,34 +232,34 @@ Partial Public Class MainForm
         '対象がファイルかフォルダーかを識別する
         Dim FCH As Boolean = False
         Dim ID As Integer
-        Dim K1 As String = AppState.LinkItems(AppState.Top).TargetPath
+        Dim K1 As String = AppState.LinkItems(AppState.Top).Target
 
         ' File.Exists is false for a directory, so a folder target is marked as not existing.
         If Not IO.File.Exists(K1) Then
             'ダイレクトにアクセスするべきファイルは存在しない
-            AppState.LinkItems(AppState.Top).TargetExists = False
+            AppState.LinkItems(AppState.Top).IsBroken = False
             FCH = True
         Else
-            AppState.LinkItems(AppState.Top).TargetExists = True
+            AppState.LinkItems(AppState.Top).IsBroken = True
             FCH = True
         End If
 
 
         '属性をセット
-        ID = AppState.LinkItems(AppState.Top).FolderIndex
-        K1 = AppState.Folders(ID).FullPath
+        ID = AppState.LinkItems(AppState.Top).Order
+        K1 = AppState.Folders(ID).Path
         ' A file is checked before a directory. IsFolder is left unchanged when the path is
         ' missing.
         If IO.File.Exists(K1) Then
-            AppState.Folders(ID).IsAvailable = True
-            AppState.Folders(ID).IsFolder = False
+            AppState.Folders(ID).IsRoot = True
+            AppState.Folders(ID).IsFolderReadOnly = False
             FCH = True
         ElseIf IO.Directory.Exists(K1) Then
-            AppState.Folders(ID).IsAvailable = True
-            AppState.Folders(ID).IsFolder = True
+            AppState.Folders(ID).IsRoot = True
+            AppState.Folders(ID).IsFolderReadOnly = True
             FCH = True
         Else
-            AppState.Folders(ID).IsAvailable = False
+            AppState.Folders(ID).IsRoot = False
             FCH = True
         End If
 
@@ -591,7 +591,7 @@ EXITIH:
 
     End Sub
 
-    Private Sub OpenManual(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bfw.Click
+    Private Sub OpenManual(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButton02.Click
         'ヘルプを表示
 
         System.Diagnostics.Process.Start(AppState.HelpFileName)

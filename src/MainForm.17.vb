@@ -9,7 +9,7 @@ Partial Public Class MainForm
     ''' Writes 短切一覧.csv and リンク先一覧.csv to the desktop, plus アイコン一覧.csv when logging is on, and shows
     ''' progress in the navigator window.
     ''' </summary>
-    Private Sub ExportCsvFiles(ByVal sender As Object, ByVal e As EventArgs) Handles ExportCsvButton.Click
+    Private Sub ExportCsvFiles(ByVal sender As Object, ByVal e As EventArgs) Handles ActionButton01.Click
         If MsgBox("ショートカット一覧をEXCELで読み込める形式で出力しますか", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
             Exit Sub
         End If
@@ -54,45 +54,45 @@ Partial Public Class MainForm
             ' Rows follow the order GetSortValue returns. The 番号 column is the row position plus
             ' one, not the item index.
             itemIndex = GetSortValue(index)
-            targetIndex = AppState.LinkItems(itemIndex).TargetIndex
-            extension = AppState.Folders(targetIndex).Extension
+            targetIndex = AppState.LinkItems(itemIndex).Order
+            extension = AppState.Folders(targetIndex).Label
             ' The checks run in this order, so a missing target shows 存在せず even when it is a
             ' folder.
-            If AppState.Folders(targetIndex).IsFolder = True Then
+            If AppState.Folders(targetIndex).IsFolderReadOnly = True Then
                 extension = "フォルダ"
             End If
-            If AppState.LinkItems(itemIndex).TargetExists = False Then
+            If AppState.LinkItems(itemIndex).IsBroken = False Then
                 extension = "存在せず"
             End If
             line = ""
             status = ""
             line += quote & (index + 1) & quote
-            line += "," + quote + AppState.LinkItems(itemIndex).ShortcutName + quote
+            line += "," + quote + AppState.LinkItems(itemIndex).Tag + quote
             line += "," + quote + extension + quote
-            line += "," + quote + Path.GetFileName(AppState.Folders(targetIndex).FullPath) + quote
-            line += "," + quote + AppState.Folders(targetIndex).SizeText + quote
-            line += "," & quote & AppState.Folders(targetIndex).Size & quote
+            line += "," + quote + Path.GetFileName(AppState.Folders(targetIndex).Path) + quote
+            line += "," + quote + AppState.Folders(targetIndex).Extension + quote
+            line += "," & quote & AppState.Folders(targetIndex).Bytes & quote
             ' Numbers get a suffix (\ for depth, 回 for use count) and dates get a 作成 or 更新 prefix,
             ' so these cells are not plain numbers or dates.
             line += "," & quote & AppState.LinkItems(itemIndex).Depth & "\" & quote
-            line += "," & quote & AppState.Folders(targetIndex).UseCount & "回" & quote
-            line += "," + quote + "作成" + AppState.LinkItems(itemIndex).Created + quote
-            line += "," + quote + "更新" + AppState.LinkItems(itemIndex).Modified + quote
-            line += "," + quote + FormatCsvField(AppState.LinkItems(itemIndex).Arguments) + quote
-            line += "," + quote + Path.GetFileName(AppState.LinkItems(itemIndex).FullPath) + quote
-            line += "," + quote + AppState.LinkItems(itemIndex).FullPath + quote
-            status = index & " " & AppState.Folders(targetIndex).DisplayName
+            line += "," & quote & AppState.Folders(targetIndex).Level & "回" & quote
+            line += "," + quote + "作成" + AppState.LinkItems(itemIndex).WorkingDir + quote
+            line += "," + quote + "更新" + AppState.LinkItems(itemIndex).IconPath + quote
+            line += "," + quote + FormatCsvField(AppState.LinkItems(itemIndex).Created) + quote
+            line += "," + quote + Path.GetFileName(AppState.LinkItems(itemIndex).Name) + quote
+            line += "," + quote + AppState.LinkItems(itemIndex).Name + quote
+            status = index & " " & AppState.Folders(targetIndex).Name
             PrintLine(fileNumber, line)
             ' The counter is zero-based, so with 100 items the last shown value is 99/100.
             AppState.AppTitle = "短切　ＣＳＶ出力中　" & index & "/" & AppState.LinkItems.Length
             AppState.SelectedPath = status
             AppState.LastPath = ""
-            AppState.Navigator.UpdateProgress()
+            AppState.Navigator.UpdateElapsedTime()
             ' DoEvents lets the progress window repaint during the loop.
             Application.DoEvents()
         Next index
         FileClose(fileNumber)
-        AppState.Navigator.UpdateProgress()
+        AppState.Navigator.UpdateElapsedTime()
         Application.DoEvents()
         My.Computer.Audio.PlaySystemSound(SystemSounds.Asterisk)
         ' Cleared between files and set again once the next file opens.
@@ -119,30 +119,30 @@ Partial Public Class MainForm
         PrintLine(fileNumber, line)
         For index = 0 To AppState.Folders.Length - 1
             targetIndex = CInt(GetItemValue(index))
-            extension = AppState.Folders(targetIndex).Extension
-            If AppState.Folders(targetIndex).IsFolder = True Then
+            extension = AppState.Folders(targetIndex).Label
+            If AppState.Folders(targetIndex).IsFolderReadOnly = True Then
                 extension = "フォルダ"
             End If
-            If AppState.Folders(targetIndex).Exists = False Then
+            If AppState.Folders(targetIndex).IsRoot = False Then
                 extension = "存在せず"
             End If
             line = ""
             status = ""
             line += quote & (index + 1) & quote
             line += "," + quote + extension + quote
-            line += "," + quote + Path.GetFileName(AppState.Folders(targetIndex).FullPath) + quote
-            line += "," + quote + AppState.Folders(targetIndex).SizeText + quote
-            line += "," & quote & AppState.Folders(targetIndex).Depth & "\" & quote
-            line += "," & quote & AppState.Folders(targetIndex).UseCount & "回" & quote
-            line += "," + quote + "作成" + AppState.Folders(targetIndex).Created + quote
-            line += "," + quote + "更新" + AppState.Folders(targetIndex).Modified + quote
-            line += "," + quote + AppState.Folders(targetIndex).FullPath + quote
-            status = index & " " & AppState.Folders(targetIndex).DisplayName
+            line += "," + quote + Path.GetFileName(AppState.Folders(targetIndex).Path) + quote
+            line += "," + quote + AppState.Folders(targetIndex).Extension + quote
+            line += "," & quote & AppState.Folders(targetIndex).Rank & "\" & quote
+            line += "," & quote & AppState.Folders(targetIndex).Level & "回" & quote
+            line += "," + quote + "作成" + AppState.Folders(targetIndex).FolderOwner + quote
+            line += "," + quote + "更新" + AppState.Folders(targetIndex).Group + quote
+            line += "," + quote + AppState.Folders(targetIndex).Path + quote
+            status = index & " " & AppState.Folders(targetIndex).Name
             PrintLine(fileNumber, line)
             AppState.AppTitle = "リンク先　ＣＳＶ出力中　" & index & "/" & AppState.Folders.Length
             AppState.SelectedPath = status
             AppState.LastPath = ""
-            AppState.Navigator.UpdateProgress()
+            AppState.Navigator.UpdateElapsedTime()
             Application.DoEvents()
         Next index
         FileClose(fileNumber)
@@ -150,7 +150,7 @@ Partial Public Class MainForm
         ' after the second file.
         If AppState.LoggingEnabled = False Then
         Else
-            AppState.Navigator.UpdateProgress()
+            AppState.Navigator.UpdateElapsedTime()
             Application.DoEvents()
             My.Computer.Audio.PlaySystemSound(SystemSounds.Asterisk)
             filePath = Environment.GetFolderPath(Environment.SpecialFolder.Desktop) + "\" + "アイコン一覧.csv"
@@ -175,34 +175,34 @@ Partial Public Class MainForm
             PrintLine(fileNumber, line)
             For index = 0 To AppState.FolderCache.Length - 1
                 targetIndex = CInt(GetSortValue2(index))
-                iconExtension = AppState.FolderCache(targetIndex).Extension
-                If AppState.FolderCache(targetIndex).Exists = False Then
+                iconExtension = AppState.FolderCache(targetIndex).Label
+                If AppState.FolderCache(targetIndex).IsRoot = False Then
                     iconExtension = "存在せず"
                 End If
                 line = ""
                 status = ""
                 line += quote & (index + 1) & quote
                 line += "," + quote + iconExtension + quote
-                line += "," + quote + Path.GetFileName(AppState.FolderCache(targetIndex).FullPath) + quote
-                line += "," + quote + AppState.FolderCache(targetIndex).SizeText + quote
-                line += "," & quote & AppState.FolderCache(targetIndex).Depth & "\" & quote
-                line += "," & quote & AppState.FolderCache(targetIndex).UseCount & "回" & quote
-                line += "," + quote + "作成" + AppState.FolderCache(targetIndex).Created + quote
-                line += "," + quote + "更新" + AppState.FolderCache(targetIndex).Modified + quote
-                line += "," + quote + AppState.FolderCache(targetIndex).FullPath + quote
-                status = index & " " & AppState.FolderCache(targetIndex).DisplayName
+                line += "," + quote + Path.GetFileName(AppState.FolderCache(targetIndex).Path) + quote
+                line += "," + quote + AppState.FolderCache(targetIndex).Extension + quote
+                line += "," & quote & AppState.FolderCache(targetIndex).Rank & "\" & quote
+                line += "," & quote & AppState.FolderCache(targetIndex).Level & "回" & quote
+                line += "," + quote + "作成" + AppState.FolderCache(targetIndex).FolderOwner + quote
+                line += "," + quote + "更新" + AppState.FolderCache(targetIndex).Group + quote
+                line += "," + quote + AppState.FolderCache(targetIndex).Path + quote
+                status = index & " " & AppState.FolderCache(targetIndex).Name
                 PrintLine(fileNumber, line)
                 AppState.AppTitle = "アイコン　ＣＳＶ出力中　" & index & "/" & AppState.FolderCache.Length
                 AppState.SelectedPath = status
                 AppState.LastPath = ""
-                AppState.Navigator.UpdateProgress()
+                AppState.Navigator.UpdateElapsedTime()
                 Application.DoEvents()
             Next index
             FileClose(fileNumber)
         End If
         AppState.AppTitle = "ＣＳＶ出力終了"
         AppState.SelectedPath = "保存終了"
-        AppState.Navigator.UpdateProgress()
+        AppState.Navigator.UpdateElapsedTime()
         Application.DoEvents()
         My.Computer.Audio.PlaySystemSound(SystemSounds.Asterisk)
         ' The two-second pause blocks the UI thread so the final status stays readable before the
@@ -267,7 +267,7 @@ Partial Public Class MainForm
         OptionCheckBox12.BackColor = Control.DefaultBackColor
     End Sub
 
-    Private Sub OnOptionsClick(ByVal sender As Object, ByVal e As EventArgs) Handles OptionsButton.Click
+    Private Sub OnOptionsClick(ByVal sender As Object, ByVal e As EventArgs) Handles MenuOptions.Click
         Me.Hide()
         Dim infoForm As New LinkInfoForm
         infoForm.ShowDialog()

@@ -16,7 +16,7 @@ Partial Public Class MainForm
         AppState.SelectedPath = ""
         AppState.LastPath = ""
         AppState.StatusMessage = ""
-        AppState.Navigator.ahy()  'Iconファイル選択フォーム更新
+        AppState.Navigator.UpdateElapsedTime()  'Iconファイル選択フォーム更新
         Application.DoEvents()
 
         '■FolderCache(i).Level=0  '使用回数なのだが、この段階ではまだ0回
@@ -27,7 +27,7 @@ Partial Public Class MainForm
         Next
 
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.LinkItems(i).azm = 0
+            AppState.LinkItems(i).Count = 0
         Next
 
         ' Slot 0 collects every empty path. Its Path " " is never matched because the
@@ -37,7 +37,7 @@ Partial Public Class MainForm
 
         For i = 0 To AppState.LinkItems.Length - 1
             Dim matchIndex As Integer = 0
-            Dim itemPath As String = AppState.LinkItems(i).azs
+            Dim itemPath As String = AppState.LinkItems(i).Attributes
 
             Dim commaPos As Integer = InStr(itemPath, ",", CompareMethod.Text)
             Dim hasPrefix As Boolean = False
@@ -92,14 +92,14 @@ Partial Public Class MainForm
                     AppState.StatusMessage = "+" & _entryCount
                     AppState.StatusMessage &= " (" & i & "/" & AppState.LinkItems.Length & ")"
 
-                    AppState.Navigator.ahy()
+                    AppState.Navigator.UpdateElapsedTime()
                     Application.DoEvents()
                 End If
             End If
 
             ' azm holds the FolderCache index of this link, or 0 for an empty path.
             ' SelectNextMatch searches on it.
-            AppState.LinkItems(i).azm = matchIndex
+            AppState.LinkItems(i).Count = matchIndex
             progressCounter += 1
             ' With an interval of 17, the status refreshes every 18 items. The counter carries
             ' on into the second loop.
@@ -108,7 +108,7 @@ Partial Public Class MainForm
                 AppState.SelectedPath = itemPath
                 AppState.StatusMessage = "+" & _entryCount
                 AppState.StatusMessage &= " (" & i & "/" & AppState.LinkItems.Length & ") /1"
-                AppState.Navigator.ahy()
+                AppState.Navigator.UpdateElapsedTime()
                 Application.DoEvents()
             End If
 
@@ -246,7 +246,7 @@ SkipUpdate:
                 AppState.SelectedPath = targetPath
                 AppState.StatusMessage = ""
                 AppState.StatusMessage &= " (" & i & "/" & AppState.FolderCache.Length & ") /2"
-                AppState.Navigator.ahy()
+                AppState.Navigator.UpdateElapsedTime()
                 Application.DoEvents()
             End If
         Next i
@@ -362,21 +362,21 @@ GETEND:
         ' 8, returns 0.
         Select Case AppState.LastError
             Case 1
-                sortValue = AppState.BoundsCache(index).ayo
+                sortValue = AppState.BoundsCache(index).Top
             Case 0
-                sortValue = AppState.BoundsCache(index).ayn
+                sortValue = AppState.BoundsCache(index).Left
             Case 2
-                sortValue = AppState.BoundsCache(index).ayp
+                sortValue = AppState.BoundsCache(index).Right
             Case 3
-                sortValue = AppState.BoundsCache(index).ayq
+                sortValue = AppState.BoundsCache(index).Bottom
             Case 4
-                sortValue = AppState.BoundsCache(index).Tag
+                sortValue = AppState.BoundsCache(index).Padding
             Case 5
-                sortValue = AppState.BoundsCache(index).ayr
+                sortValue = AppState.BoundsCache(index).Width
             Case 6
-                sortValue = AppState.BoundsCache(index).ays
+                sortValue = AppState.BoundsCache(index).Height
             Case 9
-                sortValue = AppState.BoundsCache(index).ayv
+                sortValue = AppState.BoundsCache(index).MinHeight
         End Select
 
         Return sortValue
@@ -408,7 +408,7 @@ GETEND:
                 candidate -= AppState.LinkItems.Length
             Loop
 
-            itemValue = AppState.LinkItems(candidate).azm
+            itemValue = AppState.LinkItems(candidate).Count
             If itemValue = target Then
                 foundIndex = candidate
                 _searchCursor = candidate + 1

@@ -130,27 +130,27 @@ Partial Public Class MainForm
                 ' display position.
                 Select Case AppState.LastError
                     Case 0
-                        itemIndex = AppState.BoundsCache(itemIndex).ByName
+                        itemIndex = AppState.BoundsCache(itemIndex).Left
                     Case 1
-                        itemIndex = AppState.BoundsCache(itemIndex).ByExtension
+                        itemIndex = AppState.BoundsCache(itemIndex).Top
                     Case 2
-                        itemIndex = AppState.BoundsCache(itemIndex).ByCreated
+                        itemIndex = AppState.BoundsCache(itemIndex).Right
                     Case 4
-                        itemIndex = AppState.BoundsCache(itemIndex).ByPath
+                        itemIndex = AppState.BoundsCache(itemIndex).Padding
                     Case 3
-                        itemIndex = AppState.BoundsCache(itemIndex).ByUpdated
+                        itemIndex = AppState.BoundsCache(itemIndex).Bottom
                     Case 5
-                        itemIndex = AppState.BoundsCache(itemIndex).ByPrice
+                        itemIndex = AppState.BoundsCache(itemIndex).Width
                     Case 6
-                        itemIndex = AppState.BoundsCache(itemIndex).ByUseCount
+                        itemIndex = AppState.BoundsCache(itemIndex).Height
                     Case 9
-                        itemIndex = AppState.BoundsCache(itemIndex).ByCategory
+                        itemIndex = AppState.BoundsCache(itemIndex).MinHeight
                 End Select
-                dateText = "作成 " & AppState.FolderCache(itemIndex).CreatedDate
+                dateText = "作成 " & AppState.FolderCache(itemIndex).FolderOwner
                 If AppState.LastError = 3 Then
-                    dateText = "更新 " & AppState.FolderCache(itemIndex).UpdatedDate
+                    dateText = "更新 " & AppState.FolderCache(itemIndex).Group
                 End If
-                fileName = AppState.FolderCache(itemIndex).FileName
+                fileName = AppState.FolderCache(itemIndex).Name
                 ' The middle term is multiplied by 0 and adds nothing. Row -1 with 25 px rows
                 ' and remainder 5 lands at y = -30.
                 y = CInt(row * rowHeight + Int(topRow / rowHeight) * 0 - scrollRemainder)
@@ -163,16 +163,16 @@ Partial Public Class MainForm
                 End If
                 ' Later colours override earlier ones: blue for unused beats grey for missing,
                 ' and white on the selected row beats both.
-                If Not AppState.FolderCache(itemIndex).IsRemote AndAlso Not AppState.FolderCache(itemIndex).Exists Then
+                If Not AppState.FolderCache(itemIndex).IsPicked AndAlso Not AppState.FolderCache(itemIndex).IsRoot Then
                     textBrush = New SolidBrush(Color.Gray)
                 End If
-                If AppState.FolderCache(itemIndex).UseCount <= 0 Then
+                If AppState.FolderCache(itemIndex).Level <= 0 Then
                     textBrush = New SolidBrush(Color.Blue)
                 End If
                 ' PageSize holds the cache index of the selected item. A missing selected item
                 ' is highlighted grey instead of blue.
                 If itemIndex = AppState.PageSize Then
-                    If Not AppState.FolderCache(itemIndex).Exists Then
+                    If Not AppState.FolderCache(itemIndex).IsRoot Then
                         highlightMode = 1
                     End If
                     highlightColor = Color.Blue
@@ -185,30 +185,30 @@ Partial Public Class MainForm
                     e.Graphics.FillRectangle(New SolidBrush(highlightColor), x, y, ImageBox02.Width, AppState.ItemsPerPage + 2)
                     textBrush = New SolidBrush(Color.White)
                 End If
-                nameLength = Len(AppState.FolderCache(itemIndex).FileName)
-                fullTitle = "(" & AppState.FolderCache(itemIndex).Extension & ")  " & AppState.FolderCache(itemIndex).FileName & AppState.FolderCache(itemIndex).Extension
-                labelText = "(" & AppState.FolderCache(itemIndex).Extension.ToLower() & ")"
-                displayName = AppState.FolderCache(itemIndex).FileName & AppState.FolderCache(itemIndex).Extension
+                nameLength = Len(AppState.FolderCache(itemIndex).Name)
+                fullTitle = "(" & AppState.FolderCache(itemIndex).Label & ")  " & AppState.FolderCache(itemIndex).Name & AppState.FolderCache(itemIndex).Label
+                labelText = "(" & AppState.FolderCache(itemIndex).Label.ToLower() & ")"
+                displayName = AppState.FolderCache(itemIndex).Name & AppState.FolderCache(itemIndex).Label
                 ' An extension of "###" is never appended to the shown name.
-                If AppState.FolderCache(itemIndex).Extension = "###" Then
-                    fullTitle = "(" & AppState.FolderCache(itemIndex).Extension & ")  " & AppState.FolderCache(itemIndex).FileName
-                    displayName = AppState.FolderCache(itemIndex).FileName
+                If AppState.FolderCache(itemIndex).Label = "###" Then
+                    fullTitle = "(" & AppState.FolderCache(itemIndex).Label & ")  " & AppState.FolderCache(itemIndex).Name
+                    displayName = AppState.FolderCache(itemIndex).Name
                 End If
-                If AppState.FolderCache(itemIndex).IsFolder Then
+                If AppState.FolderCache(itemIndex).IsFolderReadOnly Then
                     labelText = "(Dir)"
-                ElseIf Not AppState.FolderCache(itemIndex).Exists Then
+                ElseIf Not AppState.FolderCache(itemIndex).IsRoot Then
                     labelText = "( - )"
                 End If
                 ' For the use-count, price and category sorts, the label shows the sort key.
                 ' _showIndex overrides every label.
                 If AppState.LastError = 6 Then
-                    useCountText = AppState.FolderCache(itemIndex).UseCount.ToString()
+                    useCountText = AppState.FolderCache(itemIndex).Level.ToString()
                     labelText = "(" & useCountText & "回)"
                 ElseIf AppState.LastError = 5 Then
-                    priceText = AppState.FolderCache(itemIndex).Price.ToString()
+                    priceText = AppState.FolderCache(itemIndex).Rank.ToString()
                     labelText = "(" & priceText & "\)"
                 ElseIf AppState.LastError = 9 Then
-                    categoryText = AppState.FolderCache(itemIndex).Category
+                    categoryText = AppState.FolderCache(itemIndex).Extension
                     labelText = "(" & categoryText & ")"
                 End If
                 If _showIndex Then
@@ -222,8 +222,8 @@ Partial Public Class MainForm
                 ' never fit, are left uncut.
                 If measuredSize.Width > nameWidth Then
                     suffix = ""
-                    suffix = AppState.FolderCache(itemIndex).Extension
-                    If AppState.FolderCache(itemIndex).IsFolder Then
+                    suffix = AppState.FolderCache(itemIndex).Label
+                    If AppState.FolderCache(itemIndex).IsFolderReadOnly Then
                         suffix = " フォルダ"
                     End If
                     truncated = False
@@ -240,12 +240,12 @@ Partial Public Class MainForm
                 ' With a large grid and names over 22 characters, ShortName replaces the name,
                 ' including any truncated one.
                 If _gridScale > 35 AndAlso nameLength > 22 Then
-                    displayName = AppState.FolderCache(itemIndex).ShortName
-                    If AppState.FolderCache(itemIndex).Extension <> "###" Then
-                        displayName &= AppState.FolderCache(itemIndex).Extension
+                    displayName = AppState.FolderCache(itemIndex).Parent
+                    If AppState.FolderCache(itemIndex).Label <> "###" Then
+                        displayName &= AppState.FolderCache(itemIndex).Label
                     End If
                 End If
-                If AppState.FolderCache(itemIndex).IsFolder Then
+                If AppState.FolderCache(itemIndex).IsFolderReadOnly Then
                     displayName &= " フォルダ"
                 End If
                 numberSize = e.Graphics.MeasureString("100", numberFont)
@@ -280,8 +280,8 @@ Partial Public Class MainForm
                 x = x + checkOffset
                 ' Icons of 4 px width or less are skipped. Others are stretched to a square 2
                 ' px smaller than the row.
-                If AppState.FolderCache(itemIndex).Icon.Width > 4 Then
-                    e.Graphics.DrawImage(AppState.FolderCache(itemIndex).Icon, x + 1, y + 1, rowHeight - 2, rowHeight - 2)
+                If AppState.FolderCache(itemIndex).Thumbnail.Width > 4 Then
+                    e.Graphics.DrawImage(AppState.FolderCache(itemIndex).Thumbnail, x + 1, y + 1, rowHeight - 2, rowHeight - 2)
                 End If
                 x = x + iconWidth
                 e.Graphics.DrawString(labelText, labelFont, textBrush, x, y + labelTop)
@@ -289,9 +289,9 @@ Partial Public Class MainForm
                 e.Graphics.DrawString(displayName, nameFont, textBrush, x, y + nameTop)
                 infoText = ""
                 If AppState.ConfirmDelete Then
-                    priceInfo = CStr(AppState.FolderCache(itemIndex).Price) & "\"
-                    useInfo = "使用" & CStr(AppState.FolderCache(itemIndex).UseCount) & "回"
-                    categoryInfo = AppState.FolderCache(itemIndex).Category
+                    priceInfo = CStr(AppState.FolderCache(itemIndex).Rank) & "\"
+                    useInfo = "使用" & CStr(AppState.FolderCache(itemIndex).Level) & "回"
+                    categoryInfo = AppState.FolderCache(itemIndex).Extension
                     ' One-digit values such as "0\" or "使用0回" get two spaces so the following
                     ' fields stay roughly aligned.
                     If Len(priceInfo) = 2 Then
@@ -313,7 +313,7 @@ Partial Public Class MainForm
                 End If
                 detailSize = e.Graphics.MeasureString("■", detailTextFont)
                 detailTop = CInt((AppState.MaxVisibleRows - detailSize.Height) / 2 + 1)
-                detailText = AppState.FolderCache(itemIndex).LinkPath
+                detailText = AppState.FolderCache(itemIndex).Path
                 ' When two lines fit, the link path goes on the first line and the info on the
                 ' second. Otherwise the info precedes the path on one line. Either way, Mid
                 ' drops the first Version-1 characters. The padding keeps that start inside
@@ -350,16 +350,16 @@ Partial Public Class MainForm
                 ' Fill priority is used first, then broken, then missing, then filter match
                 ' (only while the filter is checked). Only the first matching state colours
                 ' the box.
-                If AppState.FolderCache(itemIndex).UseCount >= 1 Then
+                If AppState.FolderCache(itemIndex).Level >= 1 Then
                     boxBrush = CType(Brushes.LightGray, SolidBrush)
                     isMarked = True
-                ElseIf AppState.FolderCache(itemIndex).IsBroken Then
+                ElseIf AppState.FolderCache(itemIndex).IsShared Then
                     boxBrush = CType(Brushes.LightGray, SolidBrush)
                     isMarked = True
-                ElseIf Not AppState.FolderCache(itemIndex).Exists Then
+                ElseIf Not AppState.FolderCache(itemIndex).IsRoot Then
                     boxBrush = CType(Brushes.MistyRose, SolidBrush)
                     isMarked = True
-                ElseIf AppState.FolderCache(itemIndex).IsMatched And _filterChecked Then
+                ElseIf AppState.FolderCache(itemIndex).IsModified And _filterChecked Then
                     boxBrush = CType(Brushes.Azure, SolidBrush)
                     isMarked = True
                 End If
@@ -374,12 +374,12 @@ Partial Public Class MainForm
                     e.Graphics.DrawLine(New Pen(frameColor, 3), x + boxSize, y, x, y + boxSize)
                 End If
                 e.Graphics.DrawRectangle(Pens.Gray, x, y, boxSize, boxSize)
-                If AppState.FolderCache(itemIndex).IsBroken Then
+                If AppState.FolderCache(itemIndex).IsShared Then
                     crossPen = New Pen(Color.Red, 2)
                     e.Graphics.DrawLine(crossPen, x + 1, y + 1, x + boxSize - 2, y + boxSize - 2)
                     e.Graphics.DrawLine(crossPen, x + 1, y + boxSize - 2, x + boxSize - 2, y + 1)
                 End If
-                If AppState.FolderCache(itemIndex).IsChecked Then
+                If AppState.FolderCache(itemIndex).IsOpen Then
                     checkFontSize = 11 * scale * ScaleFactor
                     ' boxSize is changed only to centre the mark. The box itself was already
                     ' drawn at 15*scale.

@@ -10,7 +10,7 @@ Partial Public Class MainForm
     Private Sub OpenIconFile(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles MenuItem03.Click
         Dim I_Path As String
         Dim I_Ext As String
-        I_Path = AppState.FolderCache(AppState.PageSize).FilePath 'ファイルパス
+        I_Path = AppState.FolderCache(AppState.PageSize).Path 'ファイルパス
         ' Paths with at most one separator are rejected before any file system call.
         If CountPathSeparators(I_Path) <= 1 Then
             MsgBox("失敗しました")
@@ -49,7 +49,7 @@ Partial Public Class MainForm
         Dim I_Path As String
         Dim I_Ext As String
         If AppState.Note = "XP" Then Exit Sub
-        I_Path = AppState.FolderCache(AppState.PageSize).FilePath 'ファイルパス
+        I_Path = AppState.FolderCache(AppState.PageSize).Path 'ファイルパス
         If CountPathSeparators(I_Path) <= 1 Then
             MsgBox("失敗しました")
             Exit Sub
@@ -86,14 +86,14 @@ Partial Public Class MainForm
 
         '表示チェックON
         For I_CntH = 0 To AppState.FolderCache.Length - 1
-            If AppState.FolderCache(I_CntH).FileExists = True Then
-                If (AppState.FolderCache(I_CntH).IsFolder = False) And (AppState.FolderCache(I_CntH).LinkCount = 0) Then
+            If AppState.FolderCache(I_CntH).IsRoot = True Then
+                If (AppState.FolderCache(I_CntH).IsShared = False) And (AppState.FolderCache(I_CntH).Level = 0) Then
                     If Me._filterChecked = True Then
-                        If AppState.FolderCache(I_CntH).IsHiddenItem = False Then
-                            AppState.FolderCache(I_CntH).IsChecked = True
+                        If AppState.FolderCache(I_CntH).IsModified = False Then
+                            AppState.FolderCache(I_CntH).IsOpen = True
                         End If
                     Else
-                        AppState.FolderCache(I_CntH).IsChecked = True
+                        AppState.FolderCache(I_CntH).IsOpen = True
                     End If
                 End If
 
@@ -114,7 +114,7 @@ Partial Public Class MainForm
 
         '表示チェックOFF
         For I_CntH = 0 To AppState.FolderCache.Length - 1
-            AppState.FolderCache(I_CntH).IsChecked = False
+            AppState.FolderCache(I_CntH).IsOpen = False
         Next
 
         ImageBox02.Refresh()
@@ -133,8 +133,8 @@ Partial Public Class MainForm
         Me.MenuItem07.Checked = Me._filterChecked
         If Me._filterChecked = True Then
             For I_CntH = 0 To AppState.FolderCache.Length - 1
-                If AppState.FolderCache(I_CntH).IsHiddenItem = True Then
-                    AppState.FolderCache(I_CntH).IsChecked = False
+                If AppState.FolderCache(I_CntH).IsModified = True Then
+                    AppState.FolderCache(I_CntH).IsOpen = False
                 End If
             Next
         End If
@@ -156,10 +156,10 @@ Partial Public Class MainForm
 
         '出来ないのチェック
         bl = False
-        If AppState.FolderCache(AppState.PageSize).FileExists = False Then bl = True
-        If AppState.FolderCache(AppState.PageSize).IsFolder = True Then bl = True
-        If AppState.FolderCache(AppState.PageSize).IsHiddenItem = True And Me._filterChecked = True Then bl = True
-        If AppState.FolderCache(AppState.PageSize).LinkCount >= 1 Then bl = True
+        If AppState.FolderCache(AppState.PageSize).IsRoot = False Then bl = True
+        If AppState.FolderCache(AppState.PageSize).IsShared = True Then bl = True
+        If AppState.FolderCache(AppState.PageSize).IsModified = True And Me._filterChecked = True Then bl = True
+        If AppState.FolderCache(AppState.PageSize).Level >= 1 Then bl = True
         If bl = True Then
             MsgBox("この行は削除できません")
             Exit Sub
@@ -173,7 +173,7 @@ Partial Public Class MainForm
             Exit Sub
         End If
 
-        I_FilePath = AppState.FolderCache(AppState.PageSize).FilePath
+        I_FilePath = AppState.FolderCache(AppState.PageSize).Path
 
         AppState.AppTitle = "アイコン削除"
         AppState.SelectedPath = "アイコン削除中"
@@ -188,20 +188,20 @@ Partial Public Class MainForm
 
             Dim I_Idx As Integer
             ' The index is taken once, so the entry marked as deleted is the one whose path was
-            ' passed to DeleteLink.
+            ' passed to MoveToRecycleBin.
             I_Idx = AppState.PageSize
             Try
                 If Me._deleteTargetFiles = True Then
-                    AppState.Linker.DeleteLink(I_FilePath)
+                    AppState.Linker.MoveToRecycleBin(I_FilePath)
                     ' Waits 200 ms, then marks the entry as deleted only if the file is actually
                     ' gone.
                     System.Threading.Thread.Sleep(200)
                     If Not File.Exists(I_FilePath) Then
                         ' Each entry gets its own clone, so disposing one entry's image leaves the
                         ' shared DefaultIcon intact.
-                        AppState.FolderCache(I_Idx).IconImage = CType(Me.DefaultIcon.Clone(), Bitmap)
-                        AppState.FolderCache(I_Idx).FileExists = False
-                        AppState.FolderCache(I_Idx).IsChecked = False
+                        AppState.FolderCache(I_Idx).Thumbnail = CType(Me.DefaultIcon.Clone(), Bitmap)
+                        AppState.FolderCache(I_Idx).IsRoot = False
+                        AppState.FolderCache(I_Idx).IsOpen = False
                     End If
 
                 End If
@@ -272,13 +272,13 @@ Partial Public Class MainForm
 
         '出来ないのチェック
         For I_CntH = 0 To AppState.FolderCache.Length - 1
-            If AppState.FolderCache(I_CntH).IsChecked = True Then
+            If AppState.FolderCache(I_CntH).IsOpen = True Then
 
                 bl = False
-                If AppState.FolderCache(I_CntH).FileExists = False Then bl = True
-                If AppState.FolderCache(I_CntH).IsFolder = True Then bl = True
-                If AppState.FolderCache(I_CntH).IsHiddenItem = True And Me._filterChecked = True Then bl = True
-                If AppState.FolderCache(I_CntH).LinkCount >= 1 Then bl = True
+                If AppState.FolderCache(I_CntH).IsRoot = False Then bl = True
+                If AppState.FolderCache(I_CntH).IsFolderReadOnly = True Then bl = True
+                If AppState.FolderCache(I_CntH).IsModified = True And Me._filterChecked = True Then bl = True
+                If AppState.FolderCache(I_CntH).Level >= 1 Then bl = True
                 If bl = False Then
                     I_MoveCnt = I_MoveCnt + 1
                 End If
@@ -322,15 +322,15 @@ Partial Public Class MainForm
         For I_CntF = 0 To AppState.FolderCache.Length - 1
 
             Dim I_FilePath As String
-            I_FilePath = AppState.FolderCache(I_CntF).FilePath
+            I_FilePath = AppState.FolderCache(I_CntF).Path
 
-            If AppState.FolderCache(I_CntF).IsChecked = True Then
+            If AppState.FolderCache(I_CntF).IsOpen = True Then
 
                 bl = False
-                If AppState.FolderCache(I_CntF).FileExists = False Then bl = True
-                If AppState.FolderCache(I_CntF).IsFolder = True Then bl = True
-                If AppState.FolderCache(I_CntF).IsHiddenItem = True And Me._filterChecked = True Then bl = True
-                If AppState.FolderCache(I_CntF).LinkCount >= 1 Then bl = True
+                If AppState.FolderCache(I_CntF).IsRoot = False Then bl = True
+                If AppState.FolderCache(I_CntF).IsFolderReadOnly = True Then bl = True
+                If AppState.FolderCache(I_CntF).IsModified = True And Me._filterChecked = True Then bl = True
+                If AppState.FolderCache(I_CntF).Level >= 1 Then bl = True
 
                 If bl = False Then
 
@@ -340,14 +340,14 @@ Partial Public Class MainForm
 
 
                             If Me._deleteTargetFiles = True Then
-                                AppState.Linker.DeleteLink(I_FilePath)
+                                AppState.Linker.MoveToRecycleBin(I_FilePath)
 
                                 If Not File.Exists(I_FilePath) Then
-                                    AppState.FolderCache(I_CntF).IconImage = CType(Me.DefaultIcon.Clone(), Bitmap)
-                                    AppState.FolderCache(I_CntF).FileExists = False
-                                    AppState.FolderCache(I_CntF).IsChecked = False
+                                    AppState.FolderCache(I_CntF).Thumbnail = CType(Me.DefaultIcon.Clone(), Bitmap)
+                                    AppState.FolderCache(I_CntF).IsRoot = False
+                                    AppState.FolderCache(I_CntF).IsOpen = False
                                     ' I_MosCnt counts only entries whose file is gone after
-                                    ' DeleteLink. I_ErrCnt counts only exceptions. A file that
+                                    ' MoveToRecycleBin. I_ErrCnt counts only exceptions. A file that
                                     ' survives without an exception adds to neither.
                                     I_MosCnt = I_MosCnt + 1
                                 End If
@@ -430,23 +430,23 @@ Partial Public Class MainForm
     ''' Rebuilds the context menu's caption and enabled states for the current entry each time the
     ''' menu opens.
     ''' </summary>
-    Private Sub ShowSelectedInfo(ByVal 送り主 As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles IconContextMenu.Opening
+    Private Sub ShowSelectedInfo(ByVal 送り主 As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenu.Opening
         Dim I_FileP As String
         Dim I_FileN As String
         Dim I_FileExt As String
 
-        I_FileP = AppState.FolderCache(AppState.PageSize).FilePath
-        I_FileN = AppState.FolderCache(AppState.PageSize).ItemName
+        I_FileP = AppState.FolderCache(AppState.PageSize).Path
+        I_FileN = AppState.FolderCache(AppState.PageSize).Name
         ' An empty name, a single-space name, or a single-space Extension all show the "no name"
         ' caption.
         If I_FileN = "" Then
             I_FileN = "アイコン名なし"
         ElseIf I_FileN = " " Then
             I_FileN = "アイコン名なし"
-        ElseIf AppState.FolderCache(AppState.PageSize).Extension = " " Then
+        ElseIf AppState.FolderCache(AppState.PageSize).Label = " " Then
             I_FileN = "アイコン名なし"
         Else
-            I_FileN = I_FileN & AppState.FolderCache(AppState.PageSize).Extension
+            I_FileN = I_FileN & AppState.FolderCache(AppState.PageSize).Label
         End If
         MenuItem09.Text = I_FileN
 
@@ -457,13 +457,13 @@ Partial Public Class MainForm
             MenuItem08.Enabled = True
         End If
 
-        If AppState.FolderCache(AppState.PageSize).FileExists = False Then
+        If AppState.FolderCache(AppState.PageSize).IsRoot = False Then
             MenuItem10.Enabled = False
-        ElseIf AppState.FolderCache(AppState.PageSize).IsFolder = True Then
+        ElseIf AppState.FolderCache(AppState.PageSize).IsShared = True Then
             MenuItem10.Enabled = False
-        ElseIf AppState.FolderCache(AppState.PageSize).LinkCount >= 1 Then
+        ElseIf AppState.FolderCache(AppState.PageSize).Level >= 1 Then
             MenuItem10.Enabled = False
-        ElseIf AppState.FolderCache(AppState.PageSize).IsHiddenItem = True And Me._filterChecked = True Then
+        ElseIf AppState.FolderCache(AppState.PageSize).IsModified = True And Me._filterChecked = True Then
             MenuItem10.Enabled = False
         Else
             MenuItem10.Enabled = True
@@ -515,9 +515,9 @@ Partial Public Class MainForm
 
             ' Runs after the checks above and overrides them: with IconCount of 1 or less the
             ' viewer item is disabled even when the file exists.
-            If AppState.FolderCache(AppState.PageSize).IconCount <= 1 Then
+            If AppState.FolderCache(AppState.PageSize).Rank <= 1 Then
                 MenuItem04.Enabled = False
-            ElseIf AppState.FolderCache(AppState.PageSize).FileExists = False Then
+            ElseIf AppState.FolderCache(AppState.PageSize).IsRoot = False Then
                 MenuItem04.Enabled = False
             End If
         End If
@@ -542,8 +542,8 @@ Partial Public Class MainForm
         Dim s_Key2 As String
         Dim s_Name2 As String
 
-        s_Key = AppState.LinkItems(AppState.Top).GroupKey
-        s_Name = AppState.Folders(AppState.LinkItems(AppState.Top).FolderIndex).ItemName
+        s_Key = AppState.LinkItems(AppState.Top).Hash
+        s_Name = AppState.Folders(AppState.LinkItems(AppState.Top).Order).Name
         I_Step = -1
         I_End = 0
         If I_Y > Me._hoverY Then
@@ -555,14 +555,14 @@ Partial Public Class MainForm
         For I_Cnt = AppState.Left To I_End Step I_Step
             I_Sort = GetSortValue(I_Cnt)
             If AppState.IsSorted Then
-                s_Key2 = AppState.LinkItems(I_Sort).GroupKey
+                s_Key2 = AppState.LinkItems(I_Sort).Hash
                 If s_Key = s_Key2 Then
                     I_Found = I_Cnt
                 Else
                     I_Cnt = I_End
                 End If
             Else
-                s_Name2 = AppState.Folders(AppState.LinkItems(I_Sort).FolderIndex).ItemName
+                s_Name2 = AppState.Folders(AppState.LinkItems(I_Sort).Order).Name
                 If s_Name = s_Name2 Then
                     I_Found = I_Cnt
                 Else

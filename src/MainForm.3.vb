@@ -10,4 +10,12 @@ Partial Class MainForm
         End
     End Sub
 
+    ''' <summary>
+    ''' Loads the program's settings; the first use of AppSettings.Default also hooks their save on
+    ''' shutdown.
+    ''' </summary>
+    Private Sub PrepareSettings()
+        Host.SettingsAccessor.Settings.Reload()
+    End Sub
+
 End Class

@@ -142,7 +142,7 @@ Partial Public Class MainForm
         AppState.AppTitle = "設定終了"
         AppState.SelectedPath = "ファイルフォルダの読込設定終了"
 
-        AppState.Navigator.CompleteLoading()
+        AppState.Navigator.UpdateElapsedTime()
 
         Application.DoEvents()
 
@@ -197,7 +197,7 @@ Partial Public Class MainForm
 
         Call System.Threading.Thread.Sleep(2000)
         AppState.Navigator.ProgressPicture.Visible = False
-        AppState.Navigator.AnimationTimer.Enabled = False
+        AppState.Navigator.TickTimer.Enabled = False
         AppState.Navigator.Hide()
 
         Me.BringToFront()

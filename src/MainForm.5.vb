@@ -52,9 +52,9 @@ Partial Public Class MainForm
         AppState.StatusMessage = "+" + CStr(_directoryCount)
         AppState.SearchQuery = "+" + CStr(_directoryCount)
         AppState.Navigator.Show()
-        AppState.Navigator.UpdateStatus()
-        AppState.Navigator.LabelTitle.Refresh()
-        AppState.Navigator.LabelStatus.Refresh()
+        AppState.Navigator.UpdateElapsedTime()
+        AppState.Navigator.MessageLabel.Refresh()
+        AppState.Navigator.TimeLabel.Refresh()
 
         ' Lets the navigator paint before the scan takes over the UI thread.
         Application.DoEvents()
@@ -143,7 +143,7 @@ Partial Public Class MainForm
             ' overall, not per call.
             _dirTickCounter = (_dirTickCounter + 1) Mod 7
             If _dirTickCounter = 0 Then
-                AppState.Navigator.UpdateStatus()
+                AppState.Navigator.UpdateElapsedTime()
                 Application.DoEvents()
             End If
             '==================================================
@@ -205,7 +205,7 @@ yugen:
             Static _fileTickCounter As Integer = 0      ' Static ローカル変数。
             _fileTickCounter = (_fileTickCounter + 1) Mod 7
             If _fileTickCounter = 0 Then
-                AppState.Navigator.UpdateStatus()
+                AppState.Navigator.UpdateElapsedTime()
                 Application.DoEvents()
             End If
             '===========================================
@@ -257,12 +257,12 @@ yugen:
                     AppState.SelectedPath = ft
                     AppState.StatusMessage = "+" + CStr(_linkCount)
                     AppState.StatusMessage = AppState.StatusMessage + " " + "(" + CStr(fpc) + "/" + CStr(_files.Length) + ")"
-                    AppState.Navigator.UpdateStatus()
+                    AppState.Navigator.UpdateElapsedTime()
                     Application.DoEvents()
                 ElseIf fpc Mod 97 = 0 Then
                     AppState.StatusMessage = "+" + CStr(_linkCount)
                     AppState.StatusMessage = AppState.StatusMessage + " " + "(" + CStr(fpc) + "/" + CStr(_files.Length) + ")"
-                    AppState.Navigator.UpdateStatus()
+                    AppState.Navigator.UpdateElapsedTime()
                     Application.DoEvents()
                 End If
             End If
@@ -292,12 +292,12 @@ yugen:
                     AppState.SelectedPath = ft
                     AppState.StatusMessage = "+" + CStr(_entryCount)
                     AppState.StatusMessage = AppState.StatusMessage + " " + "(" + CStr(fpc) + "/" + CStr(_files.Length) + ")"
-                    AppState.Navigator.UpdateStatus()
+                    AppState.Navigator.UpdateElapsedTime()
                     Application.DoEvents()
                 ElseIf fpc Mod 97 = 0 Then
                     AppState.StatusMessage = "+" + CStr(_entryCount)
                     AppState.StatusMessage = AppState.StatusMessage + " " + "(" + CStr(fpc) + "/" + CStr(_files.Length) + ")"
-                    AppState.Navigator.UpdateStatus()
+                    AppState.Navigator.UpdateElapsedTime()
                     Application.DoEvents()
                 End If
             End If
@@ -310,7 +310,7 @@ yugen:
             If _iconSecondSlot <> kkk Then
                 _iconSecondSlot = kkk
                 AppState.ResolveLinks = True
-                AppState.Navigator.UpdateStatus()
+                AppState.Navigator.UpdateElapsedTime()
                 Application.DoEvents()
             End If
         Next
@@ -359,7 +359,7 @@ Fxox:
         If _isCancelled Then GoTo Fxox
     End Sub
 
-    Private Sub OnWorkerDoWork(ByVal f As Object, ByVal fc As DoWorkEventArgs) Handles BackgroundWorker1.DoWork
+    Private Sub OnWorkerDoWork(ByVal f As Object, ByVal fc As DoWorkEventArgs) Handles WorkerLoad.DoWork
     End Sub
 
     'Link一覧保存
@@ -438,7 +438,7 @@ Fxox:
             Static _linkTickCounter As Integer = 0
             _linkTickCounter = (_linkTickCounter + 1) Mod 7
             If _linkTickCounter = 0 Then
-                AppState.Navigator.UpdateStatus()
+                AppState.Navigator.UpdateElapsedTime()
                 Application.DoEvents()
             End If
         Next

@@ -39,12 +39,12 @@ Partial Public Class MainForm
         ReadShortcut(startstr2, shortstr2, shortstr1, ishosei)
 
         ' Copies the current global settings onto this item.
-        AppState.LinkItems(index).Filter = AppState.Filter
-        AppState.LinkItems(index).SortKey = AppState.SortKey
-        AppState.LinkItems(index).Category = AppState.Category
+        AppState.LinkItems(index).Created = AppState.Filter
+        AppState.LinkItems(index).Attributes = AppState.SortKey
+        AppState.LinkItems(index).Modified = AppState.Category
         AppState.LinkItems(index).Owner = AppState.Owner
-        AppState.LinkItems(index).Revision = AppState.Revision
-        AppState.LinkItems(index).Status = AppState.Status
+        AppState.LinkItems(index).Size = AppState.Revision
+        AppState.LinkItems(index).Accessed = AppState.Status
 
         'Linkファイル本体、ファイルタイプ
         fukugenerr = IO.Path.GetExtension(shortstr2)
@@ -99,12 +99,12 @@ labelH:
 labelI:
         'file exist
         If IO.File.Exists(startstr2) = True Then
-            AppState.LinkItems(index).TargetExists = True
+            AppState.LinkItems(index).IsPinned = True
             'dir exist
         ElseIf IO.Directory.Exists(startstr2) = True Then
-            AppState.LinkItems(index).TargetExists = True
+            AppState.LinkItems(index).IsPinned = True
         Else
-            AppState.LinkItems(index).TargetExists = False
+            AppState.LinkItems(index).IsPinned = False
         End If
 
         '全般のファイル更新日時
@@ -118,10 +118,10 @@ labelI:
         ' Any exception sets both date texts to the placeholder, not only the one being read.
         Try
             Dim temptime As DateTime = IO.File.GetCreationTime(startstr2)
-            AppState.LinkItems(index).CreatedText = FormatTimestamp(temptime)
+            AppState.LinkItems(index).WorkingDir = FormatTimestamp(temptime)
         Catch ex As Exception
-            AppState.LinkItems(index).CreatedText = "00/01/01 00:00:00"
-            AppState.LinkItems(index).ModifiedText = "00/01/01 00:00:00"
+            AppState.LinkItems(index).WorkingDir = "00/01/01 00:00:00"
+            AppState.LinkItems(index).IconPath = "00/01/01 00:00:00"
         End Try
 
         If isfile Then
@@ -133,14 +133,14 @@ labelI:
 
         Try
             Dim temptime As DateTime = IO.File.GetLastWriteTime(startstr2)
-            AppState.LinkItems(index).ModifiedText = FormatTimestamp(temptime)
+            AppState.LinkItems(index).IconPath = FormatTimestamp(temptime)
         Catch ex As Exception
-            AppState.LinkItems(index).CreatedText = "00/01/01 00:00:00"
-            AppState.LinkItems(index).ModifiedText = "00/01/01 00:00:00"
+            AppState.LinkItems(index).WorkingDir = "00/01/01 00:00:00"
+            AppState.LinkItems(index).IconPath = "00/01/01 00:00:00"
         End Try
 
         '全般のアイコン
-        If AppState.LinkItems(index).TargetExists = True Then
+        If AppState.LinkItems(index).IsPinned = True Then
             Try
                 ' The shell icon comes first. Image files then get a 48x48 thumbnail of
                 ' themselves, and any failure in the chain leaves a blank 16x16 bitmap.
@@ -228,7 +228,7 @@ labelI:
                     shortstr2 = "OneDriveVault"
                     fukugenerr = "###"
 
-                    AppState.LinkItems(index).IsSpecial = True
+                    AppState.LinkItems(index).IsExpanded = True
                 End If
             End If
 
@@ -241,37 +241,37 @@ labelI:
         If a6 < a7 Then
             b = Mid(startstr2, 1, a6)
             If b = startmenutemp Then
-                AppState.LinkItems(index).IsSpecial = True
+                AppState.LinkItems(index).IsExpanded = True
             End If
         End If
         If a5 < a7 Then
             b = Mid(startstr2, 1, a5)
             If b = starupstr1 Then
-                AppState.LinkItems(index).IsSpecial = True
+                AppState.LinkItems(index).IsExpanded = True
             End If
         End If
         If a7 >= 5 Then
             '※なんとか
             If Mid(startstr2, 2, 4) = ":\$R" Then
-                AppState.LinkItems(index).IsSpecial = True
+                AppState.LinkItems(index).IsExpanded = True
             End If
         End If
 
         '名前
         res1 = System.IO.Path.GetFileNameWithoutExtension(startstr2)
         NormalizeName(res1)
-        AppState.LinkItems(index).Title = res1
-        AppState.LinkItems(index).LinkPath = startstr2
-        AppState.LinkItems(index).TargetPath = shortstr2
-        AppState.LinkItems(index).TargetExtension = fukugenerr
-        AppState.LinkItems(index).IsFile = isfile
-        AppState.LinkItems(index).IsDirectory = isdir
-        AppState.LinkItems(index).IsResolved = istest
+        AppState.LinkItems(index).Tag = res1
+        AppState.LinkItems(index).Name = startstr2
+        AppState.LinkItems(index).Target = shortstr2
+        AppState.LinkItems(index).Arguments = fukugenerr
+        AppState.LinkItems(index).IsBroken = isfile
+        AppState.LinkItems(index).IsLinkHidden = isdir
+        AppState.LinkItems(index).IsFolder = istest
         ' Registers the target, or a special-place name, in the shared folder table.
-        AppState.LinkItems(index).FolderIndex = FindOrAddPath(shortstr2)
+        AppState.LinkItems(index).Order = FindOrAddPath(shortstr2)
         AppState.LinkItems(index).Depth = CountPathSeparators(startstr2)
         '※sp
-        AppState.LinkItems(index).FileName = IO.Path.GetFileName(startstr2)
+        AppState.LinkItems(index).Hash = IO.Path.GetFileName(startstr2)
         Dim x7 As String
         x7 = IO.Path.GetFileName(startstr2)
         Dim kw = "ショートカット"
@@ -288,12 +288,12 @@ labelI:
             Else
                 x8 = Mid(x7, 1, i - 1) + "短切" + Mid(x7, i + Len(kw), Len(x7) - i - Len(kw) + 1)
             End If
-            AppState.LinkItems(index).FileName = x8
+            AppState.LinkItems(index).Hash = x8
         End If
 
-        Dim ss = AppState.LinkItems(index).FileName
+        Dim ss = AppState.LinkItems(index).Hash
         If Len(ss) <= 16 Then
-            AppState.LinkItems(index).WrappedName = ss
+            AppState.LinkItems(index).Comment = ss
         Else
             ' Integer assignment from Len/2 rounds halves to even. A 17-character name gives 8 and
             ' a 19-character name gives 10.
@@ -304,7 +304,7 @@ labelI:
             If str = "]" Or str = ")" Then
                 k = k + 1
             End If
-            AppState.LinkItems(index).WrappedName = Mid(ss, 1, k) + vbCrLf + Mid(ss, k + 1, Len(ss) - k)
+            AppState.LinkItems(index).Comment = Mid(ss, 1, k) + vbCrLf + Mid(ss, k + 1, Len(ss) - k)
         End If
 
         ' Status reads "+index/total".
@@ -316,7 +316,7 @@ labelI:
         Static _scanTick As Integer = 0
         _scanTick = (_scanTick + 1) Mod 3
         If _scanTick = 0 Then
-            AppState.Navigator.UpdateProgress()
+            AppState.Navigator.UpdateElapsedTime()
             Application.DoEvents()
         End If
         Exit Sub
@@ -439,7 +439,7 @@ labelI:
         For i = 0 To AppState.LinkItems.Length - 1
             ' Counts links per folder. Every FolderIndex must lie within Folders, so this runs
             ' only after all ProcessEntry calls have filled ExcludedFolders.
-            Dim ww = AppState.LinkItems(i).FolderIndex
+            Dim ww = AppState.LinkItems(i).Order
             AppState.Folders(ww).Level = AppState.Folders(ww).Level + 1
         Next i
 
@@ -624,7 +624,7 @@ labelF:
         ' Every seventh folder refreshes progress and pumps messages.
         _fileTick = (_fileTick + 1) Mod 7
         If _fileTick = 0 Then
-            AppState.Navigator.UpdateProgress()
+            AppState.Navigator.UpdateElapsedTime()
             Application.DoEvents()
         End If
         Exit Sub

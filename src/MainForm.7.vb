@@ -50,20 +50,20 @@ Partial Public Class MainForm
             Else
                 disph(ii) = disph(ii).ToLower
             End If
-            nameh(ii) = AppState.Folders(ii).FileName
+            nameh(ii) = AppState.Folders(ii).Name
             If nameh(ii) = "" Then
                 nameh(ii) = " "
             Else
                 nameh(ii) = nameh(ii).ToLower
             End If
-            extenh(ii) = AppState.Folders(ii).Extension
+            extenh(ii) = AppState.Folders(ii).Label
             If extenh(ii) = "" Then
                 extenh(ii) = " "
             Else
                 extenh(ii) = extenh(ii).ToLower
             End If
             '作成日の年が今世紀じゃなかったら１９をセットにする
-            Dim ym As String = AppState.Folders(ii).CreatedDate
+            Dim ym As String = AppState.Folders(ii).FolderOwner
             ' Only a leading "9" gets "19"; any other first digit, or an empty date, gets "20".
             ' For example, "990131" becomes "19990131" and "050131" becomes "20050131", so plain
             ' string comparison sorts them in date order.
@@ -72,7 +72,7 @@ Partial Public Class MainForm
             namej(ii) = ysp & ym
 
             '更新日の年が今世紀じゃなかったら１９をセットにする
-            Dim ymupdd As String = AppState.Folders(ii).UpdatedDate
+            Dim ymupdd As String = AppState.Folders(ii).Group
             Dim ymp As String = "20"
             If Mid(ymupdd, 1, 1) = "9" Then ymp = "19"
             upddh(ii) = ymp & ymupdd
@@ -107,7 +107,7 @@ Partial Public Class MainForm
             apa = apa + 1
             AppState.StatusMessage = apa & "/" & apb
             AppState.SelectedPath = "フォルダ順並び替え"
-            AppState.Navigator.UpdateProgress()
+            AppState.Navigator.UpdateElapsedTime()
             ' DoEvents lets the splash repaint while this runs on the UI thread. Other queued
             ' input is handled here too.
             Application.DoEvents()
@@ -126,20 +126,20 @@ Partial Public Class MainForm
                     If l > deftmp Then
                         l = 0
                         AppState.SelectedPath = AppState.SelectedPath & "*"
-                        AppState.Navigator.UpdateProgress()
+                        AppState.Navigator.UpdateElapsedTime()
                         Application.DoEvents()
                     End If
                 Next
             Next
             For ii = 0 To AppState.ExcludedFolders.Length - 1
                 ' Bounds(ii) receives the index of the entry at rank ii, not the rank of entry ii.
-                AppState.Bounds(ii).FolderOrder = num(ii)
+                AppState.Bounds(ii).Left = num(ii)
             Next
             Thread.Sleep(100)
             apa = apa + 1
             AppState.StatusMessage = apa & "/" & apb
             AppState.SelectedPath = "ファイル順並び替え"
-            AppState.Navigator.UpdateProgress()
+            AppState.Navigator.UpdateElapsedTime()
             Application.DoEvents()
             For ii = 0 To AppState.ExcludedFolders.Length - 1
 
@@ -155,19 +155,19 @@ Partial Public Class MainForm
                     If l > deftmp Then
                         l = 0
                         AppState.SelectedPath = AppState.SelectedPath & "*"
-                        AppState.Navigator.UpdateProgress()
+                        AppState.Navigator.UpdateElapsedTime()
                         Application.DoEvents()
                     End If
                 Next
             Next
             For ii = 0 To AppState.ExcludedFolders.Length - 1
-                AppState.Bounds(ii).FileOrder = num(ii)
+                AppState.Bounds(ii).Top = num(ii)
             Next
             Thread.Sleep(100)
             apa = apa + 1
             AppState.StatusMessage = apa & "/" & apb
             AppState.SelectedPath = "ファイルサイズ順並び替え"
-            AppState.Navigator.UpdateProgress()
+            AppState.Navigator.UpdateElapsedTime()
             Application.DoEvents()
             For ii = 0 To AppState.ExcludedFolders.Length - 1
                 ' The size sort restarts from the numold snapshot, not from the file-name order.
@@ -176,7 +176,7 @@ Partial Public Class MainForm
             For ii = 0 To AppState.ExcludedFolders.Length - 1
 
                 For jj = 0 To AppState.ExcludedFolders.Length - 1 - 1
-                    If AppState.Folders(num(jj + 1)).FileSize < AppState.Folders(num(jj)).FileSize Then
+                    If AppState.Folders(num(jj + 1)).Bytes < AppState.Folders(num(jj)).Bytes Then
                         tmp = num(jj)
                         jidou = num(jj + 1)
                         num(jj + 1) = tmp
@@ -186,19 +186,19 @@ Partial Public Class MainForm
                     If l > deftmp Then
                         l = 0
                         AppState.SelectedPath = AppState.SelectedPath & "*"
-                        AppState.Navigator.UpdateProgress()
+                        AppState.Navigator.UpdateElapsedTime()
                         Application.DoEvents()
                     End If
                 Next
             Next
             For ii = 0 To AppState.ExcludedFolders.Length - 1
-                AppState.Bounds(ii).SizeOrder = num(ii)
+                AppState.Bounds(ii).MinHeight = num(ii)
             Next
             Thread.Sleep(100)
             apa = apa + 1
             AppState.StatusMessage = apa & "/" & apb
             AppState.SelectedPath = "拡張子順並び替え"
-            AppState.Navigator.UpdateProgress()
+            AppState.Navigator.UpdateElapsedTime()
             Application.DoEvents()
             For ii = 0 To AppState.ExcludedFolders.Length - 1
 
@@ -223,13 +223,13 @@ BBB1:
                     If l > deftmp Then
                         l = 0
                         AppState.SelectedPath = AppState.SelectedPath & "*"
-                        AppState.Navigator.UpdateProgress()
+                        AppState.Navigator.UpdateElapsedTime()
                         Application.DoEvents()
                     End If
                 Next
             Next
             For ii = 0 To AppState.ExcludedFolders.Length - 1
-                AppState.Bounds(ii).ExtensionOrder = num(ii)
+                AppState.Bounds(ii).Right = num(ii)
             Next
 
             ' This snapshot is the starting order for the next pass's size sort and for the
@@ -247,7 +247,7 @@ BBB1:
         apa = apa + 1
         AppState.StatusMessage = apa & "/" & apb
         AppState.SelectedPath = "作成順並び替え"
-        AppState.Navigator.UpdateProgress()
+        AppState.Navigator.UpdateElapsedTime()
         Application.DoEvents()
         ' num is not reset first, so this sort starts from the last extension order, which equals
         ' numold here.
@@ -264,20 +264,20 @@ BBB1:
                 If l > deftmp Then
                     l = 0
                     AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.UpdateProgress()
+                    AppState.Navigator.UpdateElapsedTime()
                     Application.DoEvents()
                 End If
             Next
         Next
         For ii = 0 To AppState.ExcludedFolders.Length - 1
-            AppState.Bounds(ii).CreatedOrder = num(ii)
+            AppState.Bounds(ii).Padding = num(ii)
         Next
 
         Thread.Sleep(100)
         apa = apa + 1
         AppState.StatusMessage = apa & "/" & apb
         AppState.SelectedPath = "更新順並び替え"
-        AppState.Navigator.UpdateProgress()
+        AppState.Navigator.UpdateElapsedTime()
         Application.DoEvents()
         For ii = 0 To AppState.ExcludedFolders.Length - 1
             num(ii) = numold(ii)
@@ -295,20 +295,20 @@ BBB1:
                 If l > deftmp Then
                     l = 0
                     AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.UpdateProgress()
+                    AppState.Navigator.UpdateElapsedTime()
                     Application.DoEvents()
                 End If
             Next
         Next
         For ii = 0 To AppState.ExcludedFolders.Length - 1
-            AppState.Bounds(ii).UpdatedOrder = num(ii)
+            AppState.Bounds(ii).Bottom = num(ii)
         Next
 
         Thread.Sleep(100)
         apa = apa + 1
         AppState.StatusMessage = apa & "/" & apb
         AppState.SelectedPath = "階層順並び替え"
-        AppState.Navigator.UpdateProgress()
+        AppState.Navigator.UpdateElapsedTime()
         Application.DoEvents()
         For ii = 0 To AppState.ExcludedFolders.Length - 1
             num(ii) = numold(ii)
@@ -316,7 +316,7 @@ BBB1:
         For ii = 0 To AppState.ExcludedFolders.Length - 1
 
             For jj = 0 To AppState.ExcludedFolders.Length - 1 - 1
-                If AppState.Folders(num(jj + 1)).Depth < AppState.Folders(num(jj)).Depth Then
+                If AppState.Folders(num(jj + 1)).Rank < AppState.Folders(num(jj)).Rank Then
                     tmp = num(jj)
                     jidou = num(jj + 1)
                     num(jj + 1) = tmp
@@ -326,20 +326,20 @@ BBB1:
                 If l > deftmp Then
                     l = 0
                     AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.UpdateProgress()
+                    AppState.Navigator.UpdateElapsedTime()
                     Application.DoEvents()
                 End If
             Next
         Next
         For ii = 0 To AppState.ExcludedFolders.Length - 1
-            AppState.Bounds(ii).DepthOrder = num(ii)
+            AppState.Bounds(ii).Width = num(ii)
         Next
 
         Thread.Sleep(100)
         apa = apa + 1
         AppState.StatusMessage = apa & "/" & apb
         AppState.SelectedPath = "使用回数順並び替え"
-        AppState.Navigator.UpdateProgress()
+        AppState.Navigator.UpdateElapsedTime()
         Application.DoEvents()
         For ii = 0 To AppState.ExcludedFolders.Length - 1
             num(ii) = numold(ii)
@@ -348,7 +348,7 @@ BBB1:
 
             For jj = 0 To AppState.ExcludedFolders.Length - 1 - 1
                 ' This comparison uses >, so higher use counts come first.
-                If AppState.Folders(num(jj + 1)).UseCount > AppState.Folders(num(jj)).UseCount Then
+                If AppState.Folders(num(jj + 1)).Level > AppState.Folders(num(jj)).Level Then
                     tmp = num(jj)
                     jidou = num(jj + 1)
                     num(jj + 1) = tmp
@@ -358,13 +358,13 @@ BBB1:
                 If l > deftmp Then
                     l = 0
                     AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.UpdateProgress()
+                    AppState.Navigator.UpdateElapsedTime()
                     Application.DoEvents()
                 End If
             Next
         Next
         For ii = 0 To AppState.ExcludedFolders.Length - 1
-            AppState.Bounds(ii).UseCountOrder = num(ii)
+            AppState.Bounds(ii).Height = num(ii)
         Next
 
 

@@ -39,7 +39,7 @@ Partial Public Class MainForm
         '   大文字小文字の区別をなくすために、小文字に統一
         For i = 0 To AppState.FolderCache.Length - 1
             order(i) = i
-            fullPaths(i) = AppState.FolderCache(i).FullPath
+            fullPaths(i) = AppState.FolderCache(i).Path
             If fullPaths(i) = "" Then
                 ' フルパスはもともと小文字にしてあるのだが,ルートファイル類は小文字に変換されていないのを修正-05.03.28
                 fullPaths(i) = " "
@@ -47,7 +47,7 @@ Partial Public Class MainForm
                 fullPaths(i) = fullPaths(i).ToLower
             End If
 
-            dateText = AppState.FolderCache(i).CreatedDate
+            dateText = AppState.FolderCache(i).FolderOwner
             century = "20"
             ' Only a leading "9" gives the 19 prefix; any other first character gives 20. Text
             ' starting "98" becomes "1998…" and sorts before text starting "05", which becomes
@@ -58,14 +58,14 @@ Partial Public Class MainForm
             End If
             createdDates(i) = century & dateText
 
-            dateText = AppState.FolderCache(i).ModifiedDate
+            dateText = AppState.FolderCache(i).Group
             century = "20"
             If (Mid(dateText, 1, 1) = "9") Then
                 century = "19"
             End If
             modifiedDates(i) = century & dateText
 
-            extensions(i) = AppState.FolderCache(i).Extension
+            extensions(i) = AppState.FolderCache(i).Label
             ' An empty extension becomes " ", so all items without an extension compare equal
             ' and are then ordered by relative path.
             If extensions(i) = "" Then
@@ -75,7 +75,7 @@ Partial Public Class MainForm
                 extensions(i) = extensions(i).ToLower
             End If
 
-            relativePaths(i) = AppState.FolderCache(i).RelativePath
+            relativePaths(i) = AppState.FolderCache(i).Name
             ' An empty relative path and "不定" both become " ", so they compare equal and keep
             ' their previous relative order.
             If relativePaths(i) = "" Then
@@ -125,7 +125,7 @@ Partial Public Class MainForm
             AppState.StatusMessage = stepCount & "/" & stepTotal
             ' ===
             AppState.SelectedPath = "フォルダ順並び替え"
-            AppState.Navigator.ShowProgress()
+            AppState.Navigator.UpdateElapsedTime()
             ' DoEvents lets the progress text repaint while the sort holds the UI thread. It
             ' also runs pending input handlers in the middle of the sort, and any change they
             ' make to AppState.FolderCache or BoundsCache is seen here.
@@ -157,7 +157,7 @@ Partial Public Class MainForm
                     If progressCount > progressInterval Then
                         progressCount = 0
                         AppState.SelectedPath = AppState.SelectedPath & "*"
-                        AppState.Navigator.ShowProgress()
+                        AppState.Navigator.UpdateElapsedTime()
                         Application.DoEvents()
                     End If
                     ' ---------------------
@@ -182,7 +182,7 @@ Partial Public Class MainForm
             AppState.StatusMessage = stepCount & "/" & stepTotal
             ' ===
             AppState.SelectedPath = "ファイル順並び替え"
-            AppState.Navigator.ShowProgress()
+            AppState.Navigator.UpdateElapsedTime()
             Application.DoEvents()
             ' ========================
             ' ファイル順並び替え-相対パス順
@@ -202,7 +202,7 @@ Partial Public Class MainForm
                     If progressCount > progressInterval Then
                         progressCount = 0
                         AppState.SelectedPath = AppState.SelectedPath & "*"
-                        AppState.Navigator.ShowProgress()
+                        AppState.Navigator.UpdateElapsedTime()
                         Application.DoEvents()
                     End If
                     ' ---------------------
@@ -222,7 +222,7 @@ Partial Public Class MainForm
             AppState.StatusMessage = stepCount & "/" & stepTotal
             ' ===
             AppState.SelectedPath = "ファイルサイズ順並び替え"
-            AppState.Navigator.ShowProgress()
+            AppState.Navigator.UpdateElapsedTime()
             Application.DoEvents()
             ' 前回の状態復元
             If isFirstPass = False Then
@@ -235,7 +235,7 @@ Partial Public Class MainForm
             ' ========================
             For pass = 0 To fullPaths.Length - 1
                 For j = 0 To fullPaths.Length - 1 - 1
-                    If AppState.FolderCache(order(j + 1)).FileSize < AppState.FolderCache(order(j)).FileSize Then
+                    If AppState.FolderCache(order(j + 1)).Bytes < AppState.FolderCache(order(j)).Bytes Then
                         swap1 = order(j)
                         swap2 = order(j + 1)
                         order(j + 1) = swap1
@@ -248,7 +248,7 @@ Partial Public Class MainForm
                     If progressCount > progressInterval Then
                         progressCount = 0
                         AppState.SelectedPath = AppState.SelectedPath & "*"
-                        AppState.Navigator.ShowProgress()
+                        AppState.Navigator.UpdateElapsedTime()
                         Application.DoEvents()
                     End If
                     ' ---------------------
@@ -268,7 +268,7 @@ Partial Public Class MainForm
             AppState.StatusMessage = stepCount & "/" & stepTotal
             ' ===
             AppState.SelectedPath = "拡張子順並び替え"
-            AppState.Navigator.ShowProgress()
+            AppState.Navigator.UpdateElapsedTime()
             Application.DoEvents()
             ' ========================
             ' 拡張子順並び替え
@@ -295,7 +295,7 @@ Partial Public Class MainForm
                     If progressCount > progressInterval Then
                         progressCount = 0
                         AppState.SelectedPath = AppState.SelectedPath & "*"
-                        AppState.Navigator.ShowProgress()
+                        AppState.Navigator.UpdateElapsedTime()
                         Application.DoEvents()
                     End If
                     ' ---------------------
@@ -329,7 +329,7 @@ Partial Public Class MainForm
         AppState.StatusMessage = stepCount & "/" & stepTotal
         ' ===
         AppState.SelectedPath = "作成順並び替え"
-        AppState.Navigator.ShowProgress()
+        AppState.Navigator.UpdateElapsedTime()
         Application.DoEvents()
         ' ========================
         ' 作成順並び替えーフルパス作成日付順
@@ -351,7 +351,7 @@ Partial Public Class MainForm
                 If progressCount > progressInterval Then
                     progressCount = 0
                     AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.ShowProgress()
+                    AppState.Navigator.UpdateElapsedTime()
                     Application.DoEvents()
                 End If
                 ' ---------------------
@@ -371,7 +371,7 @@ Partial Public Class MainForm
         AppState.StatusMessage = stepCount & "/" & stepTotal
         ' ===
         AppState.SelectedPath = "更新順並び替え"
-        AppState.Navigator.ShowProgress()
+        AppState.Navigator.UpdateElapsedTime()
         Application.DoEvents()
         ' 前回の状態復元
         For i = 0 To fullPaths.Length - 1
@@ -397,7 +397,7 @@ Partial Public Class MainForm
                 If progressCount > progressInterval Then
                     progressCount = 0
                     AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.ShowProgress()
+                    AppState.Navigator.UpdateElapsedTime()
                     Application.DoEvents()
                 End If
                 ' ---------------------
@@ -416,7 +416,7 @@ Partial Public Class MainForm
         AppState.StatusMessage = stepCount & "/" & stepTotal
         ' ===
         AppState.SelectedPath = "階層順並び替え"
-        AppState.Navigator.ShowProgress()
+        AppState.Navigator.UpdateElapsedTime()
         Application.DoEvents()
         ' 前回の状態復元
         For i = 0 To fullPaths.Length - 1
@@ -427,7 +427,7 @@ Partial Public Class MainForm
         ' ========================
         For pass = 0 To fullPaths.Length - 1
             For j = 0 To fullPaths.Length - 1 - 1
-                If AppState.FolderCache(order(j + 1)).LinkDepth < AppState.FolderCache(order(j)).LinkDepth Then
+                If AppState.FolderCache(order(j + 1)).Rank < AppState.FolderCache(order(j)).Rank Then
                     swap1 = order(j)
                     swap2 = order(j + 1)
                     order(j + 1) = swap1
@@ -440,7 +440,7 @@ Partial Public Class MainForm
                 If progressCount > progressInterval Then
                     progressCount = 0
                     AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.ShowProgress()
+                    AppState.Navigator.UpdateElapsedTime()
                     Application.DoEvents()
                 End If
                 ' ---------------------
@@ -459,7 +459,7 @@ Partial Public Class MainForm
         AppState.StatusMessage = stepCount & "/" & stepTotal
         ' ===
         AppState.SelectedPath = "使用回数順並び替え"
-        AppState.Navigator.ShowProgress()
+        AppState.Navigator.UpdateElapsedTime()
         Application.DoEvents()
         ' 前回の状態復元
         For i = 0 To fullPaths.Length - 1
@@ -472,7 +472,7 @@ Partial Public Class MainForm
             For j = 0 To fullPaths.Length - 1 - 1
                 ' Greater-than puts the highest use count first. Ties still keep the saved
                 ' order.
-                If AppState.FolderCache(order(j + 1)).UseCount > AppState.FolderCache(order(j)).UseCount Then
+                If AppState.FolderCache(order(j + 1)).Level > AppState.FolderCache(order(j)).Level Then
                     swap1 = order(j)
                     swap2 = order(j + 1)
                     order(j + 1) = swap1
@@ -485,7 +485,7 @@ Partial Public Class MainForm
                 If progressCount > progressInterval Then
                     progressCount = 0
                     AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.ShowProgress()
+                    AppState.Navigator.UpdateElapsedTime()
                     Application.DoEvents()
                 End If
                 ' ---------------------
@@ -534,7 +534,7 @@ Partial Public Class MainForm
         ReDim useCounts(AppState.LinkItems.Length - 1)
         For i = 0 To AppState.LinkItems.Length - 1
             ' Len of Nothing is 0, so a missing path or name counts as zero characters.
-            itemLength = Len(AppState.LinkItems(i).FilePath) + Len(AppState.LinkItems(i).LinkName)
+            itemLength = Len(AppState.LinkItems(i).Name) + Len(AppState.LinkItems(i).Created)
             If maxLength < itemLength Then
                 maxLength = itemLength
             End If
@@ -545,24 +545,24 @@ Partial Public Class MainForm
         ' The value is a character count. With no links it is just the sample length.
         ScrollBarLevel.Maximum = maxLength
         For i = 0 To AppState.LinkItems.Length - 1
-            fullPaths(i) = AppState.LinkItems(i).FilePath
-            fileNames(i) = System.IO.Path.GetFileName(AppState.LinkItems(i).FilePath)
+            fullPaths(i) = AppState.LinkItems(i).Name
+            fileNames(i) = System.IO.Path.GetFileName(AppState.LinkItems(i).Name)
             ' GetExtension includes the leading dot and returns "" when there is no extension;
             ' unlike in ApplyAllSortOrders, it is not lowercased. In .NET 4.0 GetFileName and
             ' GetExtension throw ArgumentException for paths with invalid characters.
-            extensions(i) = System.IO.Path.GetExtension(AppState.LinkItems(i).FilePath)
+            extensions(i) = System.IO.Path.GetExtension(AppState.LinkItems(i).Name)
             ' FolderIndex must be a valid index into AppState.Folders. The dates and use count
             ' are taken from the owning folder, not from the link itself.
-            folderIndex = AppState.LinkItems(i).FolderIndex
-            created = AppState.Folders(folderIndex).CreatedDate
-            modified = AppState.Folders(folderIndex).ModifiedDate
+            folderIndex = AppState.LinkItems(i).Order
+            created = AppState.Folders(folderIndex).FolderOwner
+            modified = AppState.Folders(folderIndex).Group
             ' These dates are stored as given, without the century prefix that
             ' ApplyAllSortOrders adds. They are not comparable with the prefixed dates built
             ' there.
             createdDates(i) = created
             modifiedDates(i) = modified
-            depths(i) = AppState.LinkItems(i).LinkDepth
-            useCounts(i) = AppState.Folders(folderIndex).UseCount
+            depths(i) = AppState.LinkItems(i).Depth
+            useCounts(i) = AppState.Folders(folderIndex).Level
         Next
     End Sub
 End Class

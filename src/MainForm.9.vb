@@ -56,32 +56,32 @@ Partial Public Class MainForm
         For i = 0 To AppState.LinkItems.Length - 1
             Dim count As Integer
             ' FolderIndex must be a valid index into Folders for every item.
-            count = AppState.LinkItems(i).FolderIndex
-            zy(i) = AppState.Folders(count).UseCount
+            count = AppState.LinkItems(i).Order
+            zy(i) = AppState.Folders(count).Level
 
             ' ファイル名
-            ks(i) = AppState.LinkItems(i).FilePath
+            ks(i) = AppState.LinkItems(i).Name
             ' Empty keys become " " so they sort before printable text. The others are lowercased
             ' so case does not split the order.
             If ks(i) = "" Then ks(i) = " " Else ks(i) = ks(i).ToLower
 
 
             'サイト名
-            l(i) = AppState.Folders(AppState.LinkItems(i).FolderIndex).SiteName
+            l(i) = AppState.Folders(AppState.LinkItems(i).Order).Name
             If l(i) = "" Then l(i) = " " Else l(i) = l(i).ToLower
 
             ' ページ名
-            z(i) = AppState.Folders(AppState.LinkItems(i).FolderIndex).PageName
+            z(i) = AppState.Folders(AppState.LinkItems(i).Order).Path
             If z(i) = "" Then z(i) = " " Else z(i) = z(i).ToLower
 
             ' エントリー名
-            ze(i) = AppState.Folders(AppState.LinkItems(i).FolderIndex).EntryName
+            ze(i) = AppState.Folders(AppState.LinkItems(i).Order).Label
             If ze(i) = "" Then ze(i) = " " Else ze(i) = ze(i).ToLower
 
             ' 作成日から年号と日付の変換
             Dim c As String
             Dim c_year As String
-            c = AppState.LinkItems(i).CreatedDate
+            c = AppState.LinkItems(i).WorkingDir
             c_year = "20"
             ' A leading "9" is read as a 1900s year and anything else as a 2000s year. "23/12/31"
             ' becomes "2023/12/31", and 19xx keys sort before 20xx under ordinal comparison.
@@ -93,7 +93,7 @@ Partial Public Class MainForm
             ' 更新日から年号と日付の変換
             Dim u As String
             Dim u_year As String
-            u = AppState.LinkItems(i).UpdatedDate
+            u = AppState.LinkItems(i).IconPath
             u_year = "20"
             If VB.Mid(u, 1, 1) = "9" Then
                 u_year = "19"
@@ -103,7 +103,7 @@ Partial Public Class MainForm
             Dim t As String
 
             ' フォルダ名
-            t = AppState.LinkItems(i).FilePath
+            t = AppState.LinkItems(i).Name
             ' t <= "" holds only for an empty or Nothing path. kk gets the lowercase file name
             ' part, so items group by name whatever their folder.
             If t <= "" Or t = " " Then
@@ -120,7 +120,7 @@ Partial Public Class MainForm
             'メモ
             Dim m As String
             Dim mm As String
-            m = AppState.LinkItems(i).Memo
+            m = AppState.LinkItems(i).Created
             ' Empty or blank memos get "鯖", which under ordinal comparison sorts after all ASCII
             ' text, so they land near the end.
             If m = "" Or m = " " Then
@@ -145,7 +145,7 @@ Partial Public Class MainForm
 
         For i = 0 To AppState.LinkItems.Length - 1
             Dim q1 As Integer
-            q1 = VB.Len(AppState.LinkItems(i).FilePath) + VB.Len(AppState.LinkItems(i).Memo) + 4
+            q1 = VB.Len(AppState.LinkItems(i).Name) + VB.Len(AppState.LinkItems(i).Created) + 4
             If lc < q1 Then
                 lc = q1
             End If
@@ -185,7 +185,7 @@ Z1:
         p6 = p6 + 1
         AppState.StatusMessage = p6 & "/" & p7
         AppState.SelectedPath = "フォルダ順並び替え"
-        AppState.Navigator.RefreshStatus()
+        AppState.Navigator.UpdateElapsedTime()
         ' DoEvents lets the form repaint and handle input while the sorts run, so any event raised
         ' now runs before the orders are complete.
         System.Windows.Forms.Application.DoEvents()
@@ -218,7 +218,7 @@ Z1:
                 If i1 > p5 Then
                     i1 = 0
                     AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.RefreshStatus()
+                    AppState.Navigator.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
@@ -237,7 +237,7 @@ Z1:
         p6 = p6 + 1
         AppState.StatusMessage = p6 & "/" & p7
         AppState.SelectedPath = "ファイル順並び替え"
-        AppState.Navigator.RefreshStatus()
+        AppState.Navigator.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         For i = 0 To AppState.LinkItems.Length - 1
@@ -257,7 +257,7 @@ Z1:
                 If i1 > p5 Then
                     i1 = 0
                     AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.RefreshStatus()
+                    AppState.Navigator.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
@@ -273,7 +273,7 @@ Z1:
         p6 = p6 + 1
         AppState.StatusMessage = p6 & "/" & p7
         AppState.SelectedPath = "ファイルサイズ順並び替え"
-        AppState.Navigator.RefreshStatus()
+        AppState.Navigator.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         s_min = 0
@@ -282,9 +282,9 @@ Z1:
 
             For i2 = 0 To AppState.LinkItems.Length - 1 - 1
                 Dim sz1, sz2 As Integer
-                sz1 = AppState.Folders(AppState.LinkItems(ix(i2)).FolderIndex).FileSize
-                sz2 = AppState.Folders(AppState.LinkItems(ix(i2 + 1)).FolderIndex).FileSize
-                If AppState.Folders(AppState.LinkItems(ix(i2 + 1)).FolderIndex).FileSize < AppState.Folders(AppState.LinkItems(ix(i2)).FolderIndex).FileSize Then
+                sz1 = AppState.Folders(AppState.LinkItems(ix(i2)).Order).Bytes
+                sz2 = AppState.Folders(AppState.LinkItems(ix(i2 + 1)).Order).Bytes
+                If AppState.Folders(AppState.LinkItems(ix(i2 + 1)).Order).Bytes < AppState.Folders(AppState.LinkItems(ix(i2)).Order).Bytes Then
                     Dim p1 As Integer
                     p1 = ix(i2)
                     Dim p2 As Integer
@@ -297,7 +297,7 @@ Z1:
                 If i1 > p5 Then
                     i1 = 0
                     AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.RefreshStatus()
+                    AppState.Navigator.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
@@ -311,7 +311,7 @@ Z1:
         p6 = p6 + 1
         AppState.StatusMessage = p6 & "/" & p7
         AppState.SelectedPath = "拡張子順並び替え"
-        AppState.Navigator.RefreshStatus()
+        AppState.Navigator.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         For i = 0 To AppState.LinkItems.Length - 1
@@ -334,7 +334,7 @@ Z1:
                 If i1 > p5 Then
                     i1 = 0
                     AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.RefreshStatus()
+                    AppState.Navigator.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
@@ -361,7 +361,7 @@ Z1:
         p6 = p6 + 1
         AppState.StatusMessage = p6 & "/" & p7
         AppState.SelectedPath = "作成順並び替え"
-        AppState.Navigator.RefreshStatus()
+        AppState.Navigator.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         For i = 0 To AppState.LinkItems.Length - 1
@@ -381,7 +381,7 @@ Z1:
                 If i1 > p5 Then
                     i1 = 0
                     AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.RefreshStatus()
+                    AppState.Navigator.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
@@ -394,7 +394,7 @@ Z1:
         p6 = p6 + 1
         AppState.StatusMessage = p6 & "/" & p7
         AppState.SelectedPath = "更新順並び替え"
-        AppState.Navigator.RefreshStatus()
+        AppState.Navigator.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         For i = 0 To AppState.LinkItems.Length - 1
@@ -419,7 +419,7 @@ Z1:
                 If i1 > p5 Then
                     i1 = 0
                     AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.RefreshStatus()
+                    AppState.Navigator.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
@@ -433,7 +433,7 @@ Z1:
         p6 = p6 + 1
         AppState.StatusMessage = p6 & "/" & p7
         AppState.SelectedPath = "階層順並び替え"
-        AppState.Navigator.RefreshStatus()
+        AppState.Navigator.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         Dim values_max As Integer
@@ -449,7 +449,7 @@ Z1:
 
         For i = 0 To AppState.LinkItems.Length - 1
             Dim values_1 As Integer
-            values_1 = AppState.LinkItems(i).Level
+            values_1 = AppState.LinkItems(i).Depth
             If values_1 > values_max Then values_max = values_1
             If values_1 < values_min Then values_min = values_1
 
@@ -460,7 +460,7 @@ Z1:
             For i2 = 0 To AppState.LinkItems.Length - 1 - 1
                 Dim p1 As Integer
                 Dim p2 As Integer
-                If AppState.LinkItems(ix(i2 + 1)).Level < AppState.LinkItems(ix(i2)).Level Then
+                If AppState.LinkItems(ix(i2 + 1)).Depth < AppState.LinkItems(ix(i2)).Depth Then
 
                     p1 = ix(i2)
                     p2 = ix(i2 + 1)
@@ -473,7 +473,7 @@ Z1:
                 If i1 > p5 Then
                     i1 = 0
                     AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.RefreshStatus()
+                    AppState.Navigator.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
@@ -489,7 +489,7 @@ Z1:
         p6 = p6 + 1
         AppState.StatusMessage = p6 & "/" & p7
         AppState.SelectedPath = "使用回数順並び替え"
-        AppState.Navigator.RefreshStatus()
+        AppState.Navigator.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         img_max_val = 0
@@ -503,7 +503,7 @@ Z1:
 
         For i = 0 To AppState.LinkItems.Length - 1
             Dim img_values As Integer
-            img_values = AppState.Folders(AppState.LinkItems(i).FolderIndex).UseCount
+            img_values = AppState.Folders(AppState.LinkItems(i).Order).Level
             ' img_max_pos is the first item with the highest count. It stays -1 when no count is
             ' above 0, and then file, domain and folder are left unset.
             If img_values > img_max_val Then
@@ -533,7 +533,7 @@ Z1:
                 If i1 > p5 Then
                     i1 = 0
                     AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.RefreshStatus()
+                    AppState.Navigator.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
@@ -588,10 +588,10 @@ Z1:
         Dim tngc As String
 
         If img_max_pos >= 0 Then
-            file = AppState.LinkItems(img_max_pos).FilePath
+            file = AppState.LinkItems(img_max_pos).Name
             file = IO.Path.GetFileNameWithoutExtension(file)
-            domain = AppState.Folders(AppState.LinkItems(img_max_pos).FolderIndex).SiteName
-            folder = AppState.Folders(AppState.LinkItems(img_max_pos).FolderIndex).EntryName
+            domain = AppState.Folders(AppState.LinkItems(img_max_pos).Order).Name
+            folder = AppState.Folders(AppState.LinkItems(img_max_pos).Order).Label
         End If
 
 
@@ -696,7 +696,7 @@ Z1:
         p6 = p6 + 1
         AppState.StatusMessage = p6 & "/" & p7
         AppState.SelectedPath = "リンク先フォルダ順並び替え"
-        AppState.Navigator.RefreshStatus()
+        AppState.Navigator.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         For i = 0 To AppState.LinkItems.Length - 1
@@ -706,8 +706,8 @@ Z1:
         For i = 0 To AppState.LinkItems.Length - 1
             For i2 = 0 To AppState.LinkItems.Length - 1 - 1
                 Dim asgw1, asgw2 As Integer
-                asgw1 = AppState.LinkItems(ix(i2)).FolderIndex
-                asgw2 = AppState.LinkItems(ix(i2 + 1)).FolderIndex
+                asgw1 = AppState.LinkItems(ix(i2)).Order
+                asgw2 = AppState.LinkItems(ix(i2 + 1)).Order
                 If String.CompareOrdinal(z(ix(i2 + 1)), z(ix(i2))) < 0 Then
                     Dim p1 As Integer
                     p1 = ix(i2)
@@ -722,7 +722,7 @@ Z1:
                 If i1 > p5 Then
                     i1 = 0
                     AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.RefreshStatus()
+                    AppState.Navigator.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
@@ -737,7 +737,7 @@ Z1:
         p6 = p6 + 1
         AppState.StatusMessage = p6 & "/" & p7
         AppState.SelectedPath = "短切順並び替え"
-        AppState.Navigator.RefreshStatus()
+        AppState.Navigator.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         For i = 0 To AppState.LinkItems.Length - 1
@@ -760,7 +760,7 @@ Z1:
                 If i1 > p5 Then
                     i1 = 0
                     AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.RefreshStatus()
+                    AppState.Navigator.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
@@ -775,7 +775,7 @@ Z1:
         p6 = p6 + 1
         AppState.StatusMessage = p6 & "/" & p7
         AppState.SelectedPath = "オプション順並び替え"
-        AppState.Navigator.RefreshStatus()
+        AppState.Navigator.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         For i = 0 To AppState.LinkItems.Length - 1
@@ -798,7 +798,7 @@ Z1:
                 If i1 > p5 Then
                     i1 = 0
                     AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.RefreshStatus()
+                    AppState.Navigator.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
@@ -813,14 +813,14 @@ Z1:
         p6 = p6 + 1
         AppState.StatusMessage = p6 & "/" & p7
         AppState.SelectedPath = "短切キー順並び替え"
-        AppState.Navigator.RefreshStatus()
+        AppState.Navigator.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         Dim mm1 As String()
         ReDim mm1(AppState.LinkItems.Length - 1)
 
         For i = 0 To AppState.LinkItems.Length - 1
-            mm1(i) = AppState.LinkItems(i).ShortcutKey
+            mm1(i) = AppState.LinkItems(i).Owner
             ' Empty shortcut keys get "z". Others get their last character in front, so "Ctrl+A"
             ' becomes "ACtrl+A" and keys group by their final character first.
             If mm1(i) = "" Then
@@ -846,7 +846,7 @@ Z1:
                 If i1 > p5 Then
                     i1 = 0
                     AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.RefreshStatus()
+                    AppState.Navigator.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next

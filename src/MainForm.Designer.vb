@@ -396,7 +396,7 @@ Partial Class MainForm
         'ContextMenuMain
         '
         Me.ContextMenuMain.Font = New System.Drawing.Font("メイリオ", 15.0!)
-        Me.ContextMenuMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuFile, Me.MenuExit, Me.MenuOpen, Me.MenuSaveAs})
+        Me.ContextMenuMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuFile, Me.MenuExit, Me.MenuOpen, Me.MenuSaveAs, Me.MenuRecent})
         Me.ContextMenuMain.Name = "ContextMenuStrip1"
         Me.ContextMenuMain.Size = New System.Drawing.Size(367, 140)
         '

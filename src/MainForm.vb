@@ -43,7 +43,6 @@ Partial Public Class MainForm
     Friend WithEvents _linkFileDetailsMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _linkOpenFileMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _separator3 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _menuItem10 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _addCandidateMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _removeCandidateMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _checkAllNoLinkMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -30,6 +30,7 @@ Partial Class ProgressForm
         Me.MessageLabel = New System.Windows.Forms.Label
         Me.CloseButton = New System.Windows.Forms.Button
         Me.TimeLabel = New System.Windows.Forms.Label
+        Me.ProgressPicture = New System.Windows.Forms.PictureBox
         Me.SuspendLayout()
         '
         'TimerP
@@ -65,12 +66,21 @@ Partial Class ProgressForm
         Me.TimeLabel.TabIndex = 2
         Me.TimeLabel.Text = "Label2"
         '
+        'ProgressPicture
+        '
+        Me.ProgressPicture.Location = New System.Drawing.Point(64, 72)
+        Me.ProgressPicture.Name = "ProgressPicture"
+        Me.ProgressPicture.Size = New System.Drawing.Size(176, 16)
+        Me.ProgressPicture.TabIndex = 3
+        Me.ProgressPicture.TabStop = False
+        '
         'FormPrint
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(353, 89)
         Me.ControlBox = False
+        Me.Controls.Add(Me.ProgressPicture)
         Me.Controls.Add(Me.TimeLabel)
         Me.Controls.Add(Me.CloseButton)
         Me.Controls.Add(Me.MessageLabel)
@@ -89,5 +99,6 @@ Partial Class ProgressForm
     Friend WithEvents MessageLabel As System.Windows.Forms.Label
     Friend WithEvents CloseButton As System.Windows.Forms.Button
     Friend WithEvents TimeLabel As System.Windows.Forms.Label
+    Friend WithEvents ProgressPicture As System.Windows.Forms.PictureBox
 
 End Class

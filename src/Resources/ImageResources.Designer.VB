@@ -99,5 +99,14 @@ End Property
             Return CType(temp,System.Drawing.Bitmap)
         End Get
     End Property
+    '''<summary>
+    '''  コンピュータ のプロパティに類似したローカライズされていないリソースを検索します。
+    '''</summary>
+    Friend ReadOnly Property ComputerIcon() As System.Drawing.Bitmap
+        Get
+            Dim temp As Object = ResourceManager.GetObject("コンピュータ", resourceCulture)
+            Return CType(temp,System.Drawing.Bitmap)
+        End Get
+    End Property
 End Module
 End Namespace
