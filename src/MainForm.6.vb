@@ -237,14 +237,15 @@ labelI:
         Dim a7 As Integer
         a7 = Len(startstr2)
         ' Only paths strictly longer than the start-menu folder are prefix-tested. This keeps Mid
-        ' within range and excludes the folder itself.
-        If a6 < a7 Then
+        ' within range and excludes the folder itself. A folder the system doesn't have (an empty
+        ' path, as on Mono) would be a prefix of every path, so it tests nothing.
+        If 0 < a6 And a6 < a7 Then
             b = Mid(startstr2, 1, a6)
             If b = startmenutemp Then
                 AppState.LinkItems(index).IsExpanded = True
             End If
         End If
-        If a5 < a7 Then
+        If 0 < a5 And a5 < a7 Then
             b = Mid(startstr2, 1, a5)
             If b = starupstr1 Then
                 AppState.LinkItems(index).IsExpanded = True
