@@ -684,6 +684,54 @@ SCROLL2:
         OptionCheckBox10.BackColor = Control.DefaultBackColor
         OptionCheckBox10.Refresh()
     End Sub
+    Private Sub ApplyScrollSpeed(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimerRefresh.Tick
+        ' Each tick moves every list by its speed in pixels, within the range the thumb drags use,
+        ' and every fourth tick takes one off each speed. A list that reaches an end stops there.
+        Static tickCount As Integer = 0
+        tickCount = tickCount + 1
+
+        If AppState.Height <> 0 Then 'リンク一覧
+            AppState.Width = AppState.Width + AppState.Height
+            If tickCount Mod 4 = 0 Then AppState.Height = AppState.Height - Math.Sign(AppState.Height)
+            If AppState.Width > (AppState.LinkItems.Length - 3) * AppState.MaxVisibleRows Then
+                AppState.Width = (AppState.LinkItems.Length - 3) * AppState.MaxVisibleRows
+                AppState.Height = 0
+            End If
+            If AppState.Width < 0 Then
+                AppState.Width = 0
+                AppState.Height = 0
+            End If
+            PictureBoxPreview.Refresh()
+        End If
+
+        If AppState.WarningCount <> 0 Then 'リンク先一覧
+            AppState.ErrorCount = AppState.ErrorCount + AppState.WarningCount
+            If tickCount Mod 4 = 0 Then AppState.WarningCount = AppState.WarningCount - Math.Sign(AppState.WarningCount)
+            If AppState.ErrorCount > (AppState.Folders.Length - 3) * AppState.ItemsPerPage Then
+                AppState.ErrorCount = (AppState.Folders.Length - 3) * AppState.ItemsPerPage
+                AppState.WarningCount = 0
+            End If
+            If AppState.ErrorCount < 0 Then
+                AppState.ErrorCount = 0
+                AppState.WarningCount = 0
+            End If
+            PictureBoxCanvas.Refresh()
+        End If
+
+        If AppState.Offset <> 0 Then 'アイコン一覧
+            AppState.Total = AppState.Total + AppState.Offset
+            If tickCount Mod 4 = 0 Then AppState.Offset = AppState.Offset - Math.Sign(AppState.Offset)
+            If AppState.Total > (AppState.FolderCache.Length - 3) * AppState.ItemsPerPage Then
+                AppState.Total = (AppState.FolderCache.Length - 3) * AppState.ItemsPerPage
+                AppState.Offset = 0
+            End If
+            If AppState.Total < 0 Then
+                AppState.Total = 0
+                AppState.Offset = 0
+            End If
+            ImageBox02.Refresh()
+        End If
+    End Sub
     Private Sub OnHorizontalScrolled(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles ScrollBarZoom.Scroll
         '___ランキングによる移動量設定再描画
         AppState.Version = ScrollBarZoom.Value

@@ -1,0 +1,22 @@
+<TestFixture>
+Public Class ScrollTickTests
+
+    <Test>
+    Public Sub TimerTickMovesTheLinkListByItsSpeedAndSlowsIt()
+        Dim form As MainForm = App.My.MyProject.Forms.MainForm
+        ReDim AppState.LinkItems(39)
+        AppState.Width = 0
+        AppState.Height = 10
+
+        ' Timer.OnTick raises Tick, so this runs whatever handler the program binds to it.
+        Dim onTick = GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For i = 1 To 4
+            onTick.Invoke(form.TimerRefresh, {EventArgs.Empty})
+        Next
+
+        Assert.Greater(AppState.Width, 0)
+        Assert.Less(AppState.Height, 10)
+        AppState.Height = 0
+    End Sub
+
+End Class
