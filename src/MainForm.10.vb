@@ -278,7 +278,7 @@ Partial Public Class MainForm
 
             If Math.Abs(AppState.WarningCount) > 10 Then
 
-                AppState.WarningCount = 10
+                AppState.WarningCount = 10 * Math.Sign(AppState.WarningCount)
 
             End If
 

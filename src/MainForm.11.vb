@@ -722,7 +722,7 @@ SrinkFont10:
             End If
 
             If Math.Abs(AppState.Height) > 10 Then
-                AppState.Height = 10
+                AppState.Height = 10 * Math.Sign(AppState.Height)
             End If
 
         End If

@@ -689,48 +689,23 @@ SCROLL2:
         ' and every fourth tick takes one off each speed. A list that reaches an end stops there.
         Static tickCount As Integer = 0
         tickCount = tickCount + 1
-
-        If AppState.Height <> 0 Then 'リンク一覧
-            AppState.Width = AppState.Width + AppState.Height
-            If tickCount Mod 4 = 0 Then AppState.Height = AppState.Height - Math.Sign(AppState.Height)
-            If AppState.Width > (AppState.LinkItems.Length - 3) * AppState.MaxVisibleRows Then
-                AppState.Width = (AppState.LinkItems.Length - 3) * AppState.MaxVisibleRows
-                AppState.Height = 0
-            End If
-            If AppState.Width < 0 Then
-                AppState.Width = 0
-                AppState.Height = 0
-            End If
-            PictureBoxPreview.Refresh()
+        CoastList(AppState.Width, AppState.Height, AppState.LinkItems, AppState.MaxVisibleRows, PictureBoxPreview, tickCount) 'リンク一覧
+        CoastList(AppState.ErrorCount, AppState.WarningCount, AppState.Folders, AppState.ItemsPerPage, PictureBoxCanvas, tickCount) 'リンク先一覧
+        CoastList(AppState.Total, AppState.Offset, AppState.FolderCache, AppState.ItemsPerPage, ImageBox02, tickCount) 'アイコン一覧
+    End Sub
+    Private Sub CoastList(ByRef position As Integer, ByRef speed As Integer, ByVal items As Array, ByVal rowHeight As Integer, ByVal box As Control, ByVal tickCount As Integer)
+        If speed = 0 Then Exit Sub
+        position = position + speed
+        If tickCount Mod 4 = 0 Then speed = speed - Math.Sign(speed)
+        If position > (items.Length - 3) * rowHeight Then
+            position = (items.Length - 3) * rowHeight
+            speed = 0
         End If
-
-        If AppState.WarningCount <> 0 Then 'リンク先一覧
-            AppState.ErrorCount = AppState.ErrorCount + AppState.WarningCount
-            If tickCount Mod 4 = 0 Then AppState.WarningCount = AppState.WarningCount - Math.Sign(AppState.WarningCount)
-            If AppState.ErrorCount > (AppState.Folders.Length - 3) * AppState.ItemsPerPage Then
-                AppState.ErrorCount = (AppState.Folders.Length - 3) * AppState.ItemsPerPage
-                AppState.WarningCount = 0
-            End If
-            If AppState.ErrorCount < 0 Then
-                AppState.ErrorCount = 0
-                AppState.WarningCount = 0
-            End If
-            PictureBoxCanvas.Refresh()
+        If position < 0 Then
+            position = 0
+            speed = 0
         End If
-
-        If AppState.Offset <> 0 Then 'アイコン一覧
-            AppState.Total = AppState.Total + AppState.Offset
-            If tickCount Mod 4 = 0 Then AppState.Offset = AppState.Offset - Math.Sign(AppState.Offset)
-            If AppState.Total > (AppState.FolderCache.Length - 3) * AppState.ItemsPerPage Then
-                AppState.Total = (AppState.FolderCache.Length - 3) * AppState.ItemsPerPage
-                AppState.Offset = 0
-            End If
-            If AppState.Total < 0 Then
-                AppState.Total = 0
-                AppState.Offset = 0
-            End If
-            ImageBox02.Refresh()
-        End If
+        box.Refresh()
     End Sub
     Private Sub OnHorizontalScrolled(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles ScrollBarZoom.Scroll
         '___ランキングによる移動量設定再描画

@@ -481,7 +481,7 @@ GETEND:
             End If
 
             '■Scroll速度制限
-            If Math.Abs(AppState.Offset) > 10 Then AppState.Offset = 10
+            If Math.Abs(AppState.Offset) > 10 Then AppState.Offset = 10 * Math.Sign(AppState.Offset)
 
         End If
 
