@@ -1,0 +1,158 @@
+Imports System.Reflection
+
+' One scan of a folder of shortcuts, run the way the start (MainForm.4.vb InitializeForm) runs it,
+' and read the way the lists and the edit window read it. The scan keeps state of its own in the
+' form (FindOrAddPath's Static table), so the fixture scans once and its tests only read.
+<TestFixture>
+Public Class ScanTests
+
+    Private _folder As String
+    Private _targets As String
+    Private _scan As String
+
+    Private ReadOnly Property Form As MainForm
+        Get
+            Return App.My.MyProject.Forms.MainForm
+        End Get
+    End Property
+
+    Private Sub RunPrivate(name As String)
+        GetType(MainForm).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Form, Nothing)
+    End Sub
+
+    Private Sub WriteLink(link As String, target As String, updated As Date)
+        Form.WriteShortcut(link, target, "")
+        File.SetLastWriteTime(link, updated)
+    End Sub
+
+    <OneTimeSetUp>
+    Public Sub Scan()
+        _folder = Path.Combine(Path.GetTempPath(), "linktests-" & Guid.NewGuid().ToString("N"))
+        _targets = Path.Combine(_folder, "targets")
+        _scan = Path.Combine(_folder, "scan")
+        Directory.CreateDirectory(_targets)
+        Directory.CreateDirectory(Path.Combine(_scan, "sub"))
+        File.WriteAllText(Path.Combine(_targets, "zz.txt"), "0123456789")
+        File.WriteAllBytes(Path.Combine(_targets, "aa.dat"), New Byte(1199) {})
+        File.WriteAllText(Path.Combine(_scan, "readme.txt"), "not a shortcut")
+
+        AppState.Filter = "-x" : AppState.Category = "note" : AppState.Owner = "Ctrl+Alt+K"
+        AppState.Revision = 3 : AppState.Status = _targets
+        Form.WriteShortcut(Path.Combine(_scan, "alpha.lnk"), Path.Combine(_targets, "zz.txt"), Path.Combine(_targets, "aa.dat") & ",2")
+        File.SetLastWriteTime(Path.Combine(_scan, "alpha.lnk"), New Date(2003, 1, 1))
+        AppState.Filter = "" : AppState.Category = "" : AppState.Owner = "" : AppState.Revision = 1 : AppState.Status = ""
+        WriteLink(Path.Combine(_scan, "epsilon.lnk"), Path.Combine(_targets, "zz.txt"), New Date(2010, 1, 1))
+        WriteLink(Path.Combine(_scan, "sub", "beta.lnk"), Path.Combine(_targets, "aa.dat"), New Date(2015, 1, 1))
+        WriteLink(Path.Combine(_scan, "gamma.lnk"), _targets, New Date(1999, 5, 1))
+        WriteLink(Path.Combine(_scan, "delta.lnk"), Path.Combine(_targets, "missing.exe"), New Date(2020, 1, 1))
+        WriteLink(Path.Combine(_scan, "コントロール パネル.lnk"), "", New Date(2022, 1, 1))
+
+        ' The folder dialog's answer; the folder is chosen twice, as nested special folders can be.
+        AppState.IncludedFolders = {_scan, _scan}
+        RunPrivate("CreateMarkImages")
+        RunPrivate("StartScan")
+        RunPrivate("RemoveDuplicateLinks")
+        RunPrivate("ResolveLinks")
+        RunPrivate("InitializeEntries")
+        Form.SortFiles()
+        Form.SortLinks()
+    End Sub
+
+    <OneTimeTearDown>
+    Public Sub RemoveFolder()
+        AppState.Navigator.Hide()
+        Directory.Delete(_folder, True)
+    End Sub
+
+    Private Function Link(fileName As String) As AppState.LinkItem
+        For Each item As AppState.LinkItem In AppState.LinkItems
+            If Path.GetFileName(item.Name) = fileName Then Return item
+        Next
+        Assert.Fail("no scanned shortcut " & fileName)
+        Return Nothing
+    End Function
+
+    ' Every .lnk under the folder, subfolders included, once each; the list row and the edit
+    ' window find the shortcut's values, and the target list the target's, under these names.
+    <Test>
+    Public Sub ScanReadsEveryShortcutOnceWithItsValuesAndTarget()
+        Assert.AreEqual(6, AppState.LinkItems.Length)
+        Assert.AreEqual(Path.Combine(_scan, "sub", "beta.lnk"), Link("beta.lnk").Name)
+
+        Dim alpha As AppState.LinkItem = Link("alpha.lnk")
+        Assert.AreEqual(Path.Combine(_scan, "alpha.lnk"), alpha.Name)
+        Assert.AreEqual(Path.Combine(_targets, "zz.txt"), alpha.Target)
+        Assert.AreEqual("-x", alpha.Created)
+        Assert.AreEqual("note", alpha.Modified)
+        Assert.AreEqual(_targets, alpha.Accessed)
+        Assert.AreEqual("Ctrl+Alt+K", alpha.Owner)
+        Assert.AreEqual(3, alpha.Size)
+        Assert.AreEqual(Path.Combine(_targets, "aa.dat") & ",2", alpha.Attributes)
+
+        Dim target As AppState.FolderItem = AppState.Folders(alpha.Order)
+        Assert.AreEqual(Path.Combine(_targets, "zz.txt"), target.Path)
+        Assert.AreEqual("zz", target.Name)
+        Assert.AreEqual(".txt", target.Label)
+        Assert.AreEqual(2, target.Level)
+        Assert.AreEqual(10, target.Bytes)
+        Assert.AreEqual("10B", target.Extension)
+        Assert.IsTrue(target.IsRoot)
+        Assert.IsFalse(target.IsFolderReadOnly)
+        Assert.AreEqual(alpha.Order, Link("epsilon.lnk").Order)
+    End Sub
+
+    ' The target list tells a folder and a missing target from a file.
+    <Test>
+    Public Sub TargetListMarksFolderAndMissingTargets()
+        Dim folder As AppState.FolderItem = AppState.Folders(Link("gamma.lnk").Order)
+        Assert.AreEqual(_targets, folder.Path)
+        Assert.IsTrue(folder.IsRoot)
+        Assert.IsTrue(folder.IsFolderReadOnly)
+        Assert.AreEqual("Dir", folder.Extension)
+
+        Dim missing As AppState.FolderItem = AppState.Folders(Link("delta.lnk").Order)
+        Assert.IsFalse(missing.IsRoot)
+        Assert.AreEqual(-1, missing.Bytes)
+        Assert.AreEqual(" - ", missing.Extension)
+    End Sub
+
+    ' A shortcut whose target cannot be read is named after the shell place its name starts with.
+    <Test>
+    Public Sub UnreadableTargetNamedAfterControlPanelBecomesThatSpecialPlace()
+        Dim item As AppState.LinkItem = Link("コントロール パネル.lnk")
+        Assert.AreEqual("コントロール パネル", item.Target)
+        Assert.AreEqual("###", item.Arguments)
+        Dim place As AppState.FolderItem = AppState.Folders(item.Order)
+        Assert.AreEqual("###", place.Label)
+        Assert.IsTrue(place.IsSystem)
+    End Sub
+
+    Private Function LinkRows(mode As Integer) As String()
+        AppState.ItemCount = mode
+        Dim rows(AppState.LinkItems.Length - 1) As String
+        For row As Integer = 0 To rows.Length - 1
+            rows(row) = Path.GetFileName(AppState.LinkItems(Form.GetSortValue(row)).Name)
+        Next
+        Return rows
+    End Function
+
+    ' Mode 8 orders by shortcut name; mode 3 by the shortcut's update time, where a two-digit
+    ' year "99" is 1999 and so comes before the 2000s.
+    <Test>
+    Public Sub LinkListSortsByShortcutNameAndByUpdateTime()
+        Assert.AreEqual({"alpha.lnk", "beta.lnk", "delta.lnk", "epsilon.lnk", "gamma.lnk", "コントロール パネル.lnk"}, LinkRows(8))
+        Assert.AreEqual({"gamma.lnk", "alpha.lnk", "epsilon.lnk", "beta.lnk", "delta.lnk", "コントロール パネル.lnk"}, LinkRows(3))
+    End Sub
+
+    ' Mode 9 of the target list orders by size: missing places (-1), the folder (0), then files.
+    <Test>
+    Public Sub TargetListSortsBySize()
+        AppState.SelectedIndex = 9
+        Dim sizes(AppState.Folders.Length - 1) As Long
+        For row As Integer = 0 To sizes.Length - 1
+            sizes(row) = AppState.Folders(Form.GetItemValue(row)).Bytes
+        Next
+        Assert.AreEqual(New Long() {-1, -1, 0, 10, 1200}, sizes)
+    End Sub
+
+End Class
