@@ -1,9 +1,5 @@
 ' Stands in for the separate viewer ファイル詳細情報表示.exe that the program starts with one quoted
 ' path: it shows that path's details (read by the Interop.Shell32 stand-in) in a message box.
-Imports System.IO
-Imports System.Reflection
-Imports System.Runtime.CompilerServices
-Imports Microsoft.VisualBasic
 
 Module Program
     Sub Main(ByVal args As String())

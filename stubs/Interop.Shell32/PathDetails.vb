@@ -1,6 +1,5 @@
 ' Stands in for the Windows Shell32 interop library (Interop.Shell32.DLL): instead of asking the
 ' Windows shell through COM, it reads a file's or folder's details with System.IO.
-Imports System.IO
 
 Public NotInheritable Class PathDetails
     Private Sub New()
