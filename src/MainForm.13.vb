@@ -692,6 +692,27 @@ SCROLL2:
         CoastList(AppState.Width, AppState.Height, AppState.LinkItems, AppState.MaxVisibleRows, PictureBoxPreview, tickCount) 'リンク一覧
         CoastList(AppState.ErrorCount, AppState.WarningCount, AppState.Folders, AppState.ItemsPerPage, PictureBoxCanvas, tickCount) 'リンク先一覧
         CoastList(AppState.Total, AppState.Offset, AppState.FolderCache, AppState.ItemsPerPage, ImageBox02, tickCount) 'アイコン一覧
+        ' The strips' handlers put a panel at its start and set state 1 (slide in) or 3 (slide out).
+        SlidePanel(AppState.MaxDepth, PanelMain, True, LabelInfo.Left - PanelMain.Width, LabelInfo.Left + LabelInfo.Width)
+        SlidePanel(AppState.RetryCount, PanelDetails, True, InfoLabel.Left - PanelDetails.Width, InfoLabel.Left + InfoLabel.Width)
+        SlidePanel(AppState.Timeout, ContentPanel02, False, LabelHeader.Top + LabelHeader.Height, LabelHeader.Top - ContentPanel02.Height)
+    End Sub
+    ''' <summary>
+    ''' Moves a sliding panel one step: in state 1 toward where it is shown, in state 3 toward where
+    ''' it rests hidden. At the end the state is 2 (shown) or 0 (hidden), which the strips wait for.
+    ''' </summary>
+    Private Sub SlidePanel(ByRef state As Integer, ByVal panel As Control, ByVal sideways As Boolean, ByVal shown As Integer, ByVal hidden As Integer)
+        If state <> 1 And state <> 3 Then Exit Sub
+        Dim goal As Integer = If(state = 1, shown, hidden)
+        Dim position As Integer = If(sideways, panel.Left, panel.Top)
+        Dim stepSize As Integer = Math.Max(Math.Abs(shown - hidden) \ 8, 1)
+        If Math.Abs(goal - position) <= stepSize Then
+            position = goal
+            state = If(state = 1, 2, 0)
+        Else
+            position = position + stepSize * Math.Sign(goal - position)
+        End If
+        If sideways Then panel.Left = position Else panel.Top = position
     End Sub
     Private Sub CoastList(ByRef position As Integer, ByRef speed As Integer, ByVal items As Array, ByVal rowHeight As Integer, ByVal box As Control, ByVal tickCount As Integer)
         If speed = 0 Then Exit Sub

@@ -19,4 +19,26 @@ Public Class ScrollTickTests
         AppState.Height = 0
     End Sub
 
+    <Test>
+    Public Sub ClickOnTheStripSlidesItsPanelInOverTicksAndOutAgain()
+        Dim form As MainForm = App.My.MyProject.Forms.MainForm
+        Dim onClick = GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim onTick = GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        AppState.MaxDepth = 0
+
+        onClick.Invoke(form.LabelInfo, {EventArgs.Empty})
+        For i = 1 To 10
+            onTick.Invoke(form.TimerRefresh, {EventArgs.Empty})
+        Next
+        Assert.AreEqual(2, AppState.MaxDepth)
+        Assert.AreEqual(form.LabelInfo.Left - form.PanelMain.Width, form.PanelMain.Left)
+
+        onClick.Invoke(form.LabelInfo, {EventArgs.Empty})
+        For i = 1 To 10
+            onTick.Invoke(form.TimerRefresh, {EventArgs.Empty})
+        Next
+        Assert.AreEqual(0, AppState.MaxDepth)
+        Assert.AreEqual(form.LabelInfo.Left + form.LabelInfo.Width, form.PanelMain.Left)
+    End Sub
+
 End Class
