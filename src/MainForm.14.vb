@@ -857,10 +857,11 @@ Partial Public Class MainForm
         AppState.Navigator.Show()
         AppState.Navigator.CenterOnScreen()
 
-        ' Shifts every later entry down one place over the removed one; the last slot is then a
-        ' duplicate that the ReDim below drops.
+        ' Shifts every later entry, and its path that ProcessEntry reads by the same index, down one
+        ' place over the removed one; the last slot is then a duplicate that the ReDim below drops.
         For rvi = AppState.Top To AppState.LinkItems.Length - 2
             AppState.LinkItems(rvi) = AppState.LinkItems(rvi + 1)
+            _entryPaths(rvi) = _entryPaths(rvi + 1)
         Next
         _linkCount = _linkCount - 1
         ' Overwrites the line above: the new upper bound is the old length minus two, e.g. 5

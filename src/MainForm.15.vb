@@ -92,6 +92,7 @@ Partial Public Class MainForm
                 ' tail slots are cut off by the ReDim Preserve below.
                 For shiftIndex = itemIndex To AppState.LinkItems.Length - 2
                     AppState.LinkItems(shiftIndex) = AppState.LinkItems(shiftIndex + 1)
+                    _entryPaths(shiftIndex) = _entryPaths(shiftIndex + 1)
                 Next
                 _linkCount = _linkCount - 1
                 removedCount = removedCount + 1
