@@ -1303,8 +1303,8 @@ Public Class LinkInfoForm
             Dim hani As Integer
             hani = My.Forms.MainForm.CountPathSeparators(アイコン)
 
-            ' CountPathSeparators results (the number of "\" in the icon path) of 2 or below reject
-            ' the icon.
+            ' CountPathSeparators results (the number of path separators in the icon path) of 2 or
+            ' below reject the icon.
             If hani <= 2 Then
                 'ボタンFalseにする
                 OverwriteShortcutButton.Enabled = False

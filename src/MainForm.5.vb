@@ -337,7 +337,7 @@ yugen:
         Dim q As Integer
         q = 0
         For fpc = 1 To Len(f)
-            If Mid(f, fpc, 1) = "\" Then q = q + 1
+            If Mid(f, fpc, 1) = "\" Or Mid(f, fpc, 1) = Path.DirectorySeparatorChar Then q = q + 1
         Next
         Return q
     End Function

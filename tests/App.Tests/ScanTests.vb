@@ -16,8 +16,21 @@ Public Class ScanTests
         End Get
     End Property
 
-    Private Sub RunPrivate(name As String)
-        GetType(MainForm).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Form, Nothing)
+    Friend Shared Sub RunPrivate(form As MainForm, ParamArray names As String())
+        For Each name As String In names
+            GetType(MainForm).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, Nothing)
+        Next
+    End Sub
+
+    ' The start's scan of the folders the folder dialog gives (MainForm.4.vb InitializeForm).
+    Friend Shared Sub ScanAsTheStartDoes(ParamArray folders As String())
+        Dim form As MainForm = App.My.MyProject.Forms.MainForm
+        AppState.IncludedFolders = folders
+        RunPrivate(form, "CreateMarkImages", "StartScan", "RemoveDuplicateLinks", "ResolveLinks", "InitializeEntries")
+        form.SortFiles()
+        form.SortLinks()
+        ' The start ends by letting the search inputs' change handlers run.
+        GetType(MainForm).GetField("_isAnimated", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(form, False)
     End Sub
 
     Private Sub WriteLink(link As String, target As String, updated As Date)
@@ -47,15 +60,8 @@ Public Class ScanTests
         WriteLink(Path.Combine(_scan, "delta.lnk"), Path.Combine(_targets, "missing.exe"), New Date(2020, 1, 1))
         WriteLink(Path.Combine(_scan, "コントロール パネル.lnk"), "", New Date(2022, 1, 1))
 
-        ' The folder dialog's answer; the folder is chosen twice, as nested special folders can be.
-        AppState.IncludedFolders = {_scan, _scan}
-        RunPrivate("CreateMarkImages")
-        RunPrivate("StartScan")
-        RunPrivate("RemoveDuplicateLinks")
-        RunPrivate("ResolveLinks")
-        RunPrivate("InitializeEntries")
-        Form.SortFiles()
-        Form.SortLinks()
+        ' The folder is chosen twice, as nested special folders can be.
+        ScanAsTheStartDoes(_scan, _scan)
     End Sub
 
     <OneTimeTearDown>
@@ -64,13 +70,21 @@ Public Class ScanTests
         Directory.Delete(_folder, True)
     End Sub
 
-    Private Function Link(fileName As String) As AppState.LinkItem
-        For Each item As AppState.LinkItem In AppState.LinkItems
-            If Path.GetFileName(item.Name) = fileName Then Return item
+    Private Function LinkIndex(fileName As String) As Integer
+        For index As Integer = 0 To AppState.LinkItems.Length - 1
+            If Path.GetFileName(AppState.LinkItems(index).Name) = fileName Then Return index
         Next
         Assert.Fail("no scanned shortcut " & fileName)
-        Return Nothing
+        Return -1
     End Function
+
+    Private Function Link(fileName As String) As AppState.LinkItem
+        Return AppState.LinkItems(LinkIndex(fileName))
+    End Function
+
+    Private Sub Click(control As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(control, {EventArgs.Empty})
+    End Sub
 
     ' Every .lnk under the folder, subfolders included, once each; the list row and the edit
     ' window find the shortcut's values, and the target list the target's, under these names.
@@ -142,6 +156,14 @@ Public Class ScanTests
     Public Sub LinkListSortsByShortcutNameAndByUpdateTime()
         Assert.AreEqual({"alpha.lnk", "beta.lnk", "delta.lnk", "epsilon.lnk", "gamma.lnk", "コントロール パネル.lnk"}, LinkRows(8))
         Assert.AreEqual({"gamma.lnk", "alpha.lnk", "epsilon.lnk", "beta.lnk", "delta.lnk", "コントロール パネル.lnk"}, LinkRows(3))
+    End Sub
+
+    ' 階層: a shortcut one folder further down is one level deeper, and mode 5 orders by level.
+    <Test>
+    Public Sub LinkListSortsByDepth()
+        Assert.AreEqual(Link("alpha.lnk").Depth + 1, Link("beta.lnk").Depth)
+        Dim rows As String() = LinkRows(5)
+        Assert.AreEqual("beta.lnk", rows(rows.Length - 1))
     End Sub
 
     ' Mode 9 of the target list orders by size: missing places (-1), the folder (0), then files.
