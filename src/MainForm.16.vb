@@ -203,7 +203,7 @@ Partial Public Class MainForm
         Dim M As Integer = CInt(Val(Mid(MRD, 4, 2)))
 
         MRD = AppState.LinkItems(AppState.Top).IconPath
-        Dim H As Integer = CInt(Val(Mid(MRD, 1, 2)))
+        Dim H As Integer = CInt(Val(Mid(MRD, 1, 2)) + 2000)
         Dim N As Integer = CInt(Val(Mid(MRD, 4, 2)))
 
         Dim Str3 As String = AppState.LinkItems(AppState.Top).Created

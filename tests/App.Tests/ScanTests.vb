@@ -166,6 +166,21 @@ Public Class ScanTests
         Assert.AreEqual("beta.lnk", rows(rows.Length - 1))
     End Sub
 
+    ' 選択行から もらう fills the search inputs from the chosen shortcut, and 次を検索 on its update
+    ' year and month then goes to that shortcut.
+    <Test>
+    Public Sub SearchTakesTheChosenShortcutsUpdateDateAndFindsIt()
+        Form.SelectionComboBox01.SelectedItem = "更新日時"
+        AppState.Top = LinkIndex("beta.lnk")
+        Click(Form.ActionButton04)
+        Assert.AreEqual(2015, Form.NumberInput07.Value)
+        Assert.AreEqual(1, Form.NumberInput08.Value)
+
+        AppState.Top = LinkIndex("alpha.lnk")
+        Click(Form.ActionButton03)
+        Assert.AreEqual(LinkIndex("beta.lnk"), AppState.Top)
+    End Sub
+
     ' Mode 9 of the target list orders by size: missing places (-1), the folder (0), then files.
     <Test>
     Public Sub TargetListSortsBySize()
