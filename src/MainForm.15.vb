@@ -391,6 +391,7 @@ Partial Public Class MainForm
                 AppState.LinkItems(index).IsSelected = True
             End If
         Next
+        UpdateShortcutCountLabel()
         SelectMatchingItem()
     End Sub
 
@@ -402,6 +403,7 @@ Partial Public Class MainForm
                 AppState.LinkItems(index).IsSelected = False
             End If
         Next
+        UpdateShortcutCountLabel()
         SelectMatchingItem()
     End Sub
     ''' <summary>

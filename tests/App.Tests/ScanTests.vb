@@ -181,6 +181,17 @@ Public Class ScanTests
         Assert.AreEqual(LinkIndex("beta.lnk"), AppState.Top)
     End Sub
 
+    ' The target menu's ここを指すもの全部を 削除候補に追加 marks both shortcuts of zz.txt in the count,
+    ' which the link menu's delete reads; 除外 takes them out again.
+    <Test>
+    Public Sub TargetMenuMarksAndUnmarksItsShortcutsInTheCount()
+        AppState.MissCount = Link("alpha.lnk").Order
+        Form.MenuExport.PerformClick()
+        StringAssert.EndsWith("✓選択 2", Form.TitleLabel02.Text)
+        Form.MenuImport.PerformClick()
+        StringAssert.DoesNotContain("✓選択", Form.TitleLabel02.Text)
+    End Sub
+
     ' Mode 9 of the target list orders by size: missing places (-1), the folder (0), then files.
     <Test>
     Public Sub TargetListSortsBySize()
