@@ -196,6 +196,7 @@ yugen:
         AppState.AppTitle = "ファイル検索中"
         AppState.SelectedPath = ""
         _fileCount = 0
+        ReDim _files(0)
         Dim ps As String()
         Dim jo As Integer = 0
         For hcLpCtr = 1 To _directories.Length - 1
