@@ -810,9 +810,10 @@ Public Class LinkInfoForm
 
             '       新しいリンク先をセット
             番号 = AppState.ExcludedFolders.Length
-            ' A target not yet listed is appended. ExcludedFolders and Folders are kept the same
-            ' length, so the new index is valid in both once Folders is grown below.
+            ' A target not yet listed is appended. ExcludedFolders, Bounds and Folders are kept the
+            ' same length, so the new index is valid in all three once Folders is grown below.
             ReDim Preserve AppState.ExcludedFolders(番号)
+            ReDim Preserve AppState.Bounds(番号)
             AppState.ExcludedFolders(番号) = EditedTargetPath
 
             ' With 10 entries in each array the new index is 10, and both arrays end with 11
