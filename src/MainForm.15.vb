@@ -285,6 +285,7 @@ Partial Public Class MainForm
         Dim canvas As Graphics
         canvas = Graphics.FromImage(targetBitmap)
         DrawOutlinedText(text, x, y, outlineWidth, textFont, outlineColor, textColor, canvas)
+        canvas.Dispose()
     End Sub
     ''' <summary>
     ''' Draws the text at every offset inside a diamond of radius outlineWidth (|dx|+|dy| &lt;=
@@ -306,6 +307,8 @@ Partial Public Class MainForm
         Next
 
         canvas.DrawString(text, textFont, textBrush, x, y)
+        outlineBrush.Dispose()
+        textBrush.Dispose()
 
     End Sub
     ''' <summary>
@@ -427,15 +430,15 @@ Partial Public Class MainForm
 
     ''' <summary>
     ''' Reads only the first and third characters of OSVersion; e.g. "6.1.7601..." gives 6 and 1 and
-    ''' so "Windows7". A two-digit major such as "10.0..." reads as 1 and 0 and stays "不明", as does
-    ''' 6.3.
+    ''' so "Windows7". A two-digit major such as "10.0..." reads as 1 and a dot, which Val makes 0,
+    ''' and stays "不明", as does 6.3.
     ''' </summary>
     Sub DetectOsName()
         Dim version As String
         version = My.Computer.Info.OSVersion
         Dim major, minor As Integer
-        major = Mid(version, 1, 1)
-        minor = Mid(version, 3, 1)
+        major = Val(Mid(version, 1, 1))
+        minor = Val(Mid(version, 3, 1))
         Dim osName As String = "不明"
         If major = 5 Then osName = "XP"
         If major = 6 And minor = 0 Then osName = "Vista"
@@ -661,6 +664,7 @@ Partial Public Class MainForm
             ' fontSize to 0 ends the loop. If none fits, size 8 is kept. If the text fits at once,
             ' the cached size is used.
             For fontSize = cachedFontSize To 8 Step -1
+                measureFont.Dispose()
                 measureFont = New Font(cachedFontName, fontSize)
                 textSize = measureGraphics.MeasureString(InputTextBox04.Text, measureFont)
                 If textSize.Width < InputTextBox04.Width Then
@@ -668,6 +672,8 @@ Partial Public Class MainForm
                 End If
             Next
         End If
+        measureGraphics.Dispose()
+        measureBitmap.Dispose()
         InputTextBox04.Font = measureFont
         InputTextBox04.Refresh()
     End Sub

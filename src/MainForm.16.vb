@@ -140,8 +140,6 @@ Partial Public Class MainForm
             End If
         Next
 
-        If IsHit = False Then Exit Sub
-
 
         Dim LineID As Integer
         If StartIndex < 0 Then
@@ -205,6 +203,10 @@ Partial Public Class MainForm
         MRD = AppState.LinkItems(AppState.Top).IconPath
         Dim H As Integer = CInt(Val(Mid(MRD, 1, 2)) + 2000)
         Dim N As Integer = CInt(Val(Mid(MRD, 4, 2)))
+        ' The year inputs hold 2000 to 2079. A "9x" year is a 1900s one, as in the sorts, so it is
+        ' shown as their first year.
+        If Y > NumberInput01.Maximum Then Y = NumberInput01.Minimum
+        If H > NumberInput07.Maximum Then H = NumberInput07.Minimum
 
         Dim Str3 As String = AppState.LinkItems(AppState.Top).Created
 
@@ -271,7 +273,6 @@ Partial Public Class MainForm
 
     Public Sub CloneBitmapPixels(ByVal bmpSrc As Bitmap, ByRef bmpDest As Bitmap)
         '画像を複製する
-        bmpDest = New Bitmap(bmpSrc.Width, bmpSrc.Height)
         bmpDest = CType(bmpSrc.Clone(), Bitmap)
 
         Dim d As Drawing.Imaging.BitmapData
@@ -472,10 +473,13 @@ Partial Public Class MainForm
 
         MeadBMP.UnlockBits(dDest)
 
+        MeadG.Dispose()
         MeadG = Graphics.FromImage(ConvertTargetBitmap)
         ' Drawing the untouched padded copy on top restores the icon's own pixels, so only a white
         ' rim up to 2 pixels wide shows around it.
         MeadG.DrawImage(MeadBMP, 0, 0, ConvertTargetBitmap.Width, ConvertTargetBitmap.Height)
+        MeadG.Dispose()
+        MeadBMP.Dispose()
     End Sub
 
     Private Sub ResolveRequiredFiles()

@@ -120,8 +120,9 @@ Partial Public Class MainForm
 
         AppState.AppTitle = "フォルダ検索中"
         AppState.SelectedPath = ""
-        ' Slot 0 is never used, so _directories must already hold at least two slots before this
-        ' call.
+        ' Slot 0 is never used. The list starts again from this folder alone, so a folder that
+        ' cannot be listed leaves none of the previous folder's subfolders behind.
+        ReDim _directories(1)
         _directories(1) = xxxDir
         pScl = CountPathSeparators(xxxDir)
         _directoryCount = 1
@@ -350,13 +351,14 @@ yugen:
     End Sub
 
     ''' <summary>
-    ''' Polls once a second while paused; End stops the whole process at once when exit has been
-    ''' requested.
+    ''' Polls once a second while paused, letting the window's clicks run so that resume or exit can
+    ''' be pressed; End stops the whole process at once when exit has been requested.
     ''' </summary>
     Private Sub WaitWhilePaused()
 Fxox:
         If _exitRequested Then End
         System.Threading.Thread.Sleep(1000)
+        Application.DoEvents()
         If _isCancelled Then GoTo Fxox
     End Sub
 
@@ -398,7 +400,7 @@ Fxox:
 
         ReDim _entryPaths(fs)
         For fpc = 0 To fs
-            Input(fc, ff)
+            ff = LineInput(fc)
             _entryPaths(fpc) = ff
             wtx = wtx + ff + vbCrLf
         Next

@@ -414,6 +414,9 @@ labelI:
         Call ComputeImageFitInverse(ti.Width, ti.Height, sx2, sy2, gazo.Width, gazo.Height, ti.Width, ti.Height)
 
         gr.DrawImage(ti, sx1, sy1, sx2 - sx1, sy2 - sy1)
+        ' Releasing the source lets the image file go as soon as its thumbnail is drawn.
+        gr.Dispose()
+        ti.Dispose()
 
         ' bmp is ByRef, so the caller's field receives the new thumbnail.
         bmp = CType(gazo.Clone, Bitmap)

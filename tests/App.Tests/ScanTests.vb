@@ -167,10 +167,16 @@ Public Class ScanTests
     End Sub
 
     ' 選択行から もらう fills the search inputs from the chosen shortcut, and 次を検索 on its update
-    ' year and month then goes to that shortcut.
+    ' year and month then goes to that shortcut. A 1999 update, below the inputs' years, gives
+    ' their first year.
     <Test>
     Public Sub SearchTakesTheChosenShortcutsUpdateDateAndFindsIt()
         Form.SelectionComboBox01.SelectedItem = "更新日時"
+        AppState.Top = LinkIndex("gamma.lnk")
+        Click(Form.ActionButton04)
+        Assert.AreEqual(2000, Form.NumberInput07.Value)
+        Assert.AreEqual(5, Form.NumberInput08.Value)
+
         AppState.Top = LinkIndex("beta.lnk")
         Click(Form.ActionButton04)
         Assert.AreEqual(2015, Form.NumberInput07.Value)
