@@ -261,7 +261,8 @@ Public Class LinkInfoForm
 
         ' No stored key checks Alt and Ctrl. Their handlers run with no main key and clear the
         ' text box until TextBoxSet below. Modifier names are found case-insensitively, and the
-        ' main key is the last character, e.g. "Ctrl+Alt+K" gives "K".
+        ' main key is what follows the last "+", e.g. "Ctrl+Alt+K" gives "K" and "Ctrl+Insert"
+        ' gives "Insert".
         If tangiri_receシ_キー = "" Then
             AltKeyCheckBox.Checked = True
             CtrlKeyCheckBox.Checked = True
@@ -278,7 +279,7 @@ Public Class LinkInfoForm
                 ShiftKeyCheckBox.Checked = True
             End If
 
-            mainKeyText = Strings.Right(tangiri_receシ_キー, 1)
+            mainKeyText = Mid(tangiri_receシ_キー, InStrRev(tangiri_receシ_キー, "+") + 1)
         End If
 
         ' Must come after the check boxes, because their CheckedChanged handlers rewrite
@@ -295,7 +296,7 @@ Public Class LinkInfoForm
 
         'ウインドウスタイル　1: 通常サイズ、3: 最大化、7: 最小化
         Dim tangiriWinスタイル As Integer = AppState.LinkItems(AppState.Top).Size
-        Dim tangiriWinウインドウ As String = tangiri_rece_コメント
+        Dim tangiriWinウインドウ As String = ""
 
         Select Case tangiriWinスタイル
             Case 1
@@ -1103,7 +1104,8 @@ Public Class LinkInfoForm
         W = W - 2
         H = H - 2
 
-        e.Graphics.DrawRectangle(New Pen(Color.Red, 1), L, T, W - 1, H - 1)
+        Dim framePen As New Pen(Color.Red, 1)
+        e.Graphics.DrawRectangle(framePen, L, T, W - 1, H - 1)
 
         L = L + 1
         T = T + 1
@@ -1114,7 +1116,8 @@ Public Class LinkInfoForm
         W = W - 4
         H = H - 4
 
-        e.Graphics.DrawRectangle(New Pen(Color.Red, 3), L, T, W - 1, H - 1)
+        framePen.Width = 3
+        e.Graphics.DrawRectangle(framePen, L, T, W - 1, H - 1)
 
         L = L + 1
         T = T + 1
@@ -1125,7 +1128,9 @@ Public Class LinkInfoForm
         W = W - 4
         H = H - 4
 
-        e.Graphics.DrawRectangle(New Pen(Color.Red, 1), L, T, W - 1, H - 1)
+        framePen.Width = 1
+        e.Graphics.DrawRectangle(framePen, L, T, W - 1, H - 1)
+        framePen.Dispose()
     End Sub
 
 #Region "ダイアログボックス"

@@ -139,7 +139,8 @@ Partial Public Class MainForm
 
         End Try
 
-        ' Save sits in the same Try as the target, so a rejected target means nothing is written.
+        ' Save sits in the same Try as the target, so a rejected target means nothing is written,
+        ' and the error goes on to the caller, which has not been told the shortcut was written.
         Try
             ショート先設定ファイル.targetpath = ショート先
             ' An empty Filter leaves any arguments already stored in an existing shortcut.
@@ -148,7 +149,7 @@ Partial Public Class MainForm
             End If
             ショート先設定ファイル.save() 'セーブ
         Catch ex As Exception
-
+            Throw
         End Try
 
         ショート先設定ファイル = Nothing
@@ -264,11 +265,12 @@ Partial Public Class MainForm
             '前回左クリックした時間と比較して500ミリ秒以内ならダブルクリック
             Dim 今 As Date = Now
             ' Times are reduced to milliseconds since midnight. A click at 12:00:01.200 after one
-            ' at 12:00:00.900 gives 300, which counts as a double click. The static starts one
-            ' minute back so that the first click never counts.
+            ' at 12:00:00.900 gives 300, which counts as a double click. A difference that crosses
+            ' midnight is taken a day on, so it stays positive. The static starts one minute back
+            ' so that the first click never counts.
             Dim 開始 As Long = _lastClickTime.Millisecond + _lastClickTime.Second * 1000 + _lastClickTime.Minute * 1000 * 60 + _lastClickTime.Hour * 1000 * 3600 '開始 ＝時間でかく
             Dim 終了 As Long = 今.Millisecond + 今.Second * 1000 + 今.Minute * 1000 * 60 + 今.Hour * 1000 * 3600
-            Dim 差 As Long = 終了 - 開始
+            Dim 差 As Long = (終了 - 開始 + 86400000) Mod 86400000
 
             _lastClickTime = 今 '内容を更新
 

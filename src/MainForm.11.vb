@@ -520,10 +520,13 @@ SrinkFont10:
         ia.SetColorMatrix(cm)
 
         g.DrawImage(image, r, 0, 0, W3, H3, GraphicsUnit.Pixel, ia)
+        g.Dispose()
+        ia.Dispose()
 
         ' The caller's reference is replaced with a new bitmap. The original image is left as
         ' it was.
         image = CType(a4.Clone, Bitmap)
+        a4.Dispose()
     End Sub
 
     Private Sub ApplySelection()
@@ -699,10 +702,11 @@ SrinkFont10:
             Dim sp As Long
 
             ' Times are reduced to milliseconds since midnight. Presses at .200 and .600 of
-            ' the same second are 400 ms apart, which is under the 500 ms limit.
+            ' the same second are 400 ms apart, which is under the 500 ms limit. A difference
+            ' that crosses midnight is taken a day on, so it stays positive.
             s = _lastWheelTime.Millisecond + (_lastWheelTime.Second * 1000) + (_lastWheelTime.Minute * 60000) + (_lastWheelTime.Hour * 3600000)
             sp = cn.Millisecond + (cn.Second * 1000) + (cn.Minute * 60000) + (cn.Hour * 3600000)
-            ticksa = sp - s
+            ticksa = (sp - s + 86400000) Mod 86400000
             '記録
             _lastWheelTime = cn
 

@@ -811,6 +811,7 @@ Partial Public Class MainForm
             e.Graphics.DrawString(mark, DefaultFont, brushgray, x - 0, y - 1)
             e.Graphics.DrawString(mark, DefaultFont, brushgray, x - 0, y + 1)
             e.Graphics.DrawString(mark, DefaultFont, Brushes.Red, x, y)
+            brushgray.Dispose()
         End If
     End Sub
 

@@ -348,7 +348,11 @@ Partial Public Class MainForm
         Dim referenceWidth As Single
         Dim measuredWidth As Single
         Dim measureGraphics As Graphics = Graphics.FromImage(measureBitmap)
-        measured = measureGraphics.MeasureString("■", New Font(" ", 80))
+        Dim measureFont As New Font(" ", 80)
+        measured = measureGraphics.MeasureString("■", measureFont)
+        measureFont.Dispose()
+        measureGraphics.Dispose()
+        measureBitmap.Dispose()
         referenceWidth = 156.3542
         measuredWidth = measured.Width
         precision = 1000000

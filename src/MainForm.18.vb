@@ -138,13 +138,17 @@ Partial Public Class MainForm
             ' full-width character fits left of the combo box. Setting font_size to 0 ends the
             ' loop. If nothing fits, the last size tried stays.
             For font_size As Single = sw To 1 Step -0.2!
+                Dim replacedFont As Font = TitleLabel15.Font
                 TitleLabel15.Font = New System.Drawing.Font(font_name, font_size)
+                replacedFont.Dispose()
                 sz = g.MeasureString(TitleLabel15.Text & "＃", TitleLabel15.Font)
                 If sz.Width + TitleLabel15.Left <= SelectionComboBox02.Left Then
                     font_size = 0
                 End If
             Next
         End If
+        g.Dispose()
+        bmp.Dispose()
         TitleLabel15.Refresh()
     End Sub
     Private Sub ArrangeWindowFromDrag()

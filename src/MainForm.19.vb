@@ -269,7 +269,8 @@ SkipUpdate:
 
         Try
             ic = System.Drawing.Icon.ExtractAssociatedIcon(filePath)
-            source = ic.ToBitmap.Clone()
+            source = ic.ToBitmap()
+            ic.Dispose()
         Catch ex As System.Exception
             ' Any extraction failure, including a missing file, falls back to a copy of
             ' DefaultIcon.
@@ -281,6 +282,7 @@ SkipUpdate:
         result = New Bitmap(source.Width, source.Height)
         g = Graphics.FromImage(result)
         g.DrawImage(source, 0, 0, source.Width, source.Height)
+        g.Dispose()
         source.Dispose()
 
         Return result
@@ -469,10 +471,10 @@ GETEND:
             '■Folder/File名検索用に前回クリックからの経過時間を判定
             Static _lastClickTime2 As DateTime = DateAdd(DateInterval.Minute, -1, Now)
             Dim clickTime As DateTime = Now
-            ' Milliseconds since midnight.
+            ' Milliseconds since midnight; a difference that crosses midnight is taken a day on.
             Dim ms1 As Int64 = _lastClickTime2.Millisecond + _lastClickTime2.Second * (1000) + _lastClickTime2.Minute * (1000 * 60) + _lastClickTime2.Hour * (1000 * 3600)
             Dim ms2 As Int64 = clickTime.Millisecond + clickTime.Second * (1000) + clickTime.Minute * (1000 * 60) + clickTime.Hour * (1000 * 3600)
-            Dim elapsed As Int64 = ms2 - ms1
+            Dim elapsed As Int64 = (ms2 - ms1 + 86400000) Mod 86400000
             _lastClickTime2 = clickTime
             ' Two left clicks within 500 ms jump to the next link that uses the selected
             ' entry.

@@ -62,8 +62,10 @@ Partial Public Class MainForm
                     trialFont = New Font(Control.DefaultFont.Name, fontSize)
                     sampleSize = e.Graphics.MeasureString(threeLineSample, trialFont)
                     If sampleSize.Height < AppState.ItemsPerPage Then
+                        detailFont.Dispose()
                         detailFont = trialFont
                     Else
+                        trialFont.Dispose()
                         fontSize = 10000
                     End If
                 Next
@@ -297,7 +299,7 @@ Partial Public Class MainForm
                     If Len(priceInfo) = 2 Then
                         priceInfo &= "  "
                     End If
-                    If Len(useInfo) = 3 Then
+                    If Len(useInfo) = 4 Then
                         useInfo &= "  "
                     End If
                     infoText = infoText & priceInfo & " " & useInfo & " " & categoryInfo & " " & dateText & " "

@@ -249,6 +249,8 @@ Partial Public Class MainForm
         AppState.IsConnected = False
         AppState.Navigator.Hide()
 
+        ' A file still there after the move was not deleted either.
+        If File.Exists(I_FilePath) Then bl = True
         If bl Then
             MsgBox("削除に失敗しました")
         Else

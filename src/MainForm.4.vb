@@ -258,8 +258,8 @@ Partial Public Class MainForm
             rect = My.Computer.Screen.WorkingArea ' 作業エリアを取得
             Dim nLeft As Integer
             Dim nTop As Integer
-            nLeft = rect.Width / 2 - Me.Width / 2
-            nTop = rect.Height / 2 - Me.Height / 2
+            nLeft = rect.Left + rect.Width / 2 - Me.Width / 2
+            nTop = rect.Top + rect.Height / 2 - Me.Height / 2
             Me.Location = New Point(nLeft, nTop)
         End If
         ' The track bar shows the grid scale in steps of 5: 55 gives 11, 25 gives 5.
@@ -400,6 +400,7 @@ Partial Public Class MainForm
         Dim canvas As Graphics
         canvas = Graphics.FromImage(markImage)
         canvas.FillRectangle(Brushes.White, 0, 0, markImage.Width, markImage.Height)
+        canvas.Dispose()
 
         Call DrawOutlinedTextOnBitmap("▲", 2, 3, 5, markFont, Color.White, Color.Yellow, markImage)
         Call DrawOutlinedTextOnBitmap("▲", 2, 3, 3, markFont, Color.Cyan, Color.Yellow, markImage)
@@ -423,6 +424,7 @@ Partial Public Class MainForm
         For lineX = 0 To 63
             levelCanvas.DrawLine(Pens.Red, 32, 4, lineX, 57)
         Next
+        levelCanvas.Dispose()
         Call ApplyAlpha(_bufferImage, 100)
 
         levelCanvas = Graphics.FromImage(_backImage)
@@ -430,6 +432,7 @@ Partial Public Class MainForm
         For lineX = 0 To 63
             levelCanvas.DrawLine(Pens.Red, 32, 60, lineX, 7)
         Next
+        levelCanvas.Dispose()
         Call ApplyAlpha(_backImage, 100)
 
     End Sub

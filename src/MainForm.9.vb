@@ -830,6 +830,9 @@ Z1:
             End If
         Next
         For i = 0 To AppState.LinkItems.Length - 1
+            ix(i) = ix1(i)
+        Next
+        For i = 0 To AppState.LinkItems.Length - 1
 
             For i2 = 0 To AppState.LinkItems.Length - 1 - 1
                 If String.CompareOrdinal(mm1(ix(i2 + 1)), mm1(ix(i2))) < 0 Then

@@ -69,9 +69,9 @@ Partial Public Class ProgressForm
 
 
         ' Centres the window in the primary screen's working area.
-        i = (wa.WorkingArea.Width - Me.Width) / 2
+        i = wa.WorkingArea.Left + (wa.WorkingArea.Width - Me.Width) / 2
         w_Left = CInt(i)
-        i = (wa.WorkingArea.Height - Me.Height) / 2
+        i = wa.WorkingArea.Top + (wa.WorkingArea.Height - Me.Height) / 2
         w_Top = CInt(i)
         Me.Left = w_Left
         Me.Top = w_Top
