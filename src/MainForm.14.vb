@@ -424,7 +424,18 @@ Partial Public Class MainForm
             ReadShortcut(AppState.CurrentFolder, selectmessage, namepath, flagfolder)
             namepath = AppState.SortKey
             AppState.Filter = AppState.LinkItems(AppState.Top).Created
-            WriteShortcut(sGetNewName, AppState.CurrentLink, namepath)
+            Try
+                WriteShortcut(sGetNewName, AppState.CurrentLink, namepath)
+            Catch ex As Exception
+                ' Nothing was written, so the list is left as it was, as at the end below.
+                AppState.Navigator.Hide()
+                PictureBoxCanvas.Enabled = True
+                PictureBoxPreview.Enabled = True
+                AppState.IsConnected = False
+                _isSaving = False
+                MsgBox("保存に失敗しました")
+                Exit Sub
+            End Try
         End If
         Threading.Thread.Sleep(2000)
 
