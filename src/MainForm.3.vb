@@ -11,11 +11,11 @@ Partial Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Loads the program's settings; the first use of AppSettings.Default also hooks their save on
+    ''' Loads the program's settings; the first use of MySettings.Default also hooks their save on
     ''' shutdown.
     ''' </summary>
     Private Sub PrepareSettings()
-        Host.SettingsAccessor.Settings.Reload()
+        My.Settings.Reload()
     End Sub
 
 End Class

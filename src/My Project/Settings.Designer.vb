@@ -2,14 +2,13 @@ Option Strict On
 Option Explicit On
 
 
-Imports App
-Namespace Global.Host
+Namespace My
 <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Editors.SettingsDesigner.SettingsSingleFileGenerator", "10.0.0.0"), _
  Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.[Advanced])> _
-Partial Friend NotInheritable Class AppSettings
+Partial Friend NotInheritable Class MySettings
     Inherits Global.System.Configuration.ApplicationSettingsBase
 
-    Private Shared defaultInstance As AppSettings = CType(Global.System.Configuration.ApplicationSettingsBase.Synchronized(New AppSettings()), AppSettings)
+    Private Shared defaultInstance As MySettings = CType(Global.System.Configuration.ApplicationSettingsBase.Synchronized(New MySettings()), MySettings)
 
 #Region "My.Settings 自動保存機能"
 #If _MyType = "WindowsForms" Then
@@ -20,30 +19,30 @@ Partial Friend NotInheritable Class AppSettings
     Private Shared Sub AutoSaveSettings(ByVal sender As Object, ByVal e As Global.System.EventArgs)
         '// 閉じる場合に、プロジェクトのプロパティ  ［設定］ で[終了時にユーザー設定を保存する] がTrueであればユーザー設定を保存します。
         If My.Application.SaveMySettingsOnExit Then
-            SettingsAccessor.Settings.Save()
+            My.Settings.Save()
         End If
     End Sub
 
 
-    Public Shared ReadOnly Property [Default]() As AppSettings
+    Public Shared ReadOnly Property [Default]() As MySettings
         Get
-            If (Not AppSettings.addedHandler) Then
-                SyncLock AppSettings.addedHandlerLockObject
-                    If (Not AppSettings.addedHandler) Then
+            If (Not MySettings.addedHandler) Then
+                SyncLock MySettings.addedHandlerLockObject
+                    If (Not MySettings.addedHandler) Then
                         '// MyApplication における ApplicationShutdown イベントへのイベントハンドラの追加
-                        AddHandler My.Application.Shutdown, AddressOf AppSettings.AutoSaveSettings
-                        AppSettings.addedHandler = True
+                        AddHandler My.Application.Shutdown, AddressOf MySettings.AutoSaveSettings
+                        MySettings.addedHandler = True
                     End If
                 End SyncLock
             End If
-            Return AppSettings.defaultInstance
+            Return MySettings.defaultInstance
         End Get
     End Property
 #Else
 
-    Public Shared ReadOnly Property [Default]() As AppSettings
+    Public Shared ReadOnly Property [Default]() As MySettings
         Get
-            Return AppSettings.defaultInstance
+            Return MySettings.defaultInstance
         End Get
     End Property
 #End If
@@ -51,15 +50,15 @@ Partial Friend NotInheritable Class AppSettings
 End Class
 End Namespace
 
-Namespace Global.Host
+Namespace My
 <Global.Microsoft.VisualBasic.HideModuleNameAttribute(), _
  Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
-Friend Module SettingsAccessor
+Friend Module MySettingsProperty
 
     <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")> _
-    Friend ReadOnly Property Settings() As AppSettings
+    Friend ReadOnly Property Settings() As MySettings
         Get
-            Return AppSettings.[Default]
+            Return MySettings.[Default]
         End Get
     End Property
 End Module
