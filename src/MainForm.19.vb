@@ -204,7 +204,7 @@ NotFile: 'Ver2.0.1.5の対策. 指定Nameは有効なIcon格納フォルダ以�
                     '■フォルダの場合.
                     AppState.FolderCache(i).Bytes = 0
                     AppState.FolderCache(i).Extension = "-"
-                    AppState.FolderCache(i).Thumbnail = Global.Resources.ImageResources.FolderIcon.Clone
+                    AppState.FolderCache(i).Thumbnail = My.Resources.FolderIcon.Clone
                     AppState.FolderCache(i).Label = "Dir"
                     GoTo Update
                 End If

@@ -546,7 +546,7 @@ labelM:
                 t = IO.Directory.GetLastWriteTime(fullpath)
 
                 'Icon変更
-                AppState.Folders(index).Thumbnail = Resources.ImageResources.FolderIcon
+                AppState.Folders(index).Thumbnail = My.Resources.FolderIcon
 
             End If
             AppState.Folders(index).Group = FormatTimestamp(t)
@@ -566,27 +566,27 @@ labelC:
         If istest = False Then
             Dim hit = False
             If fullpath = "コントロール パネル" Then
-                AppState.Folders(index).Thumbnail = Resources.ImageResources.ControlPanelIcon
+                AppState.Folders(index).Thumbnail = My.Resources.ControlPanelIcon
                 hit = True
             End If
             If fullpath = "ネットワーク" Then
-                AppState.Folders(index).Thumbnail = Resources.ImageResources.NetworkIcon
+                AppState.Folders(index).Thumbnail = My.Resources.NetworkIcon
                 hit = True
             End If
             If fullpath = "コンピュータ" Then
-                AppState.Folders(index).Thumbnail = Resources.ImageResources.ComputerIcon
+                AppState.Folders(index).Thumbnail = My.Resources.ComputerIcon
                 hit = True
             End If
             If fullpath = "ごみ箱" Then
-                AppState.Folders(index).Thumbnail = Resources.ImageResources.RecycleBinIcon
+                AppState.Folders(index).Thumbnail = My.Resources.RecycleBinIcon
                 hit = True
             End If
             If fullpath = "インターネット" Then
-                AppState.Folders(index).Thumbnail = Resources.ImageResources.InternetExplorerIcon
+                AppState.Folders(index).Thumbnail = My.Resources.InternetExplorerIcon
                 hit = True
             End If
             If fullpath = "OneDriveVault" Then
-                AppState.Folders(index).Thumbnail = Resources.ImageResources.VaultOnlyIcon
+                AppState.Folders(index).Thumbnail = My.Resources.VaultOnlyIcon
                 hit = True
             End If
             If hit Then

@@ -5,10 +5,10 @@ Public Class ResourceTests
     <Test>
     Public Sub EveryImageResourceIsABitmap()
         Dim images As Object() = {
-            Resources.ImageResources.InternetExplorerIcon, Resources.ImageResources.NetworkIcon,
-            Resources.ImageResources.VaultOnlyIcon, Resources.ImageResources.RecycleBinIcon,
-            Resources.ImageResources.ControlPanelIcon, Resources.ImageResources.FolderIcon,
-            Resources.ImageResources.ComputerIcon}
+            App.My.Resources.InternetExplorerIcon, App.My.Resources.NetworkIcon,
+            App.My.Resources.VaultOnlyIcon, App.My.Resources.RecycleBinIcon,
+            App.My.Resources.ControlPanelIcon, App.My.Resources.FolderIcon,
+            App.My.Resources.ComputerIcon}
         For Each image As Object In images
             Assert.IsInstanceOf(Of Bitmap)(image)
         Next

@@ -2,12 +2,11 @@ Option Strict On
 Option Explicit On
 
 
-Imports App
-Namespace Global.Resources
+Namespace My.Resources
 <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "4.0.0.0"), _
  Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
  Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
-Friend Module ImageResources
+Friend Module Resources
 
     Private resourceMan As Global.System.Resources.ResourceManager
 
@@ -20,7 +19,7 @@ Friend Module ImageResources
 Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
     Get
         If Object.ReferenceEquals(resourceMan, Nothing) Then
-            Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("短切追跡2.Resources", GetType(ImageResources).Assembly)
+            Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("短切追跡2.Resources", GetType(Resources).Assembly)
             resourceMan = temp
         End If
         Return resourceMan
