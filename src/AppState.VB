@@ -43,68 +43,68 @@ Module AppState
     End Enum
 
     Public Structure WindowBounds
-        Dim Left As Integer
-        Dim Top As Integer
-        Dim Right As Integer
-        Dim Bottom As Integer
-        Dim Padding As Integer
-        Dim Width As Integer
-        Dim Height As Integer
-        Dim MinWidth As Integer
-        Dim MaxWidth As Integer
-        Dim MinHeight As Integer
-        Dim MaxHeight As Integer
-        Dim Dpi As Integer
+        Dim FullPathOrder As Integer
+        Dim FileNameOrder As Integer
+        Dim ExtensionOrder As Integer
+        Dim UpdatedOrder As Integer
+        Dim CreatedOrder As Integer
+        Dim DepthOrder As Integer
+        Dim UseCountOrder As Integer
+        Dim TargetPathOrder As Integer
+        Dim ShortcutNameOrder As Integer
+        Dim SizeOrder As Integer
+        Dim ArgumentsOrder As Integer
+        Dim HotkeyOrder As Integer
     End Structure
 
     Public Structure LinkItem
-        Dim Name As String
+        Dim LinkPath As String
         Dim Target As String
-        Dim Arguments As String
-        Dim IsFolder As Boolean
-        Dim IsLinkHidden As Boolean
-        Dim IsBroken As Boolean
-        Dim Order As Integer
+        Dim TargetExtension As String
+        Dim TargetFound As Boolean
+        Dim IsTargetFolder As Boolean
+        Dim IsTargetFile As Boolean
+        Dim FolderIndex As Integer
         Dim Depth As Integer
-        Dim WorkingDir As String
-        Dim IconPath As String
-        Dim IsPinned As Boolean
+        Dim CreatedText As String
+        Dim ModifiedText As String
+        Dim LinkExists As Boolean
         Dim IsSelected As Boolean
-        Dim IsExpanded As Boolean
-        Dim Comment As String
+        Dim IsSpecial As Boolean
+        Dim WrappedName As String
         Dim Icon As System.Drawing.Bitmap
-        Dim Count As Integer
-        Dim Created As String
-        Dim Modified As String
-        Dim Accessed As String
-        Dim Owner As String
-        Dim Size As Integer
-        Dim Attributes As String
-        Dim Hash As String
-        Dim Tag As String
+        Dim IconIndex As Integer
+        Dim Arguments As String
+        Dim Comment As String
+        Dim WorkingDir As String
+        Dim Hotkey As String
+        Dim WindowStyle As Integer
+        Dim IconLocation As String
+        Dim DisplayName As String
+        Dim ShortcutName As String
     End Structure
 
     Public Structure FolderItem
         Dim Path As String
         Dim Name As String
-        Dim Parent As String
-        Dim IsRoot As Boolean
-        Dim Label As String
+        Dim WrappedName As String
+        Dim Exists As Boolean
+        Dim Extension As String
         Dim Thumbnail As System.Drawing.Bitmap
         Dim IsLocked As Boolean
         Dim IsShared As Boolean
-        Dim IsFolderReadOnly As Boolean
-        Dim FolderOwner As String
-        Dim Group As String
-        Dim Rank As Integer
-        Dim IsSystem As Boolean
-        Dim Level As Integer
+        Dim IsFolder As Boolean
+        Dim CreatedText As String
+        Dim ModifiedText As String
+        Dim Depth As Integer
+        Dim IsSpecial As Boolean
+        Dim UseCount As Integer
         Dim Bytes As Long
-        Dim Extension As String
+        Dim SizeText As String
         Dim Position As Integer
-        Dim IsPicked As Boolean
-        Dim IsOpen As Boolean
-        Dim IsModified As Boolean
+        Dim HasPercentPrefix As Boolean
+        Dim IsChecked As Boolean
+        Dim IsVisualStudioIcon As Boolean
     End Structure
 
     Public Structure PageEntry

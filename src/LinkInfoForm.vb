@@ -110,18 +110,18 @@ Public Class LinkInfoForm
         Me.Location = New Point(xx, yy)
 
         '新規ユーザーメニューは書き換え不能
-        If AppState.LinkItems(AppState.Top).IsExpanded = True Then
+        If AppState.LinkItems(AppState.Top).IsSpecial = True Then
             AllowShortcutEditCheckBox.Enabled = False
 
             '###は 何もできないようにしておく
-        ElseIf AppState.LinkItems(AppState.Top).Arguments = "###" Then
-            ' Items whose Arguments is "###" get neither editing nor the target folder button.
+        ElseIf AppState.LinkItems(AppState.Top).TargetExtension = "###" Then
+            ' Items whose TargetExtension is "###" get neither editing nor the target folder button.
             AllowShortcutEditCheckBox.Enabled = False
             OpenLinkFolderButton.Enabled = False
         Else
             Dim sistemno As String = "C:\Users\Public"
 
-            Dim hikaku As String = AppState.LinkItems(AppState.Top).Name
+            Dim hikaku As String = AppState.LinkItems(AppState.Top).LinkPath
             Dim nagasa As Integer = Len(sistemno)
             If nagasa <= Len(hikaku) Then
                 ' A shortcut path starting with "C:\Users\Public" blocks editing; the length check
@@ -195,7 +195,7 @@ Public Class LinkInfoForm
         '短切フルパス
         Dim tangiriフルパス As String
 
-        tangiriフルパス = AppState.LinkItems(AppState.Top).Name
+        tangiriフルパス = AppState.LinkItems(AppState.Top).LinkPath
         LinkPath = tangiriフルパス
         ShortFullPathTextBox.Text = tangiriフルパス
 
@@ -217,32 +217,28 @@ Public Class LinkInfoForm
 
         'オプション
         Dim オプション As String
-        オプション = AppState.LinkItems(AppState.Top).Created
-        ' Item fields are shown under other headings than their names. Created is the options
-        ' text, WorkingDir and IconPath the dates, and Accessed, Owner, Modified, Size and
-        ' Attributes below the work folder, keys, comment, window style and icon. The overwrite
-        ' handler writes back to the same fields.
+        オプション = AppState.LinkItems(AppState.Top).Arguments
         OptionsTextBox.Text = オプション
         LinkName = オプション
 
         '作成日時、更新日時、円数、重複数
 
-        Dim 作成日時 As String = AppState.LinkItems(AppState.Top).WorkingDir
+        Dim 作成日時 As String = AppState.LinkItems(AppState.Top).CreatedText
         CreatedValueLabel.Text = 作成日時
-        Dim 更新日時 As String = AppState.LinkItems(AppState.Top).IconPath
+        Dim 更新日時 As String = AppState.LinkItems(AppState.Top).ModifiedText
         UpdatedValueLabel.Text = 更新日時
 
         Dim 円 As String = "￥数 " & AppState.LinkItems(AppState.Top).Depth & "個"
         PriceValueLabel.Text = 円
-        Dim tangiri番号 As Integer = AppState.LinkItems(AppState.Top).Order
-        Dim 重複数 As String = "使用 " & AppState.Folders(tangiri番号).Level & "回"
+        Dim tangiri番号 As Integer = AppState.LinkItems(AppState.Top).FolderIndex
+        Dim 重複数 As String = "使用 " & AppState.Folders(tangiri番号).UseCount & "回"
         UseCountLabel.Text = 重複数
 
         '短切アイコン
         LinkPictureBox.Image = AppState.LinkItems(AppState.Top).Icon
 
         '作業フォルダ
-        Dim 作業フォルダ As String = AppState.LinkItems(AppState.Top).Accessed
+        Dim 作業フォルダ As String = AppState.LinkItems(AppState.Top).WorkingDir
         WorkFolderTextBox.Text = 作業フォルダ
         WorkFolder = 作業フォルダ
 
@@ -257,7 +253,7 @@ Public Class LinkInfoForm
         End If
 
         ' ショートカットキー
-        Dim tangiri_receシ_キー As String = AppState.LinkItems(AppState.Top).Owner
+        Dim tangiri_receシ_キー As String = AppState.LinkItems(AppState.Top).Hotkey
 
         ' No stored key checks Alt and Ctrl. Their handlers run with no main key and clear the
         ' text box until TextBoxSet below. Modifier names are found case-insensitively, and the
@@ -290,12 +286,12 @@ Public Class LinkInfoForm
         ShortcutKeys = tangiri_receシ_キー
 
         'コメント
-        Dim tangiri_rece_コメント As String = AppState.LinkItems(AppState.Top).Modified
+        Dim tangiri_rece_コメント As String = AppState.LinkItems(AppState.Top).Comment
         CommentTextBox.Text = tangiri_rece_コメント
         Comment = tangiri_rece_コメント
 
         'ウインドウスタイル　1: 通常サイズ、3: 最大化、7: 最小化
-        Dim tangiriWinスタイル As Integer = AppState.LinkItems(AppState.Top).Size
+        Dim tangiriWinスタイル As Integer = AppState.LinkItems(AppState.Top).WindowStyle
         Dim tangiriWinウインドウ As String = ""
 
         Select Case tangiriWinスタイル
@@ -315,7 +311,7 @@ Public Class LinkInfoForm
         WindowStyleTextBox.Text = tangiriWinウインドウ
 
         'アイコン
-        Dim tangiriアイコン As String = AppState.LinkItems(AppState.Top).Attributes
+        Dim tangiriアイコン As String = AppState.LinkItems(AppState.Top).IconLocation
         IconPath = tangiriアイコン
         ' Filling the box runs the icon TextChanged handler, which is the only place IconValid is
         ' set.
@@ -387,28 +383,28 @@ Public Class LinkInfoForm
 
 
         '作成日時
-        FileCreatedValueLabel.Text = AppState.Folders(tangiri番号).FolderOwner
+        FileCreatedValueLabel.Text = AppState.Folders(tangiri番号).CreatedText
 
         '更新日時
-        FileUpdatedValueLabel.Text = AppState.Folders(tangiri番号).Group
+        FileUpdatedValueLabel.Text = AppState.Folders(tangiri番号).ModifiedText
 
         '円数
-        Dim en As String = "￥数 " & AppState.Folders(tangiri番号).Rank & "個"
+        Dim en As String = "￥数 " & AppState.Folders(tangiri番号).Depth & "個"
         FilePriceLabel.Text = en
 
         'ファイルサイズ
         Dim filesize As String = ""
 
         ' "#,#" groups digits, e.g. 1234567 prints "1,234,567"; a zero size prints no digits.
-        filesize = AppState.Folders(tangiri番号).Extension & "  ( " & Format(AppState.Folders(tangiri番号).Bytes, "#,#") & "バイト )"
-        If AppState.Folders(tangiri番号).IsFolderReadOnly = True Then
+        filesize = AppState.Folders(tangiri番号).SizeText & "  ( " & Format(AppState.Folders(tangiri番号).Bytes, "#,#") & "バイト )"
+        If AppState.Folders(tangiri番号).IsFolder = True Then
             filesize = "－　( フォルダ )"        'フォルダの場合はファイルサイズ変動するため書かない
         End If
         FileSizeValueLabel.Text = filesize
 
 
         'リンク先拡張子
-        Dim kakutyousi As String = AppState.LinkItems(AppState.Top).Arguments
+        Dim kakutyousi As String = AppState.LinkItems(AppState.Top).TargetExtension
         ExtensionTextBox.Text = kakutyousi
 
         If kakutyousi <> "" Then
@@ -788,11 +784,11 @@ Public Class LinkInfoForm
 
         '書き換え処理は　番号変わっても番号の抜け、詰めは自動更新
 
-        Dim tangiri番号 As Integer = AppState.LinkItems(AppState.Top).Order
+        Dim tangiri番号 As Integer = AppState.LinkItems(AppState.Top).FolderIndex
 
 
         '   番号解放はしていないが　　重複数 －１
-        AppState.Folders(tangiri番号).Level = AppState.Folders(tangiri番号).Level - 1
+        AppState.Folders(tangiri番号).UseCount = AppState.Folders(tangiri番号).UseCount - 1
 
         'リンク先を探して新しい番号セット
 
@@ -801,7 +797,7 @@ Public Class LinkInfoForm
             ' Exact string match on the full path. The loop does not stop early, so if the path
             ' occurs more than once the last index is kept.
             If アドレス = EditedTargetPath Then
-                AppState.LinkItems(AppState.Top).Order = tangiri
+                AppState.LinkItems(AppState.Top).FolderIndex = tangiri
                 番号 = tangiri
             End If
         Next
@@ -824,43 +820,43 @@ Public Class LinkInfoForm
             Call My.Forms.MainForm.LoadFileInfo(番号)
 
             '                   新しい番号を登録
-            AppState.LinkItems(AppState.Top).Order = 番号
+            AppState.LinkItems(AppState.Top).FolderIndex = 番号
         End If
 
         ' Net effect on the counts: the old target lost one use and the chosen one gains one. With
-        ' an unchanged target, e.g. Level 3, it goes 3 to 2 and back to 3.
-        AppState.Folders(番号).Level = AppState.Folders(番号).Level + 1             'リンク先重複数+
+        ' an unchanged target, e.g. UseCount 3, it goes 3 to 2 and back to 3.
+        AppState.Folders(番号).UseCount = AppState.Folders(番号).UseCount + 1             'リンク先重複数+
 
         'main 制御情報変更
 
-        Dim tangiri瞬断_番号 As Integer = AppState.LinkItems(AppState.Top).Order
+        Dim tangiri瞬断_番号 As Integer = AppState.LinkItems(AppState.Top).FolderIndex
 
 
         'windowsオプション、作業フォルダetc
 
-        Dim 短切オリジナル_オプション As String = AppState.LinkItems(AppState.Top).Created       'オプション
+        Dim 短切オリジナル_オプション As String = AppState.LinkItems(AppState.Top).Arguments       'オプション
 
         '------------------------------------
-        AppState.LinkItems(AppState.Top).Created = EditedName
+        AppState.LinkItems(AppState.Top).Arguments = EditedName
 
         AppState.LinkItems(AppState.Top).Target = EditedTargetPath
-        AppState.LinkItems(AppState.Top).Attributes = EditedIconPath
+        AppState.LinkItems(AppState.Top).IconLocation = EditedIconPath
 
-        AppState.LinkItems(AppState.Top).Modified = AppState.Category         'コメント
-        AppState.LinkItems(AppState.Top).Owner = AppState.Owner   'キー
+        AppState.LinkItems(AppState.Top).Comment = AppState.Category         'コメント
+        AppState.LinkItems(AppState.Top).Hotkey = AppState.Owner   'キー
 
-        AppState.LinkItems(AppState.Top).Size = AppState.Revision   'windowスタイル
-        AppState.LinkItems(AppState.Top).Accessed = AppState.Status   '作業フォルダー
+        AppState.LinkItems(AppState.Top).WindowStyle = AppState.Revision   'windowスタイル
+        AppState.LinkItems(AppState.Top).WorkingDir = AppState.Status   '作業フォルダー
 
         'フォルダかどうかチェック
         If System.IO.Directory.Exists(EditedTargetPath) = True Then
-            AppState.LinkItems(AppState.Top).IsLinkHidden = True
+            AppState.LinkItems(AppState.Top).IsTargetFolder = True
         Else
-            AppState.LinkItems(AppState.Top).IsLinkHidden = False
+            AppState.LinkItems(AppState.Top).IsTargetFolder = False
 
         End If
         'アイコン取得
-        If AppState.LinkItems(AppState.Top).IsPinned = True Then
+        If AppState.LinkItems(AppState.Top).LinkExists = True Then
             Dim tangiri_short As String = path
             Try
                 AppState.LinkItems(AppState.Top).Icon = My.Forms.MainForm.GetFileIcon(tangiri_short)

@@ -197,7 +197,7 @@ Partial Public Class MainForm
                 位置 = 位置 - AppState.LinkItems.Length
             Loop
 
-            Dim 番号 As Integer = AppState.LinkItems(位置).Order
+            Dim 番号 As Integer = AppState.LinkItems(位置).FolderIndex
             If 番号 = 探す番号 Then
                 見つかった位置 = 位置
                 _nextScanIndex = 位置 + 1

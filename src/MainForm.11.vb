@@ -176,30 +176,30 @@ Partial Public Class MainForm
                 Select Case AppState.SelectedIndex
 
                     Case 0
-                        n = AppState.Bounds(n).Left
+                        n = AppState.Bounds(n).FullPathOrder
                     Case 1
-                        n = AppState.Bounds(n).Top
+                        n = AppState.Bounds(n).FileNameOrder
                     Case 2
-                        n = AppState.Bounds(n).Right
+                        n = AppState.Bounds(n).ExtensionOrder
                     Case 4
-                        n = AppState.Bounds(n).Padding
+                        n = AppState.Bounds(n).CreatedOrder
 
                     Case 3
-                        n = AppState.Bounds(n).Bottom
+                        n = AppState.Bounds(n).UpdatedOrder
 
                     Case 5
-                        n = AppState.Bounds(n).Width
+                        n = AppState.Bounds(n).DepthOrder
                     Case 6
-                        n = AppState.Bounds(n).Height
+                        n = AppState.Bounds(n).UseCountOrder
                     Case 9
-                        n = AppState.Bounds(n).MinHeight
+                        n = AppState.Bounds(n).SizeOrder
 
                 End Select
 
-                strS = "作成 " + AppState.Folders(n).FolderOwner
+                strS = "作成 " + AppState.Folders(n).CreatedText
                 '情報表示モードの時
                 If AppState.SelectedIndex = 3 Then
-                    strS = "更新 " + AppState.Folders(n).Group
+                    strS = "更新 " + AppState.Folders(n).ModifiedText
                 End If
 
                 ' This is the row's top edge in pixels. With row 2, a 25 px line height and
@@ -221,22 +221,22 @@ Partial Public Class MainForm
                 End If
 
                 '文字色 ディレクトに含まれる項目
-                If Not AppState.Folders(n).IsSystem Then
-                    If Not AppState.Folders(n).IsRoot Then
+                If Not AppState.Folders(n).IsSpecial Then
+                    If Not AppState.Folders(n).Exists Then
                         q7 = New SolidBrush(Color.Gray)
                     End If
                 End If
 
                 ' An unused entry is drawn blue even if it was grayed above. A selected row
                 ' still turns white.
-                If AppState.Folders(n).Level <= 0 Then
+                If AppState.Folders(n).UseCount <= 0 Then
                     q7 = New SolidBrush(Color.Blue)
                 End If
 
                 '選択している時
                 If n = AppState.MissCount Then
 
-                    If Not AppState.Folders(n).IsRoot Then
+                    If Not AppState.Folders(n).Exists Then
                         hgw = 1
                     End If
                     col = Color.Blue
@@ -252,32 +252,32 @@ Partial Public Class MainForm
 
                 wwe = Len(AppState.Folders(n).Name)
 
-                strAVt = "(" + AppState.Folders(n).Label.ToLower + ")"
+                strAVt = "(" + AppState.Folders(n).Extension.ToLower + ")"
 
-                hj = AppState.Folders(n).Name + AppState.Folders(n).Label
+                hj = AppState.Folders(n).Name + AppState.Folders(n).Extension
                 ' "###" marks an entry whose extension is not added to the name.
-                If AppState.Folders(n).Label = "###" Then
+                If AppState.Folders(n).Extension = "###" Then
                     hj = AppState.Folders(n).Name
                 End If
 
-                If AppState.Folders(n).IsFolderReadOnly Then
+                If AppState.Folders(n).IsFolder Then
                     strAVt = "(Dir)"
 
-                ElseIf Not AppState.Folders(n).IsRoot Then
+                ElseIf Not AppState.Folders(n).Exists Then
                     strAVt = "( - )"
                 End If
 
                 '使用回数
                 If AppState.SelectedIndex = 6 Then
-                    sig = AppState.Folders(n).Level.ToString
+                    sig = AppState.Folders(n).UseCount.ToString
                     strAVt = "(" + sig + "回)"
                 ElseIf AppState.SelectedIndex = 5 Then
-                    sat = AppState.Folders(n).Rank.ToString
+                    sat = AppState.Folders(n).Depth.ToString
 
                     strAVt = "(" + sat + "\)"
                     '使用日
                 ElseIf AppState.SelectedIndex = 9 Then
-                    shig = AppState.Folders(n).Extension
+                    shig = AppState.Folders(n).SizeText
 
                     strAVt = "(" + shig + ")"
                 End If
@@ -291,9 +291,9 @@ Partial Public Class MainForm
 
                 If szSize.Width > wc1 Then
                     strT = ""
-                    strT = AppState.Folders(n).Label
+                    strT = AppState.Folders(n).Extension
 
-                    If AppState.Folders(n).IsFolderReadOnly Then
+                    If AppState.Folders(n).IsFolder Then
                         strT = " フォルダ"
                     End If
 
@@ -315,14 +315,14 @@ Partial Public Class MainForm
                 ' by ShortName, overriding the shortening above.
                 If _gridScale > 35 Then
                     If wwe > 22 Then
-                        hj = AppState.Folders(n).Parent
-                        If AppState.Folders(n).Label <> "###" Then
-                            hj = hj + AppState.Folders(n).Label
+                        hj = AppState.Folders(n).WrappedName
+                        If AppState.Folders(n).Extension <> "###" Then
+                            hj = hj + AppState.Folders(n).Extension
                         End If
                     End If
                 End If
 
-                If AppState.Folders(n).IsFolderReadOnly Then
+                If AppState.Folders(n).IsFolder Then
                     hj = hj + " フォルダ"
                 End If
 
@@ -385,8 +385,8 @@ SrinkFont10:
                 strT = ""
 
                 If AppState.ConfirmDelete Then
-                    wc5 = CStr(AppState.Folders(n).Rank) + "\"
-                    wc7 = "使用" + CStr(AppState.Folders(n).Level) + "回"
+                    wc5 = CStr(AppState.Folders(n).Depth) + "\"
+                    wc7 = "使用" + CStr(AppState.Folders(n).UseCount) + "回"
 
                     If Len(wc5) = 2 Then
                         wc5 = wc5 + "  "
@@ -540,7 +540,7 @@ SrinkFont10:
         Dim vw As Integer
         Dim sw As Integer
 
-        sw = AppState.LinkItems(AppState.Top).Order
+        sw = AppState.LinkItems(AppState.Top).FolderIndex
         ' This finds the list position whose item value matches the selected link. If there is
         ' no match, vw stays 0.
         For i = 0 To AppState.Folders.Length - 1
@@ -558,7 +558,7 @@ SrinkFont10:
         Dim sc As Integer
 
         Dim index As Integer
-        sc = AppState.LinkItems(AppState.Top).Count
+        sc = AppState.LinkItems(AppState.Top).IconIndex
 
         For i = 0 To AppState.FolderCache.Length - 1
             Dim fd As Integer
@@ -636,7 +636,7 @@ SrinkFont10:
             AppState.Left = hi
             AppState.Top = GetSortValue(hi)
             Dim hlk As String
-            hlk = AppState.LinkItems(AppState.Top).Name
+            hlk = AppState.LinkItems(AppState.Top).LinkPath
             PictureBoxCanvas.Refresh()
 
             RefreshPathStatus()
@@ -761,8 +761,8 @@ SrinkFont10:
                 AppState.Left = hi
                 AppState.Top = GetSortValue(hi)
                 Dim hlk As String
-                hlk = AppState.LinkItems(AppState.Top).Name
-                AppState.SourcePath = AppState.LinkItems(AppState.Top).Name
+                hlk = AppState.LinkItems(AppState.Top).LinkPath
+                AppState.SourcePath = AppState.LinkItems(AppState.Top).LinkPath
 
                 If AppState.LoggingEnabled Then
                     AppState.TargetPath = AppState.LinkItems(AppState.Top).Target
@@ -997,10 +997,10 @@ SrinkFont10:
                     End If
                     AppState.Left = hi
                     AppState.Top = GetSortValue(hi)
-                    hlk = AppState.LinkItems(hi).Name
+                    hlk = AppState.LinkItems(hi).LinkPath
 
-                    If AppState.LinkItems(AppState.Top).IsExpanded = False Then
-                        If AppState.LinkItems(AppState.Top).IsPinned Then
+                    If AppState.LinkItems(AppState.Top).IsSpecial = False Then
+                        If AppState.LinkItems(AppState.Top).LinkExists Then
 
                             If vw = AppState.Top Then
 

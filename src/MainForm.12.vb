@@ -182,65 +182,65 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                 Select Case AppState.ItemCount
 
                     Case 0
-                        itemIndex = AppState.SavedBounds(itemIndex).Left
+                        itemIndex = AppState.SavedBounds(itemIndex).FullPathOrder
 
                     Case 1
-                        itemIndex = AppState.SavedBounds(itemIndex).Top
+                        itemIndex = AppState.SavedBounds(itemIndex).FileNameOrder
 
                     Case 2
-                        itemIndex = AppState.SavedBounds(itemIndex).Right
+                        itemIndex = AppState.SavedBounds(itemIndex).ExtensionOrder
 
                     Case 4
-                        itemIndex = AppState.SavedBounds(itemIndex).Padding
+                        itemIndex = AppState.SavedBounds(itemIndex).CreatedOrder
 
                     Case 3
-                        itemIndex = AppState.SavedBounds(itemIndex).Bottom
+                        itemIndex = AppState.SavedBounds(itemIndex).UpdatedOrder
 
                     Case 5
-                        itemIndex = AppState.SavedBounds(itemIndex).Width
+                        itemIndex = AppState.SavedBounds(itemIndex).DepthOrder
 
                     Case 6
-                        itemIndex = AppState.SavedBounds(itemIndex).Height
+                        itemIndex = AppState.SavedBounds(itemIndex).UseCountOrder
 
                     Case 7
-                        itemIndex = AppState.SavedBounds(itemIndex).MinWidth
+                        itemIndex = AppState.SavedBounds(itemIndex).TargetPathOrder
 
                     Case 8
-                        itemIndex = AppState.SavedBounds(itemIndex).MaxWidth
+                        itemIndex = AppState.SavedBounds(itemIndex).ShortcutNameOrder
 
                     Case 10
-                        itemIndex = AppState.SavedBounds(itemIndex).MaxHeight
+                        itemIndex = AppState.SavedBounds(itemIndex).ArgumentsOrder
 
                     Case 9
-                        itemIndex = AppState.SavedBounds(itemIndex).MinHeight
+                        itemIndex = AppState.SavedBounds(itemIndex).SizeOrder
 
                     Case 11
-                        itemIndex = AppState.SavedBounds(itemIndex).Dpi
+                        itemIndex = AppState.SavedBounds(itemIndex).HotkeyOrder
 
 
                 End Select
 
 
-                dateText = "作成 " & AppState.LinkItems(itemIndex).WorkingDir
+                dateText = "作成 " & AppState.LinkItems(itemIndex).CreatedText
                 ' The date shown switches to the update date only in sort mode 3. Otherwise the
                 ' creation date is shown.
-                If AppState.ItemCount = 3 Then dateText = "更新 " & AppState.LinkItems(itemIndex).IconPath
+                If AppState.ItemCount = 3 Then dateText = "更新 " & AppState.LinkItems(itemIndex).ModifiedText
 
                 If AppState.ItemCount = 8 Then
-                    accessedText = AppState.LinkItems(itemIndex).Hash
+                    accessedText = AppState.LinkItems(itemIndex).DisplayName
                 End If
 
-                folderIndex = AppState.LinkItems(itemIndex).Order
+                folderIndex = AppState.LinkItems(itemIndex).FolderIndex
 
                 folderName = AppState.Folders(folderIndex).Name
-                If AppState.IsSorted Then folderName = AppState.LinkItems(itemIndex).Hash
+                If AppState.IsSorted Then folderName = AppState.LinkItems(itemIndex).DisplayName
 
                 y = (row * rowHeight) + (Int(firstRow / rowHeight) * 0) - offset
                 x = 0
                 state = 0
 
                 textBrush = New SolidBrush(Color.Black)
-                If AppState.LinkItems(itemIndex).IsPinned = False Then
+                If AppState.LinkItems(itemIndex).LinkExists = False Then
                     textBrush = New SolidBrush(Color.Gray)
                     textBrush = New SolidBrush(Color.Red)
 
@@ -253,14 +253,14 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                     e.Graphics.FillRectangle(stripeBrush, 0, y, PictureBoxPreview.Width, AppState.MaxVisibleRows)
                 End If
 
-                If AppState.LinkItems(itemIndex).IsPinned = False Then
+                If AppState.LinkItems(itemIndex).LinkExists = False Then
                     state = 1
                 End If
 
                 ' A folder that is both disabled and missing sets state 2, overriding the invalid
                 ' state 1. The highlight colour below depends on this.
-                If AppState.Folders(folderIndex).IsSystem = False Then
-                    If AppState.Folders(folderIndex).IsRoot = False Then
+                If AppState.Folders(folderIndex).IsSpecial = False Then
+                    If AppState.Folders(folderIndex).Exists = False Then
                         textBrush = New SolidBrush(Color.Gray)
                         state = 2
                     End If
@@ -284,22 +284,22 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
 
 
                 folderNameLength = Len(AppState.Folders(folderIndex).Name)
-                displayNameLength = Len(AppState.LinkItems(itemIndex).Hash)
+                displayNameLength = Len(AppState.LinkItems(itemIndex).DisplayName)
 
-                fullLabel = "(" & AppState.Folders(folderIndex).Label & ")  " & AppState.Folders(folderIndex).Name & AppState.Folders(folderIndex).Label
-                categoryText = "(" & AppState.Folders(folderIndex).Label & ")"
-                nameText = AppState.Folders(folderIndex).Name & AppState.Folders(folderIndex).Label
+                fullLabel = "(" & AppState.Folders(folderIndex).Extension & ")  " & AppState.Folders(folderIndex).Name & AppState.Folders(folderIndex).Extension
+                categoryText = "(" & AppState.Folders(folderIndex).Extension & ")"
+                nameText = AppState.Folders(folderIndex).Name & AppState.Folders(folderIndex).Extension
 
                 ' An extension of "###" means no extension is appended to the name.
-                If AppState.Folders(folderIndex).Label = "###" Then
-                    fullLabel = "(" & AppState.Folders(folderIndex).Label & ")  " & AppState.Folders(folderIndex).Name
+                If AppState.Folders(folderIndex).Extension = "###" Then
+                    fullLabel = "(" & AppState.Folders(folderIndex).Extension & ")  " & AppState.Folders(folderIndex).Name
                     nameText = AppState.Folders(folderIndex).Name
                 End If
 
 
-                If AppState.Folders(folderIndex).IsFolderReadOnly Then
+                If AppState.Folders(folderIndex).IsFolder Then
                     categoryText = "(Dir)"
-                ElseIf AppState.Folders(folderIndex).IsRoot = False Then
+                ElseIf AppState.Folders(folderIndex).Exists = False Then
                     categoryText = "( - )"
                 End If
 
@@ -307,17 +307,17 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                 ' In these sort modes the category column shows the value being sorted on,
                 ' replacing the Dir or missing marker.
                 If AppState.ItemCount = 6 Then
-                    useCountText = AppState.Folders(folderIndex).Level.ToString
+                    useCountText = AppState.Folders(folderIndex).UseCount.ToString
                     categoryText = "(" & useCountText & "回)"
                 ElseIf AppState.ItemCount = 5 Then
                     amountText = AppState.LinkItems(itemIndex).Depth.ToString
                     categoryText = "(" & amountText & "\)"
                 ElseIf AppState.ItemCount = 9 Then
-                    fileTypeText = AppState.Folders(folderIndex).Extension.ToString
+                    fileTypeText = AppState.Folders(folderIndex).SizeText.ToString
                     categoryText = "(" & fileTypeText & ")"
                 ElseIf AppState.ItemCount = 11 Then
                     ' Only the last character of the hot key is shown. An empty key shows "( - )".
-                    Dim lastKey As String = Microsoft.VisualBasic.Right(AppState.LinkItems(itemIndex).Owner, 1)
+                    Dim lastKey As String = Microsoft.VisualBasic.Right(AppState.LinkItems(itemIndex).Hotkey, 1)
                     If lastKey = "" Then
                         categoryText = "( - )"
                     Else
@@ -326,15 +326,15 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
 
                 End If
                 If Me._showIndex Then categoryText = itemIndex
-                If AppState.IsSorted Then nameText = AppState.LinkItems(itemIndex).Hash
+                If AppState.IsSorted Then nameText = AppState.LinkItems(itemIndex).DisplayName
 
 
                 measureFont = New Font(Control.DefaultFont.Name, 9)
                 nameMeasure = e.Graphics.MeasureString(nameText, measureFont)
                 If nameMeasure.Width > nameWidth Then
                     suffix = ""
-                    suffix = AppState.Folders(folderIndex).Label
-                    If AppState.Folders(folderIndex).IsFolderReadOnly Then
+                    suffix = AppState.Folders(folderIndex).Extension
+                    If AppState.Folders(folderIndex).IsFolder Then
                         suffix = " フォルダ"
                     End If
                     ' Cutting starts five characters short and steps down one at a time until the
@@ -359,12 +359,12 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                 If Me._gridScale > 35 Then
                     If AppState.IsSorted = False Then
                         If folderNameLength > 22 Then
-                            nameText = AppState.Folders(folderIndex).Parent
-                            If AppState.Folders(folderIndex).Label <> "###" Then nameText = nameText & AppState.Folders(folderIndex).Label
+                            nameText = AppState.Folders(folderIndex).WrappedName
+                            If AppState.Folders(folderIndex).Extension <> "###" Then nameText = nameText & AppState.Folders(folderIndex).Extension
                         End If
                     Else
                         If displayNameLength > 22 Then
-                            nameText = AppState.LinkItems(itemIndex).Comment
+                            nameText = AppState.LinkItems(itemIndex).WrappedName
                         End If
                     End If
 
@@ -372,7 +372,7 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                 End If
 
 
-                If AppState.Folders(folderIndex).IsFolderReadOnly Then If AppState.IsSorted = False Then nameText = nameText & " フォルダ"
+                If AppState.Folders(folderIndex).IsFolder Then If AppState.IsSorted = False Then nameText = nameText & " フォルダ"
 
 
                 indexSize = e.Graphics.MeasureString("100", indexFont)
@@ -428,7 +428,7 @@ ShrinkNameFont:
                     If AppState.IsSorted Then
                         e.Graphics.DrawImage(AppState.LinkItems(itemIndex).Icon, x + 1, y + 1, rowHeight - 2, rowHeight - 2)
 
-                        If AppState.LinkItems(itemIndex).IsPinned = False Then
+                        If AppState.LinkItems(itemIndex).LinkExists = False Then
 
                             ' The cross line scales with the row: a 25 px row gives 3 px.
                             Dim crossWidth As Integer = 3 * AppState.MaxVisibleRows / 25
@@ -468,18 +468,18 @@ ShrinkNameFont:
                 Dim infoTop As Integer
                 infoTop = (AppState.MaxVisibleRows - markSize.Height) / 2 + 1
 
-                info = AppState.LinkItems(itemIndex).Name
+                info = AppState.LinkItems(itemIndex).LinkPath
                 details = ""
                 If AppState.ConfirmDelete Then
                     amountLabel = AppState.LinkItems(itemIndex).Depth & "\"
-                    useLabel = "使用" & AppState.Folders(folderIndex).Level & "回"
+                    useLabel = "使用" & AppState.Folders(folderIndex).UseCount & "回"
                     keyLabel = ""
-                    fileType = AppState.Folders(folderIndex).Extension
+                    fileType = AppState.Folders(folderIndex).SizeText
                     If AppState.ItemCount = 9 Then
-                        keyLabel = AppState.Folders(folderIndex).Extension & " "
+                        keyLabel = AppState.Folders(folderIndex).SizeText & " "
                     ElseIf AppState.ItemCount = 11 Then
                         Dim keyText As String
-                        keyText = AppState.LinkItems(itemIndex).Owner.ToString
+                        keyText = AppState.LinkItems(itemIndex).Hotkey.ToString
                         If keyText = "" Then
                             keyLabel = "[キーなし]"
                         Else
@@ -491,7 +491,7 @@ ShrinkNameFont:
                     details = keyLabel & " " & amountLabel & " " & useLabel & " " & dateText & " "
                 End If
 
-                commentText = "( " & AppState.LinkItems(itemIndex).Created & " )"
+                commentText = "( " & AppState.LinkItems(itemIndex).Arguments & " )"
 
                 ' With three lines the layout is details, then info, then the comment. With two
                 ' lines, a comment is joined to the info on one line; without one, details go
@@ -507,7 +507,7 @@ ShrinkNameFont:
                     If fitsThreeLines Then
 
 
-                        If AppState.LinkItems(itemIndex).Created <> "" Then
+                        If AppState.LinkItems(itemIndex).Arguments <> "" Then
                             If details <> "" Then
                                 commentText = Mid((commentText & spacer), AppState.Generation, Len(commentText) + Len(spacer) - AppState.Generation + 1)
                                 info = details & vbCrLf & info & vbCrLf & commentText
@@ -522,7 +522,7 @@ ShrinkNameFont:
                         End If
 
                     Else
-                        If AppState.LinkItems(itemIndex).Created <> "" Then
+                        If AppState.LinkItems(itemIndex).Arguments <> "" Then
 
                             info = Mid((info & commentText & spacer), AppState.Generation, Len(info) + Len(commentText) + Len(spacer) - AppState.Generation + 1)
                         Else
@@ -542,7 +542,7 @@ ShrinkNameFont:
                     ' On a single line, AutoRefresh puts the comment before the info. Otherwise
                     ' the details are bracketed and the comment goes after the info.
                     If AppState.AutoRefresh Then
-                        If AppState.LinkItems(itemIndex).Created <> "" Then
+                        If AppState.LinkItems(itemIndex).Arguments <> "" Then
                             info = details & " " & commentText & "  " & info
                         Else
                             info = details & " " & info
@@ -552,7 +552,7 @@ ShrinkNameFont:
                     Else
                         If details <> "" Then details = " ( " & details & " ) "
 
-                        If AppState.LinkItems(itemIndex).Created <> "" Then
+                        If AppState.LinkItems(itemIndex).Arguments <> "" Then
                             info = details & info & "  " & commentText
 
                         Else
@@ -585,11 +585,11 @@ ShrinkNameFont:
 
                 ' Excluded or invalid items get a grey box with a diagonal stroke. Excluded items
                 ' also get a red cross.
-                If AppState.LinkItems(itemIndex).IsExpanded Then
+                If AppState.LinkItems(itemIndex).IsSpecial Then
                     boxBrush = Brushes.LightGray
                     isGrayed = True
                 Else
-                    If AppState.LinkItems(itemIndex).IsPinned = False Then
+                    If AppState.LinkItems(itemIndex).LinkExists = False Then
                         boxBrush = Brushes.LightGray
                         isGrayed = True
                     End If
@@ -608,7 +608,7 @@ ShrinkNameFont:
                 End If
 
                 e.Graphics.DrawRectangle(Pens.Gray, x, y, boxSize, boxSize)
-                If AppState.LinkItems(itemIndex).IsExpanded Then
+                If AppState.LinkItems(itemIndex).IsSpecial Then
                     Dim markPen As New Pen(Color.Red, 2)
                     e.Graphics.DrawLine(markPen, x + 1, y + 1, x + boxSize - 2, y + boxSize - 2)
                     e.Graphics.DrawLine(markPen, x + 1, y + boxSize - 2, x + boxSize - 2, y + 1)
@@ -733,28 +733,28 @@ ShrinkNameFont:
         Select Case AppState.SelectedIndex
 
             Case 1
-                result = AppState.Bounds(index).Top
+                result = AppState.Bounds(index).FileNameOrder
 
             Case 0
-                result = AppState.Bounds(index).Left
+                result = AppState.Bounds(index).FullPathOrder
 
             Case 2
-                result = AppState.Bounds(index).Right
+                result = AppState.Bounds(index).ExtensionOrder
 
             Case 3
-                result = AppState.Bounds(index).Bottom
+                result = AppState.Bounds(index).UpdatedOrder
 
             Case 4
-                result = AppState.Bounds(index).Padding
+                result = AppState.Bounds(index).CreatedOrder
 
             Case 5
-                result = AppState.Bounds(index).Width
+                result = AppState.Bounds(index).DepthOrder
 
             Case 6
-                result = AppState.Bounds(index).Height
+                result = AppState.Bounds(index).UseCountOrder
 
             Case 9
-                result = AppState.Bounds(index).MinHeight
+                result = AppState.Bounds(index).SizeOrder
 
         End Select
 
@@ -771,40 +771,40 @@ ShrinkNameFont:
         Select Case AppState.ItemCount
 
             Case 1
-                result = AppState.SavedBounds(index).Top
+                result = AppState.SavedBounds(index).FileNameOrder
 
             Case 0
-                result = AppState.SavedBounds(index).Left
+                result = AppState.SavedBounds(index).FullPathOrder
 
             Case 2
-                result = AppState.SavedBounds(index).Right
+                result = AppState.SavedBounds(index).ExtensionOrder
 
             Case 3
-                result = AppState.SavedBounds(index).Bottom
+                result = AppState.SavedBounds(index).UpdatedOrder
 
             Case 4
-                result = AppState.SavedBounds(index).Padding
+                result = AppState.SavedBounds(index).CreatedOrder
 
             Case 5
-                result = AppState.SavedBounds(index).Width
+                result = AppState.SavedBounds(index).DepthOrder
 
             Case 6
-                result = AppState.SavedBounds(index).Height
+                result = AppState.SavedBounds(index).UseCountOrder
 
             Case 7
-                result = AppState.SavedBounds(index).MinWidth
+                result = AppState.SavedBounds(index).TargetPathOrder
 
             Case 8
-                result = AppState.SavedBounds(index).MaxWidth
+                result = AppState.SavedBounds(index).ShortcutNameOrder
 
             Case 10
-                result = AppState.SavedBounds(index).MaxHeight
+                result = AppState.SavedBounds(index).ArgumentsOrder
 
             Case 9
-                result = AppState.SavedBounds(index).MinHeight
+                result = AppState.SavedBounds(index).SizeOrder
 
             Case 11
-                result = AppState.SavedBounds(index).Dpi
+                result = AppState.SavedBounds(index).HotkeyOrder
 
         End Select
         Return result
@@ -830,7 +830,7 @@ ShrinkNameFont:
         currentValue = Me.GetSortValue(AppState.Left)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
-            value = AppState.SavedBounds(index).Left
+            value = AppState.SavedBounds(index).FullPathOrder
             If currentValue = value Then AppState.Left = index : index = 1000000
         Next
         ' The scroll offset is the row number times the row height in pixels, so the selected row
@@ -853,7 +853,7 @@ ShrinkNameFont:
         currentValue = Me.GetSortValue(AppState.Left)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
-            value = AppState.SavedBounds(index).Top
+            value = AppState.SavedBounds(index).FileNameOrder
             If currentValue = value Then AppState.Left = index : index = 1000000
         Next
         AppState.Width = AppState.Left * AppState.MaxVisibleRows
@@ -872,7 +872,7 @@ ShrinkNameFont:
         currentValue = Me.GetSortValue(AppState.Left)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
-            value = AppState.SavedBounds(index).Right
+            value = AppState.SavedBounds(index).ExtensionOrder
             If currentValue = value Then AppState.Left = index : index = 1000000
         Next
         AppState.Width = AppState.Left * AppState.MaxVisibleRows
@@ -893,7 +893,7 @@ ShrinkNameFont:
         currentValue = Me.GetSortValue(AppState.Left)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
-            value = AppState.SavedBounds(index).Padding
+            value = AppState.SavedBounds(index).CreatedOrder
             If currentValue = value Then AppState.Left = index : index = 1000000
         Next
         AppState.Width = AppState.Left * AppState.MaxVisibleRows
@@ -917,7 +917,7 @@ ShrinkNameFont:
         currentValue = Me.GetSortValue(AppState.Left)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
-            value = AppState.SavedBounds(index).Bottom
+            value = AppState.SavedBounds(index).UpdatedOrder
             If currentValue = value Then AppState.Left = index : index = 1000000
         Next
         AppState.Width = AppState.Left * AppState.MaxVisibleRows
@@ -940,7 +940,7 @@ ShrinkNameFont:
         currentValue = Me.GetSortValue(AppState.Left)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
-            value = AppState.SavedBounds(index).Width
+            value = AppState.SavedBounds(index).DepthOrder
             If currentValue = value Then AppState.Left = index : index = 1000000
         Next
         AppState.Width = AppState.Left * AppState.MaxVisibleRows

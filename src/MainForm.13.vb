@@ -18,7 +18,7 @@ Partial Public Class MainForm
         ' current. If nothing matches, Left keeps its old value and the view scrolls there.
         ' SavedBounds must hold at least LinkItems.Length entries.
         For j = 0 To AppState.LinkItems.Length - 1 '並び番号が指定されているページを探す。
-            Dim ID As Integer = AppState.SavedBounds(j).Height
+            Dim ID As Integer = AppState.SavedBounds(j).UseCountOrder
             If gid = ID Then
                 AppState.Left = j
                 ' Setting the counter past the bound ends the loop after Next, so the first match
@@ -50,7 +50,7 @@ Partial Public Class MainForm
         gid = GetSortValue(AppState.Left)
 
         For j = 0 To AppState.LinkItems.Length - 1 '並び番号が指定されているページを探す。
-            Dim ID As Integer = AppState.SavedBounds(j).MinWidth
+            Dim ID As Integer = AppState.SavedBounds(j).TargetPathOrder
             If gid = ID Then
                 AppState.Left = j
                 j = 1000000
@@ -80,7 +80,7 @@ Partial Public Class MainForm
         gid = GetSortValue(AppState.Left)
 
         For j = 0 To AppState.LinkItems.Length - 1 '並び番号が指定されているページを探す。
-            Dim ID As Integer = AppState.SavedBounds(j).MaxWidth
+            Dim ID As Integer = AppState.SavedBounds(j).ShortcutNameOrder
             If gid = ID Then
                 AppState.Left = j
                 j = 1000000
@@ -108,7 +108,7 @@ Partial Public Class MainForm
 
 
         For j = 0 To AppState.LinkItems.Length - 1
-            Dim ID As Integer = AppState.SavedBounds(j).MaxHeight
+            Dim ID As Integer = AppState.SavedBounds(j).ArgumentsOrder
             If gid = ID Then
                 AppState.Left = j
                 j = 1000000
@@ -135,7 +135,7 @@ Partial Public Class MainForm
         gid = GetSortValue(AppState.Left)
 
         For j = 0 To AppState.LinkItems.Length - 1
-            Dim ID As Integer = AppState.SavedBounds(j).Dpi
+            Dim ID As Integer = AppState.SavedBounds(j).HotkeyOrder
             If gid = ID Then
                 AppState.Left = j
                 j = 1000000
@@ -158,7 +158,7 @@ Partial Public Class MainForm
         gid = GetSortValue(AppState.Left)
 
         For j = 0 To AppState.LinkItems.Length - 1
-            Dim ID As Integer = AppState.SavedBounds(j).MinHeight
+            Dim ID As Integer = AppState.SavedBounds(j).SizeOrder
             If gid = ID Then
                 AppState.Left = j
                 j = 1000000
@@ -186,7 +186,7 @@ Partial Public Class MainForm
             ' The loop runs over Folders.Length but reads Bounds, so Bounds must be at least as
             ' long. A missing match leaves HitCount unchanged.
             For j = 0 To AppState.Folders.Length - 1
-                Dim ID As Integer = AppState.Bounds(j).Left
+                Dim ID As Integer = AppState.Bounds(j).FullPathOrder
                 If rid = ID Then
                     AppState.HitCount = j
                     j = 1000000
@@ -206,7 +206,7 @@ Partial Public Class MainForm
             ' Same search over the cache set, so BoundsCache must be at least as long as
             ' FolderCache.
             For j = 0 To AppState.FolderCache.Length - 1
-                Dim ID As Integer = AppState.BoundsCache(j).Left
+                Dim ID As Integer = AppState.BoundsCache(j).FullPathOrder
                 If rid2 = ID Then
                     AppState.DisplayMode = j
                     j = 1000000
@@ -234,7 +234,7 @@ Partial Public Class MainForm
             i2 = AppState.ErrorCount
             rid = GetItemValue(AppState.HitCount)
             For j = 0 To AppState.Folders.Length - 1
-                Dim ID As Integer = AppState.Bounds(j).Top
+                Dim ID As Integer = AppState.Bounds(j).FileNameOrder
                 If rid = ID Then
                     AppState.HitCount = j
                     j = 1000000
@@ -251,7 +251,7 @@ Partial Public Class MainForm
             rid2 = AppState.DisplayMode
             rid2 = GetSortValue2(AppState.DisplayMode)
             For j = 0 To AppState.FolderCache.Length - 1
-                Dim ID As Integer = AppState.BoundsCache(j).Top
+                Dim ID As Integer = AppState.BoundsCache(j).FileNameOrder
                 If rid2 = ID Then
                     AppState.DisplayMode = j
                     j = 1000000
@@ -280,7 +280,7 @@ Partial Public Class MainForm
             rid = AppState.HitCount
             rid = GetItemValue(AppState.HitCount)
             For j = 0 To AppState.Folders.Length - 1
-                Dim ID As Integer = AppState.Bounds(j).Right
+                Dim ID As Integer = AppState.Bounds(j).ExtensionOrder
                 If rid = ID Then
                     AppState.HitCount = j
                     j = 1000000
@@ -296,7 +296,7 @@ Partial Public Class MainForm
             rid2 = AppState.DisplayMode
             rid2 = GetSortValue2(AppState.DisplayMode)
             For j = 0 To AppState.FolderCache.Length - 1
-                Dim ID As Integer = AppState.BoundsCache(j).Right
+                Dim ID As Integer = AppState.BoundsCache(j).ExtensionOrder
                 If rid2 = ID Then
                     AppState.DisplayMode = j
                     j = 1000000
@@ -323,7 +323,7 @@ Partial Public Class MainForm
             rid = AppState.HitCount
             rid = GetItemValue(AppState.HitCount)
             For j = 0 To AppState.Folders.Length - 1
-                Dim ID As Integer = AppState.Bounds(j).Padding
+                Dim ID As Integer = AppState.Bounds(j).CreatedOrder
                 If rid = ID Then
                     AppState.HitCount = j
                     j = 1000000
@@ -341,7 +341,7 @@ Partial Public Class MainForm
             rid2 = AppState.DisplayMode
             rid2 = GetSortValue2(AppState.DisplayMode)
             For j = 0 To AppState.FolderCache.Length - 1
-                Dim ID As Integer = AppState.BoundsCache(j).Padding
+                Dim ID As Integer = AppState.BoundsCache(j).CreatedOrder
                 If rid2 = ID Then
                     AppState.DisplayMode = j
                     j = 1000000
@@ -370,7 +370,7 @@ Partial Public Class MainForm
             rid = AppState.HitCount
             rid = GetItemValue(AppState.HitCount)
             For j = 0 To AppState.Folders.Length - 1
-                Dim ID As Integer = AppState.Bounds(j).Bottom
+                Dim ID As Integer = AppState.Bounds(j).UpdatedOrder
                 If rid = ID Then
                     AppState.HitCount = j
                     j = 1000000
@@ -388,7 +388,7 @@ Partial Public Class MainForm
             rid2 = AppState.DisplayMode
             rid2 = GetSortValue2(AppState.DisplayMode)
             For j = 0 To AppState.FolderCache.Length - 1
-                Dim ID As Integer = AppState.BoundsCache(j).Bottom
+                Dim ID As Integer = AppState.BoundsCache(j).UpdatedOrder
                 If rid2 = ID Then
                     AppState.DisplayMode = j
                     j = 1000000
@@ -418,7 +418,7 @@ Partial Public Class MainForm
             rid = AppState.HitCount
             rid = GetItemValue(AppState.HitCount)
             For j = 0 To AppState.Folders.Length - 1
-                Dim ID As Integer = AppState.Bounds(j).Width
+                Dim ID As Integer = AppState.Bounds(j).DepthOrder
                 If rid = ID Then
                     AppState.HitCount = j
                     j = 1000000
@@ -434,7 +434,7 @@ Partial Public Class MainForm
             rid2 = AppState.DisplayMode
             rid2 = GetSortValue2(AppState.DisplayMode)
             For j = 0 To AppState.FolderCache.Length - 1
-                Dim ID As Integer = AppState.BoundsCache(j).Width
+                Dim ID As Integer = AppState.BoundsCache(j).DepthOrder
                 If rid2 = ID Then
                     AppState.DisplayMode = j
                     j = 1000000
@@ -463,7 +463,7 @@ Partial Public Class MainForm
             rid = AppState.HitCount
             rid = GetItemValue(AppState.HitCount)
             For j = 0 To AppState.Folders.Length - 1
-                Dim ID As Integer = AppState.Bounds(j).Height
+                Dim ID As Integer = AppState.Bounds(j).UseCountOrder
                 If rid = ID Then
                     AppState.HitCount = j
                     j = 1000000
@@ -479,7 +479,7 @@ Partial Public Class MainForm
             rid2 = AppState.DisplayMode
             rid2 = GetSortValue2(AppState.DisplayMode)
             For j = 0 To AppState.FolderCache.Length - 1
-                Dim ID As Integer = AppState.BoundsCache(j).Height
+                Dim ID As Integer = AppState.BoundsCache(j).UseCountOrder
                 If rid2 = ID Then
                     AppState.DisplayMode = j
                     j = 1000000
@@ -514,7 +514,7 @@ Partial Public Class MainForm
             rid = AppState.HitCount
             rid = GetItemValue(AppState.HitCount)
             For j = 0 To AppState.Folders.Length - 1
-                Dim ID As Integer = AppState.Bounds(j).MinHeight
+                Dim ID As Integer = AppState.Bounds(j).SizeOrder
                 If rid = ID Then
                     AppState.HitCount = j
                     j = 1000000
@@ -531,7 +531,7 @@ Partial Public Class MainForm
             rid2 = AppState.DisplayMode
             rid2 = GetSortValue2(AppState.DisplayMode)
             For j = 0 To AppState.FolderCache.Length - 1
-                Dim ID As Integer = AppState.BoundsCache(j).MinHeight
+                Dim ID As Integer = AppState.BoundsCache(j).SizeOrder
                 If rid2 = ID Then
                     AppState.DisplayMode = j
                     j = 1000000

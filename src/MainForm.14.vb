@@ -25,10 +25,9 @@ Partial Public Class MainForm
         Dim namedir As String
         Dim linkNo As Integer
 
-        linkkoumoku = AppState.LinkItems(AppState.Top).Name
+        linkkoumoku = AppState.LinkItems(AppState.Top).LinkPath
         namedestination = AppState.LinkItems(AppState.Top).Target
-        ' Count is used as the index into FolderCache.
-        linkNo = AppState.LinkItems(AppState.Top).Count
+        linkNo = AppState.LinkItems(AppState.Top).IconIndex
         nameordinal = AppState.FolderCache(linkNo).Path
 
         linkdir = Path.GetDirectoryName(linkkoumoku)
@@ -60,7 +59,7 @@ Partial Public Class MainForm
             MenuWindow.Enabled = False
             ' A missing shortcut file clears the folder flag on the entry itself, not just the
             ' menu.
-            AppState.LinkItems(AppState.Top).IsFolder = False
+            AppState.LinkItems(AppState.Top).TargetFound = False
             If Directory.Exists(linkdir) = False Then
                 MenuUndo.Enabled = False
             End If
@@ -104,9 +103,9 @@ Partial Public Class MainForm
         End If
 
         ' Delete is offered only for entries that are pinned and not expanded.
-        If AppState.LinkItems(AppState.Top).IsExpanded Then
+        If AppState.LinkItems(AppState.Top).IsSpecial Then
             MenuTools.Enabled = False
-        ElseIf AppState.LinkItems(AppState.Top).IsPinned = False Then
+        ElseIf AppState.LinkItems(AppState.Top).LinkExists = False Then
             MenuTools.Enabled = False
         Else
             MenuTools.Enabled = True
@@ -166,7 +165,7 @@ Partial Public Class MainForm
     Private Sub ShowSelectedInExplorer(sender As Object, e As EventArgs) Handles MenuItem01.Click
         Dim linkmeiindex1 As Integer
         Dim namepathlinkordinal1 As String
-        linkmeiindex1 = AppState.LinkItems(AppState.Top).Count
+        linkmeiindex1 = AppState.LinkItems(AppState.Top).IconIndex
         namepathlinkordinal1 = AppState.FolderCache(linkmeiindex1).Path
         ShowPathInExplorer(namepathlinkordinal1)
     End Sub
@@ -244,7 +243,7 @@ Partial Public Class MainForm
     Private Sub ConfirmOpenWithArgs(sender As Object, e As EventArgs) Handles MenuCopy.Click
         Dim opset1 As String
         ' Leading space keeps the arguments apart from the path when appended.
-        opset1 = " " & AppState.LinkItems(AppState.Top).Created
+        opset1 = " " & AppState.LinkItems(AppState.Top).Arguments
         ConfirmAndOpen(opset1)
     End Sub
     Private Sub ConfirmOpen(sender As Object, e As EventArgs) Handles MenuSaveAs.Click
@@ -418,12 +417,12 @@ Partial Public Class MainForm
         AppState.IsConnected = True
         ' Entries marked "###" are copied byte for byte; others get a new shortcut built from the
         ' current target.
-        If AppState.LinkItems(AppState.Top).Arguments = "###" Then
+        If AppState.LinkItems(AppState.Top).TargetExtension = "###" Then
             FileCopy(AppState.CurrentFolder, sGetNewName)
         Else
             ReadShortcut(AppState.CurrentFolder, selectmessage, namepath, flagfolder)
             namepath = AppState.SortKey
-            AppState.Filter = AppState.LinkItems(AppState.Top).Created
+            AppState.Filter = AppState.LinkItems(AppState.Top).Arguments
             Try
                 WriteShortcut(sGetNewName, AppState.CurrentLink, namepath)
             Catch ex As Exception
@@ -449,11 +448,11 @@ Partial Public Class MainForm
         Threading.Thread.Sleep(2000)
 
         Dim elian As Integer
-        elian = AppState.LinkItems(AppState.Top).Order
+        elian = AppState.LinkItems(AppState.Top).FolderIndex
         ' Only a count already above zero is raised; the delete path lowers it under the same
         ' rule.
-        If AppState.Folders(elian).Level > 0 Then
-            AppState.Folders(elian).Level = AppState.Folders(elian).Level + 1
+        If AppState.Folders(elian).UseCount > 0 Then
+            AppState.Folders(elian).UseCount = AppState.Folders(elian).UseCount + 1
         End If
 
         ' Grows the list by one slot; _entryPaths must be resized to match before ProcessEntry
@@ -473,7 +472,7 @@ Partial Public Class MainForm
         ' Must run after SortLinks, since sorting moves the new entry; setting rvi past the end
         ' ends the loop at the first match.
         For rvi = 0 To AppState.LinkItems.Length - 1
-            ipai = AppState.LinkItems(rvi).Name
+            ipai = AppState.LinkItems(rvi).LinkPath
             If ipai = sGetNewName Then
                 AppState.Top = rvi
                 rvi = AppState.LinkItems.Length
@@ -832,7 +831,7 @@ Partial Public Class MainForm
 
         Dim failed As Boolean
         Dim linkfile As String
-        linkfile = AppState.LinkItems(AppState.Top).Name
+        linkfile = AppState.LinkItems(AppState.Top).LinkPath
         AppState.AppTitle = "短切削除"
         AppState.SelectedPath = "短切削除中"
         AppState.LastPath = linkfile
@@ -854,11 +853,11 @@ Partial Public Class MainForm
             Catch ex As Exception
                 failed = True
             End Try
-            elian = AppState.LinkItems(AppState.Top).Order
+            elian = AppState.LinkItems(AppState.Top).FolderIndex
             ' Lowered only when the shortcut file existed and the count is above zero, mirroring
             ' the raise on save.
-            If AppState.Folders(elian).Level > 0 Then
-                AppState.Folders(elian).Level = AppState.Folders(elian).Level - 1
+            If AppState.Folders(elian).UseCount > 0 Then
+                AppState.Folders(elian).UseCount = AppState.Folders(elian).UseCount - 1
             End If
         End If
 

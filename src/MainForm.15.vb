@@ -38,7 +38,7 @@ Partial Public Class MainForm
         Dim itemIndex As Integer
         For itemIndex = 0 To AppState.LinkItems.Length - 1
             If AppState.LinkItems(itemIndex).IsSelected = True Then
-                Dim linkPath As String = AppState.LinkItems(itemIndex).Name
+                Dim linkPath As String = AppState.LinkItems(itemIndex).LinkPath
                 If System.IO.File.Exists(linkPath) = True Then
                     Try
                         ' The move is attempted only when _deleteTargetFiles is set. Only a thrown
@@ -48,14 +48,13 @@ Partial Public Class MainForm
                         failCount = failCount + 1
                     End Try
                     Dim folderIndex As Integer
-                    ' Order is the entry's index into AppState.Folders.
-                    folderIndex = AppState.LinkItems(itemIndex).Order
+                    folderIndex = AppState.LinkItems(itemIndex).FolderIndex
 
-                    ' Level drops by one per removed link and never goes below zero. A folder that
+                    ' UseCount drops by one per removed link and never goes below zero. A folder that
                     ' reaches zero is recorded in emptiedFolders.
-                    If AppState.Folders(folderIndex).Level > 0 Then
-                        AppState.Folders(folderIndex).Level = AppState.Folders(folderIndex).Level - 1
-                        If AppState.Folders(folderIndex).Level <= 0 Then
+                    If AppState.Folders(folderIndex).UseCount > 0 Then
+                        AppState.Folders(folderIndex).UseCount = AppState.Folders(folderIndex).UseCount - 1
+                        If AppState.Folders(folderIndex).UseCount <= 0 Then
                             emptiedFolders(folderIndex) = True
                         End If
                     End If
@@ -171,11 +170,11 @@ Partial Public Class MainForm
         Dim index As Integer
         For index = 0 To AppState.LinkItems.Length - 1
             Dim target As String = AppState.LinkItems(index).Target
-            If AppState.LinkItems(index).IsFolder = False Then
+            If AppState.LinkItems(index).TargetFound = False Then
                 Dim folderIndex As Integer
-                folderIndex = AppState.LinkItems(index).Order
-                If AppState.LinkItems(index).IsExpanded = False Then
-                    If AppState.Folders(folderIndex).IsSystem = False Then
+                folderIndex = AppState.LinkItems(index).FolderIndex
+                If AppState.LinkItems(index).IsSpecial = False Then
+                    If AppState.Folders(folderIndex).IsSpecial = False Then
                         AppState.LinkItems(index).IsSelected = True
                     End If
                 End If
@@ -198,8 +197,8 @@ Partial Public Class MainForm
         Dim index As Integer
 
         For index = 0 To AppState.LinkItems.Length - 1
-            If AppState.LinkItems(index).IsExpanded = False Then
-                If AppState.LinkItems(index).IsPinned = True Then
+            If AppState.LinkItems(index).IsSpecial = False Then
+                If AppState.LinkItems(index).LinkExists = True Then
                     AppState.LinkItems(index).IsSelected = True
                 End If
             End If
@@ -234,7 +233,7 @@ Partial Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' AppState.Top is used as an index into LinkItems and must be in range. Only non-expanded
+    ''' AppState.Top is used as an index into LinkItems and must be in range. Only non-special
     ''' matches are marked. MenuSettings is enabled when anything matched and is otherwise left as
     ''' it was.
     ''' </summary>
@@ -246,7 +245,7 @@ Partial Public Class MainForm
         Dim index As Integer
         For index = 0 To AppState.LinkItems.Length - 1
             If AppState.LinkItems(index).Target = target Then
-                If AppState.LinkItems(index).IsExpanded = False Then
+                If AppState.LinkItems(index).IsSpecial = False Then
                     AppState.LinkItems(index).IsSelected = True
                     matchCount = matchCount + 1
                 End If
@@ -351,7 +350,7 @@ Partial Public Class MainForm
             MenuSaveAs.Text = "該当フォルダを開く"
             MenuExit.Text = "フォルダの詳細情報"
             MenuOpen.Text = "フォルダのある親フォルダを開く"
-        ElseIf AppState.Folders(AppState.MissCount).Label = "###" Then
+        ElseIf AppState.Folders(AppState.MissCount).Extension = "###" Then
             MenuSaveAs.Enabled = False
             MenuSaveAs.Text = "システム関係は開けず"
             MenuExit.Text = "詳細情報"

@@ -40,7 +40,7 @@ Partial Public Class MainForm
             Select Case AppState.SortColumn
                 Case 0
                     ItemSize = Len(AppState.DisplayName)
-                    LinID = AppState.LinkItems(ValID).Order
+                    LinID = AppState.LinkItems(ValID).FolderIndex
                     Buf = AppState.Folders(LinID).Name
 
                     ' Prefix match, ignoring case. A caption shorter than the search text never
@@ -53,8 +53,8 @@ Partial Public Class MainForm
 
                 Case 1
                     ItemSize = Len(AppState.Description)
-                    LinID = AppState.LinkItems(ValID).Order
-                    Buf = AppState.Folders(LinID).Label
+                    LinID = AppState.LinkItems(ValID).FolderIndex
+                    Buf = AppState.Folders(LinID).Extension
 
                     ' An empty search text matches only empty notes. Otherwise it matches anywhere
                     ' in the note, ignoring case.
@@ -70,7 +70,7 @@ Partial Public Class MainForm
                     End If
 
                 Case 2  '日付,単一
-                    dl = AppState.LinkItems(ValID).WorkingDir
+                    dl = AppState.LinkItems(ValID).CreatedText
                     dl = Mid(dl, 1, 5)
                     ' Compared as strings, so the range works only while the first five characters
                     ' are fixed width and zero-padded.
@@ -79,7 +79,7 @@ Partial Public Class MainForm
                     End If
 
                 Case 3  '時刻
-                    dl = AppState.LinkItems(ValID).IconPath
+                    dl = AppState.LinkItems(ValID).ModifiedText
                     dl = Mid(dl, 1, 5)
                     If AppState.Separator <= dl And dl <= AppState.Prefix Then
                         IsHit = True
@@ -94,8 +94,8 @@ Partial Public Class MainForm
 
                 Case 4  '評価
                     ItemSize = Len(AppState.DisplayName)
-                    LinID = AppState.LinkItems(ValID).Order
-                    Dim str As String = CStr(AppState.Folders(LinID).Level)
+                    LinID = AppState.LinkItems(ValID).FolderIndex
+                    Dim str As String = CStr(AppState.Folders(LinID).UseCount)
                     ' Rating goes through a string to a Double before it is compared with Column.
                     If AppState.Column = CDbl(str) Then
                         IsHit = True
@@ -104,7 +104,7 @@ Partial Public Class MainForm
                 Case 6  'メモの検索
                     ItemSize = Len(AppState.Title)
 
-                    dl = AppState.LinkItems(ValID).Tag
+                    dl = AppState.LinkItems(ValID).ShortcutName
 
                     ' CompareMethod.Text makes this match ignore case.
                     If Len(dl) >= ItemSize Then
@@ -117,7 +117,7 @@ Partial Public Class MainForm
                 Case 7  'コマンド部の検索ワード
                     ItemSize = Len(AppState.Footer)
 
-                    dl = AppState.LinkItems(ValID).Created
+                    dl = AppState.LinkItems(ValID).Arguments
 
                     ' Items with an empty command are skipped, even when the search text is empty.
                     If Len(dl) > 0 Then
@@ -186,21 +186,21 @@ Partial Public Class MainForm
         'ヒット中の行を編集したいという
         Dim LinID As Integer
 
-        LinID = AppState.LinkItems(AppState.Top).Order
+        LinID = AppState.LinkItems(AppState.Top).FolderIndex
         Dim Str0 As String = AppState.Folders(LinID).Name
-        Dim Str1 As String = AppState.Folders(LinID).Label
-        Dim Str2 As String = AppState.LinkItems(AppState.Top).Tag
-        Dim Num0 As Integer = AppState.Folders(LinID).Level
+        Dim Str1 As String = AppState.Folders(LinID).Extension
+        Dim Str2 As String = AppState.LinkItems(AppState.Top).ShortcutName
+        Dim Num0 As Integer = AppState.Folders(LinID).UseCount
 
         Dim Num1 As Integer = AppState.LinkItems(AppState.Top).Depth
 
-        Dim MRD As String = AppState.LinkItems(AppState.Top).WorkingDir
+        Dim MRD As String = AppState.LinkItems(AppState.Top).CreatedText
         ' Characters 1-2 are a two-digit year and 4-5 the month. Example: "24" gives 2024.
         ' Non-numeric text gives Val 0, so the year is 2000 and the month 0.
         Dim Y As Integer = CInt(Val(Mid(MRD, 1, 2)) + 2000)
         Dim M As Integer = CInt(Val(Mid(MRD, 4, 2)))
 
-        MRD = AppState.LinkItems(AppState.Top).IconPath
+        MRD = AppState.LinkItems(AppState.Top).ModifiedText
         Dim H As Integer = CInt(Val(Mid(MRD, 1, 2)) + 2000)
         Dim N As Integer = CInt(Val(Mid(MRD, 4, 2)))
         ' The year inputs hold 2000 to 2079. A "9x" year is a 1900s one, as in the sorts, so it is
@@ -208,7 +208,7 @@ Partial Public Class MainForm
         If Y > NumberInput01.Maximum Then Y = NumberInput01.Minimum
         If H > NumberInput07.Maximum Then H = NumberInput07.Minimum
 
-        Dim Str3 As String = AppState.LinkItems(AppState.Top).Created
+        Dim Str3 As String = AppState.LinkItems(AppState.Top).Arguments
 
         InputTextBox01.Text = Str0
         InputTextBox02.Text = Str1
@@ -239,29 +239,29 @@ Partial Public Class MainForm
         ' File.Exists is false for a directory, so a folder target is marked as not existing.
         If Not IO.File.Exists(K1) Then
             'ダイレクトにアクセスするべきファイルは存在しない
-            AppState.LinkItems(AppState.Top).IsBroken = False
+            AppState.LinkItems(AppState.Top).IsTargetFile = False
             FCH = True
         Else
-            AppState.LinkItems(AppState.Top).IsBroken = True
+            AppState.LinkItems(AppState.Top).IsTargetFile = True
             FCH = True
         End If
 
 
         '属性をセット
-        ID = AppState.LinkItems(AppState.Top).Order
+        ID = AppState.LinkItems(AppState.Top).FolderIndex
         K1 = AppState.Folders(ID).Path
         ' A file is checked before a directory. IsFolder is left unchanged when the path is
         ' missing.
         If IO.File.Exists(K1) Then
-            AppState.Folders(ID).IsRoot = True
-            AppState.Folders(ID).IsFolderReadOnly = False
+            AppState.Folders(ID).Exists = True
+            AppState.Folders(ID).IsFolder = False
             FCH = True
         ElseIf IO.Directory.Exists(K1) Then
-            AppState.Folders(ID).IsRoot = True
-            AppState.Folders(ID).IsFolderReadOnly = True
+            AppState.Folders(ID).Exists = True
+            AppState.Folders(ID).IsFolder = True
             FCH = True
         Else
-            AppState.Folders(ID).IsRoot = False
+            AppState.Folders(ID).Exists = False
             FCH = True
         End If
 

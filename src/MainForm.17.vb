@@ -54,33 +54,33 @@ Partial Public Class MainForm
             ' Rows follow the order GetSortValue returns. The 番号 column is the row position plus
             ' one, not the item index.
             itemIndex = GetSortValue(index)
-            targetIndex = AppState.LinkItems(itemIndex).Order
-            extension = AppState.Folders(targetIndex).Label
+            targetIndex = AppState.LinkItems(itemIndex).FolderIndex
+            extension = AppState.Folders(targetIndex).Extension
             ' The checks run in this order, so a missing target shows 存在せず even when it is a
             ' folder.
-            If AppState.Folders(targetIndex).IsFolderReadOnly = True Then
+            If AppState.Folders(targetIndex).IsFolder = True Then
                 extension = "フォルダ"
             End If
-            If AppState.LinkItems(itemIndex).IsBroken = False Then
+            If AppState.LinkItems(itemIndex).IsTargetFile = False Then
                 extension = "存在せず"
             End If
             line = ""
             status = ""
             line += quote & (index + 1) & quote
-            line += "," + quote + AppState.LinkItems(itemIndex).Tag + quote
+            line += "," + quote + AppState.LinkItems(itemIndex).ShortcutName + quote
             line += "," + quote + extension + quote
             line += "," + quote + Path.GetFileName(AppState.Folders(targetIndex).Path) + quote
-            line += "," + quote + AppState.Folders(targetIndex).Extension + quote
+            line += "," + quote + AppState.Folders(targetIndex).SizeText + quote
             line += "," & quote & AppState.Folders(targetIndex).Bytes & quote
             ' Numbers get a suffix (\ for depth, 回 for use count) and dates get a 作成 or 更新 prefix,
             ' so these cells are not plain numbers or dates.
             line += "," & quote & AppState.LinkItems(itemIndex).Depth & "\" & quote
-            line += "," & quote & AppState.Folders(targetIndex).Level & "回" & quote
-            line += "," + quote + "作成" + AppState.LinkItems(itemIndex).WorkingDir + quote
-            line += "," + quote + "更新" + AppState.LinkItems(itemIndex).IconPath + quote
-            line += "," + quote + FormatCsvField(AppState.LinkItems(itemIndex).Created) + quote
-            line += "," + quote + Path.GetFileName(AppState.LinkItems(itemIndex).Name) + quote
-            line += "," + quote + AppState.LinkItems(itemIndex).Name + quote
+            line += "," & quote & AppState.Folders(targetIndex).UseCount & "回" & quote
+            line += "," + quote + "作成" + AppState.LinkItems(itemIndex).CreatedText + quote
+            line += "," + quote + "更新" + AppState.LinkItems(itemIndex).ModifiedText + quote
+            line += "," + quote + FormatCsvField(AppState.LinkItems(itemIndex).Arguments) + quote
+            line += "," + quote + Path.GetFileName(AppState.LinkItems(itemIndex).LinkPath) + quote
+            line += "," + quote + AppState.LinkItems(itemIndex).LinkPath + quote
             status = index & " " & AppState.Folders(targetIndex).Name
             PrintLine(fileNumber, line)
             ' The counter is zero-based, so with 100 items the last shown value is 99/100.
@@ -119,11 +119,11 @@ Partial Public Class MainForm
         PrintLine(fileNumber, line)
         For index = 0 To AppState.Folders.Length - 1
             targetIndex = CInt(GetItemValue(index))
-            extension = AppState.Folders(targetIndex).Label
-            If AppState.Folders(targetIndex).IsFolderReadOnly = True Then
+            extension = AppState.Folders(targetIndex).Extension
+            If AppState.Folders(targetIndex).IsFolder = True Then
                 extension = "フォルダ"
             End If
-            If AppState.Folders(targetIndex).IsRoot = False Then
+            If AppState.Folders(targetIndex).Exists = False Then
                 extension = "存在せず"
             End If
             line = ""
@@ -131,11 +131,11 @@ Partial Public Class MainForm
             line += quote & (index + 1) & quote
             line += "," + quote + extension + quote
             line += "," + quote + Path.GetFileName(AppState.Folders(targetIndex).Path) + quote
-            line += "," + quote + AppState.Folders(targetIndex).Extension + quote
-            line += "," & quote & AppState.Folders(targetIndex).Rank & "\" & quote
-            line += "," & quote & AppState.Folders(targetIndex).Level & "回" & quote
-            line += "," + quote + "作成" + AppState.Folders(targetIndex).FolderOwner + quote
-            line += "," + quote + "更新" + AppState.Folders(targetIndex).Group + quote
+            line += "," + quote + AppState.Folders(targetIndex).SizeText + quote
+            line += "," & quote & AppState.Folders(targetIndex).Depth & "\" & quote
+            line += "," & quote & AppState.Folders(targetIndex).UseCount & "回" & quote
+            line += "," + quote + "作成" + AppState.Folders(targetIndex).CreatedText + quote
+            line += "," + quote + "更新" + AppState.Folders(targetIndex).ModifiedText + quote
             line += "," + quote + AppState.Folders(targetIndex).Path + quote
             status = index & " " & AppState.Folders(targetIndex).Name
             PrintLine(fileNumber, line)
@@ -175,8 +175,8 @@ Partial Public Class MainForm
             PrintLine(fileNumber, line)
             For index = 0 To AppState.FolderCache.Length - 1
                 targetIndex = CInt(GetSortValue2(index))
-                iconExtension = AppState.FolderCache(targetIndex).Label
-                If AppState.FolderCache(targetIndex).IsRoot = False Then
+                iconExtension = AppState.FolderCache(targetIndex).Extension
+                If AppState.FolderCache(targetIndex).Exists = False Then
                     iconExtension = "存在せず"
                 End If
                 line = ""
@@ -184,11 +184,11 @@ Partial Public Class MainForm
                 line += quote & (index + 1) & quote
                 line += "," + quote + iconExtension + quote
                 line += "," + quote + Path.GetFileName(AppState.FolderCache(targetIndex).Path) + quote
-                line += "," + quote + AppState.FolderCache(targetIndex).Extension + quote
-                line += "," & quote & AppState.FolderCache(targetIndex).Rank & "\" & quote
-                line += "," & quote & AppState.FolderCache(targetIndex).Level & "回" & quote
-                line += "," + quote + "作成" + AppState.FolderCache(targetIndex).FolderOwner + quote
-                line += "," + quote + "更新" + AppState.FolderCache(targetIndex).Group + quote
+                line += "," + quote + AppState.FolderCache(targetIndex).SizeText + quote
+                line += "," & quote & AppState.FolderCache(targetIndex).Depth & "\" & quote
+                line += "," & quote & AppState.FolderCache(targetIndex).UseCount & "回" & quote
+                line += "," + quote + "作成" + AppState.FolderCache(targetIndex).CreatedText + quote
+                line += "," + quote + "更新" + AppState.FolderCache(targetIndex).ModifiedText + quote
                 line += "," + quote + AppState.FolderCache(targetIndex).Path + quote
                 status = index & " " & AppState.FolderCache(targetIndex).Name
                 PrintLine(fileNumber, line)

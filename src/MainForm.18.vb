@@ -59,7 +59,7 @@ Partial Public Class MainForm
         Dim itiban As Integer = 0
         For i = itiban To AppState.LinkItems.Length - 1
             If AppState.LinkItems(i).IsSelected = True Then number_sum += 1
-            If AppState.LinkItems(i).IsPinned = False Then mukou += 1
+            If AppState.LinkItems(i).LinkExists = False Then mukou += 1
         Next
         ' For example, 10 items with 2 invalid and 3 checked show "全ｼｮｰﾄｶｯﾄ数 10  ×無効 2  ✓選択 3".
         ' The invalid and selected parts appear only when nonzero, and an empty list shows 0.
@@ -84,7 +84,7 @@ Partial Public Class MainForm
             Case Else
                 Dim number_akeru As Integer = 0
                 For i = 0 To AppState.Folders.Length - 1
-                    If AppState.Folders(i).IsRoot = False Then number_akeru += 1
+                    If AppState.Folders(i).Exists = False Then number_akeru += 1
                 Next
                 If number_akeru = 0 Then
                     TitleLabel15.Text = "全リンク先数 " & CStr(AppState.Folders.Length)
@@ -104,8 +104,8 @@ Partial Public Class MainForm
         Dim number_akeru As Integer = 0
         Dim itiban As Integer = 0
         For i = itiban To AppState.FolderCache.Length - 1
-            If AppState.FolderCache(i).IsOpen = True Then number_sum += 1
-            If AppState.FolderCache(i).IsRoot = False Then number_akeru += 1
+            If AppState.FolderCache(i).IsChecked = True Then number_sum += 1
+            If AppState.FolderCache(i).Exists = False Then number_akeru += 1
         Next
         If number_sum = 0 Then
             TitleLabel15.Text = "全ｱｲｺﾝ数 " & CStr(AppState.FolderCache.Length)

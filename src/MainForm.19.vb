@@ -19,25 +19,25 @@ Partial Public Class MainForm
         AppState.Navigator.UpdateElapsedTime()  'Iconファイル選択フォーム更新
         Application.DoEvents()
 
-        '■FolderCache(i).Level=0  '使用回数なのだが、この段階ではまだ0回
+        '■FolderCache(i).UseCount=0  '使用回数なのだが、この段階ではまだ0回
         For i = 0 To AppState.FolderCache.Length - 1
-            AppState.FolderCache(i).Level = 0  '使用回数
-            AppState.FolderCache(i).IsModified = False
-            AppState.FolderCache(i).IsOpen = False
+            AppState.FolderCache(i).UseCount = 0  '使用回数
+            AppState.FolderCache(i).IsVisualStudioIcon = False
+            AppState.FolderCache(i).IsChecked = False
         Next
 
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.LinkItems(i).Count = 0
+            AppState.LinkItems(i).IconIndex = 0
         Next
 
         ' Slot 0 collects every empty path. Its Path " " is never matched because the
         ' duplicate search starts at 1, and the second loop recognises it by that value.
-        AppState.FolderCache(0).Label = " "
+        AppState.FolderCache(0).Extension = " "
         AppState.FolderCache(0).Path = " "
 
         For i = 0 To AppState.LinkItems.Length - 1
             Dim matchIndex As Integer = 0
-            Dim itemPath As String = AppState.LinkItems(i).Attributes
+            Dim itemPath As String = AppState.LinkItems(i).IconLocation
 
             Dim commaPos As Integer = InStr(itemPath, ",", CompareMethod.Text)
             Dim hasPrefix As Boolean = False
@@ -58,7 +58,7 @@ Partial Public Class MainForm
             End If
 
             If itemPath = "" Then '空白文字・名前の場合
-                AppState.FolderCache(0).Level += 1   '空白文字・名前の場合、全てFolderCache(0)に集中.
+                AppState.FolderCache(0).UseCount += 1   '空白文字・名前の場合、全てFolderCache(0)に集中.
                 matchIndex = 0
             Else
                 '■指定Icon名が既にFolderCacheに登録されているか重複チェック
@@ -69,7 +69,7 @@ Partial Public Class MainForm
                     Dim cachedPath As String = AppState.FolderCache(m).Path
                     If cachedPath <> "" Then
                         If itemPath.ToLower = cachedPath.ToLower Then
-                            AppState.FolderCache(m).Level += 1 'Iconファイル使用回数, Ver2.0.1.1で修正.
+                            AppState.FolderCache(m).UseCount += 1 'Iconファイル使用回数, Ver2.0.1.1で修正.
                             matchIndex = m    '重複している場合の リスト番号
                             found = True    '配列からIcon名称重複を見つけた場合、True
                             ' Pushing m to the limit ends the loop after this pass, so the
@@ -85,9 +85,9 @@ Partial Public Class MainForm
                     AppState.FolderCache(_entryCount).Path = itemPath
                     ' The new element starts from 0 after ReDim Preserve, so this makes its
                     ' count 1.
-                    AppState.FolderCache(_entryCount).Level += 1
+                    AppState.FolderCache(_entryCount).UseCount += 1
                     matchIndex = _entryCount
-                    If hasPrefix = True Then AppState.FolderCache(_entryCount).IsPicked = True
+                    If hasPrefix = True Then AppState.FolderCache(_entryCount).HasPercentPrefix = True
                     AppState.SelectedPath = itemPath
                     AppState.StatusMessage = "+" & _entryCount
                     AppState.StatusMessage &= " (" & i & "/" & AppState.LinkItems.Length & ")"
@@ -99,7 +99,7 @@ Partial Public Class MainForm
 
             ' azm holds the FolderCache index of this link, or 0 for an empty path.
             ' SelectNextMatch searches on it.
-            AppState.LinkItems(i).Count = matchIndex
+            AppState.LinkItems(i).IconIndex = matchIndex
             progressCounter += 1
             ' With an interval of 17, the status refreshes every 18 items. The counter carries
             ' on into the second loop.
@@ -124,26 +124,26 @@ Partial Public Class MainForm
             If Len(targetPath) >= 13 Then
                 If InStr(targetPath, "Visual", CompareMethod.Text) >= 3 Then
                     If InStr(targetPath, "Studio", CompareMethod.Text) >= 3 Then
-                        AppState.FolderCache(i).IsModified = True
+                        AppState.FolderCache(i).IsVisualStudioIcon = True
                     End If
                 End If
             End If
 
             If targetPath = " " Then
-                AppState.FolderCache(i).IsRoot = False '「 」はIconファイル存在しないと判別
+                AppState.FolderCache(i).Exists = False '「 」はIconファイル存在しないと判別
                 AppState.FolderCache(i).Name = "不定"
                 AppState.FolderCache(i).Thumbnail = IconImage.Clone
-                AppState.FolderCache(i).Label = " "
-                AppState.FolderCache(i).FolderOwner = "00/01/01 00:00:00"
-                AppState.FolderCache(i).Group = "00/01/01 00:00:00"
+                AppState.FolderCache(i).Extension = " "
+                AppState.FolderCache(i).CreatedText = "00/01/01 00:00:00"
+                AppState.FolderCache(i).ModifiedText = "00/01/01 00:00:00"
                 displayName = "不定"
             ElseIf Mid(targetPath, 1, 1) = "%" Then 'Prefix「%」あり, Native操作で記述されたPathであり.
-                AppState.FolderCache(i).IsRoot = True 'Native操作で記述されたものとして扱う.
-                AppState.FolderCache(i).Label = "%"  'Native操作アイテム.
-                AppState.FolderCache(i).FolderOwner = "00/01/01 00:00:00"
-                AppState.FolderCache(i).Group = "00/01/01 00:00:00"
+                AppState.FolderCache(i).Exists = True 'Native操作で記述されたものとして扱う.
+                AppState.FolderCache(i).Extension = "%"  'Native操作アイテム.
+                AppState.FolderCache(i).CreatedText = "00/01/01 00:00:00"
+                AppState.FolderCache(i).ModifiedText = "00/01/01 00:00:00"
 
-                If AppState.FolderCache(i).IsPicked = True Then   'IsPicked,PreFix「%」ありフラグ
+                If AppState.FolderCache(i).HasPercentPrefix = True Then   'HasPercentPrefix,PreFix「%」ありフラグ
                     ' The search starts at the third character, so the leading "%" is skipped
                     ' and the closing one is found. For "%A%\b\c.exe", nameStart is 3 and the
                     ' name part is "\b\c.exe". With no closing "%", nameStart is 0 and the
@@ -153,13 +153,13 @@ Partial Public Class MainForm
                     nativeName = System.IO.Path.GetFileName("c:" & nativeName)    'Native操作アイテムの名 (Name+拡張子)
 
                     AppState.FolderCache(i).Name = nativeName  'Native操作アイテム名
-                    AppState.FolderCache(i).Label = "%"     'Native操作アイテム
+                    AppState.FolderCache(i).Extension = "%"     'Native操作アイテム
                     AppState.FolderCache(i).Thumbnail = GetFileIcon(targetPath)    'アイコン取得
                     displayName = nativeName
                 End If
             Else
                 ' Files fill size and extension, then fall into Update. Folders jump from
-                ' NotFile back to Update. In both cases IsRoot becomes True, and anything else
+                ' NotFile back to Update. In both cases Exists becomes True, and anything else
                 ' gets placeholder values.
                 If Not System.IO.File.Exists(targetPath) Then 'Iconファイルかどうか. Ver2.0.1.5の対策で.
                     '■Iconファイルでは無い場合.
@@ -170,31 +170,31 @@ Partial Public Class MainForm
                 Dim mysize As Int64 = 0
                 mysize = FileLen(targetPath)
                 AppState.FolderCache(i).Bytes = mysize
-                AppState.FolderCache(i).Extension = FormatFileSize(mysize)
+                AppState.FolderCache(i).SizeText = FormatFileSize(mysize)
 
                 Dim extension As String = System.IO.Path.GetExtension(targetPath)
                 If extension = "" Then extension = " "
 
-                AppState.FolderCache(i).Label = extension 'ファイル拡張子
+                AppState.FolderCache(i).Extension = extension 'ファイル拡張子
 
 Update:
-                AppState.FolderCache(i).IsRoot = True 'Iconファイルとして取り扱う.  '■
+                AppState.FolderCache(i).Exists = True 'Iconファイルとして取り扱う.  '■
                 AppState.FolderCache(i).Name = System.IO.Path.GetFileNameWithoutExtension(targetPath)
                 displayName = System.IO.Path.GetFileNameWithoutExtension(targetPath)
-                AppState.FolderCache(i).Rank = CountPathSeparators(targetPath)  'ターゲットPath = targetPath
+                AppState.FolderCache(i).Depth = CountPathSeparators(targetPath)  'ターゲットPath = targetPath
 
                 Dim fd As System.DateTime
                 fd = System.IO.File.GetCreationTime(targetPath)
-                AppState.FolderCache(i).FolderOwner = FormatTimestamp(fd)             'ファイル作成日付
+                AppState.FolderCache(i).CreatedText = FormatTimestamp(fd)             'ファイル作成日付
                 fd = System.IO.File.GetLastWriteTime(targetPath)
-                AppState.FolderCache(i).Group = FormatTimestamp(fd)             'ファイル更新日付
+                AppState.FolderCache(i).ModifiedText = FormatTimestamp(fd)             'ファイル更新日付
 
-                If AppState.FolderCache(i).IsPicked = True Then   'IsPicked,PreFix「%」ありフラグ
+                If AppState.FolderCache(i).HasPercentPrefix = True Then   'HasPercentPrefix,PreFix「%」ありフラグ
                     Dim nameStart2 As Integer = InStr(3, targetPath, "%", CompareMethod.Text) 'Native操作アイテム名称の開始Index
                     Dim nativeName2 As String = Mid(targetPath, nameStart2 + 1, Len(targetPath) - nameStart2)  'Native操作アイテム名称 (%の次の文字から)
                     nativeName2 = System.IO.Path.GetFileNameWithoutExtension("c:" & nativeName2)    'Native操作アイテムの名 (拡張子は無し)
                     AppState.FolderCache(i).Name = nativeName2  'Native操作アイテム名(拡張子は無し)
-                    AppState.FolderCache(i).Label = "%"     'Native操作アイテムの場合は、Label="%"
+                    AppState.FolderCache(i).Extension = "%"     'Native操作アイテムの場合は、Extension="%"
                     displayName = nativeName2
                 End If
                 GoTo SkipUpdate
@@ -203,20 +203,20 @@ NotFile: 'Ver2.0.1.5の対策. 指定Nameは有効なIcon格納フォルダ以�
                 If System.IO.Directory.Exists(targetPath) Then
                     '■フォルダの場合.
                     AppState.FolderCache(i).Bytes = 0
-                    AppState.FolderCache(i).Extension = "-"
+                    AppState.FolderCache(i).SizeText = "-"
                     AppState.FolderCache(i).Thumbnail = My.Resources.FolderIcon.Clone
-                    AppState.FolderCache(i).Label = "Dir"
+                    AppState.FolderCache(i).Extension = "Dir"
                     GoTo Update
                 End If
 
                 If Not System.IO.File.Exists(targetPath) Then
                     '■何者でも無い. 存在しない場合
-                    AppState.FolderCache(i).IsRoot = False
+                    AppState.FolderCache(i).Exists = False
                     AppState.FolderCache(i).Name = " "
                     AppState.FolderCache(i).Thumbnail = DefaultIcon.Clone
-                    AppState.FolderCache(i).Label = " "
-                    AppState.FolderCache(i).FolderOwner = "00/01/01 00:00:00"
-                    AppState.FolderCache(i).Group = "00/01/01 00:00:00"
+                    AppState.FolderCache(i).Extension = " "
+                    AppState.FolderCache(i).CreatedText = "00/01/01 00:00:00"
+                    AppState.FolderCache(i).ModifiedText = "00/01/01 00:00:00"
 
                     displayName = " "
                     ' Only a path with a backslash yields a display name. Others keep " ".
@@ -234,10 +234,10 @@ SkipUpdate:
             ' Longer names are split into two lines at half length, so 20 characters become
             ' 10, CRLF, 10. CInt rounds halves to even, so 21 gives 10 and 11.
             If Len(displayName) <= 16 Then
-                AppState.FolderCache(i).Parent = displayName
+                AppState.FolderCache(i).WrappedName = displayName
             Else
                 Dim half As Integer = CInt(Len(displayName) / 2)  '文字列長さと、Label長さの関係から、改行位置を変更
-                AppState.FolderCache(i).Parent = Mid(displayName, 1, half) & vbCrLf & Mid(displayName, half + 1, Len(displayName) - half)
+                AppState.FolderCache(i).WrappedName = Mid(displayName, 1, half) & vbCrLf & Mid(displayName, half + 1, Len(displayName) - half)
             End If
 
             progressCounter += 1
@@ -364,21 +364,21 @@ GETEND:
         ' 8, returns 0.
         Select Case AppState.LastError
             Case 1
-                sortValue = AppState.BoundsCache(index).Top
+                sortValue = AppState.BoundsCache(index).FileNameOrder
             Case 0
-                sortValue = AppState.BoundsCache(index).Left
+                sortValue = AppState.BoundsCache(index).FullPathOrder
             Case 2
-                sortValue = AppState.BoundsCache(index).Right
+                sortValue = AppState.BoundsCache(index).ExtensionOrder
             Case 3
-                sortValue = AppState.BoundsCache(index).Bottom
+                sortValue = AppState.BoundsCache(index).UpdatedOrder
             Case 4
-                sortValue = AppState.BoundsCache(index).Padding
+                sortValue = AppState.BoundsCache(index).CreatedOrder
             Case 5
-                sortValue = AppState.BoundsCache(index).Width
+                sortValue = AppState.BoundsCache(index).DepthOrder
             Case 6
-                sortValue = AppState.BoundsCache(index).Height
+                sortValue = AppState.BoundsCache(index).UseCountOrder
             Case 9
-                sortValue = AppState.BoundsCache(index).MinHeight
+                sortValue = AppState.BoundsCache(index).SizeOrder
         End Select
 
         Return sortValue
@@ -410,7 +410,7 @@ GETEND:
                 candidate -= AppState.LinkItems.Length
             Loop
 
-            itemValue = AppState.LinkItems(candidate).Count
+            itemValue = AppState.LinkItems(candidate).IconIndex
             If itemValue = target Then
                 foundIndex = candidate
                 _searchCursor = candidate + 1
@@ -616,10 +616,10 @@ GETEND:
 
                 '■Sliderのレベルで中止（要素を持たないItemを選択した場合）
                 Dim noElement As Boolean = False
-                If Not AppState.FolderCache(AppState.PageSize).IsRoot Then noElement = True 'アイコン不明(=Icon存在しない。文字列が解釈不能やフォルダはアイコン不明なので要素無し)
+                If Not AppState.FolderCache(AppState.PageSize).Exists Then noElement = True 'アイコン不明(=Icon存在しない。文字列が解釈不能やフォルダはアイコン不明なので要素無し)
                 If AppState.FolderCache(AppState.PageSize).IsShared Then noElement = True 'セパレータ;見た目と異なり、Separatorは要素が無いと判断
-                If AppState.FolderCache(AppState.PageSize).IsModified And _filterChecked Then noElement = True 'Visual Studioはアップグレードできないため要素無し. 但し、作成時に設定機能
-                If AppState.FolderCache(AppState.PageSize).Level >= 1 Then noElement = True '使用回数1回以上は、要素無しとする.
+                If AppState.FolderCache(AppState.PageSize).IsVisualStudioIcon And _filterChecked Then noElement = True 'Visual Studioはアップグレードできないため要素無し. 但し、作成時に設定機能
+                If AppState.FolderCache(AppState.PageSize).UseCount >= 1 Then noElement = True '使用回数1回以上は、要素無しとする.
 
                 ' The zone is 15 units wide, which is 0.6 of ItemsPerPage. ItemsPerPage 50
                 ' gives a 30-pixel zone starting at _barLeft.
@@ -632,11 +632,11 @@ GETEND:
                     End If
                 ElseIf previousIndex = AppState.PageSize AndAlso AppState.Height = 0 AndAlso (_barLeft <= _mouseDownX And _mouseDownX <= _barLeft + 15 * sliderUnit) Then 'Slider･phase
                     '■同じDrawer内のアイテム. 2回目選択時、開閉を切替.
-                    Dim isOpen As Boolean = AppState.FolderCache(AppState.PageSize).IsOpen
+                    Dim isOpen As Boolean = AppState.FolderCache(AppState.PageSize).IsChecked
                     ' Reached only on a second click of the same entry inside the zone while
                     ' Height is 0.
                     isOpen = Not isOpen
-                    AppState.FolderCache(AppState.PageSize).IsOpen = isOpen
+                    AppState.FolderCache(AppState.PageSize).IsChecked = isOpen
                     OptionCheckBox03.Checked = True
                     UpdateIconCountLabel()
                 End If

@@ -132,25 +132,25 @@ Partial Public Class MainForm
                 ' display position.
                 Select Case AppState.LastError
                     Case 0
-                        itemIndex = AppState.BoundsCache(itemIndex).Left
+                        itemIndex = AppState.BoundsCache(itemIndex).FullPathOrder
                     Case 1
-                        itemIndex = AppState.BoundsCache(itemIndex).Top
+                        itemIndex = AppState.BoundsCache(itemIndex).FileNameOrder
                     Case 2
-                        itemIndex = AppState.BoundsCache(itemIndex).Right
+                        itemIndex = AppState.BoundsCache(itemIndex).ExtensionOrder
                     Case 4
-                        itemIndex = AppState.BoundsCache(itemIndex).Padding
+                        itemIndex = AppState.BoundsCache(itemIndex).CreatedOrder
                     Case 3
-                        itemIndex = AppState.BoundsCache(itemIndex).Bottom
+                        itemIndex = AppState.BoundsCache(itemIndex).UpdatedOrder
                     Case 5
-                        itemIndex = AppState.BoundsCache(itemIndex).Width
+                        itemIndex = AppState.BoundsCache(itemIndex).DepthOrder
                     Case 6
-                        itemIndex = AppState.BoundsCache(itemIndex).Height
+                        itemIndex = AppState.BoundsCache(itemIndex).UseCountOrder
                     Case 9
-                        itemIndex = AppState.BoundsCache(itemIndex).MinHeight
+                        itemIndex = AppState.BoundsCache(itemIndex).SizeOrder
                 End Select
-                dateText = "作成 " & AppState.FolderCache(itemIndex).FolderOwner
+                dateText = "作成 " & AppState.FolderCache(itemIndex).CreatedText
                 If AppState.LastError = 3 Then
-                    dateText = "更新 " & AppState.FolderCache(itemIndex).Group
+                    dateText = "更新 " & AppState.FolderCache(itemIndex).ModifiedText
                 End If
                 fileName = AppState.FolderCache(itemIndex).Name
                 ' The middle term is multiplied by 0 and adds nothing. Row -1 with 25 px rows
@@ -165,16 +165,16 @@ Partial Public Class MainForm
                 End If
                 ' Later colours override earlier ones: blue for unused beats grey for missing,
                 ' and white on the selected row beats both.
-                If Not AppState.FolderCache(itemIndex).IsPicked AndAlso Not AppState.FolderCache(itemIndex).IsRoot Then
+                If Not AppState.FolderCache(itemIndex).HasPercentPrefix AndAlso Not AppState.FolderCache(itemIndex).Exists Then
                     textBrush = New SolidBrush(Color.Gray)
                 End If
-                If AppState.FolderCache(itemIndex).Level <= 0 Then
+                If AppState.FolderCache(itemIndex).UseCount <= 0 Then
                     textBrush = New SolidBrush(Color.Blue)
                 End If
                 ' PageSize holds the cache index of the selected item. A missing selected item
                 ' is highlighted grey instead of blue.
                 If itemIndex = AppState.PageSize Then
-                    If Not AppState.FolderCache(itemIndex).IsRoot Then
+                    If Not AppState.FolderCache(itemIndex).Exists Then
                         highlightMode = 1
                     End If
                     highlightColor = Color.Blue
@@ -188,29 +188,29 @@ Partial Public Class MainForm
                     textBrush = New SolidBrush(Color.White)
                 End If
                 nameLength = Len(AppState.FolderCache(itemIndex).Name)
-                fullTitle = "(" & AppState.FolderCache(itemIndex).Label & ")  " & AppState.FolderCache(itemIndex).Name & AppState.FolderCache(itemIndex).Label
-                labelText = "(" & AppState.FolderCache(itemIndex).Label.ToLower() & ")"
-                displayName = AppState.FolderCache(itemIndex).Name & AppState.FolderCache(itemIndex).Label
+                fullTitle = "(" & AppState.FolderCache(itemIndex).Extension & ")  " & AppState.FolderCache(itemIndex).Name & AppState.FolderCache(itemIndex).Extension
+                labelText = "(" & AppState.FolderCache(itemIndex).Extension.ToLower() & ")"
+                displayName = AppState.FolderCache(itemIndex).Name & AppState.FolderCache(itemIndex).Extension
                 ' An extension of "###" is never appended to the shown name.
-                If AppState.FolderCache(itemIndex).Label = "###" Then
-                    fullTitle = "(" & AppState.FolderCache(itemIndex).Label & ")  " & AppState.FolderCache(itemIndex).Name
+                If AppState.FolderCache(itemIndex).Extension = "###" Then
+                    fullTitle = "(" & AppState.FolderCache(itemIndex).Extension & ")  " & AppState.FolderCache(itemIndex).Name
                     displayName = AppState.FolderCache(itemIndex).Name
                 End If
-                If AppState.FolderCache(itemIndex).IsFolderReadOnly Then
+                If AppState.FolderCache(itemIndex).IsFolder Then
                     labelText = "(Dir)"
-                ElseIf Not AppState.FolderCache(itemIndex).IsRoot Then
+                ElseIf Not AppState.FolderCache(itemIndex).Exists Then
                     labelText = "( - )"
                 End If
                 ' For the use-count, price and category sorts, the label shows the sort key.
                 ' _showIndex overrides every label.
                 If AppState.LastError = 6 Then
-                    useCountText = AppState.FolderCache(itemIndex).Level.ToString()
+                    useCountText = AppState.FolderCache(itemIndex).UseCount.ToString()
                     labelText = "(" & useCountText & "回)"
                 ElseIf AppState.LastError = 5 Then
-                    priceText = AppState.FolderCache(itemIndex).Rank.ToString()
+                    priceText = AppState.FolderCache(itemIndex).Depth.ToString()
                     labelText = "(" & priceText & "\)"
                 ElseIf AppState.LastError = 9 Then
-                    categoryText = AppState.FolderCache(itemIndex).Extension
+                    categoryText = AppState.FolderCache(itemIndex).SizeText
                     labelText = "(" & categoryText & ")"
                 End If
                 If _showIndex Then
@@ -224,8 +224,8 @@ Partial Public Class MainForm
                 ' never fit, are left uncut.
                 If measuredSize.Width > nameWidth Then
                     suffix = ""
-                    suffix = AppState.FolderCache(itemIndex).Label
-                    If AppState.FolderCache(itemIndex).IsFolderReadOnly Then
+                    suffix = AppState.FolderCache(itemIndex).Extension
+                    If AppState.FolderCache(itemIndex).IsFolder Then
                         suffix = " フォルダ"
                     End If
                     truncated = False
@@ -242,12 +242,12 @@ Partial Public Class MainForm
                 ' With a large grid and names over 22 characters, ShortName replaces the name,
                 ' including any truncated one.
                 If _gridScale > 35 AndAlso nameLength > 22 Then
-                    displayName = AppState.FolderCache(itemIndex).Parent
-                    If AppState.FolderCache(itemIndex).Label <> "###" Then
-                        displayName &= AppState.FolderCache(itemIndex).Label
+                    displayName = AppState.FolderCache(itemIndex).WrappedName
+                    If AppState.FolderCache(itemIndex).Extension <> "###" Then
+                        displayName &= AppState.FolderCache(itemIndex).Extension
                     End If
                 End If
-                If AppState.FolderCache(itemIndex).IsFolderReadOnly Then
+                If AppState.FolderCache(itemIndex).IsFolder Then
                     displayName &= " フォルダ"
                 End If
                 numberSize = e.Graphics.MeasureString("100", numberFont)
@@ -291,9 +291,9 @@ Partial Public Class MainForm
                 e.Graphics.DrawString(displayName, nameFont, textBrush, x, y + nameTop)
                 infoText = ""
                 If AppState.ConfirmDelete Then
-                    priceInfo = CStr(AppState.FolderCache(itemIndex).Rank) & "\"
-                    useInfo = "使用" & CStr(AppState.FolderCache(itemIndex).Level) & "回"
-                    categoryInfo = AppState.FolderCache(itemIndex).Extension
+                    priceInfo = CStr(AppState.FolderCache(itemIndex).Depth) & "\"
+                    useInfo = "使用" & CStr(AppState.FolderCache(itemIndex).UseCount) & "回"
+                    categoryInfo = AppState.FolderCache(itemIndex).SizeText
                     ' One-digit values such as "0\" or "使用0回" get two spaces so the following
                     ' fields stay roughly aligned.
                     If Len(priceInfo) = 2 Then
@@ -352,16 +352,16 @@ Partial Public Class MainForm
                 ' Fill priority is used first, then broken, then missing, then filter match
                 ' (only while the filter is checked). Only the first matching state colours
                 ' the box.
-                If AppState.FolderCache(itemIndex).Level >= 1 Then
+                If AppState.FolderCache(itemIndex).UseCount >= 1 Then
                     boxBrush = CType(Brushes.LightGray, SolidBrush)
                     isMarked = True
                 ElseIf AppState.FolderCache(itemIndex).IsShared Then
                     boxBrush = CType(Brushes.LightGray, SolidBrush)
                     isMarked = True
-                ElseIf Not AppState.FolderCache(itemIndex).IsRoot Then
+                ElseIf Not AppState.FolderCache(itemIndex).Exists Then
                     boxBrush = CType(Brushes.MistyRose, SolidBrush)
                     isMarked = True
-                ElseIf AppState.FolderCache(itemIndex).IsModified And _filterChecked Then
+                ElseIf AppState.FolderCache(itemIndex).IsVisualStudioIcon And _filterChecked Then
                     boxBrush = CType(Brushes.Azure, SolidBrush)
                     isMarked = True
                 End If
@@ -381,7 +381,7 @@ Partial Public Class MainForm
                     e.Graphics.DrawLine(crossPen, x + 1, y + 1, x + boxSize - 2, y + boxSize - 2)
                     e.Graphics.DrawLine(crossPen, x + 1, y + boxSize - 2, x + boxSize - 2, y + 1)
                 End If
-                If AppState.FolderCache(itemIndex).IsOpen Then
+                If AppState.FolderCache(itemIndex).IsChecked Then
                     checkFontSize = 11 * scale * ScaleFactor
                     ' boxSize is changed only to centre the mark. The box itself was already
                     ' drawn at 15*scale.

@@ -86,14 +86,14 @@ Partial Public Class MainForm
 
         '表示チェックON
         For I_CntH = 0 To AppState.FolderCache.Length - 1
-            If AppState.FolderCache(I_CntH).IsRoot = True Then
-                If (AppState.FolderCache(I_CntH).IsShared = False) And (AppState.FolderCache(I_CntH).Level = 0) Then
+            If AppState.FolderCache(I_CntH).Exists = True Then
+                If (AppState.FolderCache(I_CntH).IsShared = False) And (AppState.FolderCache(I_CntH).UseCount = 0) Then
                     If Me._filterChecked = True Then
-                        If AppState.FolderCache(I_CntH).IsModified = False Then
-                            AppState.FolderCache(I_CntH).IsOpen = True
+                        If AppState.FolderCache(I_CntH).IsVisualStudioIcon = False Then
+                            AppState.FolderCache(I_CntH).IsChecked = True
                         End If
                     Else
-                        AppState.FolderCache(I_CntH).IsOpen = True
+                        AppState.FolderCache(I_CntH).IsChecked = True
                     End If
                 End If
 
@@ -114,7 +114,7 @@ Partial Public Class MainForm
 
         '表示チェックOFF
         For I_CntH = 0 To AppState.FolderCache.Length - 1
-            AppState.FolderCache(I_CntH).IsOpen = False
+            AppState.FolderCache(I_CntH).IsChecked = False
         Next
 
         ImageBox02.Refresh()
@@ -133,8 +133,8 @@ Partial Public Class MainForm
         Me.MenuItem07.Checked = Me._filterChecked
         If Me._filterChecked = True Then
             For I_CntH = 0 To AppState.FolderCache.Length - 1
-                If AppState.FolderCache(I_CntH).IsModified = True Then
-                    AppState.FolderCache(I_CntH).IsOpen = False
+                If AppState.FolderCache(I_CntH).IsVisualStudioIcon = True Then
+                    AppState.FolderCache(I_CntH).IsChecked = False
                 End If
             Next
         End If
@@ -156,10 +156,10 @@ Partial Public Class MainForm
 
         '出来ないのチェック
         bl = False
-        If AppState.FolderCache(AppState.PageSize).IsRoot = False Then bl = True
+        If AppState.FolderCache(AppState.PageSize).Exists = False Then bl = True
         If AppState.FolderCache(AppState.PageSize).IsShared = True Then bl = True
-        If AppState.FolderCache(AppState.PageSize).IsModified = True And Me._filterChecked = True Then bl = True
-        If AppState.FolderCache(AppState.PageSize).Level >= 1 Then bl = True
+        If AppState.FolderCache(AppState.PageSize).IsVisualStudioIcon = True And Me._filterChecked = True Then bl = True
+        If AppState.FolderCache(AppState.PageSize).UseCount >= 1 Then bl = True
         If bl = True Then
             MsgBox("この行は削除できません")
             Exit Sub
@@ -200,8 +200,8 @@ Partial Public Class MainForm
                         ' Each entry gets its own clone, so disposing one entry's image leaves the
                         ' shared DefaultIcon intact.
                         AppState.FolderCache(I_Idx).Thumbnail = CType(Me.DefaultIcon.Clone(), Bitmap)
-                        AppState.FolderCache(I_Idx).IsRoot = False
-                        AppState.FolderCache(I_Idx).IsOpen = False
+                        AppState.FolderCache(I_Idx).Exists = False
+                        AppState.FolderCache(I_Idx).IsChecked = False
                     End If
 
                 End If
@@ -274,13 +274,13 @@ Partial Public Class MainForm
 
         '出来ないのチェック
         For I_CntH = 0 To AppState.FolderCache.Length - 1
-            If AppState.FolderCache(I_CntH).IsOpen = True Then
+            If AppState.FolderCache(I_CntH).IsChecked = True Then
 
                 bl = False
-                If AppState.FolderCache(I_CntH).IsRoot = False Then bl = True
-                If AppState.FolderCache(I_CntH).IsFolderReadOnly = True Then bl = True
-                If AppState.FolderCache(I_CntH).IsModified = True And Me._filterChecked = True Then bl = True
-                If AppState.FolderCache(I_CntH).Level >= 1 Then bl = True
+                If AppState.FolderCache(I_CntH).Exists = False Then bl = True
+                If AppState.FolderCache(I_CntH).IsFolder = True Then bl = True
+                If AppState.FolderCache(I_CntH).IsVisualStudioIcon = True And Me._filterChecked = True Then bl = True
+                If AppState.FolderCache(I_CntH).UseCount >= 1 Then bl = True
                 If bl = False Then
                     I_MoveCnt = I_MoveCnt + 1
                 End If
@@ -326,13 +326,13 @@ Partial Public Class MainForm
             Dim I_FilePath As String
             I_FilePath = AppState.FolderCache(I_CntF).Path
 
-            If AppState.FolderCache(I_CntF).IsOpen = True Then
+            If AppState.FolderCache(I_CntF).IsChecked = True Then
 
                 bl = False
-                If AppState.FolderCache(I_CntF).IsRoot = False Then bl = True
-                If AppState.FolderCache(I_CntF).IsFolderReadOnly = True Then bl = True
-                If AppState.FolderCache(I_CntF).IsModified = True And Me._filterChecked = True Then bl = True
-                If AppState.FolderCache(I_CntF).Level >= 1 Then bl = True
+                If AppState.FolderCache(I_CntF).Exists = False Then bl = True
+                If AppState.FolderCache(I_CntF).IsFolder = True Then bl = True
+                If AppState.FolderCache(I_CntF).IsVisualStudioIcon = True And Me._filterChecked = True Then bl = True
+                If AppState.FolderCache(I_CntF).UseCount >= 1 Then bl = True
 
                 If bl = False Then
 
@@ -346,8 +346,8 @@ Partial Public Class MainForm
 
                                 If Not File.Exists(I_FilePath) Then
                                     AppState.FolderCache(I_CntF).Thumbnail = CType(Me.DefaultIcon.Clone(), Bitmap)
-                                    AppState.FolderCache(I_CntF).IsRoot = False
-                                    AppState.FolderCache(I_CntF).IsOpen = False
+                                    AppState.FolderCache(I_CntF).Exists = False
+                                    AppState.FolderCache(I_CntF).IsChecked = False
                                     ' I_MosCnt counts only entries whose file is gone after
                                     ' MoveToRecycleBin. I_ErrCnt counts only exceptions. A file that
                                     ' survives without an exception adds to neither.
@@ -445,10 +445,10 @@ Partial Public Class MainForm
             I_FileN = "アイコン名なし"
         ElseIf I_FileN = " " Then
             I_FileN = "アイコン名なし"
-        ElseIf AppState.FolderCache(AppState.PageSize).Label = " " Then
+        ElseIf AppState.FolderCache(AppState.PageSize).Extension = " " Then
             I_FileN = "アイコン名なし"
         Else
-            I_FileN = I_FileN & AppState.FolderCache(AppState.PageSize).Label
+            I_FileN = I_FileN & AppState.FolderCache(AppState.PageSize).Extension
         End If
         MenuItem09.Text = I_FileN
 
@@ -459,13 +459,13 @@ Partial Public Class MainForm
             MenuItem08.Enabled = True
         End If
 
-        If AppState.FolderCache(AppState.PageSize).IsRoot = False Then
+        If AppState.FolderCache(AppState.PageSize).Exists = False Then
             MenuItem10.Enabled = False
         ElseIf AppState.FolderCache(AppState.PageSize).IsShared = True Then
             MenuItem10.Enabled = False
-        ElseIf AppState.FolderCache(AppState.PageSize).Level >= 1 Then
+        ElseIf AppState.FolderCache(AppState.PageSize).UseCount >= 1 Then
             MenuItem10.Enabled = False
-        ElseIf AppState.FolderCache(AppState.PageSize).IsModified = True And Me._filterChecked = True Then
+        ElseIf AppState.FolderCache(AppState.PageSize).IsVisualStudioIcon = True And Me._filterChecked = True Then
             MenuItem10.Enabled = False
         Else
             MenuItem10.Enabled = True
@@ -517,9 +517,9 @@ Partial Public Class MainForm
 
             ' Runs after the checks above and overrides them: with IconCount of 1 or less the
             ' viewer item is disabled even when the file exists.
-            If AppState.FolderCache(AppState.PageSize).Rank <= 1 Then
+            If AppState.FolderCache(AppState.PageSize).Depth <= 1 Then
                 MenuItem04.Enabled = False
-            ElseIf AppState.FolderCache(AppState.PageSize).IsRoot = False Then
+            ElseIf AppState.FolderCache(AppState.PageSize).Exists = False Then
                 MenuItem04.Enabled = False
             End If
         End If
@@ -544,8 +544,8 @@ Partial Public Class MainForm
         Dim s_Key2 As String
         Dim s_Name2 As String
 
-        s_Key = AppState.LinkItems(AppState.Top).Hash
-        s_Name = AppState.Folders(AppState.LinkItems(AppState.Top).Order).Name
+        s_Key = AppState.LinkItems(AppState.Top).DisplayName
+        s_Name = AppState.Folders(AppState.LinkItems(AppState.Top).FolderIndex).Name
         I_Step = -1
         I_End = 0
         If I_Y > Me._hoverY Then
@@ -557,14 +557,14 @@ Partial Public Class MainForm
         For I_Cnt = AppState.Left To I_End Step I_Step
             I_Sort = GetSortValue(I_Cnt)
             If AppState.IsSorted Then
-                s_Key2 = AppState.LinkItems(I_Sort).Hash
+                s_Key2 = AppState.LinkItems(I_Sort).DisplayName
                 If s_Key = s_Key2 Then
                     I_Found = I_Cnt
                 Else
                     I_Cnt = I_End
                 End If
             Else
-                s_Name2 = AppState.Folders(AppState.LinkItems(I_Sort).Order).Name
+                s_Name2 = AppState.Folders(AppState.LinkItems(I_Sort).FolderIndex).Name
                 If s_Name = s_Name2 Then
                     I_Found = I_Cnt
                 Else

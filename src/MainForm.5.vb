@@ -275,7 +275,7 @@ yugen:
         Dim ft As String
         Dim py As String
         AppState.FolderCache(0).Path = " "
-        AppState.FolderCache(0).Label = " "
+        AppState.FolderCache(0).Extension = " "
         AppState.FolderCache(0).Name = "不定"
         AppState.AppTitle = "Icon検索"
         For fpc = 0 To _files.Length - 1

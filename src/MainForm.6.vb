@@ -39,12 +39,12 @@ Partial Public Class MainForm
         ReadShortcut(startstr2, shortstr2, shortstr1, ishosei)
 
         ' Copies the current global settings onto this item.
-        AppState.LinkItems(index).Created = AppState.Filter
-        AppState.LinkItems(index).Attributes = AppState.SortKey
-        AppState.LinkItems(index).Modified = AppState.Category
-        AppState.LinkItems(index).Owner = AppState.Owner
-        AppState.LinkItems(index).Size = AppState.Revision
-        AppState.LinkItems(index).Accessed = AppState.Status
+        AppState.LinkItems(index).Arguments = AppState.Filter
+        AppState.LinkItems(index).IconLocation = AppState.SortKey
+        AppState.LinkItems(index).Comment = AppState.Category
+        AppState.LinkItems(index).Hotkey = AppState.Owner
+        AppState.LinkItems(index).WindowStyle = AppState.Revision
+        AppState.LinkItems(index).WorkingDir = AppState.Status
 
         'Linkファイル本体、ファイルタイプ
         fukugenerr = IO.Path.GetExtension(shortstr2)
@@ -99,12 +99,12 @@ labelH:
 labelI:
         'file exist
         If IO.File.Exists(startstr2) = True Then
-            AppState.LinkItems(index).IsPinned = True
+            AppState.LinkItems(index).LinkExists = True
             'dir exist
         ElseIf IO.Directory.Exists(startstr2) = True Then
-            AppState.LinkItems(index).IsPinned = True
+            AppState.LinkItems(index).LinkExists = True
         Else
-            AppState.LinkItems(index).IsPinned = False
+            AppState.LinkItems(index).LinkExists = False
         End If
 
         '全般のファイル更新日時
@@ -118,10 +118,10 @@ labelI:
         ' Any exception sets both date texts to the placeholder, not only the one being read.
         Try
             Dim temptime As DateTime = IO.File.GetCreationTime(startstr2)
-            AppState.LinkItems(index).WorkingDir = FormatTimestamp(temptime)
+            AppState.LinkItems(index).CreatedText = FormatTimestamp(temptime)
         Catch ex As Exception
-            AppState.LinkItems(index).WorkingDir = "00/01/01 00:00:00"
-            AppState.LinkItems(index).IconPath = "00/01/01 00:00:00"
+            AppState.LinkItems(index).CreatedText = "00/01/01 00:00:00"
+            AppState.LinkItems(index).ModifiedText = "00/01/01 00:00:00"
         End Try
 
         If isfile Then
@@ -133,14 +133,14 @@ labelI:
 
         Try
             Dim temptime As DateTime = IO.File.GetLastWriteTime(startstr2)
-            AppState.LinkItems(index).IconPath = FormatTimestamp(temptime)
+            AppState.LinkItems(index).ModifiedText = FormatTimestamp(temptime)
         Catch ex As Exception
-            AppState.LinkItems(index).WorkingDir = "00/01/01 00:00:00"
-            AppState.LinkItems(index).IconPath = "00/01/01 00:00:00"
+            AppState.LinkItems(index).CreatedText = "00/01/01 00:00:00"
+            AppState.LinkItems(index).ModifiedText = "00/01/01 00:00:00"
         End Try
 
         '全般のアイコン
-        If AppState.LinkItems(index).IsPinned = True Then
+        If AppState.LinkItems(index).LinkExists = True Then
             Try
                 ' The shell icon comes first. Image files then get a 48x48 thumbnail of
                 ' themselves, and any failure in the chain leaves a blank 16x16 bitmap.
@@ -228,7 +228,7 @@ labelI:
                     shortstr2 = "OneDriveVault"
                     fukugenerr = "###"
 
-                    AppState.LinkItems(index).IsExpanded = True
+                    AppState.LinkItems(index).IsSpecial = True
                 End If
             End If
 
@@ -242,37 +242,37 @@ labelI:
         If 0 < a6 And a6 < a7 Then
             b = Mid(startstr2, 1, a6)
             If b = startmenutemp Then
-                AppState.LinkItems(index).IsExpanded = True
+                AppState.LinkItems(index).IsSpecial = True
             End If
         End If
         If 0 < a5 And a5 < a7 Then
             b = Mid(startstr2, 1, a5)
             If b = starupstr1 Then
-                AppState.LinkItems(index).IsExpanded = True
+                AppState.LinkItems(index).IsSpecial = True
             End If
         End If
         If a7 >= 5 Then
             '※なんとか
             If Mid(startstr2, 2, 4) = ":\$R" Then
-                AppState.LinkItems(index).IsExpanded = True
+                AppState.LinkItems(index).IsSpecial = True
             End If
         End If
 
         '名前
         res1 = System.IO.Path.GetFileNameWithoutExtension(startstr2)
         NormalizeName(res1)
-        AppState.LinkItems(index).Tag = res1
-        AppState.LinkItems(index).Name = startstr2
+        AppState.LinkItems(index).ShortcutName = res1
+        AppState.LinkItems(index).LinkPath = startstr2
         AppState.LinkItems(index).Target = shortstr2
-        AppState.LinkItems(index).Arguments = fukugenerr
-        AppState.LinkItems(index).IsBroken = isfile
-        AppState.LinkItems(index).IsLinkHidden = isdir
-        AppState.LinkItems(index).IsFolder = istest
+        AppState.LinkItems(index).TargetExtension = fukugenerr
+        AppState.LinkItems(index).IsTargetFile = isfile
+        AppState.LinkItems(index).IsTargetFolder = isdir
+        AppState.LinkItems(index).TargetFound = istest
         ' Registers the target, or a special-place name, in the shared folder table.
-        AppState.LinkItems(index).Order = FindOrAddPath(shortstr2)
+        AppState.LinkItems(index).FolderIndex = FindOrAddPath(shortstr2)
         AppState.LinkItems(index).Depth = CountPathSeparators(startstr2)
         '※sp
-        AppState.LinkItems(index).Hash = IO.Path.GetFileName(startstr2)
+        AppState.LinkItems(index).DisplayName = IO.Path.GetFileName(startstr2)
         Dim x7 As String
         x7 = IO.Path.GetFileName(startstr2)
         Dim kw = "ショートカット"
@@ -289,12 +289,12 @@ labelI:
             Else
                 x8 = Mid(x7, 1, i - 1) + "短切" + Mid(x7, i + Len(kw), Len(x7) - i - Len(kw) + 1)
             End If
-            AppState.LinkItems(index).Hash = x8
+            AppState.LinkItems(index).DisplayName = x8
         End If
 
-        Dim ss = AppState.LinkItems(index).Hash
+        Dim ss = AppState.LinkItems(index).DisplayName
         If Len(ss) <= 16 Then
-            AppState.LinkItems(index).Comment = ss
+            AppState.LinkItems(index).WrappedName = ss
         Else
             ' Integer assignment from Len/2 rounds halves to even. A 17-character name gives 8 and
             ' a 19-character name gives 10.
@@ -305,7 +305,7 @@ labelI:
             If str = "]" Or str = ")" Then
                 k = k + 1
             End If
-            AppState.LinkItems(index).Comment = Mid(ss, 1, k) + vbCrLf + Mid(ss, k + 1, Len(ss) - k)
+            AppState.LinkItems(index).WrappedName = Mid(ss, 1, k) + vbCrLf + Mid(ss, k + 1, Len(ss) - k)
         End If
 
         ' Status reads "+index/total".
@@ -443,8 +443,8 @@ labelI:
         For i = 0 To AppState.LinkItems.Length - 1
             ' Counts links per folder. Every FolderIndex must lie within Folders, so this runs
             ' only after all ProcessEntry calls have filled ExcludedFolders.
-            Dim ww = AppState.LinkItems(i).Order
-            AppState.Folders(ww).Level = AppState.Folders(ww).Level + 1
+            Dim ww = AppState.LinkItems(i).FolderIndex
+            AppState.Folders(ww).UseCount = AppState.Folders(ww).UseCount + 1
         Next i
 
         'ヘッダー幅
@@ -511,11 +511,11 @@ labelA:
         AppState.Folders(index).Path = fullpath
         AppState.Folders(index).Name = IO.Path.GetFileNameWithoutExtension(fullpath)
 
-        AppState.Folders(index).IsRoot = istest
-        AppState.Folders(index).Label = IO.Path.GetExtension(fullpath)
-        AppState.Folders(index).Rank = CountPathSeparators(fullpath)
+        AppState.Folders(index).Exists = istest
+        AppState.Folders(index).Extension = IO.Path.GetExtension(fullpath)
+        AppState.Folders(index).Depth = CountPathSeparators(fullpath)
         AppState.Folders(index).Bytes = al
-        AppState.Folders(index).Extension = ss
+        AppState.Folders(index).SizeText = ss
 
 labelM:
         If istest = True Then
@@ -536,7 +536,7 @@ labelM:
             If isdir = True Then
                 t = IO.Directory.GetCreationTime(fullpath)
             End If
-            AppState.Folders(index).FolderOwner = FormatTimestamp(t)
+            AppState.Folders(index).CreatedText = FormatTimestamp(t)
 
 
             If isfile = True Then
@@ -549,15 +549,15 @@ labelM:
                 AppState.Folders(index).Thumbnail = My.Resources.FolderIcon
 
             End If
-            AppState.Folders(index).Group = FormatTimestamp(t)
+            AppState.Folders(index).ModifiedText = FormatTimestamp(t)
 
             GoTo labelE
         End If
 
         '全般のアイコン
         AppState.Folders(index).Thumbnail = DirectCast(DefaultIcon.Clone, Bitmap)
-        AppState.Folders(index).FolderOwner = "00/01/01 00:00:00"
-        AppState.Folders(index).Group = "00/01/01 00:00:00"
+        AppState.Folders(index).CreatedText = "00/01/01 00:00:00"
+        AppState.Folders(index).ModifiedText = "00/01/01 00:00:00"
 
         'コントロール -> フォルダ表示バグ 1） 
 labelC:
@@ -593,11 +593,11 @@ labelC:
                 'コントロール パネル
                 AppState.Folders(index).Path = fullpath
                 AppState.Folders(index).Name = fullpath
-                AppState.Folders(index).IsRoot = istest
-                AppState.Folders(index).Label = "###"
-                AppState.Folders(index).Rank = 0
+                AppState.Folders(index).Exists = istest
+                AppState.Folders(index).Extension = "###"
+                AppState.Folders(index).Depth = 0
 
-                AppState.Folders(index).IsSystem = True
+                AppState.Folders(index).IsSpecial = True
 
             End If
         End If
@@ -606,14 +606,14 @@ labelE:
         Dim nameText As String
         nameText = AppState.Folders(index).Name
         If Len(nameText) <= 16 Then
-            AppState.Folders(index).Parent = nameText
+            AppState.Folders(index).WrappedName = nameText
             GoTo labelF
         End If
         ' Same halving as link names, but without the bracket adjustment.
         Dim w As Integer = Len(nameText) / 2
-        AppState.Folders(index).Parent = Mid(nameText, 1, w) + vbCrLf + Mid(nameText, w + 1, Len(nameText) - w)
+        AppState.Folders(index).WrappedName = Mid(nameText, 1, w) + vbCrLf + Mid(nameText, w + 1, Len(nameText) - w)
 labelF:
-        AppState.Folders(index).IsFolderReadOnly = isdir
+        AppState.Folders(index).IsFolder = isdir
         AppState.Folders(index).Position = index
 
         If _maxPathLength < Len(fullpath) Then

@@ -56,14 +56,14 @@ Partial Public Class MainForm
             Else
                 nameh(ii) = nameh(ii).ToLower
             End If
-            extenh(ii) = AppState.Folders(ii).Label
+            extenh(ii) = AppState.Folders(ii).Extension
             If extenh(ii) = "" Then
                 extenh(ii) = " "
             Else
                 extenh(ii) = extenh(ii).ToLower
             End If
             '作成日の年が今世紀じゃなかったら１９をセットにする
-            Dim ym As String = AppState.Folders(ii).FolderOwner
+            Dim ym As String = AppState.Folders(ii).CreatedText
             ' Only a leading "9" gets "19"; any other first digit, or an empty date, gets "20".
             ' For example, "990131" becomes "19990131" and "050131" becomes "20050131", so plain
             ' string comparison sorts them in date order.
@@ -72,7 +72,7 @@ Partial Public Class MainForm
             namej(ii) = ysp & ym
 
             '更新日の年が今世紀じゃなかったら１９をセットにする
-            Dim ymupdd As String = AppState.Folders(ii).Group
+            Dim ymupdd As String = AppState.Folders(ii).ModifiedText
             Dim ymp As String = "20"
             If Mid(ymupdd, 1, 1) = "9" Then ymp = "19"
             upddh(ii) = ymp & ymupdd
@@ -133,7 +133,7 @@ Partial Public Class MainForm
             Next
             For ii = 0 To AppState.ExcludedFolders.Length - 1
                 ' Bounds(ii) receives the index of the entry at rank ii, not the rank of entry ii.
-                AppState.Bounds(ii).Left = num(ii)
+                AppState.Bounds(ii).FullPathOrder = num(ii)
             Next
             Thread.Sleep(100)
             apa = apa + 1
@@ -161,7 +161,7 @@ Partial Public Class MainForm
                 Next
             Next
             For ii = 0 To AppState.ExcludedFolders.Length - 1
-                AppState.Bounds(ii).Top = num(ii)
+                AppState.Bounds(ii).FileNameOrder = num(ii)
             Next
             Thread.Sleep(100)
             apa = apa + 1
@@ -192,7 +192,7 @@ Partial Public Class MainForm
                 Next
             Next
             For ii = 0 To AppState.ExcludedFolders.Length - 1
-                AppState.Bounds(ii).MinHeight = num(ii)
+                AppState.Bounds(ii).SizeOrder = num(ii)
             Next
             Thread.Sleep(100)
             apa = apa + 1
@@ -229,7 +229,7 @@ BBB1:
                 Next
             Next
             For ii = 0 To AppState.ExcludedFolders.Length - 1
-                AppState.Bounds(ii).Right = num(ii)
+                AppState.Bounds(ii).ExtensionOrder = num(ii)
             Next
 
             ' This snapshot is the starting order for the next pass's size sort and for the
@@ -270,7 +270,7 @@ BBB1:
             Next
         Next
         For ii = 0 To AppState.ExcludedFolders.Length - 1
-            AppState.Bounds(ii).Padding = num(ii)
+            AppState.Bounds(ii).CreatedOrder = num(ii)
         Next
 
         Thread.Sleep(100)
@@ -301,7 +301,7 @@ BBB1:
             Next
         Next
         For ii = 0 To AppState.ExcludedFolders.Length - 1
-            AppState.Bounds(ii).Bottom = num(ii)
+            AppState.Bounds(ii).UpdatedOrder = num(ii)
         Next
 
         Thread.Sleep(100)
@@ -316,7 +316,7 @@ BBB1:
         For ii = 0 To AppState.ExcludedFolders.Length - 1
 
             For jj = 0 To AppState.ExcludedFolders.Length - 1 - 1
-                If AppState.Folders(num(jj + 1)).Rank < AppState.Folders(num(jj)).Rank Then
+                If AppState.Folders(num(jj + 1)).Depth < AppState.Folders(num(jj)).Depth Then
                     tmp = num(jj)
                     jidou = num(jj + 1)
                     num(jj + 1) = tmp
@@ -332,7 +332,7 @@ BBB1:
             Next
         Next
         For ii = 0 To AppState.ExcludedFolders.Length - 1
-            AppState.Bounds(ii).Width = num(ii)
+            AppState.Bounds(ii).DepthOrder = num(ii)
         Next
 
         Thread.Sleep(100)
@@ -348,7 +348,7 @@ BBB1:
 
             For jj = 0 To AppState.ExcludedFolders.Length - 1 - 1
                 ' This comparison uses >, so higher use counts come first.
-                If AppState.Folders(num(jj + 1)).Level > AppState.Folders(num(jj)).Level Then
+                If AppState.Folders(num(jj + 1)).UseCount > AppState.Folders(num(jj)).UseCount Then
                     tmp = num(jj)
                     jidou = num(jj + 1)
                     num(jj + 1) = tmp
@@ -364,7 +364,7 @@ BBB1:
             Next
         Next
         For ii = 0 To AppState.ExcludedFolders.Length - 1
-            AppState.Bounds(ii).Height = num(ii)
+            AppState.Bounds(ii).UseCountOrder = num(ii)
         Next
 
 

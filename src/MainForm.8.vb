@@ -47,7 +47,7 @@ Partial Public Class MainForm
                 fullPaths(i) = fullPaths(i).ToLower
             End If
 
-            dateText = AppState.FolderCache(i).FolderOwner
+            dateText = AppState.FolderCache(i).CreatedText
             century = "20"
             ' Only a leading "9" gives the 19 prefix; any other first character gives 20. Text
             ' starting "98" becomes "1998…" and sorts before text starting "05", which becomes
@@ -58,14 +58,14 @@ Partial Public Class MainForm
             End If
             createdDates(i) = century & dateText
 
-            dateText = AppState.FolderCache(i).Group
+            dateText = AppState.FolderCache(i).ModifiedText
             century = "20"
             If (Mid(dateText, 1, 1) = "9") Then
                 century = "19"
             End If
             modifiedDates(i) = century & dateText
 
-            extensions(i) = AppState.FolderCache(i).Label
+            extensions(i) = AppState.FolderCache(i).Extension
             ' An empty extension becomes " ", so all items without an extension compare equal
             ' and are then ordered by relative path.
             If extensions(i) = "" Then
@@ -168,11 +168,8 @@ Partial Public Class MainForm
             ' ---------------------------
             For i = 0 To fullPaths.Length - 1
                 ' Slot i receives the item index found at position i, not the position of item
-                ' i. Each sort writes a different field: Left is folder, Top is file,
-                ' MinHeight is size, Right is extension, Padding is creation, Bottom is
-                ' update, Width is depth and Height is use count. Readers of BoundsCache
-                ' depend on this mapping.
-                AppState.BoundsCache(i).Left = order(i)
+                ' i. Each sort writes the field named for its order.
+                AppState.BoundsCache(i).FullPathOrder = order(i)
             Next
             ' ファイル
             ' 待機のためのスリープ
@@ -212,7 +209,7 @@ Partial Public Class MainForm
             ' ソート順序データの振り分け
             ' ---------------------------
             For i = 0 To fullPaths.Length - 1
-                AppState.BoundsCache(i).Top = order(i)
+                AppState.BoundsCache(i).FileNameOrder = order(i)
             Next
             ' ファイルサイズ
             ' 待機のためのスリープ
@@ -258,7 +255,7 @@ Partial Public Class MainForm
             ' ソート順序データの振り分け
             ' ---------------------------
             For i = 0 To fullPaths.Length - 1
-                AppState.BoundsCache(i).MinHeight = order(i)
+                AppState.BoundsCache(i).SizeOrder = order(i)
             Next
             ' 拡張子
             ' 待機のためのスリープ
@@ -305,7 +302,7 @@ Partial Public Class MainForm
             ' ソート順序データの振り分け
             ' ---------------------------
             For i = 0 To fullPaths.Length - 1
-                AppState.BoundsCache(i).Right = order(i)
+                AppState.BoundsCache(i).ExtensionOrder = order(i)
             Next
             ' ***************************************
             ' 前回の状態を保存
@@ -362,7 +359,7 @@ Partial Public Class MainForm
         ' ソート順序データの振り分け
         ' ---------------------------
         For i = 0 To fullPaths.Length - 1
-            AppState.BoundsCache(i).Padding = order(i)
+            AppState.BoundsCache(i).CreatedOrder = order(i)
         Next
         ' 待機のためのスリープ
         System.Threading.Thread.Sleep(100)
@@ -407,7 +404,7 @@ Partial Public Class MainForm
         ' ソート順序データの振り分け
         ' ---------------------------
         For i = 0 To fullPaths.Length - 1
-            AppState.BoundsCache(i).Bottom = order(i)
+            AppState.BoundsCache(i).UpdatedOrder = order(i)
         Next
         ' 待機のためのスリープ
         System.Threading.Thread.Sleep(100)
@@ -427,7 +424,7 @@ Partial Public Class MainForm
         ' ========================
         For pass = 0 To fullPaths.Length - 1
             For j = 0 To fullPaths.Length - 1 - 1
-                If AppState.FolderCache(order(j + 1)).Rank < AppState.FolderCache(order(j)).Rank Then
+                If AppState.FolderCache(order(j + 1)).Depth < AppState.FolderCache(order(j)).Depth Then
                     swap1 = order(j)
                     swap2 = order(j + 1)
                     order(j + 1) = swap1
@@ -450,7 +447,7 @@ Partial Public Class MainForm
         ' ソート順序データの振り分け
         ' ---------------------------
         For i = 0 To fullPaths.Length - 1
-            AppState.BoundsCache(i).Width = order(i)
+            AppState.BoundsCache(i).DepthOrder = order(i)
         Next
         ' 待機のためのスリープ
         System.Threading.Thread.Sleep(100)
@@ -472,7 +469,7 @@ Partial Public Class MainForm
             For j = 0 To fullPaths.Length - 1 - 1
                 ' Greater-than puts the highest use count first. Ties still keep the saved
                 ' order.
-                If AppState.FolderCache(order(j + 1)).Level > AppState.FolderCache(order(j)).Level Then
+                If AppState.FolderCache(order(j + 1)).UseCount > AppState.FolderCache(order(j)).UseCount Then
                     swap1 = order(j)
                     swap2 = order(j + 1)
                     order(j + 1) = swap1
@@ -495,7 +492,7 @@ Partial Public Class MainForm
         ' ソート順序データの振り分け
         ' ---------------------------
         For i = 0 To fullPaths.Length - 1
-            AppState.BoundsCache(i).Height = order(i)
+            AppState.BoundsCache(i).UseCountOrder = order(i)
         Next
     End Sub
 
@@ -534,7 +531,7 @@ Partial Public Class MainForm
         ReDim useCounts(AppState.LinkItems.Length - 1)
         For i = 0 To AppState.LinkItems.Length - 1
             ' Len of Nothing is 0, so a missing path or name counts as zero characters.
-            itemLength = Len(AppState.LinkItems(i).Name) + Len(AppState.LinkItems(i).Created)
+            itemLength = Len(AppState.LinkItems(i).LinkPath) + Len(AppState.LinkItems(i).Arguments)
             If maxLength < itemLength Then
                 maxLength = itemLength
             End If
@@ -545,24 +542,24 @@ Partial Public Class MainForm
         ' The value is a character count. With no links it is just the sample length.
         ScrollBarLevel.Maximum = maxLength
         For i = 0 To AppState.LinkItems.Length - 1
-            fullPaths(i) = AppState.LinkItems(i).Name
-            fileNames(i) = System.IO.Path.GetFileName(AppState.LinkItems(i).Name)
+            fullPaths(i) = AppState.LinkItems(i).LinkPath
+            fileNames(i) = System.IO.Path.GetFileName(AppState.LinkItems(i).LinkPath)
             ' GetExtension includes the leading dot and returns "" when there is no extension;
             ' unlike in ApplyAllSortOrders, it is not lowercased. In .NET 4.0 GetFileName and
             ' GetExtension throw ArgumentException for paths with invalid characters.
-            extensions(i) = System.IO.Path.GetExtension(AppState.LinkItems(i).Name)
+            extensions(i) = System.IO.Path.GetExtension(AppState.LinkItems(i).LinkPath)
             ' FolderIndex must be a valid index into AppState.Folders. The dates and use count
             ' are taken from the owning folder, not from the link itself.
-            folderIndex = AppState.LinkItems(i).Order
-            created = AppState.Folders(folderIndex).FolderOwner
-            modified = AppState.Folders(folderIndex).Group
+            folderIndex = AppState.LinkItems(i).FolderIndex
+            created = AppState.Folders(folderIndex).CreatedText
+            modified = AppState.Folders(folderIndex).ModifiedText
             ' These dates are stored as given, without the century prefix that
             ' ApplyAllSortOrders adds. They are not comparable with the prefixed dates built
             ' there.
             createdDates(i) = created
             modifiedDates(i) = modified
             depths(i) = AppState.LinkItems(i).Depth
-            useCounts(i) = AppState.Folders(folderIndex).Level
+            useCounts(i) = AppState.Folders(folderIndex).UseCount
         Next
     End Sub
 End Class

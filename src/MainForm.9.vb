@@ -56,32 +56,32 @@ Partial Public Class MainForm
         For i = 0 To AppState.LinkItems.Length - 1
             Dim count As Integer
             ' FolderIndex must be a valid index into Folders for every item.
-            count = AppState.LinkItems(i).Order
-            zy(i) = AppState.Folders(count).Level
+            count = AppState.LinkItems(i).FolderIndex
+            zy(i) = AppState.Folders(count).UseCount
 
             ' ファイル名
-            ks(i) = AppState.LinkItems(i).Name
+            ks(i) = AppState.LinkItems(i).LinkPath
             ' Empty keys become " " so they sort before printable text. The others are lowercased
             ' so case does not split the order.
             If ks(i) = "" Then ks(i) = " " Else ks(i) = ks(i).ToLower
 
 
             'サイト名
-            l(i) = AppState.Folders(AppState.LinkItems(i).Order).Name
+            l(i) = AppState.Folders(AppState.LinkItems(i).FolderIndex).Name
             If l(i) = "" Then l(i) = " " Else l(i) = l(i).ToLower
 
             ' ページ名
-            z(i) = AppState.Folders(AppState.LinkItems(i).Order).Path
+            z(i) = AppState.Folders(AppState.LinkItems(i).FolderIndex).Path
             If z(i) = "" Then z(i) = " " Else z(i) = z(i).ToLower
 
             ' エントリー名
-            ze(i) = AppState.Folders(AppState.LinkItems(i).Order).Label
+            ze(i) = AppState.Folders(AppState.LinkItems(i).FolderIndex).Extension
             If ze(i) = "" Then ze(i) = " " Else ze(i) = ze(i).ToLower
 
             ' 作成日から年号と日付の変換
             Dim c As String
             Dim c_year As String
-            c = AppState.LinkItems(i).WorkingDir
+            c = AppState.LinkItems(i).CreatedText
             c_year = "20"
             ' A leading "9" is read as a 1900s year and anything else as a 2000s year. "23/12/31"
             ' becomes "2023/12/31", and 19xx keys sort before 20xx under ordinal comparison.
@@ -93,7 +93,7 @@ Partial Public Class MainForm
             ' 更新日から年号と日付の変換
             Dim u As String
             Dim u_year As String
-            u = AppState.LinkItems(i).IconPath
+            u = AppState.LinkItems(i).ModifiedText
             u_year = "20"
             If VB.Mid(u, 1, 1) = "9" Then
                 u_year = "19"
@@ -103,7 +103,7 @@ Partial Public Class MainForm
             Dim t As String
 
             ' フォルダ名
-            t = AppState.LinkItems(i).Name
+            t = AppState.LinkItems(i).LinkPath
             ' t <= "" holds only for an empty or Nothing path. kk gets the lowercase file name
             ' part, so items group by name whatever their folder.
             If t <= "" Or t = " " Then
@@ -120,7 +120,7 @@ Partial Public Class MainForm
             'メモ
             Dim m As String
             Dim mm As String
-            m = AppState.LinkItems(i).Created
+            m = AppState.LinkItems(i).Arguments
             ' Empty or blank memos get "鯖", which under ordinal comparison sorts after all ASCII
             ' text, so they land near the end.
             If m = "" Or m = " " Then
@@ -145,7 +145,7 @@ Partial Public Class MainForm
 
         For i = 0 To AppState.LinkItems.Length - 1
             Dim q1 As Integer
-            q1 = VB.Len(AppState.LinkItems(i).Name) + VB.Len(AppState.LinkItems(i).Created) + 4
+            q1 = VB.Len(AppState.LinkItems(i).LinkPath) + VB.Len(AppState.LinkItems(i).Arguments) + 4
             If lc < q1 Then
                 lc = q1
             End If
@@ -226,10 +226,8 @@ Z1:
 
         For i = 0 To AppState.LinkItems.Length - 1
             ' Each SavedBounds field keeps one finished order, where entry i holds the LinkItems
-            ' index at position i. Left is file path, Top site, MinHeight size, Right entry,
-            ' Padding created, Bottom updated, Width level, Height use count, MinWidth page,
-            ' MaxWidth file name, MaxHeight memo and Dpi shortcut key.
-            AppState.SavedBounds(i).Left = ix(i)
+            ' index at position i.
+            AppState.SavedBounds(i).FullPathOrder = ix(i)
         Next
 
         ' ファイル名の順
@@ -264,7 +262,7 @@ Z1:
         Next
 
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).Top = ix(i)
+            AppState.SavedBounds(i).FileNameOrder = ix(i)
         Next
 
 
@@ -282,9 +280,9 @@ Z1:
 
             For i2 = 0 To AppState.LinkItems.Length - 1 - 1
                 Dim sz1, sz2 As Integer
-                sz1 = AppState.Folders(AppState.LinkItems(ix(i2)).Order).Bytes
-                sz2 = AppState.Folders(AppState.LinkItems(ix(i2 + 1)).Order).Bytes
-                If AppState.Folders(AppState.LinkItems(ix(i2 + 1)).Order).Bytes < AppState.Folders(AppState.LinkItems(ix(i2)).Order).Bytes Then
+                sz1 = AppState.Folders(AppState.LinkItems(ix(i2)).FolderIndex).Bytes
+                sz2 = AppState.Folders(AppState.LinkItems(ix(i2 + 1)).FolderIndex).Bytes
+                If AppState.Folders(AppState.LinkItems(ix(i2 + 1)).FolderIndex).Bytes < AppState.Folders(AppState.LinkItems(ix(i2)).FolderIndex).Bytes Then
                     Dim p1 As Integer
                     p1 = ix(i2)
                     Dim p2 As Integer
@@ -303,7 +301,7 @@ Z1:
             Next
         Next
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).MinHeight = ix(i)
+            AppState.SavedBounds(i).SizeOrder = ix(i)
         Next
 
         ' 拡張子の順
@@ -341,7 +339,7 @@ Z1:
         Next
 
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).Right = ix(i)
+            AppState.SavedBounds(i).ExtensionOrder = ix(i)
         Next
 
         ' line_change sends control back to Z1 once, so the file, site, size and entry sorts run
@@ -387,7 +385,7 @@ Z1:
             Next
         Next
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).Padding = ix(i)
+            AppState.SavedBounds(i).CreatedOrder = ix(i)
         Next
 
         ' 更新日時の順
@@ -425,7 +423,7 @@ Z1:
             Next
         Next
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).Bottom = ix(i)
+            AppState.SavedBounds(i).UpdatedOrder = ix(i)
         Next
 
         ' 階層の順
@@ -479,7 +477,7 @@ Z1:
             Next
         Next
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).Width = ix(i)
+            AppState.SavedBounds(i).DepthOrder = ix(i)
         Next
         NumberInput05.Maximum = values_max
         NumberInput05.Minimum = values_min
@@ -503,7 +501,7 @@ Z1:
 
         For i = 0 To AppState.LinkItems.Length - 1
             Dim img_values As Integer
-            img_values = AppState.Folders(AppState.LinkItems(i).Order).Level
+            img_values = AppState.Folders(AppState.LinkItems(i).FolderIndex).UseCount
             ' img_max_pos is the first item with the highest count. It stays -1 when no count is
             ' above 0, and then file, domain and folder are left unset.
             If img_values > img_max_val Then
@@ -540,7 +538,7 @@ Z1:
         Next
 
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).Height = ix(i)
+            AppState.SavedBounds(i).UseCountOrder = ix(i)
         Next
 
         ' 日付
@@ -588,10 +586,10 @@ Z1:
         Dim tngc As String
 
         If img_max_pos >= 0 Then
-            file = AppState.LinkItems(img_max_pos).Name
+            file = AppState.LinkItems(img_max_pos).LinkPath
             file = IO.Path.GetFileNameWithoutExtension(file)
-            domain = AppState.Folders(AppState.LinkItems(img_max_pos).Order).Name
-            folder = AppState.Folders(AppState.LinkItems(img_max_pos).Order).Label
+            domain = AppState.Folders(AppState.LinkItems(img_max_pos).FolderIndex).Name
+            folder = AppState.Folders(AppState.LinkItems(img_max_pos).FolderIndex).Extension
         End If
 
 
@@ -706,8 +704,8 @@ Z1:
         For i = 0 To AppState.LinkItems.Length - 1
             For i2 = 0 To AppState.LinkItems.Length - 1 - 1
                 Dim asgw1, asgw2 As Integer
-                asgw1 = AppState.LinkItems(ix(i2)).Order
-                asgw2 = AppState.LinkItems(ix(i2 + 1)).Order
+                asgw1 = AppState.LinkItems(ix(i2)).FolderIndex
+                asgw2 = AppState.LinkItems(ix(i2 + 1)).FolderIndex
                 If String.CompareOrdinal(z(ix(i2 + 1)), z(ix(i2))) < 0 Then
                     Dim p1 As Integer
                     p1 = ix(i2)
@@ -729,7 +727,7 @@ Z1:
         Next
 
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).MinWidth = ix(i)
+            AppState.SavedBounds(i).TargetPathOrder = ix(i)
         Next
 
         ' 短切の順
@@ -767,7 +765,7 @@ Z1:
         Next
 
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).MaxWidth = ix(i)
+            AppState.SavedBounds(i).ShortcutNameOrder = ix(i)
         Next
 
         ' オプションの順
@@ -805,7 +803,7 @@ Z1:
         Next
 
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).MaxHeight = ix(i)
+            AppState.SavedBounds(i).ArgumentsOrder = ix(i)
         Next
 
         ' 短切キーの順
@@ -820,7 +818,7 @@ Z1:
         ReDim mm1(AppState.LinkItems.Length - 1)
 
         For i = 0 To AppState.LinkItems.Length - 1
-            mm1(i) = AppState.LinkItems(i).Owner
+            mm1(i) = AppState.LinkItems(i).Hotkey
             ' Empty shortcut keys get "z". Others get their last character in front, so "Ctrl+A"
             ' becomes "ACtrl+A" and keys group by their final character first.
             If mm1(i) = "" Then
@@ -855,7 +853,7 @@ Z1:
             Next
         Next
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).Dpi = ix(i)
+            AppState.SavedBounds(i).HotkeyOrder = ix(i)
         Next
 
     End Sub

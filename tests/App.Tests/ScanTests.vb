@@ -72,7 +72,7 @@ Public Class ScanTests
 
     Private Function LinkIndex(fileName As String) As Integer
         For index As Integer = 0 To AppState.LinkItems.Length - 1
-            If Path.GetFileName(AppState.LinkItems(index).Name) = fileName Then Return index
+            If Path.GetFileName(AppState.LinkItems(index).LinkPath) = fileName Then Return index
         Next
         Assert.Fail("no scanned shortcut " & fileName)
         Return -1
@@ -91,43 +91,43 @@ Public Class ScanTests
     <Test>
     Public Sub ScanReadsEveryShortcutOnceWithItsValuesAndTarget()
         Assert.AreEqual(6, AppState.LinkItems.Length)
-        Assert.AreEqual(Path.Combine(_scan, "sub", "beta.lnk"), Link("beta.lnk").Name)
+        Assert.AreEqual(Path.Combine(_scan, "sub", "beta.lnk"), Link("beta.lnk").LinkPath)
 
         Dim alpha As AppState.LinkItem = Link("alpha.lnk")
-        Assert.AreEqual(Path.Combine(_scan, "alpha.lnk"), alpha.Name)
+        Assert.AreEqual(Path.Combine(_scan, "alpha.lnk"), alpha.LinkPath)
         Assert.AreEqual(Path.Combine(_targets, "zz.txt"), alpha.Target)
-        Assert.AreEqual("-x", alpha.Created)
-        Assert.AreEqual("note", alpha.Modified)
-        Assert.AreEqual(_targets, alpha.Accessed)
-        Assert.AreEqual("Ctrl+Alt+K", alpha.Owner)
-        Assert.AreEqual(3, alpha.Size)
-        Assert.AreEqual(Path.Combine(_targets, "aa.dat") & ",2", alpha.Attributes)
+        Assert.AreEqual("-x", alpha.Arguments)
+        Assert.AreEqual("note", alpha.Comment)
+        Assert.AreEqual(_targets, alpha.WorkingDir)
+        Assert.AreEqual("Ctrl+Alt+K", alpha.Hotkey)
+        Assert.AreEqual(3, alpha.WindowStyle)
+        Assert.AreEqual(Path.Combine(_targets, "aa.dat") & ",2", alpha.IconLocation)
 
-        Dim target As AppState.FolderItem = AppState.Folders(alpha.Order)
+        Dim target As AppState.FolderItem = AppState.Folders(alpha.FolderIndex)
         Assert.AreEqual(Path.Combine(_targets, "zz.txt"), target.Path)
         Assert.AreEqual("zz", target.Name)
-        Assert.AreEqual(".txt", target.Label)
-        Assert.AreEqual(2, target.Level)
+        Assert.AreEqual(".txt", target.Extension)
+        Assert.AreEqual(2, target.UseCount)
         Assert.AreEqual(10, target.Bytes)
-        Assert.AreEqual("10B", target.Extension)
-        Assert.IsTrue(target.IsRoot)
-        Assert.IsFalse(target.IsFolderReadOnly)
-        Assert.AreEqual(alpha.Order, Link("epsilon.lnk").Order)
+        Assert.AreEqual("10B", target.SizeText)
+        Assert.IsTrue(target.Exists)
+        Assert.IsFalse(target.IsFolder)
+        Assert.AreEqual(alpha.FolderIndex, Link("epsilon.lnk").FolderIndex)
     End Sub
 
     ' The target list tells a folder and a missing target from a file.
     <Test>
     Public Sub TargetListMarksFolderAndMissingTargets()
-        Dim folder As AppState.FolderItem = AppState.Folders(Link("gamma.lnk").Order)
+        Dim folder As AppState.FolderItem = AppState.Folders(Link("gamma.lnk").FolderIndex)
         Assert.AreEqual(_targets, folder.Path)
-        Assert.IsTrue(folder.IsRoot)
-        Assert.IsTrue(folder.IsFolderReadOnly)
-        Assert.AreEqual("Dir", folder.Extension)
+        Assert.IsTrue(folder.Exists)
+        Assert.IsTrue(folder.IsFolder)
+        Assert.AreEqual("Dir", folder.SizeText)
 
-        Dim missing As AppState.FolderItem = AppState.Folders(Link("delta.lnk").Order)
-        Assert.IsFalse(missing.IsRoot)
+        Dim missing As AppState.FolderItem = AppState.Folders(Link("delta.lnk").FolderIndex)
+        Assert.IsFalse(missing.Exists)
         Assert.AreEqual(-1, missing.Bytes)
-        Assert.AreEqual(" - ", missing.Extension)
+        Assert.AreEqual(" - ", missing.SizeText)
     End Sub
 
     ' A shortcut whose target cannot be read is named after the shell place its name starts with.
@@ -135,17 +135,17 @@ Public Class ScanTests
     Public Sub UnreadableTargetNamedAfterControlPanelBecomesThatSpecialPlace()
         Dim item As AppState.LinkItem = Link("コントロール パネル.lnk")
         Assert.AreEqual("コントロール パネル", item.Target)
-        Assert.AreEqual("###", item.Arguments)
-        Dim place As AppState.FolderItem = AppState.Folders(item.Order)
-        Assert.AreEqual("###", place.Label)
-        Assert.IsTrue(place.IsSystem)
+        Assert.AreEqual("###", item.TargetExtension)
+        Dim place As AppState.FolderItem = AppState.Folders(item.FolderIndex)
+        Assert.AreEqual("###", place.Extension)
+        Assert.IsTrue(place.IsSpecial)
     End Sub
 
     Private Function LinkRows(mode As Integer) As String()
         AppState.ItemCount = mode
         Dim rows(AppState.LinkItems.Length - 1) As String
         For row As Integer = 0 To rows.Length - 1
-            rows(row) = Path.GetFileName(AppState.LinkItems(Form.GetSortValue(row)).Name)
+            rows(row) = Path.GetFileName(AppState.LinkItems(Form.GetSortValue(row)).LinkPath)
         Next
         Return rows
     End Function
@@ -191,7 +191,7 @@ Public Class ScanTests
     ' which the link menu's delete reads; 除外 takes them out again.
     <Test>
     Public Sub TargetMenuMarksAndUnmarksItsShortcutsInTheCount()
-        AppState.MissCount = Link("alpha.lnk").Order
+        AppState.MissCount = Link("alpha.lnk").FolderIndex
         Form.MenuExport.PerformClick()
         StringAssert.EndsWith("✓選択 2", Form.TitleLabel02.Text)
         Form.MenuImport.PerformClick()

@@ -51,12 +51,12 @@ Public Class ShortcutEditTests
         Assert.AreEqual(newTarget, readTarget)
         Assert.AreEqual(newTarget, AppState.LinkItems(0).Target)
         Assert.AreEqual(rows + 1, AppState.Folders.Length)
-        Assert.AreEqual(newTarget, AppState.Folders(AppState.LinkItems(0).Order).Path)
+        Assert.AreEqual(newTarget, AppState.Folders(AppState.LinkItems(0).FolderIndex).Path)
         Dim shown(AppState.Folders.Length - 1) As Integer
         For row As Integer = 0 To shown.Length - 1
             shown(row) = form.GetItemValue(row)
         Next
-        Assert.Contains(AppState.LinkItems(0).Order, shown)
+        Assert.Contains(AppState.LinkItems(0).FolderIndex, shown)
     End Sub
 
 End Class
