@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-' One scan of a folder of shortcuts, run the way the start (MainForm.4.vb InitializeForm) runs it,
+' One scan of a folder of shortcuts, run the way the start (MainForm.Startup.vb InitializeForm) runs it,
 ' and read the way the lists and the edit window read it. The scan keeps state of its own in the
 ' form (FindOrAddPath's Static table), so the fixture scans once and its tests only read.
 <TestFixture>
@@ -22,7 +22,7 @@ Public Class ScanTests
         Next
     End Sub
 
-    ' The start's scan of the folders the folder dialog gives (MainForm.4.vb InitializeForm).
+    ' The start's scan of the folders the folder dialog gives (MainForm.Startup.vb InitializeForm).
     Friend Shared Sub ScanAsTheStartDoes(ParamArray folders As String())
         Dim form As MainForm = App.My.MyProject.Forms.MainForm
         AppState.IncludedFolders = folders
