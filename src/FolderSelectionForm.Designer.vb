@@ -63,7 +63,7 @@ Partial Class FolderSelectionForm
         Me.ConfirmButton.Text = "フォルダ決定して続行"
         Me.ConfirmButton.UseVisualStyleBackColor = True
         '
-        'HintLabel
+        'Label大きさ文字
         '
         Me.HintLabel.AutoSize = True
         Me.HintLabel.Font = New System.Drawing.Font("ＭＳ Ｐ明朝", 15.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))

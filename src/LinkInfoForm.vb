@@ -913,8 +913,8 @@ Public Class LinkInfoForm
 
         AppState.IsHidden = False
 
-        My.Forms.MainForm.PictureBoxPreview.Refresh()
-        My.Forms.MainForm.PictureBoxCanvas.Refresh()
+        My.Forms.MainForm.PictureBoxLink.Refresh()
+        My.Forms.MainForm.PictureBoxFile.Refresh()
 
         ' Reloading resets the Edited fields and the validity flags to the rewritten shortcut. The
         ' check box is then cleared and the first-time message kept from showing again.
@@ -987,8 +987,8 @@ Public Class LinkInfoForm
 
         '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
         'main表示更新
-        My.Forms.MainForm.PictureBoxPreview.Refresh()
-        My.Forms.MainForm.PictureBoxCanvas.Refresh()
+        My.Forms.MainForm.PictureBoxLink.Refresh()
+        My.Forms.MainForm.PictureBoxFile.Refresh()
 
         Me.Close()
 

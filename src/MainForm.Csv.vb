@@ -9,7 +9,7 @@ Partial Public Class MainForm
     ''' Writes 短切一覧.csv and リンク先一覧.csv to the desktop, plus アイコン一覧.csv when logging is on, and shows
     ''' progress in the navigator window.
     ''' </summary>
-    Private Sub ExportCsvFiles(ByVal sender As Object, ByVal e As EventArgs) Handles ActionButton01.Click
+    Private Sub ExportCsvFiles(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonCSV出力.Click
         If MsgBox("ショートカット一覧をEXCELで読み込める形式で出力しますか", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
             Exit Sub
         End If
@@ -245,29 +245,29 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Each option checkbox copies its state into AppState and repaints the views that use it.
     ''' </summary>
-    Private Sub OnOptionOneCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OptionCheckBox02.CheckedChanged
-        AppState.IsSorted = OptionCheckBox02.Checked
-        PictureBoxPreview.Refresh()
-        PictureBoxCanvas.Refresh()
+    Private Sub OnOptionOneCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox短切表示.CheckedChanged
+        AppState.IsSorted = CheckBox短切表示.Checked
+        PictureBoxLink.Refresh()
+        PictureBoxFile.Refresh()
     End Sub
 
-    Private Sub OnOptionTwoCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OptionCheckBox09.CheckedChanged
-        AppState.AutoRefresh = OptionCheckBox09.Checked
-        PictureBoxPreview.Refresh()
+    Private Sub OnOptionTwoCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBoxオプション前に.CheckedChanged
+        AppState.AutoRefresh = CheckBoxオプション前に.Checked
+        PictureBoxLink.Refresh()
     End Sub
 
-    Private Sub OnOptionThreeCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OptionCheckBox08.CheckedChanged
-        AppState.ConfirmDelete = OptionCheckBox08.Checked
-        PictureBoxPreview.Refresh()
-        PictureBoxCanvas.Refresh()
+    Private Sub OnOptionThreeCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox時間と回数表示.CheckedChanged
+        AppState.ConfirmDelete = CheckBox時間と回数表示.Checked
+        PictureBoxLink.Refresh()
+        PictureBoxFile.Refresh()
     End Sub
 
-    Private Sub OnOptionFourCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OptionCheckBox12.CheckedChanged
-        AppState.KeepOnTop = OptionCheckBox12.Checked
-        OptionCheckBox12.BackColor = Control.DefaultBackColor
+    Private Sub OnOptionFourCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox出し入れ自動.CheckedChanged
+        AppState.KeepOnTop = CheckBox出し入れ自動.Checked
+        CheckBox出し入れ自動.BackColor = Control.DefaultBackColor
     End Sub
 
-    Private Sub OnOptionsClick(ByVal sender As Object, ByVal e As EventArgs) Handles MenuOptions.Click
+    Private Sub OnOptionsClick(ByVal sender As Object, ByVal e As EventArgs) Handles リンク詳細情報ToolStripMenuItem.Click
         Me.Hide()
         Dim infoForm As New LinkInfoForm
         infoForm.ShowDialog()
@@ -299,46 +299,46 @@ Partial Public Class MainForm
         arrows = "←" + vbNewLine + vbNewLine
         arrows = arrows + arrows + arrows + arrows + arrows + arrows + arrows + arrows
         arrows = arrows + arrows + arrows
-        LabelInfo.Text = " " + arrows
-        InfoLabel.Text = " " + arrows
+        Label動き.Text = " " + arrows
+        Label動きLink.Text = " " + arrows
         edgeGap = 2
         rightOffset = Me.Width - ClientSize.Width + edgeGap
         ' The right-hand edge line sits _borderWidth plus 2 pixels in from the form's outer width.
         ' The labels end at this line and the panels start at it.
         rightOffset = _borderWidth + edgeGap
-        TitleLabel16.Left = Me.Width - rightOffset
-        InfoLabel.Left = Me.Width - rightOffset - InfoLabel.Width
-        LabelInfo.Left = Me.Width - rightOffset - LabelInfo.Width
-        PanelDetails.Left = Me.Width - rightOffset
-        PanelMain.Left = Me.Width - rightOffset
-        LabelHeader.Left = LabelInfo.Left - PanelMain.Width - LabelHeader.Width
-        ContentPanel03.Width = Me.Width - rightOffset - InfoLabel.Width
-        ContentPanel02.Left = LabelHeader.Left
+        Label隠す.Left = Me.Width - rightOffset
+        Label動きLink.Left = Me.Width - rightOffset - Label動きLink.Width
+        Label動き.Left = Me.Width - rightOffset - Label動き.Width
+        PanelLink.Left = Me.Width - rightOffset
+        PanelFile.Left = Me.Width - rightOffset
+        Label動き検索.Left = Label動き.Left - PanelFile.Width - Label動き検索.Width
+        Panel全体.Width = Me.Width - rightOffset - Label動きLink.Width
+        Panel検索.Left = Label動き検索.Left
         ' Setting Top to minus the panel's height puts it fully above the visible area.
-        ContentPanel02.Top = 0 - ContentPanel02.Height
-        ContentPanel01.Width = ContentPanel03.Width
-        ' ContentPanel04 moves only while its right edge is inside the client area. Half the gap
+        Panel検索.Top = 0 - Panel検索.Height
+        ContentPanel01.Width = Panel全体.Width
+        ' Panelボタン moves only while its right edge is inside the client area. Half the gap
         ' between the two buttons is added, and CInt rounds the result.
-        If ContentPanel04.Width + ContentPanel04.Left < ClientSize.Width Then
+        If Panelボタン.Width + Panelボタン.Left < ClientSize.Width Then
             Dim buttonGap As Integer
-            buttonGap = ActionButton03.Left - ActionButton02.Left - ActionButton02.Width
-            ContentPanel04.Left = CInt(LabelHeader.Left + LabelHeader.Width - ContentPanel04.Width + ActionButton03.Width + buttonGap / 2)
-            ContentPanel04.Refresh()
+            buttonGap = Button次を検索.Left - Buttonヘルプ.Left - Buttonヘルプ.Width
+            Panelボタン.Left = CInt(Label動き検索.Left + Label動き検索.Width - Panelボタン.Width + Button次を検索.Width + buttonGap / 2)
+            Panelボタン.Refresh()
         End If
-        PictureBoxPreview.Width = ContentPanel03.Width
-        PictureBoxCanvas.Width = ContentPanel03.Width
-        PictureBoxPreview.Refresh()
-        PictureBoxCanvas.Refresh()
+        PictureBoxLink.Width = Panel全体.Width
+        PictureBoxFile.Width = Panel全体.Width
+        PictureBoxLink.Refresh()
+        PictureBoxFile.Refresh()
         If AppState.LoggingEnabled = True Then
-            ImageBox02.Width = ContentPanel03.Width
-            ImageBox02.Refresh()
+            PictureBoxIcon.Width = Panel全体.Width
+            PictureBoxIcon.Refresh()
         End If
         AppState.Timeout = 0
         AppState.RetryCount = 0
         AppState.MaxDepth = 0
-        ' Each scroll bar keeps its left edge and ends where ContentPanel03's width ends.
-        ScrollBarZoom.Width = ContentPanel03.Width - ScrollBarZoom.Left
-        ScrollBarLevel.Width = ContentPanel03.Width - ScrollBarLevel.Left
+        ' Each scroll bar keeps its left edge and ends where Panel全体's width ends.
+        HScrollBarFileX.Width = Panel全体.Width - HScrollBarFileX.Left
+        HScrollBarLinkX.Width = Panel全体.Width - HScrollBarLinkX.Left
     End Sub
 
     Private Sub ComputeFontScale()

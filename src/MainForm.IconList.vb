@@ -309,8 +309,8 @@ SkipUpdate:
                 GoTo GETEND
             End If
 
-            OptionCheckBox10.BackColor = Color.Yellow '■
-            OptionCheckBox10.Refresh()
+            CheckBoxスクロール.BackColor = Color.Yellow '■
+            CheckBoxスクロール.Refresh()
 
             ' Step 0 makes this loop endless. It ends only through an Exit For below, which
             ' happens once the remaining distance is 0 and the step becomes 0.
@@ -340,7 +340,7 @@ SkipUpdate:
                     stepSize = 250 * Math.Sign(stepSize)
                 End If
 
-                ImageBox02.Refresh()
+                PictureBoxIcon.Refresh()
 
                 If stepSize = 0 Then Exit For '移動値が0の場合、FOR文終了
                 If Math.Sign(stepSize) <> Math.Sign(initialStep) Then Exit For '最初の移動値と、今回の移動値の正負が異なる場合、繰り返し終了.
@@ -351,10 +351,10 @@ GETEND:
         AppState.ShowHidden = False '■終端位置への移動フラグ
         ' The exact target is set last, so any rounding in the stepped movement is discarded.
         AppState.Total = endPos '最終的に到達するべき位置
-        ImageBox02.Refresh()
+        PictureBoxIcon.Refresh()
 
-        OptionCheckBox10.BackColor = Control.DefaultBackColor '■
-        OptionCheckBox10.Refresh()
+        CheckBoxスクロール.BackColor = Control.DefaultBackColor '■
+        CheckBoxスクロール.Refresh()
     End Sub
 
     Public Function GetSortValue2(ByVal index As Integer) As Object
@@ -445,7 +445,7 @@ GETEND:
 
     End Sub
 
-    Private Sub OnListMouseDown(sender As Object, e As MouseEventArgs) Handles ImageBox02.MouseDown
+    Private Sub OnListMouseDown(sender As Object, e As MouseEventArgs) Handles PictureBoxIcon.MouseDown
 
         _mouseDownX = e.X
         _mouseDownY = e.Y
@@ -460,13 +460,13 @@ GETEND:
             ' 200.
             AppState.Width = Int(AppState.Width / AppState.MaxVisibleRows) * AppState.MaxVisibleRows
             AppState.Height = 0
-            PictureBoxPreview.Refresh()
+            PictureBoxLink.Refresh()
         End If
 
         If e.Button = Windows.Forms.MouseButtons.Left Then
             ' A press within _scrollBarWidth of the right edge drags the scroll bar instead of
             ' the list.
-            If e.X > ImageBox02.Width - _scrollBarWidth Then _isLinkMode = True
+            If e.X > PictureBoxIcon.Width - _scrollBarWidth Then _isLinkMode = True
 
             '■Folder/File名検索用に前回クリックからの経過時間を判定
             Static _lastClickTime2 As DateTime = DateAdd(DateInterval.Minute, -1, Now)
@@ -505,25 +505,25 @@ GETEND:
                 AppState.DisplayMode = row
                 AppState.PageSize = GetSortValue2(row)
 
-                ImageBox02.Refresh()
+                PictureBoxIcon.Refresh()
                 RefreshPathStatus()
             End If
         End If
     End Sub
 
-    Private Sub OnPanelEnter(sender As Object, e As EventArgs) Handles ImageBox02.MouseEnter
-        ContentPanel03.AutoScroll = False
-        ContentPanel03.Refresh()
+    Private Sub OnPanelEnter(sender As Object, e As EventArgs) Handles PictureBoxIcon.MouseEnter
+        Panel全体.AutoScroll = False
+        Panel全体.Refresh()
         AppState.IsCancelled = True
-        ' Focus lets mouse wheel events reach ImageBox02.
-        ImageBox02.Focus() '■MOUSEホイールstop問題対策
+        ' Focus lets mouse wheel events reach PictureBoxIcon.
+        PictureBoxIcon.Focus() '■MOUSEホイールstop問題対策
     End Sub
 
-    Private Sub OnPanelLeave(sender As Object, e As EventArgs) Handles ImageBox02.MouseLeave
+    Private Sub OnPanelLeave(sender As Object, e As EventArgs) Handles PictureBoxIcon.MouseLeave
         AppState.IsCancelled = False
     End Sub
 
-    Private Sub OnListMouseMove(sender As Object, e As MouseEventArgs) Handles ImageBox02.MouseMove
+    Private Sub OnListMouseMove(sender As Object, e As MouseEventArgs) Handles PictureBoxIcon.MouseMove
         Dim gy As Integer
         gy = e.Y
 
@@ -536,7 +536,7 @@ GETEND:
                     If _isBusy = True And AppState.IsEnabled = True Then
                         ' Maps the Y position across the box to a list position. Height 400, Y
                         ' 100, 50 entries and ItemsPerPage 40 give 500, rounded down to 480.
-                        Dim targetPos As Integer = CInt((e.Y / ImageBox02.Height * AppState.FolderCache.Length * AppState.ItemsPerPage))
+                        Dim targetPos As Integer = CInt((e.Y / PictureBoxIcon.Height * AppState.FolderCache.Length * AppState.ItemsPerPage))
                         targetPos = Int(targetPos / AppState.ItemsPerPage) * AppState.ItemsPerPage
 
                         If targetPos < 0 Then targetPos = 0
@@ -568,7 +568,7 @@ GETEND:
 
     End Sub
 
-    Private Sub OnListMouseUp(sender As Object, e As MouseEventArgs) Handles ImageBox02.MouseUp
+    Private Sub OnListMouseUp(sender As Object, e As MouseEventArgs) Handles PictureBoxIcon.MouseUp
 
         _isBusy = False  'ボタンアップ時にFalse. スクロール中フラグ
 
@@ -585,16 +585,16 @@ GETEND:
             ' becomes 160.
             AppState.Total = Fix((AppState.Total + AppState.ItemsPerPage / 2) / AppState.ItemsPerPage) * AppState.ItemsPerPage
             AppState.Offset = 0
-            ImageBox02.Refresh()
+            PictureBoxIcon.Refresh()
             _isSnapping = False
             Return
         End If
 
-        If e.X > ImageBox02.Width - _scrollBarWidth Then 'スクロールバー領域
+        If e.X > PictureBoxIcon.Width - _scrollBarWidth Then 'スクロールバー領域
             ' With IsEnabled set, the scroll already happened during the drag, so only the
             ' other mode jumps on release.
             If AppState.IsEnabled = False Then
-                Dim targetPos As Integer = CInt((e.Y / ImageBox02.Height * AppState.FolderCache.Length * AppState.ItemsPerPage))
+                Dim targetPos As Integer = CInt((e.Y / PictureBoxIcon.Height * AppState.FolderCache.Length * AppState.ItemsPerPage))
                 targetPos = Int(targetPos / AppState.ItemsPerPage) * AppState.ItemsPerPage
 
                 If targetPos < 0 Then targetPos = 0
@@ -637,11 +637,11 @@ GETEND:
                     ' Height is 0.
                     isOpen = Not isOpen
                     AppState.FolderCache(AppState.PageSize).IsChecked = isOpen
-                    OptionCheckBox03.Checked = True
+                    CheckBox消したい.Checked = True
                     UpdateIconCountLabel()
                 End If
 
-                ImageBox02.Refresh()
+                PictureBoxIcon.Refresh()
 
             End If
 

@@ -5,7 +5,7 @@ Partial Public Class MainForm
     ''' Paints the visible rows of the list. It draws nothing while animating, connected or
     ''' hidden. ItemsPerPage serves as the row height in pixels here.
     ''' </summary>
-    Private Sub PaintEntries(sender As Object, e As PaintEventArgs) Handles ImageBox02.Paint
+    Private Sub PaintEntries(sender As Object, e As PaintEventArgs) Handles PictureBoxIcon.Paint
         If _isAnimated Then
             Return
         End If
@@ -21,7 +21,7 @@ Partial Public Class MainForm
         Dim fitsThreeLines As Boolean
         Dim threeLineSample As String
         Dim labelWidth, checkOffset, checkLeft, numberWidth As Integer
-        Dim visibleRows As Integer = CInt(Int(ImageBox02.Height / AppState.ItemsPerPage))
+        Dim visibleRows As Integer = CInt(Int(PictureBoxIcon.Height / AppState.ItemsPerPage))
         Dim scrollRemainder, topRow As Integer
         Dim padding As String
         Dim detailFont As Font
@@ -161,7 +161,7 @@ Partial Public Class MainForm
                 textBrush = New SolidBrush(Color.Black)
                 If lineNumber Mod 2 = 0 Then
                     stripeBrush = New SolidBrush(Color.FromArgb(255, 240, 240, 240))
-                    e.Graphics.FillRectangle(stripeBrush, 0, y, PictureBoxPreview.Width, AppState.MaxVisibleRows)
+                    e.Graphics.FillRectangle(stripeBrush, 0, y, PictureBoxLink.Width, AppState.MaxVisibleRows)
                 End If
                 ' Later colours override earlier ones: blue for unused beats grey for missing,
                 ' and white on the selected row beats both.
@@ -184,7 +184,7 @@ Partial Public Class MainForm
                     If highlightMode = 1 Then
                         highlightColor = Color.Gray
                     End If
-                    e.Graphics.FillRectangle(New SolidBrush(highlightColor), x, y, ImageBox02.Width, AppState.ItemsPerPage + 2)
+                    e.Graphics.FillRectangle(New SolidBrush(highlightColor), x, y, PictureBoxIcon.Width, AppState.ItemsPerPage + 2)
                     textBrush = New SolidBrush(Color.White)
                 End If
                 nameLength = Len(AppState.FolderCache(itemIndex).Name)
@@ -403,11 +403,11 @@ Partial Public Class MainForm
         ' The thumb spans three rows from the fractional top row, in proportion to the cache
         ' length. For example, Total 250, 25 px rows, 100 items and a 500 px height give a
         ' thumb from 50 to 65, drawn 2 px larger on each end.
-        thumbTop = CInt(AppState.Total / rowHeight / AppState.FolderCache.Length * ImageBox02.Height)
-        thumbBottom = CInt((AppState.Total / rowHeight + 3) / AppState.FolderCache.Length * ImageBox02.Height)
-        barLeft = ImageBox02.Width - _scrollBarWidth
+        thumbTop = CInt(AppState.Total / rowHeight / AppState.FolderCache.Length * PictureBoxIcon.Height)
+        thumbBottom = CInt((AppState.Total / rowHeight + 3) / AppState.FolderCache.Length * PictureBoxIcon.Height)
+        barLeft = PictureBoxIcon.Width - _scrollBarWidth
         trackColor = Color.FromArgb(50, 0, 0, 0)
-        e.Graphics.FillRectangle(New SolidBrush(trackColor), barLeft, 0, _scrollBarWidth, ImageBox02.Height)
+        e.Graphics.FillRectangle(New SolidBrush(trackColor), barLeft, 0, _scrollBarWidth, PictureBoxIcon.Height)
         e.Graphics.FillRectangle(New SolidBrush(thumbColor), barLeft, thumbTop - 1 - 1, _scrollBarWidth, thumbBottom - thumbTop + 2 + 2)
         ' The thumb turns red whenever Offset is non-zero or hidden items are shown.
         If Not (AppState.Offset = 0) Or AppState.ShowHidden Then
@@ -415,24 +415,24 @@ Partial Public Class MainForm
             e.Graphics.FillRectangle(New SolidBrush(trackColor), barLeft, thumbTop - 1 - 1, _scrollBarWidth, thumbBottom - thumbTop + 2 + 2)
         End If
         trackColor = Color.FromArgb(50, 0, 0, 0)
-        e.Graphics.DrawRectangle(New Pen(trackColor), 0, 0, ImageBox02.Width - 1, ImageBox02.Height - 1)
+        e.Graphics.DrawRectangle(New Pen(trackColor), 0, 0, PictureBoxIcon.Width - 1, PictureBoxIcon.Height - 1)
     End Sub
 
     ''' <summary>
     ''' Index 0 shows the canvas and clears IsDirty. Any other index shows this list, sets
     ''' IsDirty and refreshes the icon count label.
     ''' </summary>
-    Private Sub OnViewSelectionChanged(sender As Object, e As EventArgs) Handles SelectionComboBox02.SelectedIndexChanged
-        Dim selected As Integer = SelectionComboBox02.SelectedIndex
+    Private Sub OnViewSelectionChanged(sender As Object, e As EventArgs) Handles ComboBoxアイコンorFile.SelectedIndexChanged
+        Dim selected As Integer = ComboBoxアイコンorFile.SelectedIndex
         If selected = 0 Then
             AppState.IsDirty = False
-            PictureBoxCanvas.Show()
-            ImageBox02.Hide()
-            TitleLabel15.Text = "全リンク先数 " & CStr(AppState.Folders.Length)
+            PictureBoxFile.Show()
+            PictureBoxIcon.Hide()
+            Label全リンク先数.Text = "全リンク先数 " & CStr(AppState.Folders.Length)
         Else
             AppState.IsDirty = True
-            PictureBoxCanvas.Hide()
-            ImageBox02.Show()
+            PictureBoxFile.Hide()
+            PictureBoxIcon.Show()
             UpdateIconCountLabel()
         End If
     End Sub

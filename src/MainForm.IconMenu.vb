@@ -7,7 +7,7 @@ Partial Public Class MainForm
     ''' Acts on the current entry at index AppState.PageSize and opens it with its associated
     ''' program only for .ico or .icon files. Every rejection shows the same failure message.
     ''' </summary>
-    Private Sub OpenIconFile(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles MenuItem03.Click
+    Private Sub OpenIconFile(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles アイコンを開くToolStripMenuItem.Click
         Dim I_Path As String
         Dim I_Ext As String
         I_Path = AppState.FolderCache(AppState.PageSize).Path 'ファイルパス
@@ -45,7 +45,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Returns silently when Note is "XP"; ShowSelectedInfo hides this menu item in that case.
     ''' </summary>
-    Private Sub OpenIconWithApp(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles MenuItem04.Click
+    Private Sub OpenIconWithApp(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles アイコンの詳細情報ToolStripMenuItem.Click
         Dim I_Path As String
         Dim I_Ext As String
         If AppState.Note = "XP" Then Exit Sub
@@ -81,7 +81,7 @@ Partial Public Class MainForm
     ''' on, hidden items are left unticked. Entries that were ticked earlier but no longer qualify
     ''' keep their tick.
     ''' </summary>
-    Private Sub SelectAll(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles MenuItem05.Click
+    Private Sub SelectAll(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles 未使用アイコンにチェックいれるToolStripMenuItem.Click
         Dim I_CntH As Integer
 
         '表示チェックON
@@ -102,14 +102,14 @@ Partial Public Class MainForm
         Next
 
         UpdateIconCountLabel()
-        ImageBox02.Refresh()
+        PictureBoxIcon.Refresh()
 
     End Sub
 
     ''' <summary>
     ''' Clears every tick, whether the entry is eligible or not.
     ''' </summary>
-    Private Sub ClearSelection2(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles MenuItem06.Click
+    Private Sub ClearSelection2(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles 全アイコンのチェックを外すToolStripMenuItem.Click
         Dim I_CntH As Integer
 
         '表示チェックOFF
@@ -117,7 +117,7 @@ Partial Public Class MainForm
             AppState.FolderCache(I_CntH).IsChecked = False
         Next
 
-        ImageBox02.Refresh()
+        PictureBoxIcon.Refresh()
         UpdateIconCountLabel()
 
     End Sub
@@ -126,11 +126,11 @@ Partial Public Class MainForm
     ''' Turning the filter on clears ticks on hidden items so a batch delete cannot reach them.
     ''' Turning it off does not restore those ticks.
     ''' </summary>
-    Private Sub ToggleCheckFilter(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles MenuItem07.Click
+    Private Sub ToggleCheckFilter(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles VisualStudioのアイコンを無視するToolStripMenuItem.Click
         Dim I_CntH As Integer
 
         Me._filterChecked = Not Me._filterChecked
-        Me.MenuItem07.Checked = Me._filterChecked
+        Me.VisualStudioのアイコンを無視するToolStripMenuItem.Checked = Me._filterChecked
         If Me._filterChecked = True Then
             For I_CntH = 0 To AppState.FolderCache.Length - 1
                 If AppState.FolderCache(I_CntH).IsVisualStudioIcon = True Then
@@ -140,17 +140,17 @@ Partial Public Class MainForm
         End If
 
         UpdateIconCountLabel()
-        ImageBox02.Refresh()
+        PictureBoxIcon.Refresh()
         UpdateIconCountLabel()
 
 
     End Sub
 
     ''' <summary>
-    ''' The four "cannot delete" rules here match DeleteCheckedIcons and the MenuItem10 enabling in
+    ''' The four "cannot delete" rules here match DeleteCheckedIcons and the アイコン1行を削除ToolStripMenuItem enabling in
     ''' ShowSelectedInfo, so a change must be made in all three places.
     ''' </summary>
-    Private Sub DeleteIcon(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles MenuItem10.Click
+    Private Sub DeleteIcon(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles アイコン1行を削除ToolStripMenuItem.Click
         Dim bl As Boolean
         Dim I_FilePath As String
 
@@ -213,8 +213,8 @@ Partial Public Class MainForm
 
         ' The list and preview stay disabled until the reload below finishes, so clicks cannot act
         ' on the cache while it is being rebuilt.
-        ImageBox02.Enabled = False
-        PictureBoxPreview.Enabled = False
+        PictureBoxIcon.Enabled = False
+        PictureBoxLink.Enabled = False
 
         '短切する
         Me.SelectNextMatch()
@@ -242,10 +242,10 @@ Partial Public Class MainForm
         ' The loading flag set above is cleared here, before the selection and repaint run.
         AppState.IsConnected = False
         Me.SelectNextMatch()
-        ImageBox02.Refresh()
+        PictureBoxIcon.Refresh()
         Me.UpdateIconCountLabel()
-        ImageBox02.Enabled = True
-        PictureBoxPreview.Enabled = True
+        PictureBoxIcon.Enabled = True
+        PictureBoxLink.Enabled = True
         AppState.IsConnected = False
         AppState.Navigator.Hide()
 
@@ -262,7 +262,7 @@ Partial Public Class MainForm
     ''' The first pass counts eligible ticked entries for the confirmation prompt. The second pass
     ''' applies the same rules again, so I_MoveCnt is the denominator shown in progress.
     ''' </summary>
-    Private Sub DeleteCheckedIcons(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles MenuItem08.Click
+    Private Sub DeleteCheckedIcons(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles チェックのあるアイコンを全部削除ToolStripMenuItem.Click
         Dim I_CntH As Integer
         Dim I_CntF As Integer
         Dim I_MoveCnt As Integer
@@ -300,9 +300,9 @@ Partial Public Class MainForm
             Exit Sub
         End If
 
-        PictureBoxCanvas.Enabled = False
-        ImageBox02.Enabled = False
-        PictureBoxPreview.Enabled = False
+        PictureBoxFile.Enabled = False
+        PictureBoxIcon.Enabled = False
+        PictureBoxLink.Enabled = False
 
         AppState.AppTitle = "アイコン削除"
         AppState.SelectedPath = "アイコン削除中"
@@ -406,9 +406,9 @@ Partial Public Class MainForm
         'アイコン一覧作成
         Me.UpdateIconCountLabel()
 
-        PictureBoxCanvas.Enabled = True
-        ImageBox02.Enabled = True
-        PictureBoxPreview.Enabled = True
+        PictureBoxFile.Enabled = True
+        PictureBoxIcon.Enabled = True
+        PictureBoxLink.Enabled = True
         AppState.IsConnected = False
 
         '順序も作成
@@ -432,7 +432,7 @@ Partial Public Class MainForm
     ''' Rebuilds the context menu's caption and enabled states for the current entry each time the
     ''' menu opens.
     ''' </summary>
-    Private Sub ShowSelectedInfo(ByVal 送り主 As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenu.Opening
+    Private Sub ShowSelectedInfo(ByVal 送り主 As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStripIcon.Opening
         Dim I_FileP As String
         Dim I_FileN As String
         Dim I_FileExt As String
@@ -450,37 +450,37 @@ Partial Public Class MainForm
         Else
             I_FileN = I_FileN & AppState.FolderCache(AppState.PageSize).Extension
         End If
-        MenuItem09.Text = I_FileN
+        アイコン名ToolStripMenuItem.Text = I_FileN
 
         ' Batch delete is enabled only when _pageCount is non-zero.
         If Me._pageCount = 0 Then
-            MenuItem08.Enabled = False
+            チェックのあるアイコンを全部削除ToolStripMenuItem.Enabled = False
         Else
-            MenuItem08.Enabled = True
+            チェックのあるアイコンを全部削除ToolStripMenuItem.Enabled = True
         End If
 
         If AppState.FolderCache(AppState.PageSize).Exists = False Then
-            MenuItem10.Enabled = False
+            アイコン1行を削除ToolStripMenuItem.Enabled = False
         ElseIf AppState.FolderCache(AppState.PageSize).IsShared = True Then
-            MenuItem10.Enabled = False
+            アイコン1行を削除ToolStripMenuItem.Enabled = False
         ElseIf AppState.FolderCache(AppState.PageSize).UseCount >= 1 Then
-            MenuItem10.Enabled = False
+            アイコン1行を削除ToolStripMenuItem.Enabled = False
         ElseIf AppState.FolderCache(AppState.PageSize).IsVisualStudioIcon = True And Me._filterChecked = True Then
-            MenuItem10.Enabled = False
+            アイコン1行を削除ToolStripMenuItem.Enabled = False
         Else
-            MenuItem10.Enabled = True
+            アイコン1行を削除ToolStripMenuItem.Enabled = True
         End If
 
-        ' MenuItem02 starts disabled and is enabled only when the path has an extension and its
+        ' アイコンのあるフォルダ開くToolStripMenuItemアイコンから starts disabled and is enabled only when the path has an extension and its
         ' directory exists.
-        MenuItem02.Enabled = False
+        アイコンのあるフォルダ開くToolStripMenuItemアイコンから.Enabled = False
 
 
         '拡張子を取得する
         I_FileExt = ""
         If CountPathSeparators(I_FileP) <= 1 Then
 
-            MenuItem04.Enabled = False
+            アイコンの詳細情報ToolStripMenuItem.Enabled = False
         Else
 
             I_FileExt = Path.GetExtension(I_FileP)
@@ -496,31 +496,31 @@ Partial Public Class MainForm
             End Try
 
             If I_FileExt = "" Then
-                MenuItem04.Enabled = False
+                アイコンの詳細情報ToolStripMenuItem.Enabled = False
             Else
                 If File.Exists(I_FileP) = False Then
-                    MenuItem04.Enabled = False
+                    アイコンの詳細情報ToolStripMenuItem.Enabled = False
                 Else
-                    MenuItem04.Enabled = True
+                    アイコンの詳細情報ToolStripMenuItem.Enabled = True
                 End If
                 If Directory.Exists(I_FileD) = True Then
-                    MenuItem02.Enabled = True
+                    アイコンのあるフォルダ開くToolStripMenuItemアイコンから.Enabled = True
                 End If
             End If
 
         End If
 
         If AppState.Note = "XP" Then
-            MenuItem04.Visible = False
+            アイコンの詳細情報ToolStripMenuItem.Visible = False
         Else
 
 
             ' Runs after the checks above and overrides them: with IconCount of 1 or less the
             ' viewer item is disabled even when the file exists.
             If AppState.FolderCache(AppState.PageSize).Depth <= 1 Then
-                MenuItem04.Enabled = False
+                アイコンの詳細情報ToolStripMenuItem.Enabled = False
             ElseIf AppState.FolderCache(AppState.PageSize).Exists = False Then
-                MenuItem04.Enabled = False
+                アイコンの詳細情報ToolStripMenuItem.Enabled = False
             End If
         End If
 
@@ -601,7 +601,7 @@ Partial Public Class MainForm
             End If
             ' Top is always re-derived from Left through GetSortValue so the two stay consistent.
             AppState.Top = GetSortValue(AppState.Left)
-            PictureBoxPreview.Refresh()
+            PictureBoxLink.Refresh()
             Exit Sub
         End If
 
@@ -630,7 +630,7 @@ Partial Public Class MainForm
             AppState.Left = AppState.SavedBounds.Length - 1
         End If
         AppState.Top = GetSortValue(AppState.Left)
-        PictureBoxPreview.Refresh()
+        PictureBoxLink.Refresh()
 
     End Sub
 

@@ -540,7 +540,7 @@ Partial Public Class MainForm
         ' and name. A wider decoration needs a longer sample here.
         maxLength = maxLength + Len("( \10  重15回  作成 23/12/31 23:59:59  )")
         ' The value is a character count. With no links it is just the sample length.
-        ScrollBarLevel.Maximum = maxLength
+        HScrollBarLinkX.Maximum = maxLength
         For i = 0 To AppState.LinkItems.Length - 1
             fullPaths(i) = AppState.LinkItems(i).LinkPath
             fileNames(i) = System.IO.Path.GetFileName(AppState.LinkItems(i).LinkPath)

@@ -460,7 +460,7 @@ labelI:
         indexto = indexto + Len("( \10  重15回  作成 23/12/31 23:59:59  )")
         ' LargeChange is added because a scroll bar's highest reachable value is Maximum -
         ' LargeChange + 1.
-        ScrollBarZoom.Maximum = indexto + ScrollBarZoom.LargeChange
+        HScrollBarFileX.Maximum = indexto + HScrollBarFileX.LargeChange
 
     End Sub
 

@@ -3,7 +3,7 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
 
 
     Private Sub DrawShortcutList(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) _
-        Handles PictureBoxPreview.Paint
+        Handles PictureBoxLink.Paint
 
 
 
@@ -12,7 +12,7 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
         If AppState.IsHidden Then Exit Sub
 
         '表示行数を求める
-        Dim rowCount As Integer = Int(Me.PictureBoxPreview.Height / AppState.MaxVisibleRows)
+        Dim rowCount As Integer = Int(Me.PictureBoxLink.Height / AppState.MaxVisibleRows)
 
 
         'フォント
@@ -82,8 +82,8 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
             Dim message As String = "ショートカット見つからず"
             Dim messageFont As New Font(Control.DefaultFont.Name, 15)
             Dim messageSize As SizeF = e.Graphics.MeasureString(message, messageFont)
-            Dim messageX As Integer = (Me.PictureBoxPreview.Width - messageSize.Width) / 2
-            Dim messageY As Integer = (Me.PictureBoxPreview.Height - messageSize.Height) / 2
+            Dim messageX As Integer = (Me.PictureBoxLink.Width - messageSize.Width) / 2
+            Dim messageY As Integer = (Me.PictureBoxLink.Height - messageSize.Height) / 2
             e.Graphics.DrawString(message, messageFont, Brushes.Black, messageX, messageY)
 
             Exit Sub
@@ -250,7 +250,7 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                 ' alternating in every sort order.
                 If position Mod 2 = 0 Then
                     Dim stripeBrush As New SolidBrush(System.Drawing.Color.FromArgb(255, 240, 240, 240))
-                    e.Graphics.FillRectangle(stripeBrush, 0, y, PictureBoxPreview.Width, AppState.MaxVisibleRows)
+                    e.Graphics.FillRectangle(stripeBrush, 0, y, PictureBoxLink.Width, AppState.MaxVisibleRows)
                 End If
 
                 If AppState.LinkItems(itemIndex).LinkExists = False Then
@@ -276,7 +276,7 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                     If state = 1 Then highlightColor = Color.Red
                     If state = 2 Then highlightColor = Color.Gray
 
-                    e.Graphics.FillRectangle(New SolidBrush(highlightColor), x, y, Me.PictureBoxCanvas.Width, AppState.MaxVisibleRows + 2)
+                    e.Graphics.FillRectangle(New SolidBrush(highlightColor), x, y, Me.PictureBoxFile.Width, AppState.MaxVisibleRows + 2)
                     textBrush = New SolidBrush(Color.White)
                     Me._hoverY = y
 
@@ -665,12 +665,12 @@ ShrinkNameFont:
         ' The thumb top is the first visible row as a fraction of the item count. The thumb spans
         ' three rows. For example, Width 250, 25 px rows, 100 items and a 400 px box give a top of
         ' 40 and a bottom of 52.
-        barTop = (AppState.Width / rowHeight / AppState.LinkItems.Length) * Me.PictureBoxPreview.Height
-        barBottom = (((AppState.Width / rowHeight) + 3) / AppState.LinkItems.Length) * Me.PictureBoxPreview.Height
-        barLeft = Me.PictureBoxCanvas.Width - Me._scrollBarWidth
+        barTop = (AppState.Width / rowHeight / AppState.LinkItems.Length) * Me.PictureBoxLink.Height
+        barBottom = (((AppState.Width / rowHeight) + 3) / AppState.LinkItems.Length) * Me.PictureBoxLink.Height
+        barLeft = Me.PictureBoxFile.Width - Me._scrollBarWidth
 
         trackColor = Color.FromArgb(50, 0, 0, 0)
-        e.Graphics.FillRectangle(New SolidBrush(trackColor), barLeft, 0, Me._scrollBarWidth, Me.PictureBoxPreview.Height)
+        e.Graphics.FillRectangle(New SolidBrush(trackColor), barLeft, 0, Me._scrollBarWidth, Me.PictureBoxLink.Height)
 
         e.Graphics.FillRectangle(New SolidBrush(barColor), barLeft, barTop - 1 - 1, Me._scrollBarWidth, (barBottom - barTop + 2 + 2))
 
@@ -682,45 +682,45 @@ ShrinkNameFont:
         End If
 
         trackColor = Color.FromArgb(50, 0, 0, 0)
-        e.Graphics.DrawRectangle(New Pen(trackColor), 0, 0, Me.PictureBoxPreview.Width - 1, Me.PictureBoxPreview.Height - 1)
+        e.Graphics.DrawRectangle(New Pen(trackColor), 0, 0, Me.PictureBoxLink.Width - 1, Me.PictureBoxLink.Height - 1)
 
 
     End Sub
 
 
     Private Sub OnSortByNameClick(ByVal sender As Object, ByVal e As System.EventArgs) _
-           Handles ButtonApply.Click
+           Handles Buttonフォルダ.Click
 
         ' This changes only the order and repaints. Unlike the radio handlers, the selection and
         ' scroll position are not recalculated.
         AppState.ItemCount = 0
-        PictureBoxPreview.Refresh()
+        PictureBoxLink.Refresh()
 
     End Sub
 
     Private Sub OnSortByCreatedClick(ByVal sender As Object, ByVal e As System.EventArgs) _
-        Handles ButtonCancel.Click
+        Handles Buttonファイル.Click
 
         AppState.ItemCount = 1
-        PictureBoxPreview.Refresh()
+        PictureBoxLink.Refresh()
 
     End Sub
 
     Private Sub OnSortByCategoryClick(ByVal sender As Object, ByVal e As System.EventArgs) _
-        Handles ButtonBrowse.Click
+        Handles Button拡張子.Click
         AppState.ItemCount = 2
-        PictureBoxPreview.Refresh()
+        PictureBoxLink.Refresh()
     End Sub
 
     Private Sub OnSortByUsageClick(ByVal sender As Object, ByVal e As System.EventArgs) _
-        Handles ButtonSave.Click
+        Handles Button作成日時.Click
         AppState.ItemCount = 4
-        PictureBoxPreview.Refresh()
+        PictureBoxLink.Refresh()
     End Sub
     Private Sub OnSortByUpdatedClick(ByVal sender As Object, ByVal e As System.EventArgs) _
-        Handles ButtonClose.Click
+        Handles Button更新日時.Click
         AppState.ItemCount = 3
-        PictureBoxPreview.Refresh()
+        PictureBoxLink.Refresh()
     End Sub
 
     ''' <summary>
@@ -811,16 +811,16 @@ ShrinkNameFont:
     End Function
 
     Private Sub OnSortByNameChecked(ByVal sender As Object, ByVal e As System.EventArgs) _
-        Handles RadioOptionI.CheckedChanged
+        Handles RadioButtonL短切フォルダ.CheckedChanged
 
         ' CheckedChanged fires both on the radio being cleared and on the one being set, so only
         ' the newly checked option goes on.
-        If Me.RadioOptionI.Checked = False Then Exit Sub
+        If Me.RadioButtonL短切フォルダ.Checked = False Then Exit Sub
         Dim targetY As Integer
         Dim startY As Integer = AppState.Width
-        Me.OptionCheckBox02.Checked = True
-        Me.OptionCheckBox09.Checked = False
-        Me.OptionCheckBox08.Checked = False
+        Me.CheckBox短切表示.Checked = True
+        Me.CheckBoxオプション前に.Checked = False
+        Me.CheckBox時間と回数表示.Checked = False
 
         Dim currentValue As Integer = AppState.Left
         ' GetSortValue must run before ItemCount changes, because it reads the data index of the
@@ -844,11 +844,11 @@ ShrinkNameFont:
     End Sub
 
     Private Sub OnSortByCreatedChecked(ByVal sender As Object, ByVal e As System.EventArgs) _
-        Handles RadioOptionJ.CheckedChanged
-        If Me.RadioOptionJ.Checked = False Then Exit Sub
+        Handles RadioButtonLファイル.CheckedChanged
+        If Me.RadioButtonLファイル.Checked = False Then Exit Sub
         Dim targetY As Integer
         Dim startY As Integer = AppState.Width
-        Me.OptionCheckBox02.Checked = False
+        Me.CheckBox短切表示.Checked = False
         Dim currentValue As Integer = AppState.Left
         currentValue = Me.GetSortValue(AppState.Left)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
@@ -864,8 +864,8 @@ ShrinkNameFont:
 
     End Sub
     Private Sub OnSortByCategoryChecked(ByVal sender As Object, ByVal e As System.EventArgs) _
-        Handles RadioOptionK.CheckedChanged
-        If Me.RadioOptionK.Checked = False Then Exit Sub
+        Handles RadioButtonL拡張子.CheckedChanged
+        If Me.RadioButtonL拡張子.Checked = False Then Exit Sub
         Dim targetY As Integer
         Dim startY As Integer = AppState.Width
         Dim currentValue As Integer = AppState.Left
@@ -884,8 +884,8 @@ ShrinkNameFont:
 
 
     Private Sub OnSortByUsageChecked(ByVal sender As Object, ByVal e As System.EventArgs) _
-        Handles RadioOptionL.CheckedChanged
-        If Me.RadioOptionL.Checked = False Then Exit Sub
+        Handles RadioButtonL作成日時.CheckedChanged
+        If Me.RadioButtonL作成日時.Checked = False Then Exit Sub
 
         Dim targetY As Integer
         Dim startY As Integer = AppState.Width
@@ -899,7 +899,7 @@ ShrinkNameFont:
         AppState.Width = AppState.Left * AppState.MaxVisibleRows
         targetY = AppState.Width
         AppState.ItemCount = 4
-        Me.OptionCheckBox08.Checked = True
+        Me.CheckBox時間と回数表示.Checked = True
 
         Me.AnimateVerticalScroll(startY, targetY)
 
@@ -907,9 +907,9 @@ ShrinkNameFont:
 
 
     Private Sub OnSortByUpdatedChecked(ByVal sender As Object, ByVal e As System.EventArgs) _
-        Handles RadioOptionM.CheckedChanged
+        Handles RadioButtonL更新日時.CheckedChanged
 
-        If Me.RadioOptionM.Checked = False Then Exit Sub
+        If Me.RadioButtonL更新日時.Checked = False Then Exit Sub
 
         Dim targetY As Integer
         Dim startY As Integer = AppState.Width
@@ -923,16 +923,16 @@ ShrinkNameFont:
         AppState.Width = AppState.Left * AppState.MaxVisibleRows
         targetY = AppState.Width
         AppState.ItemCount = 3
-        Me.OptionCheckBox08.Checked = True
+        Me.CheckBox時間と回数表示.Checked = True
 
         Me.AnimateVerticalScroll(startY, targetY)
 
     End Sub
 
     Private Sub OnSortByCountChecked(ByVal sender As Object, ByVal e As System.EventArgs) _
-        Handles RadioOptionN.CheckedChanged
+        Handles RadioButtonL階層.CheckedChanged
 
-        If Me.RadioOptionN.Checked = False Then Exit Sub
+        If Me.RadioButtonL階層.Checked = False Then Exit Sub
 
         Dim targetY As Integer
         Dim startY As Integer = AppState.Width

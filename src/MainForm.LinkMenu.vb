@@ -8,16 +8,16 @@ Partial Public Class MainForm
 #Region "メニュー"
 
     'マウスが入ったら強調表示
-    Private Sub HighlightOnEnter(sender As Object, e As EventArgs) Handles LabelHeader.MouseEnter
+    Private Sub HighlightOnEnter(sender As Object, e As EventArgs) Handles Label動き検索.MouseEnter
         ' Highlighting happens only while the keep-on-top setting is on.
         If AppState.KeepOnTop = False Then Exit Sub
         _isFirstRun = True
-        OptionCheckBox12.BackColor = Color.Yellow
+        CheckBox出し入れ自動.BackColor = Color.Yellow
 
     End Sub
 
     'メニューオープン開始
-    Private Sub UpdateSelectionView(sender As Object, e As CancelEventArgs) Handles ContextMenuPreview.Opening
+    Private Sub UpdateSelectionView(sender As Object, e As CancelEventArgs) Handles ContextMenuStripLink.Opening
         Dim linkkoumoku As String
         Dim namedestination As String
         Dim linkdir As String
@@ -37,106 +37,106 @@ Partial Public Class MainForm
 
         linkkoumoku = Path.GetFileName(linkkoumoku)
         namedestination = Path.GetFileName(namedestination)
-        MenuEdit.Text = linkkoumoku
-        MenuView.Text = "リンク先 : " + namedestination
+        ToolStripMenuItemリンク名.Text = linkkoumoku
+        ToolStripMenuItemファイル名.Text = "リンク先 : " + namedestination
 
-        MenuWindow.Enabled = True
-        MenuUndo.Enabled = False
-        MenuRedo.Enabled = False
-        MenuCopy.Enabled = False
-        MenuRedo.Text = "リンク先ファイルのあるフォルダを開く"
-        MenuCopy.Text = "リンクを開く"
-        MenuCut.Enabled = False
-        MenuCut.Text = "ファイルの詳細情報"
+        ToolStripMenuItemリンクをフォルダに保存.Enabled = True
+        ToolStripMenuItemリンクフォルダを開く.Enabled = False
+        ToolStripMenuItemファイルフォルダを開く.Enabled = False
+        ToolStripMenuItemファイルを開く.Enabled = False
+        ToolStripMenuItemファイルフォルダを開く.Text = "リンク先ファイルのあるフォルダを開く"
+        ToolStripMenuItemファイルを開く.Text = "リンクを開く"
+        ToolStripMenuItemファイルの詳細情報.Enabled = False
+        ToolStripMenuItemファイルの詳細情報.Text = "ファイルの詳細情報"
 
         ' The save-copy item needs both the shortcut file here and the target below to exist.
         If File.Exists(AppState.CurrentFolder) Then
             'リンク元に該当するファイルパスが存在する。
 
-            MenuUndo.Enabled = True
+            ToolStripMenuItemリンクフォルダを開く.Enabled = True
 
         Else
-            MenuWindow.Enabled = False
+            ToolStripMenuItemリンクをフォルダに保存.Enabled = False
             ' A missing shortcut file clears the folder flag on the entry itself, not just the
             ' menu.
             AppState.LinkItems(AppState.Top).TargetFound = False
             If Directory.Exists(linkdir) = False Then
-                MenuUndo.Enabled = False
+                ToolStripMenuItemリンクフォルダを開く.Enabled = False
             End If
         End If
 
         namedir = Path.GetDirectoryName(AppState.CurrentLink)
         If File.Exists(AppState.CurrentLink) = True Then
             'ファイルのパスが存在する場合
-            MenuRedo.Enabled = True
-            MenuCopy.Enabled = True
+            ToolStripMenuItemファイルフォルダを開く.Enabled = True
+            ToolStripMenuItemファイルを開く.Enabled = True
 
-            MenuCut.Enabled = True
+            ToolStripMenuItemファイルの詳細情報.Enabled = True
 
             Dim str1 As String
             str1 = GetExtension(AppState.CurrentLink)
             If str1 <> "" Then
                 If str1.ToLower = ".exe" Then
-                    MenuCopy.Text = "リンクを実行"
+                    ToolStripMenuItemファイルを開く.Text = "リンクを実行"
                 End If
             End If
 
         ElseIf Directory.Exists(AppState.CurrentLink) = True Then
             'フォルダのパスが存在する場合
 
-            MenuCut.Enabled = True
-            MenuRedo.Enabled = True
-            MenuCopy.Enabled = True
-            MenuRedo.Text = "リンク先フォルダのある親フォルダを開く"
-            MenuCopy.Text = "該当フォルダを開く"
-            MenuCut.Text = "フォルダの詳細情報"
+            ToolStripMenuItemファイルの詳細情報.Enabled = True
+            ToolStripMenuItemファイルフォルダを開く.Enabled = True
+            ToolStripMenuItemファイルを開く.Enabled = True
+            ToolStripMenuItemファイルフォルダを開く.Text = "リンク先フォルダのある親フォルダを開く"
+            ToolStripMenuItemファイルを開く.Text = "該当フォルダを開く"
+            ToolStripMenuItemファイルの詳細情報.Text = "フォルダの詳細情報"
 
         ElseIf Directory.Exists(namedir) = True Then
             '存在しないが、上のフォルダが存在する場合ボタンは押せる。
-            MenuRedo.Enabled = True
+            ToolStripMenuItemファイルフォルダを開く.Enabled = True
         End If
 
         If File.Exists(AppState.CurrentLink) = True Then
         ElseIf Directory.Exists(AppState.CurrentLink) = True Then
         Else
-            MenuWindow.Enabled = False
+            ToolStripMenuItemリンクをフォルダに保存.Enabled = False
         End If
 
         ' Delete is offered only for entries that are pinned and not expanded.
         If AppState.LinkItems(AppState.Top).IsSpecial Then
-            MenuTools.Enabled = False
+            ToolStripMenuItemリンクを削除.Enabled = False
         ElseIf AppState.LinkItems(AppState.Top).LinkExists = False Then
-            MenuTools.Enabled = False
+            ToolStripMenuItemリンクを削除.Enabled = False
         Else
-            MenuTools.Enabled = True
+            ToolStripMenuItemリンクを削除.Enabled = True
         End If
 
         ' A single space marks an entry with no path; a path needs more than one separator and an
         ' existing folder to be shown.
         If AppState.SearchText = " " Then
-            MenuItem01.Enabled = False
+            ToolStripMenuItemアイコンフォルダ開く_リンクから.Enabled = False
         ElseIf CountPathSeparators(AppState.SearchText) <= 1 Then
-            MenuItem01.Enabled = False
+            ToolStripMenuItemアイコンフォルダ開く_リンクから.Enabled = False
         Else
             ' Side effect: ConfigPath is set each time the menu opens.
             AppState.ConfigPath = GetDirectoryName(AppState.SearchText)
             If Directory.Exists(AppState.ConfigPath) = True Then
-                MenuItem01.Enabled = True
+                ToolStripMenuItemアイコンフォルダ開く_リンクから.Enabled = True
             Else
-                MenuItem01.Enabled = False
+                ToolStripMenuItemアイコンフォルダ開く_リンクから.Enabled = False
             End If
         End If
 
         If _checkedCount = 0 Then
-            Me.MenuSettings.Enabled = False
+            Me.ToolStripMenuItem消したい候補を全て削除.Enabled = False
         Else
-            Me.MenuSettings.Enabled = True
+            Me.ToolStripMenuItem消したい候補を全て削除.Enabled = True
         End If
 
     End Sub
 
     'リンクファイルのある場所を開く
-    Private Sub ShowTargetInExplorer(sender As Object, e As EventArgs) Handles MenuUndo.Click
+    Private Sub ShowTargetInExplorer(sender As Object, e As EventArgs) Handles ToolStripMenuItemリンクフォルダを開く.Click
         Threading.Thread.Sleep(500)
         Dim strq As String
         strq = Chr(34)
@@ -145,7 +145,7 @@ Partial Public Class MainForm
     End Sub
 
     'リンク先のある場所を開く
-    Private Sub OpenLinkTarget(sender As Object, e As EventArgs) Handles MenuRedo.Click
+    Private Sub OpenLinkTarget(sender As Object, e As EventArgs) Handles ToolStripMenuItemファイルフォルダを開く.Click
         Dim strq As String
         strq = Chr(34)
         If File.Exists(AppState.CurrentLink) = True Or Directory.Exists(AppState.CurrentLink) = True Then
@@ -156,13 +156,13 @@ Partial Public Class MainForm
             If Directory.Exists(parent) = True Then
                 Shell("Explorer.exe " & strq & parent & strq, AppWinStyle.NormalFocus)
             Else
-                MenuRedo.Enabled = False
+                ToolStripMenuItemファイルフォルダを開く.Enabled = False
             End If
         End If
     End Sub
 
     '選択している項目の場所を開く
-    Private Sub ShowSelectedInExplorer(sender As Object, e As EventArgs) Handles MenuItem01.Click
+    Private Sub ShowSelectedInExplorer(sender As Object, e As EventArgs) Handles ToolStripMenuItemアイコンフォルダ開く_リンクから.Click
         Dim linkmeiindex1 As Integer
         Dim namepathlinkordinal1 As String
         linkmeiindex1 = AppState.LinkItems(AppState.Top).IconIndex
@@ -171,7 +171,7 @@ Partial Public Class MainForm
     End Sub
 
     '表示位置の項目の場所を開く
-    Private Sub ShowIndexedInExplorer(sender As Object, e As EventArgs) Handles MenuItem02.Click
+    Private Sub ShowIndexedInExplorer(sender As Object, e As EventArgs) Handles アイコンのあるフォルダ開くToolStripMenuItemアイコンから.Click
         Dim namepathlinkordinal1 As String
         namepathlinkordinal1 = AppState.FolderCache(AppState.PageSize).Path
         ShowPathInExplorer(namepathlinkordinal1)
@@ -204,7 +204,7 @@ Partial Public Class MainForm
                     If Directory.Exists(namechi) Then
                         Shell("Explorer.exe " & strq & namechi & strq, AppWinStyle.NormalFocus)
                     Else
-                        MenuItem01.Enabled = False
+                        ToolStripMenuItemアイコンフォルダ開く_リンクから.Enabled = False
                     End If
 
                     Exit Sub
@@ -217,7 +217,7 @@ Partial Public Class MainForm
     End Sub
 
     '詳細情報を表示
-    Private Sub LaunchShortcut(sender As Object, e As EventArgs) Handles MenuCut.Click
+    Private Sub LaunchShortcut(sender As Object, e As EventArgs) Handles ToolStripMenuItemファイルの詳細情報.Click
         Dim koumoku As String
         koumoku = AppState.CurrentFolder
         ' When the shortcut file is missing, details are shown for the target instead.
@@ -240,13 +240,13 @@ Partial Public Class MainForm
     End Sub
 
     'メニューのリンク先を開く(オプションあり、なし）
-    Private Sub ConfirmOpenWithArgs(sender As Object, e As EventArgs) Handles MenuCopy.Click
+    Private Sub ConfirmOpenWithArgs(sender As Object, e As EventArgs) Handles ToolStripMenuItemファイルを開く.Click
         Dim opset1 As String
         ' Leading space keeps the arguments apart from the path when appended.
         opset1 = " " & AppState.LinkItems(AppState.Top).Arguments
         ConfirmAndOpen(opset1)
     End Sub
-    Private Sub ConfirmOpen(sender As Object, e As EventArgs) Handles MenuSaveAs.Click
+    Private Sub ConfirmOpen(sender As Object, e As EventArgs) Handles ToolStripMenuItemFファイルを開く.Click
         Dim opset1 As String
         opset1 = ""
         ConfirmAndOpen(opset1)
@@ -320,7 +320,7 @@ Partial Public Class MainForm
     End Sub
 
     '新規リンク作成
-    Private Sub SaveShortcutCopy(sender As Object, e As EventArgs) Handles MenuWindow.Click
+    Private Sub SaveShortcutCopy(sender As Object, e As EventArgs) Handles ToolStripMenuItemリンクをフォルダに保存.Click
 
         If File.Exists(AppState.CurrentLink) = False Then
             If Directory.Exists(AppState.CurrentLink) = False Then
@@ -412,8 +412,8 @@ Partial Public Class MainForm
         AppState.Navigator.CenterOnScreen()
         AppState.Navigator.UpdateElapsedTime()
 
-        PictureBoxCanvas.Enabled = False
-        PictureBoxPreview.Enabled = False
+        PictureBoxFile.Enabled = False
+        PictureBoxLink.Enabled = False
         AppState.IsConnected = True
         ' Entries marked "###" are copied byte for byte; others get a new shortcut built from the
         ' current target.
@@ -428,8 +428,8 @@ Partial Public Class MainForm
             Catch ex As Exception
                 ' Nothing was written, so the list is left as it was, as at the end below.
                 AppState.Navigator.Hide()
-                PictureBoxCanvas.Enabled = True
-                PictureBoxPreview.Enabled = True
+                PictureBoxFile.Enabled = True
+                PictureBoxLink.Enabled = True
                 AppState.IsConnected = False
                 _isSaving = False
                 MsgBox("保存に失敗しました")
@@ -464,8 +464,8 @@ Partial Public Class MainForm
         ProcessEntry(AppState.LinkItems.Length - 1)
         SortLinks()
         UpdateShortcutCountLabel()
-        PictureBoxCanvas.Refresh()
-        PictureBoxPreview.Refresh()
+        PictureBoxFile.Refresh()
+        PictureBoxLink.Refresh()
 
         Dim rvi As Integer
         Dim ipai As String
@@ -504,8 +504,8 @@ Partial Public Class MainForm
         AnimateVerticalScroll(indexbefore, indexafter)
 
         AppState.Navigator.Hide()
-        PictureBoxCanvas.Enabled = True
-        PictureBoxPreview.Enabled = True
+        PictureBoxFile.Enabled = True
+        PictureBoxLink.Enabled = True
 
         UpdateShortcutCountLabel()
         AppState.IsConnected = False
@@ -790,22 +790,22 @@ Partial Public Class MainForm
     End Sub
 
     '選択をすべて解除
-    Private Sub ClearSelection(sender As Object, e As EventArgs) Handles OptionCheckBox03.CheckedChanged
-        If OptionCheckBox03.Checked Then Exit Sub
+    Private Sub ClearSelection(sender As Object, e As EventArgs) Handles CheckBox消したい.CheckedChanged
+        If CheckBox消したい.Checked Then Exit Sub
         Dim i As Integer
         For i = 0 To AppState.LinkItems.Length - 1
             AppState.LinkItems(i).IsSelected = False
         Next
         UpdateShortcutCountLabel()
-        PictureBoxPreview.Refresh()
+        PictureBoxLink.Refresh()
         ' The box works as a button: unchecking clears all selections, then re-checking fires this
         ' handler again, which returns at the top.
-        OptionCheckBox03.Checked = True
+        CheckBox消したい.Checked = True
     End Sub
 
     'チェックマークを描画
-    Private Sub PaintCheckMark(sender As Object, e As PaintEventArgs) Handles OptionCheckBox03.Paint
-        If OptionCheckBox03.Checked Then
+    Private Sub PaintCheckMark(sender As Object, e As PaintEventArgs) Handles CheckBox消したい.Paint
+        If CheckBox消したい.Checked Then
             Dim brushgray As SolidBrush
             Dim mark As String
             Dim x As Integer
@@ -826,7 +826,7 @@ Partial Public Class MainForm
     End Sub
 
     '選択項目を削除
-    Private Sub DeleteSelected(sender As Object, e As EventArgs) Handles MenuTools.Click
+    Private Sub DeleteSelected(sender As Object, e As EventArgs) Handles ToolStripMenuItemリンクを削除.Click
         If MsgBox("この項目を削除しますか", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Sub
 
         Dim failed As Boolean
@@ -861,8 +861,8 @@ Partial Public Class MainForm
             End If
         End If
 
-        PictureBoxCanvas.Enabled = False
-        PictureBoxPreview.Enabled = False
+        PictureBoxFile.Enabled = False
+        PictureBoxLink.Enabled = False
         ApplySelection()
         AppState.IsConnected = True
         AppState.Navigator.Show()
@@ -891,7 +891,7 @@ Partial Public Class MainForm
 
         ' Zero here means a single entry remains.
         If _linkCount <= 0 Then
-            PictureBoxPreview.Enabled = False
+            PictureBoxLink.Enabled = False
         End If
         ' With one entry before the delete the bound is -1, giving an empty array, and the program
         ' then ends.
@@ -912,11 +912,11 @@ Partial Public Class MainForm
         SelectMatchingItem()
         ApplySelection()
         SelectMatchingItem()
-        PictureBoxPreview.Refresh()
-        PictureBoxCanvas.Refresh()
+        PictureBoxLink.Refresh()
+        PictureBoxFile.Refresh()
         UpdateShortcutCountLabel()
-        PictureBoxCanvas.Enabled = True
-        PictureBoxPreview.Enabled = True
+        PictureBoxFile.Enabled = True
+        PictureBoxLink.Enabled = True
         AppState.IsConnected = False
         AppState.Navigator.Hide()
 

@@ -157,7 +157,7 @@ Partial Public Class MainForm
         lc = lc + VB.Len("( \10  重15回  作成 23/12/31 23:59:59  )")
         ' A ScrollBar value can reach only Maximum − LargeChange + 1, so LargeChange is added to
         ' let the widest line scroll fully into view.
-        ScrollBarLevel.Maximum = lc + ScrollBarLevel.LargeChange
+        HScrollBarLinkX.Maximum = lc + HScrollBarLinkX.LargeChange
 
 
         ' Every order starts from the identity order.
@@ -479,8 +479,8 @@ Z1:
         For i = 0 To AppState.LinkItems.Length - 1
             AppState.SavedBounds(i).DepthOrder = ix(i)
         Next
-        NumberInput05.Maximum = values_max
-        NumberInput05.Minimum = values_min
+        NumericUpDownK階層.Maximum = values_max
+        NumericUpDownK階層.Minimum = values_min
 
         ' 使用回数の順
 
@@ -651,11 +651,11 @@ Z1:
         If end_month > 12 Then
             end_month = 12
         End If
-        NumberInput07.Value = min_date_year
-        NumberInput08.Value = start_month
+        NumericUpDownK更新年から.Value = min_date_year
+        NumericUpDownK更新月から.Value = start_month
 
-        NumberInput09.Value = end_year
-        NumberInput10.Value = end_month
+        NumericUpDownK更新年まで.Value = end_year
+        NumericUpDownK更新月まで.Value = end_month
 
 
         If start_month_2 < 1 Then
@@ -671,23 +671,23 @@ Z1:
         If end_month_2 > 12 Then
             end_month_2 = 12
         End If
-        NumberInput01.Value = min_date_year_2
+        NumericUpDownK作成年から.Value = min_date_year_2
 
-        NumberInput02.Value = start_month_2
-        NumberInput03.Value = end_year_2
+        NumericUpDownK作成月から.Value = start_month_2
+        NumericUpDownK作成年まで.Value = end_year_2
 
-        NumberInput04.Value = end_month_2
+        NumericUpDownK作成月まで.Value = end_month_2
 
 
-        NumberInput06.Maximum = img_max_val
-        NumberInput06.Minimum = img_min_val
+        NumericUpDownK重複回数.Maximum = img_max_val
+        NumericUpDownK重複回数.Minimum = img_min_val
         ' The search boxes are filled from the most used item only when _isAnimated is True.
         If _isAnimated = True Then
-            InputTextBox03.Text = file
-            InputTextBox01.Text = domain
-            InputTextBox02.Text = folder
+            TextBoxK短切名.Text = file
+            TextBoxKファイル名.Text = domain
+            TextBoxK拡張子.Text = folder
 
-            InputTextBox04.Text = "/"
+            TextBoxKオプション.Text = "/"
         End If
         ' リンク先フォルダの順
 

@@ -64,21 +64,21 @@ Partial Public Class MainForm
         ' For example, 10 items with 2 invalid and 3 checked show "全ｼｮｰﾄｶｯﾄ数 10  ×無効 2  ✓選択 3".
         ' The invalid and selected parts appear only when nonzero, and an empty list shows 0.
         If number_sum = 0 Then
-            TitleLabel02.Text = "全ｼｮｰﾄｶｯﾄ数 " & CStr(AppState.LinkItems.Length)
+            Label全ショートカット数.Text = "全ｼｮｰﾄｶｯﾄ数 " & CStr(AppState.LinkItems.Length)
             If mukou >= 1 Then
-                TitleLabel02.Text &= "  ×無効 " & CStr(mukou)
+                Label全ショートカット数.Text &= "  ×無効 " & CStr(mukou)
             End If
         Else
-            TitleLabel02.Text = "全ｼｮｰﾄｶｯﾄ数 " & CStr(AppState.LinkItems.Length)
+            Label全ショートカット数.Text = "全ｼｮｰﾄｶｯﾄ数 " & CStr(AppState.LinkItems.Length)
             If mukou >= 1 Then
-                TitleLabel02.Text &= "  ×無効 " & CStr(mukou)
+                Label全ショートカット数.Text &= "  ×無効 " & CStr(mukou)
             End If
-            TitleLabel02.Text &= "  ✓選択 " & CStr(number_sum)
+            Label全ショートカット数.Text &= "  ✓選択 " & CStr(number_sum)
         End If
-        TitleLabel02.Refresh()
+        Label全ショートカット数.Refresh()
         _checkedCount = number_sum
         ' Index 1 shows icon counts; every other index shows link target counts.
-        Select Case SelectionComboBox02.SelectedIndex
+        Select Case ComboBoxアイコンorFile.SelectedIndex
             Case 1
                 UpdateIconCountLabel()
             Case Else
@@ -87,15 +87,15 @@ Partial Public Class MainForm
                     If AppState.Folders(i).Exists = False Then number_akeru += 1
                 Next
                 If number_akeru = 0 Then
-                    TitleLabel15.Text = "全リンク先数 " & CStr(AppState.Folders.Length)
+                    Label全リンク先数.Text = "全リンク先数 " & CStr(AppState.Folders.Length)
                 Else
-                    TitleLabel15.Text = "全リンク先数 " & CStr(AppState.Folders.Length) & "  ×無効 " & CStr(number_akeru)
+                    Label全リンク先数.Text = "全リンク先数 " & CStr(AppState.Folders.Length) & "  ×無効 " & CStr(number_akeru)
                 End If
-                TitleLabel15.Refresh()
+                Label全リンク先数.Refresh()
         End Select
     End Sub
     Private Sub UpdateIconCountLabel()
-        ' When not dirty, TitleLabel15 keeps whatever text it already had.
+        ' When not dirty, Label全リンク先数 keeps whatever text it already had.
         If AppState.IsDirty = False Then
             Exit Sub
         End If
@@ -108,48 +108,48 @@ Partial Public Class MainForm
             If AppState.FolderCache(i).Exists = False Then number_akeru += 1
         Next
         If number_sum = 0 Then
-            TitleLabel15.Text = "全ｱｲｺﾝ数 " & CStr(AppState.FolderCache.Length)
+            Label全リンク先数.Text = "全ｱｲｺﾝ数 " & CStr(AppState.FolderCache.Length)
             If number_akeru >= 1 Then
-                TitleLabel15.Text &= "  ×無効 " & CStr(number_akeru)
+                Label全リンク先数.Text &= "  ×無効 " & CStr(number_akeru)
             End If
         Else
-            TitleLabel15.Text = "全ｱｲｺﾝ数 " & CStr(AppState.FolderCache.Length)
+            Label全リンク先数.Text = "全ｱｲｺﾝ数 " & CStr(AppState.FolderCache.Length)
             If number_akeru >= 1 Then
-                TitleLabel15.Text &= "  ×無効 " & CStr(number_akeru)
+                Label全リンク先数.Text &= "  ×無効 " & CStr(number_akeru)
             End If
-            TitleLabel15.Text &= "  ✓選択 " & CStr(number_sum)
+            Label全リンク先数.Text &= "  ✓選択 " & CStr(number_sum)
         End If
         FitLinkLabelFont()
         _pageCount = number_sum
     End Sub
     Private Sub FitLinkLabelFont()
-        Dim sw As Single = TitleLabel02.Font.Size
-        Dim font_name As String = TitleLabel02.Font.Name
+        Dim sw As Single = Label全ショートカット数.Font.Size
+        Dim font_name As String = Label全ショートカット数.Font.Name
         ' The font is reset to 12, scaled in ResolveFont, before measuring, so a font shrunk
         ' earlier can grow back. remember is False, so the saved default font is untouched.
-        TitleLabel15.Font = Me.ResolveFont(font_name, CStr(12), "-", False)
+        Label全リンク先数.Font = Me.ResolveFont(font_name, CStr(12), "-", False)
         ' The small bitmap only supplies a Graphics for MeasureString.
         Dim bmp As New Bitmap(10, 10)
         Dim g As Graphics = Graphics.FromImage(bmp)
-        Dim n1 As Integer = TitleLabel15.Width
-        Dim sz As SizeF = g.MeasureString(TitleLabel15.Text, TitleLabel15.Font)
-        If sz.Width + TitleLabel15.Left >= SelectionComboBox02.Left Then
-            ' This steps down from TitleLabel02's size by 0.2 until the text plus one extra
+        Dim n1 As Integer = Label全リンク先数.Width
+        Dim sz As SizeF = g.MeasureString(Label全リンク先数.Text, Label全リンク先数.Font)
+        If sz.Width + Label全リンク先数.Left >= ComboBoxアイコンorFile.Left Then
+            ' This steps down from Label全ショートカット数's size by 0.2 until the text plus one extra
             ' full-width character fits left of the combo box. Setting font_size to 0 ends the
             ' loop. If nothing fits, the last size tried stays.
             For font_size As Single = sw To 1 Step -0.2!
-                Dim replacedFont As Font = TitleLabel15.Font
-                TitleLabel15.Font = New System.Drawing.Font(font_name, font_size)
+                Dim replacedFont As Font = Label全リンク先数.Font
+                Label全リンク先数.Font = New System.Drawing.Font(font_name, font_size)
                 replacedFont.Dispose()
-                sz = g.MeasureString(TitleLabel15.Text & "＃", TitleLabel15.Font)
-                If sz.Width + TitleLabel15.Left <= SelectionComboBox02.Left Then
+                sz = g.MeasureString(Label全リンク先数.Text & "＃", Label全リンク先数.Font)
+                If sz.Width + Label全リンク先数.Left <= ComboBoxアイコンorFile.Left Then
                     font_size = 0
                 End If
             Next
         End If
         g.Dispose()
         bmp.Dispose()
-        TitleLabel15.Refresh()
+        Label全リンク先数.Refresh()
     End Sub
     Private Sub ArrangeWindowFromDrag()
         If _isAnimated = True Then Exit Sub
@@ -243,18 +243,18 @@ Partial Public Class MainForm
             jikan = 0
         End If
         ' The panel is hidden while the layout is rebuilt and shown again after.
-        ContentPanel02.Hide()
+        Panel検索.Hide()
         ApplyInitialLayout()
         AppState.Timeout = 0
         ' The panel sits directly above the header label.
-        ContentPanel02.Top = LabelHeader.Top - ContentPanel02.Height
+        Panel検索.Top = Label動き検索.Top - Panel検索.Height
         Dim str As String = "↓　　"
         ' The string is doubled up to 8 copies, then that is tripled, giving 24 arrows in all.
         str = str & str & str & str & str & str & str & str
         str = str & str & str
-        LabelHeader.Text = str
-        TitleLabel01.Visible = True
-        ContentPanel02.Show()
+        Label動き検索.Text = str
+        Label条件表示2.Visible = True
+        Panel検索.Show()
         ' These are recorded after the layout so the next call compares against the size this call
         ' produced.
         m_old_scr_width = Me.Width
@@ -323,19 +323,19 @@ Partial Public Class MainForm
         ScaleY = bf2
         ' This is a lower bound for ScaleY; anything under 0.05 jumps to 0.2.
         If ScaleY < 0.05 Then ScaleY = 0.2!
-        ContentPanel02.Hide()
+        Panel検索.Hide()
         ApplyInitialLayout()
         FitLinkLabelFont()
         AppState.Timeout = 0
-        ContentPanel02.Top = LabelHeader.Top - ContentPanel02.Height
+        Panel検索.Top = Label動き検索.Top - Panel検索.Height
         Dim str As String = "↓　　"
         str = str & str & str & str & str & str & str & str
         str = str & str & str
-        LabelHeader.Text = str
-        TitleLabel01.Visible = True
-        ContentPanel02.Show()
+        Label動き検索.Text = str
+        Label条件表示2.Visible = True
+        Panel検索.Show()
         ' This leaves a gap of one header height to the right of the header label.
-        OptionCheckBox12.Left = LabelHeader.Width + LabelHeader.Left + LabelHeader.Height * 1 * 1 * 1
+        CheckBox出し入れ自動.Left = Label動き検索.Width + Label動き検索.Left + Label動き検索.Height * 1 * 1 * 1
         m_old_scr_width = Me.Width
         m_old_scr_height = Me.Height
         m_old_mouse_width = ClientSize.Width
@@ -343,7 +343,7 @@ Partial Public Class MainForm
         m_now = Now
         同時処理防止フラグ = False
     End Sub
-    Private Sub OnZoomTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButton06.Click
+    Private Sub OnZoomTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonLine幅.Click
         ' These are taken before MaxVisibleRows changes, so Width and ErrorCount keep their
         ' per-row multiples, truncated to whole numbers, at the new zoom. MaxVisibleRows and
         ' ItemsPerPage must be nonzero here.
@@ -364,64 +364,64 @@ Partial Public Class MainForm
         ' Zoom is relative to an 800-pixel screen height. For example, scale 40 on a 1080-pixel
         ' screen gives 54 rows and MinVisibleRows CInt(43.2) = 43.
         AppState.MaxVisibleRows = CInt(_gridScale * scr_size / 800)
-        ActionButton06.Text = "- " & CStr(_gridScale) & " +"
+        ButtonLine幅.Text = "- " & CStr(_gridScale) & " +"
         AppState.Width = CInt(icon_s1 * AppState.MaxVisibleRows)
         AppState.MinVisibleRows = CInt(20 * AppState.MaxVisibleRows / 25)
-        PictureBoxPreview.Refresh()
+        PictureBoxLink.Refresh()
         AppState.ItemsPerPage = AppState.MaxVisibleRows
         AppState.ErrorCount = CInt(icon_s2 * AppState.ItemsPerPage)
         AppState.RowHeight = CInt(20 * AppState.ItemsPerPage / 25)
-        PictureBoxCanvas.Refresh()
+        PictureBoxFile.Refresh()
     End Sub
-    Private Sub HidePopup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ValueTrackBar.MouseEnter, HintLabel.MouseEnter
+    Private Sub HidePopup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar大きさ.MouseEnter, Label大きさ文字.MouseEnter
         ' The hint hides while the pointer is over the slider or the hint itself, and comes back
         ' on leaving the slider.
-        HintLabel.Visible = False
+        Label大きさ文字.Visible = False
     End Sub
-    Private Sub PaintMarker(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles ValueTrackBar.Paint
+    Private Sub PaintMarker(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TrackBar大きさ.Paint
         e.Graphics.FillRectangle(System.Drawing.Brushes.Red, 0, 0, 100, 100)
     End Sub
-    Private Sub ShowPopup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ValueTrackBar.MouseLeave
-        ValueTrackBar.Refresh()
-        HintLabel.Visible = True
+    Private Sub ShowPopup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar大きさ.MouseLeave
+        TrackBar大きさ.Refresh()
+        Label大きさ文字.Visible = True
     End Sub
-    Private Sub OnZoomTrackChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ValueTrackBar.Scroll
-        ValueTrackBar.Refresh()
+    Private Sub OnZoomTrackChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar大きさ.Scroll
+        TrackBar大きさ.Refresh()
         ' This follows the same order as OnZoomTick. Total is also rescaled, so ItemsPerPage must
         ' be nonzero.
         Dim icon_s1 As Integer = CInt(Int(AppState.Width / AppState.MaxVisibleRows))
         Dim icon_s2 As Integer = CInt(Int(AppState.ErrorCount / AppState.ItemsPerPage))
         Dim icon_s3 As Integer = CInt(Int(AppState.Total / AppState.ItemsPerPage))
         ' Slider positions become multiples of 5 and are taken without the button's limits.
-        _gridScale = ValueTrackBar.Value * 5
+        _gridScale = TrackBar大きさ.Value * 5
         Dim scr_size As Integer = My.Computer.Screen.Bounds.Height
         AppState.MaxVisibleRows = CInt(_gridScale * scr_size / 800)
-        ActionButton06.Text = "- " & CStr(_gridScale) & " +"
+        ButtonLine幅.Text = "- " & CStr(_gridScale) & " +"
         AppState.Width = CInt(icon_s1 * AppState.MaxVisibleRows)
         AppState.MinVisibleRows = CInt(20 * AppState.MaxVisibleRows / 25)
-        PictureBoxPreview.Refresh()
+        PictureBoxLink.Refresh()
         AppState.ItemsPerPage = AppState.MaxVisibleRows
         AppState.ErrorCount = CInt(icon_s2 * AppState.ItemsPerPage)
         AppState.RowHeight = CInt(20 * AppState.ItemsPerPage / 25)
-        PictureBoxCanvas.Refresh()
+        PictureBoxFile.Refresh()
         AppState.ItemsPerPage = AppState.MaxVisibleRows
         AppState.Total = CInt(icon_s3 * AppState.ItemsPerPage)
         AppState.RowHeight = CInt(20 * AppState.ItemsPerPage / 25)
-        ImageBox02.Refresh()
+        PictureBoxIcon.Refresh()
     End Sub
-    Private Sub OnZoomLabelClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ActionButton06.MouseMove
+    Private Sub OnZoomLabelClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ButtonLine幅.MouseMove
         ' This splits the button into halves so a click on the right zooms in and on the left
         ' zooms out.
-        If e.X > (ActionButton06.Width) / 2 Then
+        If e.X > (ButtonLine幅.Width) / 2 Then
             _isCanceling = True
         Else
             _isCanceling = False
         End If
     End Sub
-    Private Sub OnCheckChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptionCheckBox11.CheckedChanged
-        _isLoaded = OptionCheckBox11.Checked
-        PictureBoxCanvas.Refresh()
-        PictureBoxPreview.Refresh()
+    Private Sub OnCheckChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1改行.CheckedChanged
+        _isLoaded = CheckBox1改行.Checked
+        PictureBoxFile.Refresh()
+        PictureBoxLink.Refresh()
     End Sub
     Private Sub OnFormStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         Static hd As Integer = -10

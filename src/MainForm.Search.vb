@@ -1,7 +1,7 @@
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub FindNextMatch(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButton03.Click
+    Private Sub FindNextMatch(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button次を検索.Click
         '検索の実行
         '       検索バーで検索をかけてヒットする行にカーソルを移動
         'この検索は現在表示されているデータのみを対象に検索
@@ -182,7 +182,7 @@ Partial Public Class MainForm
         AppState.Height = 0
     End Sub
 
-    Private Sub ShowSelectedDetails(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButton04.Click
+    Private Sub ShowSelectedDetails(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button選択行からもらう.Click
         'ヒット中の行を編集したいという
         Dim LinID As Integer
 
@@ -205,29 +205,29 @@ Partial Public Class MainForm
         Dim N As Integer = CInt(Val(Mid(MRD, 4, 2)))
         ' The year inputs hold 2000 to 2079. A "9x" year is a 1900s one, as in the sorts, so it is
         ' shown as their first year.
-        If Y > NumberInput01.Maximum Then Y = NumberInput01.Minimum
-        If H > NumberInput07.Maximum Then H = NumberInput07.Minimum
+        If Y > NumericUpDownK作成年から.Maximum Then Y = NumericUpDownK作成年から.Minimum
+        If H > NumericUpDownK更新年から.Maximum Then H = NumericUpDownK更新年から.Minimum
 
         Dim Str3 As String = AppState.LinkItems(AppState.Top).Arguments
 
-        InputTextBox01.Text = Str0
-        InputTextBox02.Text = Str1
-        InputTextBox03.Text = Str2
-        NumberInput06.Value = Num0
-        NumberInput05.Value = Num1
+        TextBoxKファイル名.Text = Str0
+        TextBoxK拡張子.Text = Str1
+        TextBoxK短切名.Text = Str2
+        NumericUpDownK重複回数.Value = Num0
+        NumericUpDownK階層.Value = Num1
         ' The start and end inputs both get the same date and time, so the range starts as a
         ' single point.
-        NumberInput01.Value = Y
-        NumberInput03.Value = Y
-        NumberInput02.Value = M
-        NumberInput04.Value = M
+        NumericUpDownK作成年から.Value = Y
+        NumericUpDownK作成年まで.Value = Y
+        NumericUpDownK作成月から.Value = M
+        NumericUpDownK作成月まで.Value = M
 
-        NumberInput07.Value = H
-        NumberInput09.Value = H
+        NumericUpDownK更新年から.Value = H
+        NumericUpDownK更新年まで.Value = H
 
-        NumberInput08.Value = N
-        NumberInput10.Value = N
-        InputTextBox04.Text = Str3
+        NumericUpDownK更新月から.Value = N
+        NumericUpDownK更新月まで.Value = N
+        TextBoxKオプション.Text = Str3
     End Sub
 
     Private Sub RefreshPathStatus()
@@ -266,8 +266,8 @@ Partial Public Class MainForm
         End If
 
         If FCH Then
-            PictureBoxCanvas.Refresh()
-            PictureBoxPreview.Refresh()
+            PictureBoxFile.Refresh()
+            PictureBoxLink.Refresh()
         End If
     End Sub
 
@@ -595,15 +595,15 @@ EXITIH:
 
     End Sub
 
-    Private Sub OpenManual(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButton02.Click
+    Private Sub OpenManual(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Buttonヘルプ.Click
         'ヘルプを表示
 
         System.Diagnostics.Process.Start(AppState.HelpFileName)
     End Sub
 
-    Private Sub ToggleOption(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptionCheckBox10.CheckedChanged
+    Private Sub ToggleOption(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxスクロール.CheckedChanged
         'ctrl down 無視切り替え
-        AppState.IsEnabled = Not OptionCheckBox10.Checked
+        AppState.IsEnabled = Not CheckBoxスクロール.Checked
     End Sub
 
 End Class

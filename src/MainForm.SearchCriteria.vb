@@ -1,11 +1,11 @@
 Partial Public Class MainForm
     Inherits Form
 
-    Private Sub DeleteCheckedLinks(ByVal sender As Object, ByVal e As System.EventArgs) Handles OptionCheckBox04.CheckedChanged
+    Private Sub DeleteCheckedLinks(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox消したい候補を全て削除.CheckedChanged
         ' Resetting the box to unchecked fires this handler again, and the Checked guard makes
         ' that call a no-op. This turns the box into a one-shot trigger.
         If _isAnimated = True Then Exit Sub
-        If OptionCheckBox04.Checked = False Then Exit Sub
+        If CheckBox消したい候補を全て削除.Checked = False Then Exit Sub
         ' Counting first lets an empty selection exit before any control is disabled, and gives
         ' the confirmation its number.
         Dim checkedCount As Integer = 0
@@ -15,12 +15,12 @@ Partial Public Class MainForm
                 If .IsSelected = True Then checkedCount = checkedCount + 1
             End With
         Next
-        If checkedCount = 0 Then OptionCheckBox04.Checked = False : Exit Sub
-        If MsgBox("チェックの付いた削除候補 " & checkedCount & "個 を全て削除(ゴミ箱へ移動)しますか", MsgBoxStyle.YesNo) = MsgBoxResult.No Then OptionCheckBox04.Checked = False : Exit Sub
+        If checkedCount = 0 Then CheckBox消したい候補を全て削除.Checked = False : Exit Sub
+        If MsgBox("チェックの付いた削除候補 " & checkedCount & "個 を全て削除(ゴミ箱へ移動)しますか", MsgBoxStyle.YesNo) = MsgBoxResult.No Then CheckBox消したい候補を全て削除.Checked = False : Exit Sub
         ' These stay disabled until the list has been compacted and re-sorted below.
-        PictureBoxCanvas.Enabled = False
-        ImageBox02.Enabled = False
-        PictureBoxPreview.Enabled = False
+        PictureBoxFile.Enabled = False
+        PictureBoxIcon.Enabled = False
+        PictureBoxLink.Enabled = False
         AppState.AppTitle = "短切削除"
         AppState.SelectedPath = "短切削除中"
         AppState.LastPath = "削除数 " & checkedCount
@@ -119,7 +119,7 @@ Partial Public Class MainForm
 
 
         If _linkCount <= 0 Then
-            PictureBoxPreview.Enabled = False
+            PictureBoxLink.Enabled = False
         End If
 
         ' When every entry was removed, _linkCount is -1 and this leaves an empty array.
@@ -143,16 +143,16 @@ Partial Public Class MainForm
         SelectMatchingItem()
         ApplySelection()
         SelectMatchingItem()
-        OptionCheckBox04.Checked = False
-        OptionCheckBox03.Checked = False
+        CheckBox消したい候補を全て削除.Checked = False
+        CheckBox消したい.Checked = False
         AppState.Navigator.Hide()
-        PictureBoxCanvas.Enabled = True
-        ImageBox02.Enabled = True
-        PictureBoxPreview.Enabled = True
+        PictureBoxFile.Enabled = True
+        PictureBoxIcon.Enabled = True
+        PictureBoxLink.Enabled = True
         UpdateShortcutCountLabel()
         AppState.IsConnected = False
-        PictureBoxPreview.Refresh()
-        PictureBoxCanvas.Refresh()
+        PictureBoxLink.Refresh()
+        PictureBoxFile.Refresh()
         ' The failure message appears only when at least one move threw.
         If failCount = 0 Then
             MsgBox(successCount & "個のリンクを削除しました")
@@ -165,8 +165,8 @@ Partial Public Class MainForm
     ''' Marks every link that is not a folder, not expanded, and whose folder is not a system
     ''' folder. Links already marked stay marked.
     ''' </summary>
-    Private Sub SelectAllDeletable(ByVal sender As Object, ByVal e As System.EventArgs) Handles OptionCheckBox05.CheckedChanged
-        If OptionCheckBox05.Checked = False Then Exit Sub
+    Private Sub SelectAllDeletable(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxリンク先がない時チェック付け.CheckedChanged
+        If CheckBoxリンク先がない時チェック付け.Checked = False Then Exit Sub
         Dim index As Integer
         For index = 0 To AppState.LinkItems.Length - 1
             Dim target As String = AppState.LinkItems(index).Target
@@ -182,18 +182,18 @@ Partial Public Class MainForm
         Next
 
         UpdateShortcutCountLabel()
-        PictureBoxPreview.Refresh()
+        PictureBoxLink.Refresh()
 
         ' Resetting the box re-enters this handler, which returns at the Checked guard.
-        OptionCheckBox05.Checked = False
-        OptionCheckBox03.Checked = True
+        CheckBoxリンク先がない時チェック付け.Checked = False
+        CheckBox消したい.Checked = True
     End Sub
 
     ''' <summary>
     ''' Marks pinned links that are not expanded and leaves all other marks as they are.
     ''' </summary>
-    Private Sub SelectAllCandidates(ByVal sender As Object, ByVal e As System.EventArgs) Handles OptionCheckBox01.CheckedChanged
-        If OptionCheckBox01.Checked = False Then Exit Sub
+    Private Sub SelectAllCandidates(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox全部.CheckedChanged
+        If CheckBox全部.Checked = False Then Exit Sub
         Dim index As Integer
 
         For index = 0 To AppState.LinkItems.Length - 1
@@ -204,9 +204,9 @@ Partial Public Class MainForm
             End If
         Next
 
-        PictureBoxPreview.Refresh()
+        PictureBoxLink.Refresh()
         UpdateShortcutCountLabel()
-        OptionCheckBox01.Checked = False
+        CheckBox全部.Checked = False
     End Sub
     ''' <summary>
     ''' RefreshTimer's Tick ends the process, so starting it schedules termination 7 seconds later.
@@ -221,10 +221,10 @@ Partial Public Class MainForm
     Private Sub ExitApplication(ByVal sender As Object, ByVal e As System.EventArgs) Handles RefreshTimer.Tick
         End
     End Sub
-    Private Sub RestartApplication(ByVal sender As Object, ByVal e As System.EventArgs) Handles OptionCheckBox06.CheckedChanged
-        If OptionCheckBox06.Checked = False Then Exit Sub
+    Private Sub RestartApplication(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxこのソフトを再起動.CheckedChanged
+        If CheckBoxこのソフトを再起動.Checked = False Then Exit Sub
         If MsgBox("このソフトを再起動しますか", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
-            OptionCheckBox06.Checked = False
+            CheckBoxこのソフトを再起動.Checked = False
             Exit Sub
         End If
         ' The new instance is launched before End stops this one, so both run briefly.
@@ -234,10 +234,10 @@ Partial Public Class MainForm
 
     ''' <summary>
     ''' AppState.Top is used as an index into LinkItems and must be in range. Only non-special
-    ''' matches are marked. MenuSettings is enabled when anything matched and is otherwise left as
+    ''' matches are marked. ToolStripMenuItem消したい候補を全て削除 is enabled when anything matched and is otherwise left as
     ''' it was.
     ''' </summary>
-    Private Sub SelectSameNameItems(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSelectAll.Click
+    Private Sub SelectSameNameItems(ByVal sender As Object, ByVal e As System.EventArgs) Handles _削除候補に追加ToolStripMenuItem.Click
         Dim matchCount As Integer
         Dim target As String
         target = AppState.LinkItems(AppState.Top).Target
@@ -252,15 +252,15 @@ Partial Public Class MainForm
             End If
         Next
         UpdateShortcutCountLabel()
-        If matchCount >= 1 Then MenuSettings.Enabled = True
-        PictureBoxPreview.Refresh()
+        If matchCount >= 1 Then ToolStripMenuItem消したい候補を全て削除.Enabled = True
+        PictureBoxLink.Refresh()
     End Sub
 
     ''' <summary>
     ''' Clears marks on every link with the same target, expanded or not. It then recounts all marks
-    ''' so MenuSettings stays enabled only while at least one link is marked.
+    ''' so ToolStripMenuItem消したい候補を全て削除 stays enabled only while at least one link is marked.
     ''' </summary>
-    Private Sub DeselectSameNameItems(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuFind.Click
+    Private Sub DeselectSameNameItems(ByVal sender As Object, ByVal e As System.EventArgs) Handles _削除候補から除外ToolStripMenuItem.Click
         Dim selectedCount As Integer
         Dim target As String
         target = AppState.LinkItems(AppState.Top).Target
@@ -277,8 +277,8 @@ Partial Public Class MainForm
                 selectedCount = selectedCount + 1
             End If
         Next
-        If selectedCount = 0 Then MenuSettings.Enabled = False Else MenuSettings.Enabled = True
-        PictureBoxPreview.Refresh()
+        If selectedCount = 0 Then ToolStripMenuItem消したい候補を全て削除.Enabled = False Else ToolStripMenuItem消したい候補を全て削除.Enabled = True
+        PictureBoxLink.Refresh()
     End Sub
     Sub DrawOutlinedTextOnBitmap(ByVal text As String, ByVal x As Integer, ByVal y As Integer, ByVal outlineWidth As Integer, ByVal textFont As Font, ByVal outlineColor As Color, ByVal textColor As Color, ByRef targetBitmap As Bitmap)
         Dim canvas As Graphics
@@ -313,79 +313,79 @@ Partial Public Class MainForm
     ''' <summary>
     ''' These menu items act by setting a checkbox; its CheckedChanged handler does the work.
     ''' </summary>
-    Private Sub CheckSelectAllFlag(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuReplace.Click
-        OptionCheckBox05.Checked = True
+    Private Sub CheckSelectAllFlag(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemリンク先がないもの全部チェック付け.Click
+        CheckBoxリンク先がない時チェック付け.Checked = True
     End Sub
 
-    Private Sub UncheckDeselectFlag(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuHelp.Click
-        OptionCheckBox03.Checked = False
+    Private Sub UncheckDeselectFlag(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem消したい候補を全て除外.Click
+        CheckBox消したい.Checked = False
     End Sub
 
-    Private Sub CheckSelectCandidatesFlag(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuAbout.Click
-        OptionCheckBox01.Checked = True
+    Private Sub CheckSelectCandidatesFlag(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem全部選択.Click
+        CheckBox全部.Checked = True
     End Sub
-    Private Sub CheckDeleteFlag(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSettings.Click
-        OptionCheckBox04.Checked = True
+    Private Sub CheckDeleteFlag(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem消したい候補を全て削除.Click
+        CheckBox消したい候補を全て削除.Checked = True
     End Sub
     ''' <summary>
     ''' The path comes from AppState.Folders(AppState.MissCount). It is stored in CurrentLink for
     ''' the details and reveal commands.
     ''' </summary>
-    Private Sub UpdateOpenMenuItems(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuMain.Opening
+    Private Sub UpdateOpenMenuItems(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStripFile.Opening
         Dim targetPath As String = AppState.Folders(AppState.MissCount).Path
         Dim fileName As String = System.IO.Path.GetFileName(targetPath)
         AppState.CurrentLink = targetPath
-        MenuSaveAs.Enabled = True
-        MenuExit.Enabled = True
-        MenuOpen.Enabled = True
+        ToolStripMenuItemFファイルを開く.Enabled = True
+        ToolStripMenuItemFファイルの詳細情報.Enabled = True
+        ToolStripMenuItemFファイルのあるフォルダを開く.Enabled = True
         Dim kind As String
 
         If System.IO.File.Exists(targetPath) = True Then
             kind = "ファイル"
-            MenuSaveAs.Text = kind & "を開く"
-            MenuExit.Text = "ファイルの詳細情報"
-            MenuOpen.Text = "ファイルのあるフォルダを開く"
+            ToolStripMenuItemFファイルを開く.Text = kind & "を開く"
+            ToolStripMenuItemFファイルの詳細情報.Text = "ファイルの詳細情報"
+            ToolStripMenuItemFファイルのあるフォルダを開く.Text = "ファイルのあるフォルダを開く"
         ElseIf System.IO.Directory.Exists(targetPath) = True Then
             kind = "フォルダ"
-            MenuSaveAs.Text = "該当フォルダを開く"
-            MenuExit.Text = "フォルダの詳細情報"
-            MenuOpen.Text = "フォルダのある親フォルダを開く"
+            ToolStripMenuItemFファイルを開く.Text = "該当フォルダを開く"
+            ToolStripMenuItemFファイルの詳細情報.Text = "フォルダの詳細情報"
+            ToolStripMenuItemFファイルのあるフォルダを開く.Text = "フォルダのある親フォルダを開く"
         ElseIf AppState.Folders(AppState.MissCount).Extension = "###" Then
-            MenuSaveAs.Enabled = False
-            MenuSaveAs.Text = "システム関係は開けず"
-            MenuExit.Text = "詳細情報"
-            MenuExit.Enabled = False
-            MenuOpen.Enabled = False
+            ToolStripMenuItemFファイルを開く.Enabled = False
+            ToolStripMenuItemFファイルを開く.Text = "システム関係は開けず"
+            ToolStripMenuItemFファイルの詳細情報.Text = "詳細情報"
+            ToolStripMenuItemFファイルの詳細情報.Enabled = False
+            ToolStripMenuItemFファイルのあるフォルダを開く.Enabled = False
         Else
             kind = "存在しない"
             Dim extension As String = System.IO.Path.GetExtension(targetPath).ToLower
             ' A missing path with no extension is treated as a folder, unless the path is exactly
             ' 5 characters long.
             If extension = "" And Len(targetPath) <> 5 Then
-                MenuSaveAs.Text = "該当フォルダを開けません"
-                MenuOpen.Text = "フォルダのある親フォルダを開く"
+                ToolStripMenuItemFファイルを開く.Text = "該当フォルダを開けません"
+                ToolStripMenuItemFファイルのあるフォルダを開く.Text = "フォルダのある親フォルダを開く"
             Else
-                MenuSaveAs.Text = "ファイルを開けません"
-                MenuOpen.Text = "ファイルのあるフォルダを開く"
+                ToolStripMenuItemFファイルを開く.Text = "ファイルを開けません"
+                ToolStripMenuItemFファイルのあるフォルダを開く.Text = "ファイルのあるフォルダを開く"
             End If
-            MenuSaveAs.Enabled = False
-            MenuExit.Text = "詳細情報"
-            MenuExit.Enabled = False
-            MenuOpen.Enabled = False
+            ToolStripMenuItemFファイルを開く.Enabled = False
+            ToolStripMenuItemFファイルの詳細情報.Text = "詳細情報"
+            ToolStripMenuItemFファイルの詳細情報.Enabled = False
+            ToolStripMenuItemFファイルのあるフォルダを開く.Enabled = False
             ' For a missing target, opening the containing folder stays available as long as the
             ' parent directory exists.
             Dim parentFolder As String = System.IO.Path.GetDirectoryName(targetPath)
-            If System.IO.Directory.Exists(parentFolder) = True Then MenuOpen.Enabled = True
+            If System.IO.Directory.Exists(parentFolder) = True Then ToolStripMenuItemFファイルのあるフォルダを開く.Enabled = True
         End If
-        MenuFile.Text = kind & " : " & fileName
+        ToolStripMenuItemFファイル名.Text = kind & " : " & fileName
     End Sub
-    Private Sub OpenSelectedPath(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuExit.Click
+    Private Sub OpenSelectedPath(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemFファイルの詳細情報.Click
         Dim quote As String
         quote = Chr(&H22)
         ' Passes the path in double quotes so spaces in it stay one argument.
         Shell(AppState.FileDetailsExeName & "  " & quote & AppState.CurrentLink & quote, AppWinStyle.NormalFocus)
     End Sub
-    Private Sub MarkSameTargetDeletable(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuExport.Click
+    Private Sub MarkSameTargetDeletable(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemF削除候補に追加.Click
         Dim folderPath As String = AppState.Folders(AppState.MissCount).Path
         Dim index As Integer
         For index = 0 To AppState.LinkItems.Length - 1
@@ -397,7 +397,7 @@ Partial Public Class MainForm
         SelectMatchingItem()
     End Sub
 
-    Private Sub UnmarkSameTarget(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuImport.Click
+    Private Sub UnmarkSameTarget(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemF削除候補から除外.Click
         Dim folderPath As String = AppState.Folders(AppState.MissCount).Path
         Dim index As Integer
         For index = 0 To AppState.LinkItems.Length - 1
@@ -412,7 +412,7 @@ Partial Public Class MainForm
     ''' /select opens the parent folder with the item highlighted. A missing target falls back to
     ''' opening its parent folder, and nothing happens if that is gone too.
     ''' </summary>
-    Private Sub RevealInExplorer(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuOpen.Click
+    Private Sub RevealInExplorer(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemFファイルのあるフォルダを開く.Click
         Dim quote As String
         quote = Chr(&H22)
 
@@ -445,10 +445,10 @@ Partial Public Class MainForm
         If major = 6 And minor = 2 Then osName = "Windows8"
         AppState.Note = osName
     End Sub
-    Private Sub OnOptionToggled(ByVal sender As Object, ByVal e As System.EventArgs) Handles OptionCheckBox07.CheckedChanged
-        _showIndex = OptionCheckBox07.Checked
-        PictureBoxCanvas.Refresh()
-        PictureBoxPreview.Refresh()
+    Private Sub OnOptionToggled(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox通し番号表示Test.CheckedChanged
+        _showIndex = CheckBox通し番号表示Test.Checked
+        PictureBoxFile.Refresh()
+        PictureBoxLink.Refresh()
     End Sub
 
     ''' <summary>
@@ -456,108 +456,108 @@ Partial Public Class MainForm
     ''' exactly one group is editable. "重複回数" and "使用回数" share SortColumn 4. Any other item leaves
     ''' every group disabled and SortColumn unchanged.
     ''' </summary>
-    Private Sub OnFilterChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectionComboBox01.SelectedIndexChanged
-        Dim selectedText As String = CStr(SelectionComboBox01.SelectedItem)
+    Private Sub OnFilterChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox検索条件.SelectedIndexChanged
+        Dim selectedText As String = CStr(ComboBox検索条件.SelectedItem)
         Dim isEnabled As Boolean = False
 
-        TitleLabel04.Enabled = isEnabled
-        InputTextBox01.Enabled = isEnabled
-        TitleLabel05.Enabled = isEnabled
-        InputTextBox02.Enabled = isEnabled
+        LabelKファイル名.Enabled = isEnabled
+        TextBoxKファイル名.Enabled = isEnabled
+        LabelK拡張子.Enabled = isEnabled
+        TextBoxK拡張子.Enabled = isEnabled
 
 
-        TitleLabel06.Enabled = isEnabled
-        NumberInput01.Enabled = isEnabled
-        NumberInput03.Enabled = isEnabled
-        NumberInput02.Enabled = isEnabled
-        NumberInput04.Enabled = isEnabled
-        TitleLabel10.Enabled = isEnabled
-        TitleLabel11.Enabled = isEnabled
-        NumberInput07.Enabled = isEnabled
-        NumberInput09.Enabled = isEnabled
-        NumberInput08.Enabled = isEnabled
-        NumberInput10.Enabled = isEnabled
-        TitleLabel12.Enabled = isEnabled
+        LabelK作成日時.Enabled = isEnabled
+        NumericUpDownK作成年から.Enabled = isEnabled
+        NumericUpDownK作成年まで.Enabled = isEnabled
+        NumericUpDownK作成月から.Enabled = isEnabled
+        NumericUpDownK作成月まで.Enabled = isEnabled
+        LabelK作成波.Enabled = isEnabled
+        LabelK更新日時.Enabled = isEnabled
+        NumericUpDownK更新年から.Enabled = isEnabled
+        NumericUpDownK更新年まで.Enabled = isEnabled
+        NumericUpDownK更新月から.Enabled = isEnabled
+        NumericUpDownK更新月まで.Enabled = isEnabled
+        LabelK更新波.Enabled = isEnabled
 
 
-        TitleLabel08.Enabled = isEnabled
-        NumberInput06.Enabled = isEnabled
+        LabelK重複回数.Enabled = isEnabled
+        NumericUpDownK重複回数.Enabled = isEnabled
 
-        TitleLabel07.Enabled = isEnabled
-        NumberInput05.Enabled = isEnabled
+        LabelK階層.Enabled = isEnabled
+        NumericUpDownK階層.Enabled = isEnabled
 
-        TitleLabel09.Enabled = isEnabled
-        InputTextBox03.Enabled = isEnabled
+        LabelK短切名.Enabled = isEnabled
+        TextBoxK短切名.Enabled = isEnabled
 
-        TitleLabel14.Enabled = isEnabled
-        InputTextBox04.Enabled = isEnabled
+        LabelKオプション.Enabled = isEnabled
+        TextBoxKオプション.Enabled = isEnabled
 
         isEnabled = True
         Select Case selectedText
             Case "ファイル名"
                 AppState.SortColumn = 0
-                TitleLabel04.Enabled = isEnabled
-                InputTextBox01.Enabled = isEnabled
+                LabelKファイル名.Enabled = isEnabled
+                TextBoxKファイル名.Enabled = isEnabled
             Case "拡張子"
                 AppState.SortColumn = 1
-                TitleLabel05.Enabled = isEnabled
-                InputTextBox02.Enabled = isEnabled
+                LabelK拡張子.Enabled = isEnabled
+                TextBoxK拡張子.Enabled = isEnabled
             Case "作成日時"
                 AppState.SortColumn = 2
-                TitleLabel06.Enabled = isEnabled
-                NumberInput01.Enabled = isEnabled
-                NumberInput03.Enabled = isEnabled
-                NumberInput02.Enabled = isEnabled
-                NumberInput04.Enabled = isEnabled
-                TitleLabel10.Enabled = isEnabled
+                LabelK作成日時.Enabled = isEnabled
+                NumericUpDownK作成年から.Enabled = isEnabled
+                NumericUpDownK作成年まで.Enabled = isEnabled
+                NumericUpDownK作成月から.Enabled = isEnabled
+                NumericUpDownK作成月まで.Enabled = isEnabled
+                LabelK作成波.Enabled = isEnabled
 
             Case "更新日時"
                 AppState.SortColumn = 3
-                TitleLabel11.Enabled = isEnabled
-                NumberInput07.Enabled = isEnabled
-                NumberInput09.Enabled = isEnabled
-                NumberInput08.Enabled = isEnabled
-                NumberInput10.Enabled = isEnabled
-                TitleLabel12.Enabled = isEnabled
+                LabelK更新日時.Enabled = isEnabled
+                NumericUpDownK更新年から.Enabled = isEnabled
+                NumericUpDownK更新年まで.Enabled = isEnabled
+                NumericUpDownK更新月から.Enabled = isEnabled
+                NumericUpDownK更新月まで.Enabled = isEnabled
+                LabelK更新波.Enabled = isEnabled
 
             Case "重複回数", "使用回数"
                 AppState.SortColumn = 4
-                TitleLabel08.Enabled = isEnabled
-                NumberInput06.Enabled = isEnabled
+                LabelK重複回数.Enabled = isEnabled
+                NumericUpDownK重複回数.Enabled = isEnabled
 
             Case "階層"
                 AppState.SortColumn = 5
-                TitleLabel07.Enabled = isEnabled
-                NumberInput05.Enabled = isEnabled
+                LabelK階層.Enabled = isEnabled
+                NumericUpDownK階層.Enabled = isEnabled
 
             Case "短切名"
                 AppState.SortColumn = 6
-                TitleLabel09.Enabled = isEnabled
-                InputTextBox03.Enabled = isEnabled
+                LabelK短切名.Enabled = isEnabled
+                TextBoxK短切名.Enabled = isEnabled
 
             Case "オプション"
                 AppState.SortColumn = 7
-                TitleLabel14.Enabled = isEnabled
-                InputTextBox04.Enabled = isEnabled
+                LabelKオプション.Enabled = isEnabled
+                TextBoxKオプション.Enabled = isEnabled
         End Select
 
         UpdateSearchConditionLabel()
 
     End Sub
     Private Sub UpdateSearchConditionLabel()
-        TitleLabel13.Text = "= "
-        TitleLabel01.Text = "検索条件 "
+        Label条件表示.Text = "= "
+        Label条件表示2.Text = "検索条件 "
         Dim quote As String = Chr(&H22)
         Dim head As String
 
 
         Select Case AppState.SortColumn
             Case 0
-                AppState.DisplayName = InputTextBox01.Text
-                TitleLabel13.Text = TitleLabel13.Text & quote & AppState.DisplayName & quote
-                TitleLabel01.Text = TitleLabel01.Text & "ファイル名 "
+                AppState.DisplayName = TextBoxKファイル名.Text
+                Label条件表示.Text = Label条件表示.Text & quote & AppState.DisplayName & quote
+                Label条件表示2.Text = Label条件表示2.Text & "ファイル名 "
             Case 1
-                AppState.Description = InputTextBox02.Text
+                AppState.Description = TextBoxK拡張子.Text
                 ' Normalizes the extension to one leading dot. "txt" becomes ".txt", and "..txt"
                 ' or "...txt" loses two dots per pass until ".txt" remains. Input shorter than 2
                 ' characters is kept as typed.
@@ -575,62 +575,62 @@ Partial Public Class MainForm
                 Loop
                 ' The loop turns "###" into ".###"; this line restores "###" unchanged.
                 If AppState.Description = ".###" Then AppState.Description = "###"
-                TitleLabel13.Text = TitleLabel13.Text & quote & AppState.Description & quote
-                TitleLabel01.Text = TitleLabel01.Text & "拡張子 "
+                Label条件表示.Text = Label条件表示.Text & quote & AppState.Description & quote
+                Label条件表示2.Text = Label条件表示2.Text & "拡張子 "
             Case 2
                 ' Keeps the last two digits of the year and a zero-padded month, e.g. 2013 and 5
                 ' give "13/05". The label adds "20" back, so it reads 2013/05 only for years 2000
                 ' to 2099.
-                AppState.IconKey = Mid(NumberInput01.Value, 3, 2) & "/" & Microsoft.VisualBasic.Right("00" & CStr(NumberInput02.Value), 2)
-                AppState.Tooltip = Mid(NumberInput03.Value, 3, 2) & "/" & Microsoft.VisualBasic.Right("00" & CStr(NumberInput04.Value), 2)
-                TitleLabel13.Text = TitleLabel13.Text & "20" & AppState.IconKey & "～20" & AppState.Tooltip
-                TitleLabel01.Text = TitleLabel01.Text & "作成日時 "
+                AppState.IconKey = Mid(NumericUpDownK作成年から.Value, 3, 2) & "/" & Microsoft.VisualBasic.Right("00" & CStr(NumericUpDownK作成月から.Value), 2)
+                AppState.Tooltip = Mid(NumericUpDownK作成年まで.Value, 3, 2) & "/" & Microsoft.VisualBasic.Right("00" & CStr(NumericUpDownK作成月まで.Value), 2)
+                Label条件表示.Text = Label条件表示.Text & "20" & AppState.IconKey & "～20" & AppState.Tooltip
+                Label条件表示2.Text = Label条件表示2.Text & "作成日時 "
             Case 3
-                AppState.Separator = Mid(NumberInput07.Value, 3, 2) & "/" & Microsoft.VisualBasic.Right("00" & CStr(NumberInput08.Value), 2)
-                AppState.Prefix = Mid(NumberInput09.Value, 3, 2) & "/" & Microsoft.VisualBasic.Right("00" & CStr(NumberInput10.Value), 2)
-                TitleLabel13.Text = TitleLabel13.Text & "20" & AppState.Separator & "～20" & AppState.Prefix
-                TitleLabel01.Text = TitleLabel01.Text & "更新日時 "
+                AppState.Separator = Mid(NumericUpDownK更新年から.Value, 3, 2) & "/" & Microsoft.VisualBasic.Right("00" & CStr(NumericUpDownK更新月から.Value), 2)
+                AppState.Prefix = Mid(NumericUpDownK更新年まで.Value, 3, 2) & "/" & Microsoft.VisualBasic.Right("00" & CStr(NumericUpDownK更新月まで.Value), 2)
+                Label条件表示.Text = Label条件表示.Text & "20" & AppState.Separator & "～20" & AppState.Prefix
+                Label条件表示2.Text = Label条件表示2.Text & "更新日時 "
             ' Case 5 reads the level input into Row, and case 4 reads the use count into Column.
             ' The order of the cases does not matter.
             Case 5
-                AppState.Row = Convert.ToInt32(NumberInput05.Value)
-                TitleLabel13.Text = TitleLabel13.Text & CStr(AppState.Row)
-                TitleLabel01.Text = TitleLabel01.Text & "階層 "
+                AppState.Row = Convert.ToInt32(NumericUpDownK階層.Value)
+                Label条件表示.Text = Label条件表示.Text & CStr(AppState.Row)
+                Label条件表示2.Text = Label条件表示2.Text & "階層 "
             Case 4
-                AppState.Column = Convert.ToInt32(NumberInput06.Value)
-                TitleLabel13.Text = TitleLabel13.Text & CStr(AppState.Column)
-                TitleLabel01.Text = TitleLabel01.Text & "使用回数 "
+                AppState.Column = Convert.ToInt32(NumericUpDownK重複回数.Value)
+                Label条件表示.Text = Label条件表示.Text & CStr(AppState.Column)
+                Label条件表示2.Text = Label条件表示2.Text & "使用回数 "
             Case 6
-                AppState.Title = InputTextBox03.Text
-                TitleLabel13.Text = TitleLabel13.Text & quote & AppState.Title & quote
-                TitleLabel01.Text = TitleLabel01.Text & "短切名 "
+                AppState.Title = TextBoxK短切名.Text
+                Label条件表示.Text = Label条件表示.Text & quote & AppState.Title & quote
+                Label条件表示2.Text = Label条件表示2.Text & "短切名 "
             Case 7
-                AppState.Footer = InputTextBox04.Text
-                TitleLabel13.Text = TitleLabel13.Text & quote & AppState.Footer & quote
-                TitleLabel01.Text = TitleLabel01.Text & "オプション "
+                AppState.Footer = TextBoxKオプション.Text
+                Label条件表示.Text = Label条件表示.Text & quote & AppState.Footer & quote
+                Label条件表示2.Text = Label条件表示2.Text & "オプション "
         End Select
-        TitleLabel01.Text = TitleLabel01.Text & TitleLabel13.Text
+        Label条件表示2.Text = Label条件表示2.Text & Label条件表示.Text
     End Sub
 
-    Private Sub OnNameTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles InputTextBox01.TextChanged
+    Private Sub OnNameTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxKファイル名.TextChanged
         If _isAnimated = True Then Exit Sub
         UpdateSearchConditionLabel()
     End Sub
 
-    Private Sub OnExtensionTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles InputTextBox02.TextChanged
+    Private Sub OnExtensionTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxK拡張子.TextChanged
         If _isAnimated = True Then Exit Sub
         UpdateSearchConditionLabel()
     End Sub
 
-    Private Sub OnDateValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles InputTextBox03.TextChanged
+    Private Sub OnDateValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxK短切名.TextChanged
         If _isAnimated = True Then Exit Sub
         UpdateSearchConditionLabel()
     End Sub
 
-    Private Sub AdjustOptionTextFont(ByVal sender As Object, ByVal e As System.EventArgs) Handles InputTextBox04.TextChanged
+    Private Sub AdjustOptionTextFont(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxKオプション.TextChanged
         If _isAnimated = True Then Exit Sub
         Dim optionText As String
-        optionText = InputTextBox04.Text
+        optionText = TextBoxKオプション.Text
         ' A single leading space is dropped when the text is longer than 2 characters and does not
         ' end in a space. Setting Text fires this handler again, which finishes the work on the
         ' trimmed text, so this call stops here.
@@ -638,7 +638,7 @@ Partial Public Class MainForm
             If Mid(optionText, Len(optionText), 1) <> " " Then
                 If Mid(optionText, 1, 1) = " " Then
                     optionText = Mid(optionText, 2, Len(optionText) - 1)
-                    InputTextBox04.Text = optionText
+                    TextBoxKオプション.Text = optionText
                     Exit Sub
                 End If
             End If
@@ -654,42 +654,42 @@ Partial Public Class MainForm
 
         ' Static, so the starting size and face are taken once, on the first call. Each later
         ' shrink restarts from them, not from the current, possibly smaller font.
-        Static cachedFontSize As Integer = TitleLabel14.Font.Size
-        Static cachedFontName As String = InputTextBox04.Font.Name
+        Static cachedFontSize As Integer = LabelKオプション.Font.Size
+        Static cachedFontName As String = TextBoxKオプション.Font.Name
         measureFont = New Font(cachedFontName, cachedFontSize)
-        textSize = measureGraphics.MeasureString(InputTextBox04.Text, measureFont)
-        If textSize.Width > InputTextBox04.Width Then
+        textSize = measureGraphics.MeasureString(TextBoxKオプション.Text, measureFont)
+        If textSize.Width > TextBoxKオプション.Width Then
             ' Tries sizes from the cached size down to 8 and keeps the first that fits; setting
             ' fontSize to 0 ends the loop. If none fits, size 8 is kept. If the text fits at once,
             ' the cached size is used.
             For fontSize = cachedFontSize To 8 Step -1
                 measureFont.Dispose()
                 measureFont = New Font(cachedFontName, fontSize)
-                textSize = measureGraphics.MeasureString(InputTextBox04.Text, measureFont)
-                If textSize.Width < InputTextBox04.Width Then
+                textSize = measureGraphics.MeasureString(TextBoxKオプション.Text, measureFont)
+                If textSize.Width < TextBoxKオプション.Width Then
                     fontSize = 0
                 End If
             Next
         End If
         measureGraphics.Dispose()
         measureBitmap.Dispose()
-        InputTextBox04.Font = measureFont
-        InputTextBox04.Refresh()
+        TextBoxKオプション.Font = measureFont
+        TextBoxKオプション.Refresh()
     End Sub
 
-    Private Sub OnLevelValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumberInput05.ValueChanged
+    Private Sub OnLevelValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDownK階層.ValueChanged
         If _isAnimated = True Then Exit Sub
         UpdateSearchConditionLabel()
     End Sub
-    Private Sub OnUsageValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumberInput06.ValueChanged
+    Private Sub OnUsageValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDownK重複回数.ValueChanged
         If _isAnimated = True Then Exit Sub
         UpdateSearchConditionLabel()
     End Sub
     Private Sub ReadCreatedDateRange()
-        _fontSizeStep = Convert.ToInt32(NumberInput01.Value)
-        _endYear = Convert.ToInt32(NumberInput03.Value)
-        _startMonth = Convert.ToInt32(NumberInput02.Value)
-        _endMonth = Convert.ToInt32(NumberInput04.Value)
+        _fontSizeStep = Convert.ToInt32(NumericUpDownK作成年から.Value)
+        _endYear = Convert.ToInt32(NumericUpDownK作成年まで.Value)
+        _startMonth = Convert.ToInt32(NumericUpDownK作成月から.Value)
+        _endMonth = Convert.ToInt32(NumericUpDownK作成月まで.Value)
         ' Turns year and month into one month count so ranges compare in a single step, e.g.
         ' 2013/05 is 2013*12+5 = 24161. The same fields serve both the created and the updated
         ' range.
@@ -697,14 +697,14 @@ Partial Public Class MainForm
         _endMonthIndex = _endYear * 12 + _endMonth
     End Sub
     Private Sub ReadUpdatedDateRange()
-        _fontSizeStep = Convert.ToInt32(NumberInput07.Value)
-        _endYear = Convert.ToInt32(NumberInput09.Value)
-        _startMonth = Convert.ToInt32(NumberInput08.Value)
-        _endMonth = Convert.ToInt32(NumberInput10.Value)
+        _fontSizeStep = Convert.ToInt32(NumericUpDownK更新年から.Value)
+        _endYear = Convert.ToInt32(NumericUpDownK更新年まで.Value)
+        _startMonth = Convert.ToInt32(NumericUpDownK更新月から.Value)
+        _endMonth = Convert.ToInt32(NumericUpDownK更新月まで.Value)
         _minDepth = _fontSizeStep * 12 + _startMonth
         _endMonthIndex = _endYear * 12 + _endMonth
     End Sub
-    Private Sub OnCreatedStartYearChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumberInput01.ValueChanged
+    Private Sub OnCreatedStartYearChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDownK作成年から.ValueChanged
         If _isAnimated = True Then Exit Sub
         If _isMinimized = True Then Exit Sub
         ' _isMinimized guards against re-entry. Setting the other inputs below fires their
@@ -714,98 +714,98 @@ Partial Public Class MainForm
         ' When the start moves past the end, the end is pulled up to the start. For example, start
         ' 2013/05 (24161) against end 2012/11 (24155) sets the end to 2013/05.
         If _minDepth > _endMonthIndex Then
-            NumberInput03.Value = NumberInput01.Value
-            NumberInput04.Value = NumberInput02.Value
+            NumericUpDownK作成年まで.Value = NumericUpDownK作成年から.Value
+            NumericUpDownK作成月まで.Value = NumericUpDownK作成月から.Value
         End If
         _isMinimized = False
         UpdateSearchConditionLabel()
     End Sub
 
-    Private Sub OnCreatedStartMonthChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumberInput02.ValueChanged
+    Private Sub OnCreatedStartMonthChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDownK作成月から.ValueChanged
         If _isAnimated = True Then Exit Sub
         If _isMinimized = True Then Exit Sub
         _isMinimized = True
         ReadCreatedDateRange()
         If _minDepth > _endMonthIndex Then
-            NumberInput03.Value = NumberInput01.Value
-            NumberInput04.Value = NumberInput02.Value
+            NumericUpDownK作成年まで.Value = NumericUpDownK作成年から.Value
+            NumericUpDownK作成月まで.Value = NumericUpDownK作成月から.Value
         End If
         _isMinimized = False
         UpdateSearchConditionLabel()
     End Sub
 
-    Private Sub OnCreatedEndYearChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumberInput03.ValueChanged
+    Private Sub OnCreatedEndYearChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDownK作成年まで.ValueChanged
         If _isAnimated = True Then Exit Sub
         If _isMinimized = True Then Exit Sub
         _isMinimized = True
         ReadCreatedDateRange()
         ' When the end moves before the start, the start is pulled back to the end.
         If _minDepth > _endMonthIndex Then
-            NumberInput01.Value = NumberInput03.Value
-            NumberInput02.Value = NumberInput04.Value
+            NumericUpDownK作成年から.Value = NumericUpDownK作成年まで.Value
+            NumericUpDownK作成月から.Value = NumericUpDownK作成月まで.Value
         End If
         _isMinimized = False
         UpdateSearchConditionLabel()
     End Sub
 
-    Private Sub OnCreatedEndMonthChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumberInput04.ValueChanged
+    Private Sub OnCreatedEndMonthChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDownK作成月まで.ValueChanged
         If _isAnimated = True Then Exit Sub
         If _isMinimized = True Then Exit Sub
         _isMinimized = True
         ReadCreatedDateRange()
         If _minDepth > _endMonthIndex Then
-            NumberInput01.Value = NumberInput03.Value
-            NumberInput02.Value = NumberInput04.Value
+            NumericUpDownK作成年から.Value = NumericUpDownK作成年まで.Value
+            NumericUpDownK作成月から.Value = NumericUpDownK作成月まで.Value
         End If
         _isMinimized = False
         UpdateSearchConditionLabel()
     End Sub
 
-    Private Sub OnUpdatedStartYearChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumberInput07.ValueChanged
+    Private Sub OnUpdatedStartYearChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDownK更新年から.ValueChanged
         If _isAnimated = True Then Exit Sub
         If _isMinimized = True Then Exit Sub
         _isMinimized = True
         ' Same rule as the created range, applied to inputs 07 to 10.
         ReadUpdatedDateRange()
         If _minDepth > _endMonthIndex Then
-            NumberInput09.Value = NumberInput07.Value
-            NumberInput10.Value = NumberInput08.Value
+            NumericUpDownK更新年まで.Value = NumericUpDownK更新年から.Value
+            NumericUpDownK更新月まで.Value = NumericUpDownK更新月から.Value
         End If
         _isMinimized = False
         UpdateSearchConditionLabel()
     End Sub
-    Private Sub OnUpdatedStartMonthChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumberInput08.ValueChanged
+    Private Sub OnUpdatedStartMonthChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDownK更新月から.ValueChanged
         If _isAnimated = True Then Exit Sub
         If _isMinimized = True Then Exit Sub
         _isMinimized = True
         ReadUpdatedDateRange()
         If _minDepth > _endMonthIndex Then
-            NumberInput09.Value = NumberInput07.Value
-            NumberInput10.Value = NumberInput08.Value
+            NumericUpDownK更新年まで.Value = NumericUpDownK更新年から.Value
+            NumericUpDownK更新月まで.Value = NumericUpDownK更新月から.Value
         End If
         _isMinimized = False
         UpdateSearchConditionLabel()
     End Sub
-    Private Sub OnUpdatedEndYearChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumberInput09.ValueChanged
+    Private Sub OnUpdatedEndYearChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDownK更新年まで.ValueChanged
         If _isAnimated = True Then Exit Sub
         If _isMinimized = True Then Exit Sub
         _isMinimized = True
         ReadUpdatedDateRange()
         If _minDepth > _endMonthIndex Then
-            NumberInput07.Value = NumberInput09.Value
-            NumberInput08.Value = NumberInput10.Value
+            NumericUpDownK更新年から.Value = NumericUpDownK更新年まで.Value
+            NumericUpDownK更新月から.Value = NumericUpDownK更新月まで.Value
         End If
         _isMinimized = False
         UpdateSearchConditionLabel()
     End Sub
-    Private Sub OnUpdatedEndMonthChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumberInput10.ValueChanged
+    Private Sub OnUpdatedEndMonthChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDownK更新月まで.ValueChanged
         If _isAnimated = True Then Exit Sub
         If _isMinimized = True Then Exit Sub
         _isMinimized = True
         ReadUpdatedDateRange()
         If _minDepth > _endMonthIndex Then
-            NumberInput07.Value = NumberInput09.Value
-            NumberInput08.Value = NumberInput10.Value
+            NumericUpDownK更新年から.Value = NumericUpDownK更新年まで.Value
+            NumericUpDownK更新月から.Value = NumericUpDownK更新月まで.Value
         End If
         _isMinimized = False
         UpdateSearchConditionLabel()

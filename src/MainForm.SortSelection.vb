@@ -1,10 +1,10 @@
 Partial Public Class MainForm
     Inherits Form
 
-    Private Sub OnViewStyle6Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionO.CheckedChanged
+    Private Sub OnViewStyle6Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonL重複数.CheckedChanged
         ' Unchecking a button also raises CheckedChanged, and only the newly checked button runs
         ' the rest.
-        If RadioOptionO.Checked = False Then Exit Sub
+        If RadioButtonL重複数.Checked = False Then Exit Sub
 
         Dim i2, i, j As Integer
         Dim gid As Integer
@@ -35,14 +35,14 @@ Partial Public Class MainForm
         AnimateVerticalScroll(i2, i)
     End Sub
 
-    Private Sub OnViewStyle7Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionS.CheckedChanged
+    Private Sub OnViewStyle7Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonLリンク先ファイル.CheckedChanged
 
 
-        If RadioOptionS.Checked = False Then Exit Sub
+        If RadioButtonLリンク先ファイル.Checked = False Then Exit Sub
         Dim i2 As Integer
         Dim gid As Integer
         i2 = AppState.Width
-        OptionCheckBox02.Checked = False
+        CheckBox短切表示.Checked = False
         Dim i, j As Integer
         gid = AppState.Left
 
@@ -64,16 +64,16 @@ Partial Public Class MainForm
 
     '短切り＿＿＿＿
 
-    Private Sub OnShortcutSortClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionQ.CheckedChanged
+    Private Sub OnShortcutSortClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonL短切名.CheckedChanged
 
-        ' This runs before the Checked test, so SelectedPath changes even when RadioOptionQ is
+        ' This runs before the Checked test, so SelectedPath changes even when RadioButtonL短切名 is
         ' being unchecked.
         AppState.SelectedPath = "短切順並び替え"
-        If RadioOptionQ.Checked = False Then Exit Sub
+        If RadioButtonL短切名.Checked = False Then Exit Sub
         Dim i2 As Integer
         Dim gid As Integer
         i2 = AppState.Width
-        OptionCheckBox02.Checked = True
+        CheckBox短切表示.Checked = True
         Dim i, j As Integer
         gid = AppState.Left
 
@@ -91,15 +91,15 @@ Partial Public Class MainForm
         AppState.ItemCount = 8
         AnimateVerticalScroll(i2, i)
     End Sub
-    Private Sub OnViewStyle10Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionP.CheckedChanged
+    Private Sub OnViewStyle10Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonLオプション.CheckedChanged
 
-        If RadioOptionP.Checked = False Then Exit Sub
+        If RadioButtonLオプション.Checked = False Then Exit Sub
         Dim i2 As Integer
         Dim gid As Integer
         i2 = AppState.Width
 
-        OptionCheckBox09.Checked = True
-        OptionCheckBox08.Checked = False
+        CheckBoxオプション前に.Checked = True
+        CheckBox時間と回数表示.Checked = False
 
         Dim i, j As Integer
         gid = AppState.Left
@@ -119,16 +119,16 @@ Partial Public Class MainForm
         AppState.ItemCount = 10
         AnimateVerticalScroll(i2, i)
     End Sub
-    Private Sub OnViewStyle11Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChoiceRadioButton.CheckedChanged
+    Private Sub OnViewStyle11Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonL短切キー.CheckedChanged
 
-        If ChoiceRadioButton.Checked = False Then Exit Sub
+        If RadioButtonL短切キー.Checked = False Then Exit Sub
 
 
         Dim i2 As Integer
         Dim gid As Integer
         i2 = AppState.Width
 
-        OptionCheckBox02.Checked = True
+        CheckBox短切表示.Checked = True
         Dim i, j As Integer
         gid = AppState.Left
 
@@ -147,12 +147,12 @@ Partial Public Class MainForm
         AnimateVerticalScroll(i2, i)
 
     End Sub
-    Private Sub OnViewStyle9Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionR.CheckedChanged
-        If RadioOptionR.Checked = False Then Exit Sub
+    Private Sub OnViewStyle9Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonLファイルサイズ上Pic.CheckedChanged
+        If RadioButtonLファイルサイズ上Pic.Checked = False Then Exit Sub
         Dim i2 As Integer
         Dim gid As Integer
         i2 = AppState.Width
-        OptionCheckBox08.Checked = True
+        CheckBox時間と回数表示.Checked = True
         Dim i, j As Integer
         gid = AppState.Left
         gid = GetSortValue(AppState.Left)
@@ -169,8 +169,8 @@ Partial Public Class MainForm
         AppState.ItemCount = 9
         AnimateVerticalScroll(i2, i)
     End Sub
-    Private Sub OnPageIndex0Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionH.CheckedChanged
-        If RadioOptionH.Checked = False Then Exit Sub
+    Private Sub OnPageIndex0Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonフォルダ.CheckedChanged
+        If RadioButtonフォルダ.Checked = False Then Exit Sub
         ' IsDirty picks the data set. False uses Folders, Bounds, HitCount and ErrorCount with
         ' AnimateHorizontalScroll. True uses FolderCache, BoundsCache, DisplayMode and Total with
         ' AnimateScrollTo.
@@ -221,10 +221,10 @@ Partial Public Class MainForm
         AppState.SelectedIndex = 0
         AppState.LastError = 0
     End Sub
-    Private Sub OnPageIndex1Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionG.CheckedChanged
+    Private Sub OnPageIndex1Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonファイル.CheckedChanged
 
 
-        If RadioOptionG.Checked = False Then Exit Sub
+        If RadioButtonファイル.Checked = False Then Exit Sub
         Dim i2 As Integer
         Dim i, j As Integer
         Dim rid As Integer
@@ -268,9 +268,9 @@ Partial Public Class MainForm
         AppState.LastError = 1
 
     End Sub
-    Private Sub OnPageIndex2Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionF.CheckedChanged
+    Private Sub OnPageIndex2Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton拡張子.CheckedChanged
 
-        If RadioOptionF.Checked = False Then Exit Sub
+        If RadioButton拡張子.Checked = False Then Exit Sub
 
         Dim i2 As Integer
         Dim i, j As Integer
@@ -312,8 +312,8 @@ Partial Public Class MainForm
         AppState.SelectedIndex = 2
         AppState.LastError = 2
     End Sub
-    Private Sub OnPageIndex4Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionE.CheckedChanged
-        If RadioOptionE.Checked = False Then Exit Sub
+    Private Sub OnPageIndex4Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton作成日時.CheckedChanged
+        If RadioButton作成日時.Checked = False Then Exit Sub
         Dim i2 As Integer
         Dim i, j As Integer
         Dim rid As Integer
@@ -332,7 +332,7 @@ Partial Public Class MainForm
             AppState.ErrorCount = AppState.HitCount * AppState.ItemsPerPage
             i = AppState.ErrorCount
             AppState.SelectedIndex = 4
-            OptionCheckBox08.Checked = True
+            CheckBox時間と回数表示.Checked = True
             AnimateHorizontalScroll(i2, i)
         Else
             'ランキングソート中
@@ -357,9 +357,9 @@ Partial Public Class MainForm
         AppState.LastError = 4
     End Sub
 
-    Private Sub OnPageIndex3Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionD.CheckedChanged
+    Private Sub OnPageIndex3Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton更新日時.CheckedChanged
 
-        If RadioOptionD.Checked = False Then Exit Sub
+        If RadioButton更新日時.Checked = False Then Exit Sub
 
         Dim i2 As Integer
         Dim i, j As Integer
@@ -379,7 +379,7 @@ Partial Public Class MainForm
             AppState.ErrorCount = AppState.HitCount * AppState.ItemsPerPage
             i = AppState.ErrorCount
             AppState.SelectedIndex = 3
-            OptionCheckBox08.Checked = True
+            CheckBox時間と回数表示.Checked = True
             AnimateHorizontalScroll(i2, i)
         Else
             'ランキングソート中
@@ -405,9 +405,9 @@ Partial Public Class MainForm
         AppState.LastError = 3
 
     End Sub
-    Private Sub OnPageIndex5Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionC.CheckedChanged
+    Private Sub OnPageIndex5Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton階層.CheckedChanged
 
-        If RadioOptionC.Checked = False Then Exit Sub
+        If RadioButton階層.Checked = False Then Exit Sub
 
         Dim i2 As Integer
         Dim i, j As Integer
@@ -450,9 +450,9 @@ Partial Public Class MainForm
         AppState.LastError = 5
     End Sub
 
-    Private Sub OnPageIndex6Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionB.CheckedChanged
+    Private Sub OnPageIndex6Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton重複数.CheckedChanged
 
-        If RadioOptionB.Checked = False Then Exit Sub
+        If RadioButton重複数.Checked = False Then Exit Sub
 
         '全表示
         Dim i2 As Integer
@@ -498,10 +498,10 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub OnPageIndex9Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioOptionA.CheckedChanged
+    Private Sub OnPageIndex9Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonファイルサイズ.CheckedChanged
 
 
-        If RadioOptionA.Checked = False Then Exit Sub
+        If RadioButtonファイルサイズ.Checked = False Then Exit Sub
         Dim i2 As Integer
         Dim i, j As Integer
 
@@ -549,7 +549,7 @@ Partial Public Class MainForm
 
     '____ランキングソフトスクロールハンドル
     Public Sub AnimateHorizontalScroll(ByVal i2 As Integer, ByVal i As Integer)
-        ' Moves ErrorCount from i2 to i in easing steps, repainting PictureBoxCanvas after each.
+        ' Moves ErrorCount from i2 to i in easing steps, repainting PictureBoxFile after each.
         ' ErrorCount ends equal to i on every path.
         If i2 = i Then  '動かす必要は無い
         Else
@@ -569,8 +569,8 @@ Partial Public Class MainForm
             If AppState.IsEnabled = True Then GoTo SCROLL2
             ' The Refresh is needed because the loop below blocks the message pump, so the colour
             ' change would not paint before the animation ends.
-            OptionCheckBox10.BackColor = Color.Yellow
-            OptionCheckBox10.Refresh()
+            CheckBoxスクロール.BackColor = Color.Yellow
+            CheckBoxスクロール.Refresh()
 
             Dim vidx As Integer = 1
             ' The loop stops when speed comes out 0, which happens once the remaining distance i3
@@ -610,7 +610,7 @@ Partial Public Class MainForm
                 ' Refresh paints synchronously, which is what makes each step visible. This loop
                 ' holds the UI thread with no delay, so paint time sets the pace and no other
                 ' input is handled until it ends.
-                PictureBoxCanvas.Refresh()
+                PictureBoxFile.Refresh()
                 If speed = 0 Then Exit While
                 If Math.Sign(speed) <> Math.Sign(speedp) Then Exit While
                 vidx = vidx + 0
@@ -623,12 +623,12 @@ Partial Public Class MainForm
 SCROLL2:
         AppState.Verbose = False 'スクロールフラグオフ
         AppState.ErrorCount = i
-        PictureBoxCanvas.Refresh()
-        OptionCheckBox10.BackColor = Control.DefaultBackColor
-        OptionCheckBox10.Refresh()
+        PictureBoxFile.Refresh()
+        CheckBoxスクロール.BackColor = Control.DefaultBackColor
+        CheckBoxスクロール.Refresh()
     End Sub
     Public Sub AnimateVerticalScroll(ByVal i2 As Integer, ByVal i As Integer)
-        ' Same easing as AnimateHorizontalScroll, applied to Width and PictureBoxPreview, with
+        ' Same easing as AnimateHorizontalScroll, applied to Width and PictureBoxLink, with
         ' IsSaved as the in-progress flag. Keep the two in step when changing either.
         If i2 = i Then  '動かす必要は無い
         Else 'スクロールが必要
@@ -641,8 +641,8 @@ SCROLL2:
 
             AppState.IsSaved = True '長步行スクロール中
             If AppState.IsEnabled = True Then GoTo SCROLL2
-            OptionCheckBox10.BackColor = Color.Yellow
-            OptionCheckBox10.Refresh()
+            CheckBoxスクロール.BackColor = Color.Yellow
+            CheckBoxスクロール.Refresh()
 
             Dim vidx As Integer = 1
             While True
@@ -670,7 +670,7 @@ SCROLL2:
                 End If
 
 
-                PictureBoxPreview.Refresh()
+                PictureBoxLink.Refresh()
                 If speed = 0 Then Exit While
                 If Math.Sign(speed) <> Math.Sign(speedp) Then Exit While
                 vidx = vidx + 0
@@ -680,22 +680,22 @@ SCROLL2:
 SCROLL2:
         AppState.IsSaved = False 'スクロールフラグオフ
         AppState.Width = i
-        PictureBoxPreview.Refresh()
-        OptionCheckBox10.BackColor = Control.DefaultBackColor
-        OptionCheckBox10.Refresh()
+        PictureBoxLink.Refresh()
+        CheckBoxスクロール.BackColor = Control.DefaultBackColor
+        CheckBoxスクロール.Refresh()
     End Sub
     Private Sub ApplyScrollSpeed(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimerRefresh.Tick
         ' Each tick moves every list by its speed in pixels, within the range the thumb drags use,
         ' and every fourth tick takes one off each speed. A list that reaches an end stops there.
         Static tickCount As Integer = 0
         tickCount = tickCount + 1
-        CoastList(AppState.Width, AppState.Height, AppState.LinkItems, AppState.MaxVisibleRows, PictureBoxPreview, tickCount) 'リンク一覧
-        CoastList(AppState.ErrorCount, AppState.WarningCount, AppState.Folders, AppState.ItemsPerPage, PictureBoxCanvas, tickCount) 'リンク先一覧
-        CoastList(AppState.Total, AppState.Offset, AppState.FolderCache, AppState.ItemsPerPage, ImageBox02, tickCount) 'アイコン一覧
+        CoastList(AppState.Width, AppState.Height, AppState.LinkItems, AppState.MaxVisibleRows, PictureBoxLink, tickCount) 'リンク一覧
+        CoastList(AppState.ErrorCount, AppState.WarningCount, AppState.Folders, AppState.ItemsPerPage, PictureBoxFile, tickCount) 'リンク先一覧
+        CoastList(AppState.Total, AppState.Offset, AppState.FolderCache, AppState.ItemsPerPage, PictureBoxIcon, tickCount) 'アイコン一覧
         ' The strips' handlers put a panel at its start and set state 1 (slide in) or 3 (slide out).
-        SlidePanel(AppState.MaxDepth, PanelMain, True, LabelInfo.Left - PanelMain.Width, LabelInfo.Left + LabelInfo.Width)
-        SlidePanel(AppState.RetryCount, PanelDetails, True, InfoLabel.Left - PanelDetails.Width, InfoLabel.Left + InfoLabel.Width)
-        SlidePanel(AppState.Timeout, ContentPanel02, False, LabelHeader.Top + LabelHeader.Height, LabelHeader.Top - ContentPanel02.Height)
+        SlidePanel(AppState.MaxDepth, PanelFile, True, Label動き.Left - PanelFile.Width, Label動き.Left + Label動き.Width)
+        SlidePanel(AppState.RetryCount, PanelLink, True, Label動きLink.Left - PanelLink.Width, Label動きLink.Left + Label動きLink.Width)
+        SlidePanel(AppState.Timeout, Panel検索, False, Label動き検索.Top + Label動き検索.Height, Label動き検索.Top - Panel検索.Height)
     End Sub
     ''' <summary>
     ''' Moves a sliding panel one step: in state 1 toward where it is shown, in state 3 toward where
@@ -728,17 +728,17 @@ SCROLL2:
         End If
         box.Refresh()
     End Sub
-    Private Sub OnHorizontalScrolled(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles ScrollBarZoom.Scroll
+    Private Sub OnHorizontalScrolled(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBarFileX.Scroll
         '___ランキングによる移動量設定再描画
-        AppState.Version = ScrollBarZoom.Value
-        PictureBoxCanvas.Refresh()
-        ImageBox02.Refresh()
+        AppState.Version = HScrollBarFileX.Value
+        PictureBoxFile.Refresh()
+        PictureBoxIcon.Refresh()
     End Sub
 
-    Private Sub OnVerticalScrolled(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles ScrollBarLevel.Scroll
+    Private Sub OnVerticalScrolled(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBarLinkX.Scroll
         'リンクによる移動量設定再描画
-        AppState.Generation = ScrollBarLevel.Value '移動位置設定
-        PictureBoxPreview.Refresh() '再描画
+        AppState.Generation = HScrollBarLinkX.Value '移動位置設定
+        PictureBoxLink.Refresh() '再描画
     End Sub
 
 
@@ -827,7 +827,7 @@ SCROLL2:
         ix = iix
         iy = iiy
     End Sub
-    Private Sub OnDockMouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LabelInfo.MouseMove
+    Private Sub OnDockMouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label動き.MouseMove
 
 
         '***********移動速度の一致した時だけ表示するよう設定されている場合***********
@@ -892,48 +892,48 @@ SCROLL2:
         ' panel to the label's left and moves to 3. States 1 and 3 are left alone, and each If
         ' changes the state away from the other's trigger, so only one runs per event.
         If AppState.MaxDepth = 0 Then
-            PanelMain.Left = LabelInfo.Left
-            PanelMain.Top = LabelInfo.Top
+            PanelFile.Left = Label動き.Left
+            PanelFile.Top = Label動き.Top
             AppState.MaxDepth = 1
         End If
         '横幅より大きければ左右入れ替え
         If AppState.MaxDepth = 2 Then
-            PanelMain.Left = LabelInfo.Left - PanelMain.Width
-            PanelMain.Top = LabelInfo.Top
+            PanelFile.Left = Label動き.Left - PanelFile.Width
+            PanelFile.Top = Label動き.Top
             AppState.MaxDepth = 3
         End If
 
     End Sub
 
-    Private Sub ApplyDockLayout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelInfo.Click
+    Private Sub ApplyDockLayout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label動き.Click
 
         ' A click docks without the gesture filter. Keep this placement identical to the end of
         ' OnDockMouseMove.
         If AppState.MaxDepth = 0 Then
-            PanelMain.Left = LabelInfo.Left
-            PanelMain.Top = LabelInfo.Top
+            PanelFile.Left = Label動き.Left
+            PanelFile.Top = Label動き.Top
             AppState.MaxDepth = 1
         End If
         '横幅より大きければ左右入れ替え
         If AppState.MaxDepth = 2 Then
-            PanelMain.Left = LabelInfo.Left - PanelMain.Width
-            PanelMain.Top = LabelInfo.Top
+            PanelFile.Left = Label動き.Left - PanelFile.Width
+            PanelFile.Top = Label動き.Top
             AppState.MaxDepth = 3
         End If
 
     End Sub
-    Private Sub OnDockEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelInfo.MouseEnter
+    Private Sub OnDockEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label動き.MouseEnter
 
 
         '連続した同じ座標記録型ならmouseenterで初期化廃止
         If AppState.KeepOnTop = True Then
             _keepOpen = True
-            OptionCheckBox12.BackColor = Color.Yellow
+            CheckBox出し入れ自動.BackColor = Color.Yellow
         End If
     End Sub
 
 
-    Private Sub OnSecondDockMouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles InfoLabel.MouseMove
+    Private Sub OnSecondDockMouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label動きLink.MouseMove
 
 
         '***********移動速度の一致した時だけ表示するよう設定されている場合***********
@@ -989,14 +989,14 @@ SCROLL2:
         End If
 
         If AppState.RetryCount = 0 Then
-            PanelDetails.Left = InfoLabel.Left
-            PanelDetails.Top = InfoLabel.Top
+            PanelLink.Left = Label動きLink.Left
+            PanelLink.Top = Label動きLink.Top
             AppState.RetryCount = 1
         End If
         '横幅より大きければ左右入れ替え
         If AppState.RetryCount = 2 Then
-            PanelDetails.Left = InfoLabel.Left - PanelDetails.Width
-            PanelDetails.Top = InfoLabel.Top
+            PanelLink.Left = Label動きLink.Left - PanelLink.Width
+            PanelLink.Top = Label動きLink.Top
             AppState.RetryCount = 3
         End If
 
@@ -1004,32 +1004,32 @@ SCROLL2:
     ''' <summary>
     ''' Same placement as the end of OnSecondDockMouseMove.
     ''' </summary>
-    Private Sub ApplySecondDockLayout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InfoLabel.Click
+    Private Sub ApplySecondDockLayout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label動きLink.Click
         '横幅より小さければ
         If AppState.RetryCount = 0 Then
-            PanelDetails.Left = InfoLabel.Left
-            PanelDetails.Top = InfoLabel.Top
+            PanelLink.Left = Label動きLink.Left
+            PanelLink.Top = Label動きLink.Top
             AppState.RetryCount = 1
         End If
         '横幅より大きければ左右入れ替え
         If AppState.RetryCount = 2 Then
-            PanelDetails.Left = InfoLabel.Left - PanelDetails.Width
-            PanelDetails.Top = InfoLabel.Top
+            PanelLink.Left = Label動きLink.Left - PanelLink.Width
+            PanelLink.Top = Label動きLink.Top
             AppState.RetryCount = 3
         End If
 
     End Sub
-    Private Sub OnSecondDockEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InfoLabel.MouseEnter
+    Private Sub OnSecondDockEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label動きLink.MouseEnter
 
 
         '連続した同じ座標記録型ならmouseenterで初期化廃止
         If AppState.KeepOnTop = True Then
             _autoRefresh = True
-            OptionCheckBox12.BackColor = Color.Yellow
+            CheckBox出し入れ自動.BackColor = Color.Yellow
         End If
     End Sub
 
-    Private Sub OnThirdDockMouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LabelHeader.MouseMove
+    Private Sub OnThirdDockMouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label動き検索.MouseMove
 
         '***********移動速度の一致した時だけ表示するよう設定されている場合***********
         'マウスダウンでない場合にだけ処理
@@ -1082,17 +1082,17 @@ SCROLL2:
 
         End If
 
-        ' State 0 puts ContentPanel02 directly above the label, and state 2 puts it directly
+        ' State 0 puts Panel検索 directly above the label, and state 2 puts it directly
         ' below.
         If AppState.Timeout = 0 Then
-            ContentPanel02.Left = LabelHeader.Left
-            ContentPanel02.Top = LabelHeader.Top - ContentPanel02.Height
+            Panel検索.Left = Label動き検索.Left
+            Panel検索.Top = Label動き検索.Top - Panel検索.Height
             AppState.Timeout = 1
         End If
         '横幅より大きければ左右入れ替え
         If AppState.Timeout = 2 Then
-            ContentPanel02.Left = LabelHeader.Left
-            ContentPanel02.Top = LabelHeader.Top + LabelHeader.Height
+            Panel検索.Left = Label動き検索.Left
+            Panel検索.Top = Label動き検索.Top + Label動き検索.Height
             AppState.Timeout = 3
         End If
 
@@ -1101,17 +1101,17 @@ SCROLL2:
     ''' <summary>
     ''' Same placement as the end of OnThirdDockMouseMove.
     ''' </summary>
-    Private Sub ApplyThirdDockLayout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelHeader.Click
+    Private Sub ApplyThirdDockLayout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label動き検索.Click
         '横幅より小さければ
         If AppState.Timeout = 0 Then
-            ContentPanel02.Left = LabelHeader.Left
-            ContentPanel02.Top = LabelHeader.Top - ContentPanel02.Height
+            Panel検索.Left = Label動き検索.Left
+            Panel検索.Top = Label動き検索.Top - Panel検索.Height
             AppState.Timeout = 1
         End If
         '横幅より大きければ左右入れ替え
         If AppState.Timeout = 2 Then
-            ContentPanel02.Left = LabelHeader.Left
-            ContentPanel02.Top = LabelHeader.Top + LabelHeader.Height
+            Panel検索.Left = Label動き検索.Left
+            Panel検索.Top = Label動き検索.Top + Label動き検索.Height
             AppState.Timeout = 3
         End If
     End Sub

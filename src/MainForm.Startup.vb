@@ -35,9 +35,9 @@ Partial Public Class MainForm
         '---------------------------------
         Call PrepareSettings()
 
-        TitleLabel16.BringToFront()
-        TitleLabel16.BringToFront()
-        ContentPanel04.BackColor = _
+        Label隠す.BringToFront()
+        Label隠す.BringToFront()
+        Panelボタン.BackColor = _
             System.Windows.Forms.Control.DefaultBackColor
 
         Call ComputeFontScale()
@@ -58,8 +58,8 @@ Partial Public Class MainForm
         Call DetectOsName()
 
         If AppState.Note = "XP" Then
-            MenuCut.Visible = False
-            MenuExit.Visible = False
+            ToolStripMenuItemファイルの詳細情報.Visible = False
+            ToolStripMenuItemFファイルの詳細情報.Visible = False
         End If
 
         Me.Icon = System.Drawing.Icon.ExtractAssociatedIcon(Application.ExecutablePath)
@@ -103,11 +103,11 @@ Partial Public Class MainForm
         Call SortFiles()
 
         If AppState.LoggingEnabled = False Then
-            ImageBox02.Hide()
+            PictureBoxIcon.Hide()
         End If
 
         If AppState.LoggingEnabled = False Then
-            SelectionComboBox02.Visible = False
+            ComboBoxアイコンorFile.Visible = False
         End If
 
         If AppState.LoggingEnabled Then
@@ -117,25 +117,25 @@ Partial Public Class MainForm
         Call SortLinks()
         '------------
 
-        TitleLabel02.Text = "全ショートカット数 " & AppState.LinkItems.Length
-        TitleLabel15.Text = "全リンク先数 " & AppState.Folders.Length
+        Label全ショートカット数.Text = "全ショートカット数 " & AppState.LinkItems.Length
+        Label全リンク先数.Text = "全リンク先数 " & AppState.Folders.Length
 
         TitleLabel17.Hide()
 
-        ImageBox02.BackColor = Color.White
+        PictureBoxIcon.BackColor = Color.White
         _filterChecked = True
-        MenuItem07.Checked = _filterChecked
-        OptionCheckBox12.Checked = True
+        VisualStudioのアイコンを無視するToolStripMenuItem.Checked = _filterChecked
+        CheckBox出し入れ自動.Checked = True
 
-        InfoLabel.Left += 1
-        LabelInfo.Left += 1
+        Label動きLink.Left += 1
+        Label動き.Left += 1
         TextBoxOutput.Visible = False
         TextBoxInput.Visible = False
 
-        PictureBoxCanvas.Visible = True
-        PictureBoxPreview.Visible = True
-        ScrollBarZoom.Visible = True
-        ScrollBarLevel.Visible = True
+        PictureBoxFile.Visible = True
+        PictureBoxLink.Visible = True
+        HScrollBarFileX.Visible = True
+        HScrollBarLinkX.Visible = True
         ContentPanel01.Visible = True
         AppState.StatusMessage = ""
 
@@ -146,7 +146,7 @@ Partial Public Class MainForm
 
         Application.DoEvents()
 
-        OptionCheckBox10.Checked = True
+        CheckBoxスクロール.Checked = True
         _isAnimated = False
 
         AppState.HitCount = 1
@@ -161,7 +161,7 @@ Partial Public Class MainForm
             Call EndApplication()
         End If
 
-        RadioOptionI.Checked = True
+        RadioButtonL短切フォルダ.Checked = True
 
         AppState.ItemCount = 0
         linkIndex = Int(((AppState.Width + Me._mouseDownY
@@ -186,12 +186,12 @@ Partial Public Class MainForm
 
         AppState.MissCount = GetItemValue(folderIndex)
 
-        RadioOptionG.Checked = True
+        RadioButtonファイル.Checked = True
 
         ' Runs even when the combo box is hidden, so it needs at least one item.
-        SelectionComboBox02.SelectedIndex = 0
+        ComboBoxアイコンorFile.SelectedIndex = 0
 
-        PictureBoxCanvas.Refresh()
+        PictureBoxFile.Refresh()
 
         Call UpdateShortcutCountLabel()
 
@@ -203,7 +203,7 @@ Partial Public Class MainForm
         Me.BringToFront()
         Me.BringToFront()
 
-        SelectionComboBox01.SelectedIndex = 0
+        ComboBox検索条件.SelectedIndex = 0
 
         ' RetryCount, MaxDepth and Timeout are 2 only while the three enter handlers run for the
         ' first time, and are reset to 0 right after, so those handlers can tell this initial call
@@ -223,9 +223,9 @@ Partial Public Class MainForm
         ' Only landscape screens are offered the automatic setup; AndAlso keeps the question from
         ' being asked on portrait screens.
         If screenBounds.Width >= screenBounds.Height AndAlso MsgBox("おまかせ設定にしますか", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-            OptionCheckBox08.Checked = True
-            OptionCheckBox02.Checked = True
-            OptionCheckBox11.Checked = True
+            CheckBox時間と回数表示.Checked = True
+            CheckBox短切表示.Checked = True
+            CheckBox1改行.Checked = True
             Dim previewRows, canvasRows As Integer
             ' Row positions are taken with the old row size before MaxVisibleRows changes, then
             ' multiplied by the new size. The view therefore stays on the same row: with 33-pixel
@@ -242,12 +242,12 @@ Partial Public Class MainForm
             AppState.Width = previewRows * AppState.MaxVisibleRows
             ' The minimum is 20/25 (80%) of the new maximum; RowHeight below uses the same ratio.
             AppState.MinVisibleRows = 20 * AppState.MaxVisibleRows / 25
-            PictureBoxPreview.Refresh()
+            PictureBoxLink.Refresh()
 
             AppState.ItemsPerPage = AppState.MaxVisibleRows
             AppState.ErrorCount = canvasRows * AppState.ItemsPerPage
             AppState.RowHeight = 20 * AppState.ItemsPerPage / 25
-            PictureBoxCanvas.Refresh()
+            PictureBoxFile.Refresh()
 
             Me.WindowState = FormWindowState.Maximized
         Else
@@ -263,9 +263,9 @@ Partial Public Class MainForm
             Me.Location = New Point(nLeft, nTop)
         End If
         ' The track bar shows the grid scale in steps of 5: 55 gives 11, 25 gives 5.
-        ValueTrackBar.Value = _gridScale / 5
+        TrackBar大きさ.Value = _gridScale / 5
 
-        OptionCheckBox12.BackColor = System.Windows.Forms.Control.DefaultBackColor
+        CheckBox出し入れ自動.BackColor = System.Windows.Forms.Control.DefaultBackColor
 
         TopMost = False
 
@@ -332,7 +332,7 @@ Partial Public Class MainForm
 
         If AppState.IsRunning Then
 
-            If PictureBoxPreview.Enabled = False Then
+            If PictureBoxLink.Enabled = False Then
 
             Else
                 AppState.Height = delta
@@ -343,13 +343,13 @@ Partial Public Class MainForm
         End If
         If AppState.ShowIcons Then
 
-            If PictureBoxCanvas.Enabled = False Then
+            If PictureBoxFile.Enabled = False Then
                 Exit Sub
             End If
             AppState.WarningCount = delta
 
         ElseIf AppState.IsCancelled Then
-            If ImageBox02.Enabled = False Then
+            If PictureBoxIcon.Enabled = False Then
                 Exit Sub
             End If
             AppState.Offset = delta
@@ -359,21 +359,21 @@ Partial Public Class MainForm
     Private Sub DrawPanelBorders(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
 
         Dim boxTop, boxLeft, boxWidth As Integer
-        boxLeft = PictureBoxPreview.Left
-        boxTop = PictureBoxPreview.Top
-        boxWidth = PictureBoxPreview.Width
+        boxLeft = PictureBoxLink.Left
+        boxTop = PictureBoxLink.Top
+        boxWidth = PictureBoxLink.Width
         Dim boxHeight As Integer '高さ
-        boxHeight = PictureBoxPreview.Height + ScrollBarLevel.Height
+        boxHeight = PictureBoxLink.Height + HScrollBarLinkX.Height
         ' The rectangle lies one pixel outside the picture box and the scroll bar below it,
         ' because DrawRectangle covers width + 1 pixels.
         e.Graphics.DrawRectangle(Pens.Gray, boxLeft - 1, boxTop - 1, boxWidth + 1, boxHeight + 1)
         '-------------
-        boxLeft = PictureBoxCanvas.Left
-        boxTop = PictureBoxCanvas.Top
-        boxTop = PictureBoxCanvas.Top
-        boxWidth = PictureBoxCanvas.Width
+        boxLeft = PictureBoxFile.Left
+        boxTop = PictureBoxFile.Top
+        boxTop = PictureBoxFile.Top
+        boxWidth = PictureBoxFile.Width
 
-        boxHeight = PictureBoxCanvas.Height + ScrollBarZoom.Height
+        boxHeight = PictureBoxFile.Height + HScrollBarFileX.Height
 
         e.Graphics.DrawRectangle(Pens.Gray, boxLeft - 1, boxTop - 1, boxWidth + 1, boxHeight + 1)
 
@@ -390,7 +390,7 @@ Partial Public Class MainForm
         Dim markFont As New Font(" ", 11 * ScaleFactor)
         Call DrawOutlinedTextOnBitmap("無", 2, 3, 5, markFont, Color.White, Color.Yellow, markImage)
         Call DrawOutlinedTextOnBitmap("無", 2, 3, 3, markFont, Color.Red, Color.Yellow, markImage)
-        ImageBox01.Image = markImage
+        PictureBoxTest.Image = markImage
         ' Clone gives DefaultIcon its own bitmap, and markImage is then pointed at a new bitmap so
         ' the image box keeps the first one.
         DefaultIcon = markImage.Clone

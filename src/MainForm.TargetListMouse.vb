@@ -235,7 +235,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub HandleMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxCanvas.MouseDown
+    Private Sub HandleMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxFile.MouseDown
 
         _mouseDownX = e.X '現在のマウス位置を記録
         _mouseDownY = e.Y
@@ -249,13 +249,13 @@ Partial Public Class MainForm
             AppState.Width = Int(AppState.Width / AppState.MaxVisibleRows) * AppState.MaxVisibleRows ' 押し込みをリセット
             AppState.Height = 0
 
-            PictureBoxPreview.Refresh()
+            PictureBoxLink.Refresh()
         End If
 
         If e.Button = Windows.Forms.MouseButtons.Left Then
 
             ' Presses in the rightmost _scrollBarWidth pixels drive the scroll thumb.
-            If e.X > PictureBoxCanvas.Width - _scrollBarWidth Then
+            If e.X > PictureBoxFile.Width - _scrollBarWidth Then
                 _isLinkMode = True
             End If
 
@@ -304,7 +304,7 @@ Partial Public Class MainForm
                 AppState.MissCount = Me.GetItemValue(R下った数)
                 Dim Name As String = AppState.Folders(R下った数).Name
 
-                PictureBoxCanvas.Refresh()
+                PictureBoxFile.Refresh()
                 RefreshPathStatus()
 
             End If
@@ -316,22 +316,22 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Runs when the pointer enters the canvas, not on form load.
     ''' </summary>
-    Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxCanvas.MouseEnter
+    Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxFile.MouseEnter
 
-        ContentPanel03.AutoScroll = False
-        ContentPanel03.Refresh()
+        Panel全体.AutoScroll = False
+        Panel全体.Refresh()
         AppState.ShowIcons = True
-        PictureBoxCanvas.Focus()
+        PictureBoxFile.Focus()
 
     End Sub
 
-    Private Sub HandleFormDeactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxCanvas.MouseLeave
+    Private Sub HandleFormDeactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxFile.MouseLeave
 
         AppState.ShowIcons = False
 
     End Sub
 
-    Private Sub HandleMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxCanvas.MouseMove
+    Private Sub HandleMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxFile.MouseMove
 
         Dim CNOW_X As Integer = e.X
         Dim CNOW_Y As Integer = e.Y
@@ -349,7 +349,7 @@ Partial Public Class MainForm
                         ' VB "/" divides as Double. y 150 on a 600-pixel canvas with 20 folders
                         ' and 30 per row gives 0.25 × 600 = 150, which is then floored to a row
                         ' boundary.
-                        Dim top As Integer = e.Y / PictureBoxCanvas.Height * AppState.Folders.Length * AppState.ItemsPerPage  '上から何番目に行くか
+                        Dim top As Integer = e.Y / PictureBoxFile.Height * AppState.Folders.Length * AppState.ItemsPerPage  '上から何番目に行くか
 
                         top = Int(top / AppState.ItemsPerPage) * AppState.ItemsPerPage
 
@@ -387,7 +387,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub HandleMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxCanvas.MouseUp
+    Private Sub HandleMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxFile.MouseUp
         _isBusy = False
 
         ' A release at the press point with the list still drifting snaps it instead of selecting.
@@ -410,7 +410,7 @@ Partial Public Class MainForm
                 ' becomes 120 and 140 becomes 150.
                 AppState.ErrorCount = Fix((AppState.ErrorCount + AppState.ItemsPerPage / 2) / AppState.ItemsPerPage) * AppState.ItemsPerPage
                 AppState.WarningCount = 0
-                PictureBoxCanvas.Refresh()
+                PictureBoxFile.Refresh()
 
                 _isSnapping = False
 
@@ -419,13 +419,13 @@ Partial Public Class MainForm
         End If
 
 
-        If e.X > PictureBoxCanvas.Width - _scrollBarWidth Then 'つまみエリアがクリック
+        If e.X > PictureBoxFile.Width - _scrollBarWidth Then 'つまみエリアがクリック
 
             If AppState.IsEnabled = True Then '何もしない
 
             Else
 
-                Dim top As Integer = e.Y / PictureBoxCanvas.Height * AppState.Folders.Length * AppState.ItemsPerPage  '上から何番目に行くか
+                Dim top As Integer = e.Y / PictureBoxFile.Height * AppState.Folders.Length * AppState.ItemsPerPage  '上から何番目に行くか
 
                 top = Int(top / AppState.ItemsPerPage) * AppState.ItemsPerPage
 
@@ -450,7 +450,7 @@ Partial Public Class MainForm
                 AppState.HitCount = R下った数
                 AppState.MissCount = Me.GetItemValue(R下った数)
                 Dim Name As String = AppState.Folders(R下った数).Name
-                PictureBoxCanvas.Refresh()
+                PictureBoxFile.Refresh()
 
             End If
             If AppState.WarningCount <> 0 Then '動いていた場合

@@ -3,7 +3,7 @@ Imports System.Threading
 Partial Public Class MainForm
     Inherits Form
 
-    Private Sub DrawList(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBoxCanvas.Paint
+    Private Sub DrawList(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBoxFile.Paint
         If _isAnimated Then
             Exit Sub
         End If
@@ -16,7 +16,7 @@ Partial Public Class MainForm
             Exit Sub
         End If
 
-        Dim count As Integer = Int(PictureBoxCanvas.Height / AppState.ItemsPerPage)
+        Dim count As Integer = Int(PictureBoxFile.Height / AppState.ItemsPerPage)
 
         Dim W As Integer
         Dim H As Integer
@@ -216,7 +216,7 @@ Partial Public Class MainForm
                     Dim l0 As SolidBrush
                     l0 = New SolidBrush(Color.FromArgb(255, 240, 240, 240))
 
-                    e.Graphics.FillRectangle(l0, 0, y, PictureBoxPreview.Width, AppState.MaxVisibleRows)
+                    e.Graphics.FillRectangle(l0, 0, y, PictureBoxLink.Width, AppState.MaxVisibleRows)
 
                 End If
 
@@ -246,7 +246,7 @@ Partial Public Class MainForm
                     If hgw = 1 Then
                         col = Color.Gray
                     End If
-                    e.Graphics.FillRectangle(New SolidBrush(col), x, y, PictureBoxCanvas.Width, AppState.ItemsPerPage + 2)
+                    e.Graphics.FillRectangle(New SolidBrush(col), x, y, PictureBoxFile.Width, AppState.ItemsPerPage + 2)
                     q7 = New SolidBrush(Color.White)
                 End If
 
@@ -466,15 +466,15 @@ SrinkFont10:
         ' Thumb top = rows scrolled / total rows * canvas height. The thumb covers three rows'
         ' worth. With 100 items, 20 rows scrolled and a 500 px canvas, it spans 100 to 115
         ' before the 2 px margins are added.
-        hdw = CInt(AppState.ErrorCount / lineH / AppState.Folders.Length * PictureBoxCanvas.Height)
-        hg = CInt(((AppState.ErrorCount / lineH) + 3) / AppState.Folders.Length * PictureBoxCanvas.Height)
+        hdw = CInt(AppState.ErrorCount / lineH / AppState.Folders.Length * PictureBoxFile.Height)
+        hg = CInt(((AppState.ErrorCount / lineH) + 3) / AppState.Folders.Length * PictureBoxFile.Height)
 
         Dim W2 As Integer
-        W2 = PictureBoxCanvas.Width - _scrollBarWidth
+        W2 = PictureBoxFile.Width - _scrollBarWidth
 
         Dim xxc As Color
         xxc = Color.FromArgb(50, 0, 0, 0)
-        e.Graphics.FillRectangle(New SolidBrush(xxc), W2, 0, _scrollBarWidth, PictureBoxCanvas.Height)
+        e.Graphics.FillRectangle(New SolidBrush(xxc), W2, 0, _scrollBarWidth, PictureBoxFile.Height)
 
         e.Graphics.FillRectangle(New SolidBrush(Colors), W2, hdw - 1 - 1, _scrollBarWidth, hg - hdw + 2 + 2)
 
@@ -486,7 +486,7 @@ SrinkFont10:
         End If
 
         xxc = Color.FromArgb(50, 0, 0, 0)
-        e.Graphics.DrawRectangle(New Pen(xxc), 0, 0, PictureBoxCanvas.Width - 1, PictureBoxCanvas.Height - 1)
+        e.Graphics.DrawRectangle(New Pen(xxc), 0, 0, PictureBoxFile.Width - 1, PictureBoxFile.Height - 1)
     End Sub
 
     Private Sub ApplyAlpha(ByRef image As Bitmap, ByVal alpha As Integer)
@@ -615,7 +615,7 @@ SrinkFont10:
 
     End Sub
 
-    Private Sub HandleScrollTick(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxPreview.Click
+    Private Sub HandleScrollTick(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxLink.Click
         If AppState.Height = 0 Then
             Exit Sub
         End If
@@ -637,13 +637,13 @@ SrinkFont10:
             AppState.Top = GetSortValue(hi)
             Dim hlk As String
             hlk = AppState.LinkItems(AppState.Top).LinkPath
-            PictureBoxCanvas.Refresh()
+            PictureBoxFile.Refresh()
 
             RefreshPathStatus()
         End If
     End Sub
 
-    Private Sub HandleMouseDown2(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxPreview.MouseDown
+    Private Sub HandleMouseDown2(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxLink.MouseDown
 
         ' MouseUp compares these values with the release point. Only an exact match counts as
         ' a click.
@@ -664,9 +664,9 @@ SrinkFont10:
 
             AppState.WarningCount = 0
 
-            PictureBoxCanvas.Refresh()
+            PictureBoxFile.Refresh()
         End If
-        If e.X > PictureBoxPreview.Width - _scrollBarWidth Then
+        If e.X > PictureBoxLink.Width - _scrollBarWidth Then
             '終点
             _ignoreEvents = True
         End If
@@ -682,7 +682,7 @@ SrinkFont10:
                     If _hoverY - AppState.MaxVisibleRows < e.Y And e.Y < _hoverY + (AppState.MaxVisibleRows * 2) Then
                         If Not (_hoverY < e.Y And e.Y < _hoverY + (AppState.MaxVisibleRows * 1)) Then
                             _isClosing = True
-                            PictureBoxPreview.Refresh()
+                            PictureBoxLink.Refresh()
                             Exit Sub
                         End If
                     End If
@@ -719,7 +719,7 @@ SrinkFont10:
 
             ' For left presses, a wider strip of 26 px from the right edge also counts as the
             ' scroll track.
-            If e.X > PictureBoxPreview.Width - 8 - 8 - 10 Then
+            If e.X > PictureBoxLink.Width - 8 - 8 - 10 Then
 
                 _ignoreEvents = True
 
@@ -768,7 +768,7 @@ SrinkFont10:
                     AppState.TargetPath = AppState.LinkItems(AppState.Top).Target
                 End If
 
-                PictureBoxCanvas.Refresh()
+                PictureBoxFile.Refresh()
 
                 RefreshPathStatus()
             End If
@@ -776,27 +776,27 @@ SrinkFont10:
         End If
     End Sub
 
-    Private Sub HandleEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxPreview.MouseEnter
+    Private Sub HandleEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxLink.MouseEnter
 
         ' Turning AutoScroll off and focusing the preview sends wheel input to the preview. In
         ' Windows Forms, the wheel goes to the focused control.
-        ContentPanel03.AutoScroll = False
+        Panel全体.AutoScroll = False
 
-        ContentPanel03.Refresh()
+        Panel全体.Refresh()
 
         AppState.IsRunning = True
 
-        PictureBoxPreview.Focus()
+        PictureBoxLink.Focus()
 
     End Sub
 
-    Private Sub HandleLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxPreview.MouseLeave
+    Private Sub HandleLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxLink.MouseLeave
 
         AppState.IsRunning = False
 
     End Sub
 
-    Private Sub HandleMouseMove2(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxPreview.MouseMove
+    Private Sub HandleMouseMove2(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxLink.MouseMove
         '初期化
         Static _isMouseHandling As Boolean = False
 
@@ -819,7 +819,7 @@ SrinkFont10:
 
             If _hasChanges <> sa Then
                 _hasChanges = sa
-                PictureBoxPreview.Refresh()
+                PictureBoxLink.Refresh()
 
             End If
             Exit Sub
@@ -846,7 +846,7 @@ SrinkFont10:
                         ' whole list, snapped to a row. The upper limit leaves the last three
                         ' rows showing. With 100 items, 25 px rows and a 500 px control, y 250
                         ' gives 1250, which is row 50.
-                        sh = e.Y / PictureBoxPreview.Height * AppState.LinkItems.Length * AppState.MaxVisibleRows
+                        sh = e.Y / PictureBoxLink.Height * AppState.LinkItems.Length * AppState.MaxVisibleRows
 
                         sh = Int(sh / AppState.MaxVisibleRows) * AppState.MaxVisibleRows
                         If sh < 0 Then
@@ -904,7 +904,7 @@ SrinkFont10:
 
     End Sub
 
-    Private Sub HandleMouseUp2(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxPreview.MouseUp
+    Private Sub HandleMouseUp2(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxLink.MouseUp
 
         _isBusy = False
         ' A press in the handle band starts this path, which moves the selection instead of
@@ -938,7 +938,7 @@ SrinkFont10:
                 AppState.Width = Fix((AppState.Width + (AppState.MaxVisibleRows / 2)) / AppState.MaxVisibleRows) * AppState.MaxVisibleRows
                 AppState.Height = 0
 
-                PictureBoxPreview.Refresh()
+                PictureBoxLink.Refresh()
 
                 _isSnapping = False
 
@@ -946,14 +946,14 @@ SrinkFont10:
             End If
 
         End If
-        If e.X > PictureBoxPreview.Width - _scrollBarWidth Then
+        If e.X > PictureBoxLink.Width - _scrollBarWidth Then
 
             '拡張じゃなかったら
             If AppState.IsEnabled = False Then
 
                 Dim wcs As Integer
 
-                wcs = e.Y / PictureBoxPreview.Height * AppState.LinkItems.Length * AppState.MaxVisibleRows
+                wcs = e.Y / PictureBoxLink.Height * AppState.LinkItems.Length * AppState.MaxVisibleRows
 
                 wcs = Int(wcs / AppState.MaxVisibleRows) * AppState.MaxVisibleRows
                 If wcs < 0 Then
@@ -1015,7 +1015,7 @@ SrinkFont10:
                                         gf = Not gf
 
                                         AppState.LinkItems(AppState.Top).IsSelected = gf
-                                        OptionCheckBox03.Checked = True
+                                        CheckBox消したい.Checked = True
 
                                         UpdateShortcutCountLabel()
 
@@ -1027,7 +1027,7 @@ SrinkFont10:
                         End If
                     End If
 
-                    PictureBoxPreview.Refresh()
+                    PictureBoxLink.Refresh()
 
                 End If
                 If AppState.Height Then

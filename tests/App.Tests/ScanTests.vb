@@ -171,19 +171,19 @@ Public Class ScanTests
     ' their first year.
     <Test>
     Public Sub SearchTakesTheChosenShortcutsUpdateDateAndFindsIt()
-        Form.SelectionComboBox01.SelectedItem = "更新日時"
+        Form.ComboBox検索条件.SelectedItem = "更新日時"
         AppState.Top = LinkIndex("gamma.lnk")
-        Click(Form.ActionButton04)
-        Assert.AreEqual(2000, Form.NumberInput07.Value)
-        Assert.AreEqual(5, Form.NumberInput08.Value)
+        Click(Form.Button選択行からもらう)
+        Assert.AreEqual(2000, Form.NumericUpDownK更新年から.Value)
+        Assert.AreEqual(5, Form.NumericUpDownK更新月から.Value)
 
         AppState.Top = LinkIndex("beta.lnk")
-        Click(Form.ActionButton04)
-        Assert.AreEqual(2015, Form.NumberInput07.Value)
-        Assert.AreEqual(1, Form.NumberInput08.Value)
+        Click(Form.Button選択行からもらう)
+        Assert.AreEqual(2015, Form.NumericUpDownK更新年から.Value)
+        Assert.AreEqual(1, Form.NumericUpDownK更新月から.Value)
 
         AppState.Top = LinkIndex("alpha.lnk")
-        Click(Form.ActionButton03)
+        Click(Form.Button次を検索)
         Assert.AreEqual(LinkIndex("beta.lnk"), AppState.Top)
     End Sub
 
@@ -192,10 +192,10 @@ Public Class ScanTests
     <Test>
     Public Sub TargetMenuMarksAndUnmarksItsShortcutsInTheCount()
         AppState.MissCount = Link("alpha.lnk").FolderIndex
-        Form.MenuExport.PerformClick()
-        StringAssert.EndsWith("✓選択 2", Form.TitleLabel02.Text)
-        Form.MenuImport.PerformClick()
-        StringAssert.DoesNotContain("✓選択", Form.TitleLabel02.Text)
+        Form.ToolStripMenuItemF削除候補に追加.PerformClick()
+        StringAssert.EndsWith("✓選択 2", Form.Label全ショートカット数.Text)
+        Form.ToolStripMenuItemF削除候補から除外.PerformClick()
+        StringAssert.DoesNotContain("✓選択", Form.Label全ショートカット数.Text)
     End Sub
 
     ' Mode 9 of the target list orders by size: missing places (-1), the folder (0), then files.

@@ -26,19 +26,19 @@ Public Class ScrollTickTests
         Dim onTick = GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         AppState.MaxDepth = 0
 
-        onClick.Invoke(form.LabelInfo, {EventArgs.Empty})
+        onClick.Invoke(form.Label動き, {EventArgs.Empty})
         For i = 1 To 10
             onTick.Invoke(form.TimerRefresh, {EventArgs.Empty})
         Next
         Assert.AreEqual(2, AppState.MaxDepth)
-        Assert.AreEqual(form.LabelInfo.Left - form.PanelMain.Width, form.PanelMain.Left)
+        Assert.AreEqual(form.Label動き.Left - form.PanelFile.Width, form.PanelFile.Left)
 
-        onClick.Invoke(form.LabelInfo, {EventArgs.Empty})
+        onClick.Invoke(form.Label動き, {EventArgs.Empty})
         For i = 1 To 10
             onTick.Invoke(form.TimerRefresh, {EventArgs.Empty})
         Next
         Assert.AreEqual(0, AppState.MaxDepth)
-        Assert.AreEqual(form.LabelInfo.Left + form.LabelInfo.Width, form.PanelMain.Left)
+        Assert.AreEqual(form.Label動き.Left + form.Label動き.Width, form.PanelFile.Left)
     End Sub
 
 End Class
