@@ -33,7 +33,7 @@ Partial Public Class MainForm
         If sizeText = "-" Then pointSize = savedSize
         If styleText = "-" Then style = savedStyle
         'ここでフォントサイズ0チェック
-        If pointSize < 1 Then pointSize = CSng(9 * ScaleY * ScaleFactor)
+        If pointSize < 1 Then pointSize = 9 * ScaleY * ScaleFactor
         ' This second guard covers a scale product so small that even 9 scaled stays below 1.
         If pointSize < 1 Then pointSize = 9
         Dim newFont As New Font(fontName, pointSize, style)
@@ -365,11 +365,11 @@ Partial Public Class MainForm
         ' screen gives 54 rows and MinVisibleRows CInt(43.2) = 43.
         AppState.MaxVisibleRows = CInt(_gridScale * scr_size / 800)
         ButtonLine幅.Text = "- " & CStr(_gridScale) & " +"
-        AppState.Width = CInt(icon_s1 * AppState.MaxVisibleRows)
+        AppState.Width = icon_s1 * AppState.MaxVisibleRows
         AppState.MinVisibleRows = CInt(20 * AppState.MaxVisibleRows / 25)
         PictureBoxLink.Refresh()
         AppState.ItemsPerPage = AppState.MaxVisibleRows
-        AppState.ErrorCount = CInt(icon_s2 * AppState.ItemsPerPage)
+        AppState.ErrorCount = icon_s2 * AppState.ItemsPerPage
         AppState.RowHeight = CInt(20 * AppState.ItemsPerPage / 25)
         PictureBoxFile.Refresh()
     End Sub
@@ -397,15 +397,15 @@ Partial Public Class MainForm
         Dim scr_size As Integer = My.Computer.Screen.Bounds.Height
         AppState.MaxVisibleRows = CInt(_gridScale * scr_size / 800)
         ButtonLine幅.Text = "- " & CStr(_gridScale) & " +"
-        AppState.Width = CInt(icon_s1 * AppState.MaxVisibleRows)
+        AppState.Width = icon_s1 * AppState.MaxVisibleRows
         AppState.MinVisibleRows = CInt(20 * AppState.MaxVisibleRows / 25)
         PictureBoxLink.Refresh()
         AppState.ItemsPerPage = AppState.MaxVisibleRows
-        AppState.ErrorCount = CInt(icon_s2 * AppState.ItemsPerPage)
+        AppState.ErrorCount = icon_s2 * AppState.ItemsPerPage
         AppState.RowHeight = CInt(20 * AppState.ItemsPerPage / 25)
         PictureBoxFile.Refresh()
         AppState.ItemsPerPage = AppState.MaxVisibleRows
-        AppState.Total = CInt(icon_s3 * AppState.ItemsPerPage)
+        AppState.Total = icon_s3 * AppState.ItemsPerPage
         AppState.RowHeight = CInt(20 * AppState.ItemsPerPage / 25)
         PictureBoxIcon.Refresh()
     End Sub

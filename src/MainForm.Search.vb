@@ -284,7 +284,7 @@ Partial Public Class MainForm
         d = bmpSrc.LockBits(rect, System.Drawing.Imaging.ImageLockMode.ReadWrite, bmpSrc.PixelFormat)
         Dim Adr0 As IntPtr = d.Scan0
         ' Assumes 4 bytes per pixel and no row padding, which only holds for 32bpp formats.
-        Dim ImageSize As Integer = CInt(bmpSrc.Width * bmpSrc.Height * 4)
+        Dim ImageSize As Integer = bmpSrc.Width * bmpSrc.Height * 4
 
         Dim dAry(ImageSize - 1) As Byte
 
@@ -297,7 +297,7 @@ Partial Public Class MainForm
 
         dDest = bmpDest.LockBits(rectDest, System.Drawing.Imaging.ImageLockMode.ReadWrite, bmpDest.PixelFormat)
         Dim Adr1 As IntPtr = dDest.Scan0
-        Dim ImageSize1 As Integer = CInt(bmpDest.Width * bmpDest.Height * 4)
+        Dim ImageSize1 As Integer = bmpDest.Width * bmpDest.Height * 4
         Dim dAry1(ImageSize1 - 1) As Byte
 
         'bmpDest の実データをコピー
@@ -354,7 +354,7 @@ Partial Public Class MainForm
 
         d = ConvertTargetBitmap.LockBits(rect, System.Drawing.Imaging.ImageLockMode.ReadWrite, ConvertTargetBitmap.PixelFormat)
         Dim Adr0 As IntPtr = d.Scan0
-        Dim ImageSize As Integer = CInt(ConvertTargetBitmap.Width * ConvertTargetBitmap.Height * 4)
+        Dim ImageSize As Integer = ConvertTargetBitmap.Width * ConvertTargetBitmap.Height * 4
 
         Dim dAry(ImageSize - 1) As Byte
 
@@ -366,7 +366,7 @@ Partial Public Class MainForm
 
         dDest = MeadBMP.LockBits(rectDest, System.Drawing.Imaging.ImageLockMode.ReadWrite, MeadBMP.PixelFormat)
         Dim AdrD As IntPtr = dDest.Scan0
-        Dim ImageSizeD As Integer = CInt(MeadBMP.Width * MeadBMP.Height * 4)
+        Dim ImageSizeD As Integer = MeadBMP.Width * MeadBMP.Height * 4
         Dim dAryD(ImageSizeD - 1) As Byte
 
         System.Runtime.InteropServices.Marshal.Copy(AdrD, dAryD, 0, ImageSizeD)
@@ -381,7 +381,7 @@ Partial Public Class MainForm
 
         Wid = ConvertTargetBitmap.Width
         HEi = ConvertTargetBitmap.Height
-        Dim LinePitch As Integer = CInt(Wid * 4)
+        Dim LinePitch As Integer = Wid * 4
 
         For idx = 0 To Wid - 1
             For IDY = 0 To HEi - 1

@@ -295,8 +295,7 @@ Partial Public Class MainForm
 
         ' Pages has the same length and order as RecentPaths, so an index in one matches the
         ' other.
-        ReDim AppState.Pages(AppState.RecentPaths.Length - 1
-        )
+        ReDim AppState.Pages(AppState.RecentPaths.Length - 1)
 
         ' These are the first three characters of the startup path, such as "D:\", in the same
         ' form as the roots from GetLogicalDrives.

@@ -505,7 +505,7 @@ SrinkFont10:
         cm = New System.Drawing.Imaging.ColorMatrix
 
         Dim g As Graphics
-        g = Graphics.FromImage(CType(a4, Bitmap))
+        g = Graphics.FromImage(a4)
 
         Dim ia As System.Drawing.Imaging.ImageAttributes
         ia = New System.Drawing.Imaging.ImageAttributes

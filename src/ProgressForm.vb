@@ -70,9 +70,9 @@ Partial Public Class ProgressForm
 
         ' Centres the window in the primary screen's working area.
         i = wa.WorkingArea.Left + (wa.WorkingArea.Width - Me.Width) / 2
-        w_Left = CInt(i)
+        w_Left = i
         i = wa.WorkingArea.Top + (wa.WorkingArea.Height - Me.Height) / 2
-        w_Top = CInt(i)
+        w_Top = i
         Me.Left = w_Left
         Me.Top = w_Top
 
