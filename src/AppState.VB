@@ -4,9 +4,9 @@ Option Explicit On
 Module AppState
 
 
-    Public LastError As Integer
-    Public ItemCount As Integer
-    Public SelectedIndex As Integer
+    Public IconSortMode As Integer
+    Public LinkSortMode As Integer
+    Public TargetSortMode As Integer
 
 
     Public Enum ViewMode
@@ -112,119 +112,119 @@ Module AppState
         Dim IsVisited As Boolean
     End Structure
 
-    Public IsInitialized As Boolean = False
-    Public Navigator As New ProgressForm
-    Public Linker As New LinkForm
-    Public LoggingEnabled As Boolean = False
-    Public RecentPaths(0) As String
+    Public IconSurveyTestMode As Boolean = False
+    Public ProgressWindow As New ProgressForm
+    Public RecycleBin As New LinkForm
+    Public IconSurveyEnabled As Boolean = False
+    Public DrivePaths(0) As String
     Public Pages(0) As PageEntry
     Public Cursor As Integer = 0
 
-    Public Folders(0) As FolderItem
-    Public Bounds(0) As WindowBounds
-    Public Version As Integer = 1
+    Public TargetItems(0) As FolderItem
+    Public TargetSortOrders(0) As WindowBounds
+    Public TargetAndIconTextScroll As Integer = 1
 
-    Public SavedBounds(0) As WindowBounds
-    Public Generation As Integer = 1
+    Public LinkSortOrders(0) As WindowBounds
+    Public LinkTextScroll As Integer = 1
     Public Flags As Integer = 0
 
-    Public FolderCache(0) As FolderItem
-    Public BoundsCache(0) As WindowBounds
+    Public IconItems(0) As FolderItem
+    Public IconSortOrders(0) As WindowBounds
     Public Epoch As Integer = 1
 
-    Public IsDirty As Boolean = False
-    Public HitCount As Integer = 0
-    Public MissCount As Integer = 0
-    Public ErrorCount As Integer = 0
-    Public WarningCount As Integer = 0
+    Public IconListShown As Boolean = False
+    Public TargetSelectedRow As Integer = 0
+    Public TargetSelectedIndex As Integer = 0
+    Public TargetScrollOffset As Integer = 0
+    Public TargetScrollSpeed As Integer = 0
 
-    Public ItemsPerPage As Integer = 25
-    Public RowHeight As Integer = 15
-    Public ShowIcons As Boolean = False
+    Public TargetAndIconRowHeight As Integer = 25
+    Public TargetAndIconFontSize As Integer = 15
+    Public PointerOverTargetList As Boolean = False
     Public ShowPaths As Boolean = False
-    Public Verbose As Boolean = False
-    Public Left As Integer = 0
-    Public Top As Integer = 0
-    Public Width As Integer = 0
-    Public Height As Integer = 0
-    Public MaxVisibleRows As Integer = 25
-    Public MinVisibleRows As Integer = 15
+    Public TargetScrollAnimating As Boolean = False
+    Public LinkSelectedRow As Integer = 0
+    Public LinkSelectedIndex As Integer = 0
+    Public LinkScrollOffset As Integer = 0
+    Public LinkScrollSpeed As Integer = 0
+    Public LinkRowHeight As Integer = 25
+    Public LinkFontSize As Integer = 15
 
-    Public IsRunning As Boolean = False
+    Public PointerOverLinkList As Boolean = False
     Public IsLoaded As Boolean = False
-    Public IsSaved As Boolean = False
+    Public LinkScrollAnimating As Boolean = False
 
 
     Public FileDetailsPath As String
 
     Public ProgramName As String
-    Public ConfigPath As String
-    Public CurrentFolder As String
-    Public CurrentLink As String
-    Public SearchText As String
+    Public ContextIconFolder As String
+    Public ContextLinkPath As String
+    Public ContextTargetPath As String
+    Public ContextIconPath As String
 
-    Public MaxDepth As Integer
-    Public RetryCount As Integer
-    Public Timeout As Integer
-    Public IsConnected As Boolean = False
+    Public FilePanelSlideState As Integer
+    Public LinkPanelSlideState As Integer
+    Public SearchPanelSlideState As Integer
+    Public IsReloadingLists As Boolean = False
     Public IsBusy As Boolean
 
-    Public PageSize As Integer
-    Public Offset As Integer
-    Public Total As Integer
-    Public ShowHidden As Boolean
-    Public DisplayMode As Integer
-    Public IsCancelled As Boolean = False
+    Public IconSelectedIndex As Integer
+    Public IconScrollSpeed As Integer
+    Public IconScrollOffset As Integer
+    Public IconScrollAnimating As Boolean
+    Public IconSelectedRow As Integer
+    Public PointerOverIconList As Boolean = False
 
     Public FileDetailsExeName As String = "ファイル詳細情報表示.exe"
     Public HelpFileName As String = "リンク一覧表示ヘルプ.chm"
     Public ShellLibraryName As String = "Interop.Shell32.DLL"
-    Public ShortcutFolderName As String = "短切フォルダ"
+    Public ShortcutStoragePath As String = "短切フォルダ"
 
     Public SourcePath As String
     Public TargetPath As String
 
-    Public Zoom As Integer = 1
-    Public ListWidth As Integer = 640
-    Public SortColumn As Integer = 0
+    Public RowNumberBase As Integer = 1
+    Public MaxScrollSpeed As Integer = 640
+    Public SearchField As Integer = 0
 
 
-    Public DisplayName As String
-    Public Description As String
-    Public IconKey As String
-    Public Tooltip As String
+    Public SearchFileName As String
+    Public SearchExtension As String
+    Public SearchCreatedFrom As String
+    Public SearchCreatedTo As String
 
-    Public AppTitle As String = "リンク追跡"
-    Public Separator As String
-    Public SelectedPath As String = ""
-    Public LastPath As String = ""
+    Public ProgressCaption As String = "リンク追跡"
+    Public SearchModifiedFrom As String
+    Public ProgressMessage As String = ""
+    Public ProgressDetail As String = ""
     Public SearchQuery As String = ""
-    Public StatusMessage As String = ""
-    Public ErrorMessage As String = ""
-    Public IsEnabled As Boolean = False
-    Public AutoRefresh As Boolean = False
-    Public ConfirmDelete As Boolean = False
+    Public ProgressCountText As String = ""
+    Public ProgressFolderCounter As String = ""
+    Public InstantScroll As Boolean = False
+    Public ArgumentsFirst As Boolean = False
+    Public ShowTimesAndCounts As Boolean = False
     Public ResolveLinks As Boolean = False
-    Public OpenInNewWindow As Boolean = False
-    Public KeepOnTop As Boolean = False
-    Public Prefix As String
-    Public Column As Integer
-    Public Row As Integer
-    Public Title As String
-    Public Footer As String
-    Public ExcludedFolders(0) As String
+    Public EditHintShown As Boolean = False
+    Public AutoSlidePanels As Boolean = False
+    Public SearchModifiedTo As String
+    Public SearchUseCount As Integer
+    Public SearchDepth As Integer
+    Public SearchShortcutName As String
+    Public SearchArguments As String
+    Public TargetPaths(0) As String
     Public LinkItems() As LinkItem
 
     Public IncludedFolders(0) As String
-    Public Note As String
-    Public IsSorted As Boolean = False
-    Public Filter As String
-    Public SortKey As String
-    Public IsHidden As Boolean = False
-    Public Category As String
-    Public Owner As String
-    Public Revision As Integer
-    Public Status As String
-    Public IsReadOnly As Boolean = False
+    Public WindowsVersionName As String
+    Public ShowShortcutNames As Boolean = False
+    Public ShortcutArguments As String
+    Public ShortcutIconLocation As String
+    Public IsRewritingShortcut As Boolean = False
+    Public ShortcutDescription As String
+    Public ShortcutHotkey As String
+    Public ShortcutWindowStyle As Integer
+    Public ShortcutWorkingDirectory As String
+    Public InfoScrollShown As Boolean = False
   
 End Module

@@ -47,7 +47,7 @@ Public Class FolderSelectionForm
     '----------------------------------------------------------------------------
     Private Sub Form1_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         '-----調査モードなら---------------
-        If AppState.IsInitialized = True Then
+        If AppState.IconSurveyTestMode = True Then
             Me.IconScanCheckBox.Text = Me.IconScanCheckBox.Text & "テストMode.後で" & "消す"
         End If
         '---------------------------------------------------------------------------
@@ -101,12 +101,12 @@ Public Class FolderSelectionForm
 
         ' From this point on, timer ticks may tally checks.
         Initial_作成中 = False
-        If AppState.Note = "XP" Then
+        If AppState.WindowsVersionName = "XP" Then
             ' This runs after Form_リサイズ, so on XP the unscaled 9pt font replaces the scaled one.
             Me.FolderList.Font = New System.Drawing.Font(System.Windows.Forms.Control.DefaultFont.Name, 9)
         End If
         '起動時にスクリーンを作る資料。。もっと上のルーチンでやっても良さそう。。
-        If AppState.IsInitialized = True Then
+        If AppState.IconSurveyTestMode = True Then
             ' Show and DoEvents paint the form before the modal message box blocks.
             Me.Show()
             System.Windows.Forms.Application.DoEvents()
@@ -124,8 +124,8 @@ Public Class FolderSelectionForm
     Private Sub Buttonフォルダ決定して続行_Click(sender As Object, e As System.EventArgs) Handles ConfirmButton.Click
         Dim Wチェックしたデスクトップの数 As Integer
         Dim W_Or条件 As Boolean = False
-        AppState.Navigator._startTime = Now
-        AppState.Navigator.TickTimer.Enabled = True
+        AppState.ProgressWindow._startTime = Now
+        AppState.ProgressWindow.TickTimer.Enabled = True
         ' Starts at -1 so that the first checked item lands at index 0.
         Wチェックしたデスクトップの数 = -1 '-----カウンタースターと
         Dim Wあらかじめ取得している値() As String
@@ -165,10 +165,10 @@ Public Class FolderSelectionForm
             End If
         Next Windex
 
-        ' Outside investigation mode, the icon checkbox handler has already set LoggingEnabled.
-        If AppState.IsInitialized Then
+        ' Outside investigation mode, the icon checkbox handler has already set IconSurveyEnabled.
+        If AppState.IconSurveyTestMode Then
             If Me.IconScanCheckBox.Checked = True Then
-                AppState.LoggingEnabled = True
+                AppState.IconSurveyEnabled = True
             End If
         End If
 
@@ -227,7 +227,7 @@ Public Class FolderSelectionForm
         Next Windex
         Me.ClearAllCheckBox.Checked = False
 
-        If AppState.IsInitialized = False Then
+        If AppState.IconSurveyTestMode = False Then
             Me.IconScanCheckBox.Checked = False
         End If
     End Sub
@@ -261,8 +261,8 @@ Public Class FolderSelectionForm
             End If
         End If
         '------調査モードならモード実行---------調査モードならCheckBoxアイコン調査
-        AppState.LoggingEnabled = Me.IconScanCheckBox.Checked
-        If AppState.LoggingEnabled = True And W必要チェックか = True Then
+        AppState.IconSurveyEnabled = Me.IconScanCheckBox.Checked
+        If AppState.IconSurveyEnabled = True And W必要チェックか = True Then
             Me.HintLabel.Text = "アカウント内の全アイコンを調査するので" & vbCrLf & "チェック項目を全選択にします" & vbCrLf & "アイコン調査はかなり時間がかかるのでおすすめしません"
             Me.HintLabel.ForeColor = Color.Red
         Else
@@ -324,7 +324,7 @@ Public Class FolderSelectionForm
 
         ' Outside investigation mode, a tick that finds the group only partly checked turns the
         ' icon scan off. That fires its handler, which resets the hint.
-        If AppState.IsInitialized = False Then
+        If AppState.IconSurveyTestMode = False Then
             If F0diim_調査エラーか = True Then
                 If 貸しaggregate = True Then
                     Me.IconScanCheckBox.Checked = False

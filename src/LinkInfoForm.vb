@@ -1,6 +1,6 @@
 ''' <summary>
-''' Dialog for one launcher item, AppState.LinkItems(AppState.Top), and its target entry in
-''' AppState.Folders.
+''' Dialog for one launcher item, AppState.LinkItems(AppState.LinkSelectedIndex), and its target entry in
+''' AppState.TargetItems.
 ''' </summary>
 Public Class LinkInfoForm
 
@@ -110,18 +110,18 @@ Public Class LinkInfoForm
         Me.Location = New Point(xx, yy)
 
         '新規ユーザーメニューは書き換え不能
-        If AppState.LinkItems(AppState.Top).IsSpecial = True Then
+        If AppState.LinkItems(AppState.LinkSelectedIndex).IsSpecial = True Then
             AllowShortcutEditCheckBox.Enabled = False
 
             '###は 何もできないようにしておく
-        ElseIf AppState.LinkItems(AppState.Top).TargetExtension = "###" Then
+        ElseIf AppState.LinkItems(AppState.LinkSelectedIndex).TargetExtension = "###" Then
             ' Items whose TargetExtension is "###" get neither editing nor the target folder button.
             AllowShortcutEditCheckBox.Enabled = False
             OpenLinkFolderButton.Enabled = False
         Else
             Dim sistemno As String = "C:\Users\Public"
 
-            Dim hikaku As String = AppState.LinkItems(AppState.Top).LinkPath
+            Dim hikaku As String = AppState.LinkItems(AppState.LinkSelectedIndex).LinkPath
             Dim nagasa As Integer = Len(sistemno)
             If nagasa <= Len(hikaku) Then
                 ' A shortcut path starting with "C:\Users\Public" blocks editing; the length check
@@ -132,14 +132,14 @@ Public Class LinkInfoForm
             End If
         End If
 
-        With AppState.LinkItems(AppState.Top)
+        With AppState.LinkItems(AppState.LinkSelectedIndex)
 
             'フォーム表示
             Me.Show()
 
             ' The flag is set True after this block, so the scroll animation plays only when it
             ' was False on entry.
-            If AppState.IsReadOnly = True Then
+            If AppState.InfoScrollShown = True Then
             Else
                 ' LimitLabel is the lowest control in the panel, so the loop below starts from the
                 ' bottom.
@@ -170,7 +170,7 @@ Public Class LinkInfoForm
 
         End With
 
-        AppState.IsReadOnly = True
+        AppState.InfoScrollShown = True
 
         AllowShortcutEditCheckBox.Checked = False
 
@@ -195,7 +195,7 @@ Public Class LinkInfoForm
         '短切フルパス
         Dim tangiriフルパス As String
 
-        tangiriフルパス = AppState.LinkItems(AppState.Top).LinkPath
+        tangiriフルパス = AppState.LinkItems(AppState.LinkSelectedIndex).LinkPath
         LinkPath = tangiriフルパス
         ShortFullPathTextBox.Text = tangiriフルパス
 
@@ -217,28 +217,28 @@ Public Class LinkInfoForm
 
         'オプション
         Dim オプション As String
-        オプション = AppState.LinkItems(AppState.Top).Arguments
+        オプション = AppState.LinkItems(AppState.LinkSelectedIndex).Arguments
         OptionsTextBox.Text = オプション
         LinkName = オプション
 
         '作成日時、更新日時、円数、重複数
 
-        Dim 作成日時 As String = AppState.LinkItems(AppState.Top).CreatedText
+        Dim 作成日時 As String = AppState.LinkItems(AppState.LinkSelectedIndex).CreatedText
         CreatedValueLabel.Text = 作成日時
-        Dim 更新日時 As String = AppState.LinkItems(AppState.Top).ModifiedText
+        Dim 更新日時 As String = AppState.LinkItems(AppState.LinkSelectedIndex).ModifiedText
         UpdatedValueLabel.Text = 更新日時
 
-        Dim 円 As String = "￥数 " & AppState.LinkItems(AppState.Top).Depth & "個"
+        Dim 円 As String = "￥数 " & AppState.LinkItems(AppState.LinkSelectedIndex).Depth & "個"
         PriceValueLabel.Text = 円
-        Dim tangiri番号 As Integer = AppState.LinkItems(AppState.Top).FolderIndex
-        Dim 重複数 As String = "使用 " & AppState.Folders(tangiri番号).UseCount & "回"
+        Dim tangiri番号 As Integer = AppState.LinkItems(AppState.LinkSelectedIndex).FolderIndex
+        Dim 重複数 As String = "使用 " & AppState.TargetItems(tangiri番号).UseCount & "回"
         UseCountLabel.Text = 重複数
 
         '短切アイコン
-        LinkPictureBox.Image = AppState.LinkItems(AppState.Top).Icon
+        LinkPictureBox.Image = AppState.LinkItems(AppState.LinkSelectedIndex).Icon
 
         '作業フォルダ
-        Dim 作業フォルダ As String = AppState.LinkItems(AppState.Top).WorkingDir
+        Dim 作業フォルダ As String = AppState.LinkItems(AppState.LinkSelectedIndex).WorkingDir
         WorkFolderTextBox.Text = 作業フォルダ
         WorkFolder = 作業フォルダ
 
@@ -253,7 +253,7 @@ Public Class LinkInfoForm
         End If
 
         ' ショートカットキー
-        Dim tangiri_receシ_キー As String = AppState.LinkItems(AppState.Top).Hotkey
+        Dim tangiri_receシ_キー As String = AppState.LinkItems(AppState.LinkSelectedIndex).Hotkey
 
         ' No stored key checks Alt and Ctrl. Their handlers run with no main key and clear the
         ' text box until TextBoxSet below. Modifier names are found case-insensitively, and the
@@ -286,12 +286,12 @@ Public Class LinkInfoForm
         ShortcutKeys = tangiri_receシ_キー
 
         'コメント
-        Dim tangiri_rece_コメント As String = AppState.LinkItems(AppState.Top).Comment
+        Dim tangiri_rece_コメント As String = AppState.LinkItems(AppState.LinkSelectedIndex).Comment
         CommentTextBox.Text = tangiri_rece_コメント
         Comment = tangiri_rece_コメント
 
         'ウインドウスタイル　1: 通常サイズ、3: 最大化、7: 最小化
-        Dim tangiriWinスタイル As Integer = AppState.LinkItems(AppState.Top).WindowStyle
+        Dim tangiriWinスタイル As Integer = AppState.LinkItems(AppState.LinkSelectedIndex).WindowStyle
         Dim tangiriWinウインドウ As String = ""
 
         Select Case tangiriWinスタイル
@@ -311,7 +311,7 @@ Public Class LinkInfoForm
         WindowStyleTextBox.Text = tangiriWinウインドウ
 
         'アイコン
-        Dim tangiriアイコン As String = AppState.LinkItems(AppState.Top).IconLocation
+        Dim tangiriアイコン As String = AppState.LinkItems(AppState.LinkSelectedIndex).IconLocation
         IconPath = tangiriアイコン
         ' Filling the box runs the icon TextChanged handler, which is the only place IconValid is
         ' set.
@@ -358,7 +358,7 @@ Public Class LinkInfoForm
         IconFileDialog.Filter = "アイコン|*.exe;*.ico;*.dll;"
         IconFileDialog.Title = "アイコン選択"
 
-        Dim tangiriリンク先フルパス As String = AppState.Folders(tangiri番号).Path
+        Dim tangiriリンク先フルパス As String = AppState.TargetItems(tangiri番号).Path
 
 
         Dim tangiriリンク先でフォルダ As String = System.IO.Path.GetDirectoryName(tangiriリンク先フルパス)
@@ -376,35 +376,35 @@ Public Class LinkInfoForm
         Dim tangiriリンク先ファイル_表示 As String = System.IO.Path.GetFileName(tangiriリンク先フルパス)
         FileNameTextBox.Text = tangiriリンク先ファイル_表示
 
-        FilePictureBox.Image = AppState.Folders(tangiri番号).Thumbnail      'アイコン貼り付け
+        FilePictureBox.Image = AppState.TargetItems(tangiri番号).Thumbnail      'アイコン貼り付け
 
         'フルパス
         FullPathTextBox.Text = tangiriリンク先フルパス
 
 
         '作成日時
-        FileCreatedValueLabel.Text = AppState.Folders(tangiri番号).CreatedText
+        FileCreatedValueLabel.Text = AppState.TargetItems(tangiri番号).CreatedText
 
         '更新日時
-        FileUpdatedValueLabel.Text = AppState.Folders(tangiri番号).ModifiedText
+        FileUpdatedValueLabel.Text = AppState.TargetItems(tangiri番号).ModifiedText
 
         '円数
-        Dim en As String = "￥数 " & AppState.Folders(tangiri番号).Depth & "個"
+        Dim en As String = "￥数 " & AppState.TargetItems(tangiri番号).Depth & "個"
         FilePriceLabel.Text = en
 
         'ファイルサイズ
         Dim filesize As String = ""
 
         ' "#,#" groups digits, e.g. 1234567 prints "1,234,567"; a zero size prints no digits.
-        filesize = AppState.Folders(tangiri番号).SizeText & "  ( " & Format(AppState.Folders(tangiri番号).Bytes, "#,#") & "バイト )"
-        If AppState.Folders(tangiri番号).IsFolder = True Then
+        filesize = AppState.TargetItems(tangiri番号).SizeText & "  ( " & Format(AppState.TargetItems(tangiri番号).Bytes, "#,#") & "バイト )"
+        If AppState.TargetItems(tangiri番号).IsFolder = True Then
             filesize = "－　( フォルダ )"        'フォルダの場合はファイルサイズ変動するため書かない
         End If
         FileSizeValueLabel.Text = filesize
 
 
         'リンク先拡張子
-        Dim kakutyousi As String = AppState.LinkItems(AppState.Top).TargetExtension
+        Dim kakutyousi As String = AppState.LinkItems(AppState.LinkSelectedIndex).TargetExtension
         ExtensionTextBox.Text = kakutyousi
 
         If kakutyousi <> "" Then
@@ -529,10 +529,10 @@ Public Class LinkInfoForm
     Private Sub AllowShortcutEditCheckBox_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles AllowShortcutEditCheckBox.CheckedChanged
         '---------------------------------------------------------------------
 
-        If AppState.OpenInNewWindow = False Then
-            ' OpenInNewWindow serves here as a shown-once flag for the message; the overwrite
+        If AppState.EditHintShown = False Then
+            ' EditHintShown serves here as a shown-once flag for the message; the overwrite
             ' handler sets it True again.
-            AppState.OpenInNewWindow = True
+            AppState.EditHintShown = True
             MsgBox("書き換えを許可しました" & Chr(13) & Chr(10) & "色枠付の部分を変更すると書き換えボタンがアクティブになります")
 
         End If
@@ -731,16 +731,16 @@ Public Class LinkInfoForm
         Dim path As String = ShortFullPathTextBox.Text
 
         '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
-        AppState.AppTitle = "短切書き換え"
-        AppState.SelectedPath = "短切書き換え中"
-        AppState.LastPath = path
-        AppState.StatusMessage = ""
+        AppState.ProgressCaption = "短切書き換え"
+        AppState.ProgressMessage = "短切書き換え中"
+        AppState.ProgressDetail = path
+        AppState.ProgressCountText = ""
 
-        Call AppState.Navigator.Show()
-        Call AppState.Navigator.CenterOnScreen()
+        Call AppState.ProgressWindow.Show()
+        Call AppState.ProgressWindow.CenterOnScreen()
 
         '短切替工程_表示内容書き換え
-        Call AppState.Navigator.UpdateElapsedTime()
+        Call AppState.ProgressWindow.UpdateElapsedTime()
 
         Dim at_ As String = Nothing
 
@@ -753,15 +753,15 @@ Public Class LinkInfoForm
 
         '変更内容を保存する
 
-        AppState.Filter = EditedName
+        AppState.ShortcutArguments = EditedName
 
         ' The edited values are staged on AppState. The item fields below are copied from these,
         ' not from the Edited fields directly.
-        AppState.Category = EditedComment
-        AppState.Owner = EditedShortcutKeys
+        AppState.ShortcutDescription = EditedComment
+        AppState.ShortcutHotkey = EditedShortcutKeys
 
-        AppState.Revision = EditedWindowStyle
-        AppState.Status = EditedWorkFolder
+        AppState.ShortcutWindowStyle = EditedWindowStyle
+        AppState.ShortcutWorkingDirectory = EditedWorkFolder
         '###########
         Try
             Call My.Forms.MainForm.WriteShortcut(path, EditedTargetPath, NameOption)
@@ -769,35 +769,35 @@ Public Class LinkInfoForm
         Catch ex As Exception
             ' Both windows are hidden around the message box so it is not covered, then shown
             ' again. The item and the use counts have not been changed yet at this point.
-            AppState.Navigator.Hide()
+            AppState.ProgressWindow.Hide()
             Me.Hide()
             MsgBox("書き換えに失敗しました")
             Me.Show()
-            AppState.Navigator.Show()
+            AppState.ProgressWindow.Show()
             Exit Sub
 
         End Try
 
-        AppState.IsHidden = True
+        AppState.IsRewritingShortcut = True
 
         Dim 番号 As Integer = -1
 
         '書き換え処理は　番号変わっても番号の抜け、詰めは自動更新
 
-        Dim tangiri番号 As Integer = AppState.LinkItems(AppState.Top).FolderIndex
+        Dim tangiri番号 As Integer = AppState.LinkItems(AppState.LinkSelectedIndex).FolderIndex
 
 
         '   番号解放はしていないが　　重複数 －１
-        AppState.Folders(tangiri番号).UseCount = AppState.Folders(tangiri番号).UseCount - 1
+        AppState.TargetItems(tangiri番号).UseCount = AppState.TargetItems(tangiri番号).UseCount - 1
 
         'リンク先を探して新しい番号セット
 
-        For tangiri As Integer = 0 To AppState.Folders.Length - 1
-            Dim アドレス As String = AppState.Folders(tangiri).Path         'link先フルパス
+        For tangiri As Integer = 0 To AppState.TargetItems.Length - 1
+            Dim アドレス As String = AppState.TargetItems(tangiri).Path         'link先フルパス
             ' Exact string match on the full path. The loop does not stop early, so if the path
             ' occurs more than once the last index is kept.
             If アドレス = EditedTargetPath Then
-                AppState.LinkItems(AppState.Top).FolderIndex = tangiri
+                AppState.LinkItems(AppState.LinkSelectedIndex).FolderIndex = tangiri
                 番号 = tangiri
             End If
         Next
@@ -806,72 +806,72 @@ Public Class LinkInfoForm
         If 番号 = -1 Then
 
             '       新しいリンク先をセット
-            番号 = AppState.ExcludedFolders.Length
-            ' A target not yet listed is appended. ExcludedFolders, Bounds and Folders are kept the
-            ' same length, so the new index is valid in all three once Folders is grown below.
-            ReDim Preserve AppState.ExcludedFolders(番号)
-            ReDim Preserve AppState.Bounds(番号)
-            AppState.ExcludedFolders(番号) = EditedTargetPath
+            番号 = AppState.TargetPaths.Length
+            ' A target not yet listed is appended. TargetPaths, TargetSortOrders and TargetItems are kept the
+            ' same length, so the new index is valid in all three once TargetItems is grown below.
+            ReDim Preserve AppState.TargetPaths(番号)
+            ReDim Preserve AppState.TargetSortOrders(番号)
+            AppState.TargetPaths(番号) = EditedTargetPath
 
             ' With 10 entries in each array the new index is 10, and both arrays end with 11
             ' elements.
-            ReDim Preserve AppState.Folders(AppState.ExcludedFolders.Length - 1)              'link先
+            ReDim Preserve AppState.TargetItems(AppState.TargetPaths.Length - 1)              'link先
 
             Call My.Forms.MainForm.LoadFileInfo(番号)
 
             '                   新しい番号を登録
-            AppState.LinkItems(AppState.Top).FolderIndex = 番号
+            AppState.LinkItems(AppState.LinkSelectedIndex).FolderIndex = 番号
         End If
 
         ' Net effect on the counts: the old target lost one use and the chosen one gains one. With
         ' an unchanged target, e.g. UseCount 3, it goes 3 to 2 and back to 3.
-        AppState.Folders(番号).UseCount = AppState.Folders(番号).UseCount + 1             'リンク先重複数+
+        AppState.TargetItems(番号).UseCount = AppState.TargetItems(番号).UseCount + 1             'リンク先重複数+
 
         'main 制御情報変更
 
-        Dim tangiri瞬断_番号 As Integer = AppState.LinkItems(AppState.Top).FolderIndex
+        Dim tangiri瞬断_番号 As Integer = AppState.LinkItems(AppState.LinkSelectedIndex).FolderIndex
 
 
         'windowsオプション、作業フォルダetc
 
-        Dim 短切オリジナル_オプション As String = AppState.LinkItems(AppState.Top).Arguments       'オプション
+        Dim 短切オリジナル_オプション As String = AppState.LinkItems(AppState.LinkSelectedIndex).Arguments       'オプション
 
         '------------------------------------
-        AppState.LinkItems(AppState.Top).Arguments = EditedName
+        AppState.LinkItems(AppState.LinkSelectedIndex).Arguments = EditedName
 
-        AppState.LinkItems(AppState.Top).Target = EditedTargetPath
-        AppState.LinkItems(AppState.Top).IconLocation = EditedIconPath
+        AppState.LinkItems(AppState.LinkSelectedIndex).Target = EditedTargetPath
+        AppState.LinkItems(AppState.LinkSelectedIndex).IconLocation = EditedIconPath
 
-        AppState.LinkItems(AppState.Top).Comment = AppState.Category         'コメント
-        AppState.LinkItems(AppState.Top).Hotkey = AppState.Owner   'キー
+        AppState.LinkItems(AppState.LinkSelectedIndex).Comment = AppState.ShortcutDescription         'コメント
+        AppState.LinkItems(AppState.LinkSelectedIndex).Hotkey = AppState.ShortcutHotkey   'キー
 
-        AppState.LinkItems(AppState.Top).WindowStyle = AppState.Revision   'windowスタイル
-        AppState.LinkItems(AppState.Top).WorkingDir = AppState.Status   '作業フォルダー
+        AppState.LinkItems(AppState.LinkSelectedIndex).WindowStyle = AppState.ShortcutWindowStyle   'windowスタイル
+        AppState.LinkItems(AppState.LinkSelectedIndex).WorkingDir = AppState.ShortcutWorkingDirectory   '作業フォルダー
 
         'フォルダかどうかチェック
         If System.IO.Directory.Exists(EditedTargetPath) = True Then
-            AppState.LinkItems(AppState.Top).IsTargetFolder = True
+            AppState.LinkItems(AppState.LinkSelectedIndex).IsTargetFolder = True
         Else
-            AppState.LinkItems(AppState.Top).IsTargetFolder = False
+            AppState.LinkItems(AppState.LinkSelectedIndex).IsTargetFolder = False
 
         End If
         'アイコン取得
-        If AppState.LinkItems(AppState.Top).LinkExists = True Then
+        If AppState.LinkItems(AppState.LinkSelectedIndex).LinkExists = True Then
             Dim tangiri_short As String = path
             Try
-                AppState.LinkItems(AppState.Top).Icon = My.Forms.MainForm.GetFileIcon(tangiri_short)
-                My.Forms.MainForm.ApplyOutlineEffect(AppState.LinkItems(AppState.Top).Icon)
+                AppState.LinkItems(AppState.LinkSelectedIndex).Icon = My.Forms.MainForm.GetFileIcon(tangiri_short)
+                My.Forms.MainForm.ApplyOutlineEffect(AppState.LinkItems(AppState.LinkSelectedIndex).Icon)
             Catch ex As Exception
                 '           アイコン
-                AppState.LinkItems(AppState.Top).Icon = New Bitmap(16, 16)
+                AppState.LinkItems(AppState.LinkSelectedIndex).Icon = New Bitmap(16, 16)
             End Try
         Else
             '       アイコン
-            AppState.LinkItems(AppState.Top).Icon = CType(My.Forms.MainForm.DefaultIcon.Clone(), Bitmap)
+            AppState.LinkItems(AppState.LinkSelectedIndex).Icon = CType(My.Forms.MainForm.DefaultIcon.Clone(), Bitmap)
 
         End If
 
-        Call My.Forms.MainForm.ProcessEntry(AppState.Top)
+        Call My.Forms.MainForm.ProcessEntry(AppState.LinkSelectedIndex)
 
         '    Ini書き込み
         '   --------------------------
@@ -879,39 +879,39 @@ Public Class LinkInfoForm
         ' Each Sleep holds the UI thread 1.5 s, 3 s in all, while this form is disabled.
         System.Threading.Thread.Sleep(1500)
 
-        AppState.AppTitle = "短切書き換え"
-        AppState.SelectedPath = "短切書き換え終了"
-        AppState.LastPath = ""
-        AppState.StatusMessage = ""
+        AppState.ProgressCaption = "短切書き換え"
+        AppState.ProgressMessage = "短切書き換え終了"
+        AppState.ProgressDetail = ""
+        AppState.ProgressCountText = ""
 
-        AppState.Navigator.Show()
+        AppState.ProgressWindow.Show()
 
         '短切替工程_表示内容書き換え
-        Call AppState.Navigator.UpdateElapsedTime()
+        Call AppState.ProgressWindow.UpdateElapsedTime()
 
         System.Threading.Thread.Sleep(1500)
 
-        AppState.Navigator.Show()
+        AppState.ProgressWindow.Show()
 
         ' The lists are sorted again only after the item and the counts are updated, so they hold
         ' the new values.
         My.Forms.MainForm.SortLinks()
         My.Forms.MainForm.SortFiles()
 
-        If AppState.LoggingEnabled = True Then
+        If AppState.IconSurveyEnabled = True Then
             My.Forms.MainForm.ApplyAllSortOrders()
         End If
 
-        AppState.Navigator.Hide()
+        AppState.ProgressWindow.Hide()
 
         Me.Enabled = True
 
         Me.Hide()
 
-        LinkPictureBox.Image = AppState.LinkItems(AppState.Top).Icon
-        FilePictureBox.Image = AppState.Folders(番号).Thumbnail      'アイコン貼り付け
+        LinkPictureBox.Image = AppState.LinkItems(AppState.LinkSelectedIndex).Icon
+        FilePictureBox.Image = AppState.TargetItems(番号).Thumbnail      'アイコン貼り付け
 
-        AppState.IsHidden = False
+        AppState.IsRewritingShortcut = False
 
         My.Forms.MainForm.PictureBoxLink.Refresh()
         My.Forms.MainForm.PictureBoxFile.Refresh()
@@ -921,16 +921,16 @@ Public Class LinkInfoForm
         Call LoadLinkInfo()
 
         AllowShortcutEditCheckBox.Checked = False
-        AppState.OpenInNewWindow = True
+        AppState.EditHintShown = True
 
         '----------------------------------------------------------------------------
 
         '   前のｼｮｰﾄｶｯﾄを一時取得
 
-        Dim 一時短切 As Integer = AppState.Top
+        Dim 一時短切 As Integer = AppState.LinkSelectedIndex
 
-        AppState.Top = 一時短切                            ' main短切制御
-        AppState.Left = AppState.Top                           'main カーソル表示制御
+        AppState.LinkSelectedIndex = 一時短切                            ' main短切制御
+        AppState.LinkSelectedRow = AppState.LinkSelectedIndex                           'main カーソル表示制御
 
         Dim 一時_バックで削除_結果 As Integer
 
@@ -946,15 +946,15 @@ Public Class LinkInfoForm
             End If
         Next
 
-        Dim 一時_Y軸 As Integer = AppState.Width
+        Dim 一時_Y軸 As Integer = AppState.LinkScrollOffset
 
-        AppState.Top = 一時短切                      ' main短切制御
-        AppState.Left = 一時_バックで削除_結果              'main カーソル表示制御
-        ' The scroll offset is the row times MaxVisibleRows, e.g. row 5 with 20 gives 100. The old
-        ' Width is passed as the start.
-        AppState.Width = 一時_バックで削除_結果 * AppState.MaxVisibleRows
+        AppState.LinkSelectedIndex = 一時短切                      ' main短切制御
+        AppState.LinkSelectedRow = 一時_バックで削除_結果              'main カーソル表示制御
+        ' The scroll offset is the row times LinkRowHeight, e.g. row 5 with 20 gives 100. The old
+        ' LinkScrollOffset is passed as the start.
+        AppState.LinkScrollOffset = 一時_バックで削除_結果 * AppState.LinkRowHeight
 
-        Dim 一時_y可変 As Integer = AppState.Width
+        Dim 一時_y可変 As Integer = AppState.LinkScrollOffset
 
         Call My.Forms.MainForm.AnimateVerticalScroll(一時_Y軸, 一時_y可変)
 
@@ -966,7 +966,7 @@ Public Class LinkInfoForm
 
         ' Positions the folder list on the target the item had before the edit, since tangiri番号
         ' was read before the change. If no row matches, tangiri2 stays 0.
-        For tangiri1 As Integer = 0 To AppState.Folders.Length - 1
+        For tangiri1 As Integer = 0 To AppState.TargetItems.Length - 1
             Dim 一時再現 As Integer = CInt(My.Forms.MainForm.GetItemValue(tangiri1))
             If 一時再現 = 一時番号 Then
                 tangiri2 = tangiri1
@@ -974,14 +974,14 @@ Public Class LinkInfoForm
             End If
         Next
 
-        AppState.MissCount = 一時番号
-        AppState.HitCount = tangiri2
+        AppState.TargetSelectedIndex = 一時番号
+        AppState.TargetSelectedRow = tangiri2
 
-        Dim win_X定位 As Integer = AppState.ErrorCount               '前の座標を残す
-        ' Same rule as the link list, e.g. row 3 with ItemsPerPage 16 gives 48. The old ErrorCount
+        Dim win_X定位 As Integer = AppState.TargetScrollOffset               '前の座標を残す
+        ' Same rule as the link list, e.g. row 3 with TargetAndIconRowHeight 16 gives 48. The old TargetScrollOffset
         ' is passed as the start.
-        AppState.ErrorCount = tangiri2 * AppState.ItemsPerPage
-        Dim win_Y可変 As Integer = AppState.ErrorCount
+        AppState.TargetScrollOffset = tangiri2 * AppState.TargetAndIconRowHeight
+        Dim win_Y可変 As Integer = AppState.TargetScrollOffset
 
         Call My.Forms.MainForm.AnimateHorizontalScroll(win_X定位, win_Y可変)            'main選択窓表示定位
 
@@ -1760,10 +1760,10 @@ ExitTo:
     Public Sub SetControlLayout(ByVal target As Object, ByVal 位置x As String, ByVal y位置 As String, ByVal size_x As String, ByVal size_y As String, ByVal _fontフォント As String, ByVal _font As String, ByVal _fontRB As String)
 
         '倍率を一時的に切り替える
-        Dim MCcount As Single = My.Forms.MainForm.ScaleY
+        Dim MCcount As Single = My.Forms.MainForm.UiScale
         ' MainForm.ScaleY is swapped for this form's scale during the call, and every return
         ' path restores it.
-        My.Forms.MainForm.ScaleY = layoutScale
+        My.Forms.MainForm.UiScale = layoutScale
 
         Dim xx As Integer
         Dim yy As Integer
@@ -1786,12 +1786,12 @@ ExitTo:
             End If
 
             Me.Refresh()
-            My.Forms.MainForm.ScaleY = MCcount
+            My.Forms.MainForm.UiScale = MCcount
             Exit Sub
         ElseIf target.Equals(fontHolder) Then
 
             Dim fontSample As Font = My.Forms.MainForm.ResolveFont(_fontフォント, _font, _fontRB, True)
-            My.Forms.MainForm.ScaleY = MCcount
+            My.Forms.MainForm.UiScale = MCcount
             Exit Sub
         Else
 
@@ -1826,7 +1826,7 @@ ExitTo:
 
             End With
         End If
-        My.Forms.MainForm.ScaleY = MCcount
+        My.Forms.MainForm.UiScale = MCcount
     End Sub
 
     '    フォームサイズ可変のため に使用

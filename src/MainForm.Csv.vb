@@ -28,7 +28,7 @@ Partial Public Class MainForm
             Exit Sub
         End Try
         _exporting = True
-        AppState.Navigator.Show()
+        AppState.ProgressWindow.Show()
         Dim quote As String
         Dim line, status As String
         Dim index, itemIndex, targetIndex As Integer
@@ -55,10 +55,10 @@ Partial Public Class MainForm
             ' one, not the item index.
             itemIndex = GetSortValue(index)
             targetIndex = AppState.LinkItems(itemIndex).FolderIndex
-            extension = AppState.Folders(targetIndex).Extension
+            extension = AppState.TargetItems(targetIndex).Extension
             ' The checks run in this order, so a missing target shows 存在せず even when it is a
             ' folder.
-            If AppState.Folders(targetIndex).IsFolder = True Then
+            If AppState.TargetItems(targetIndex).IsFolder = True Then
                 extension = "フォルダ"
             End If
             If AppState.LinkItems(itemIndex).IsTargetFile = False Then
@@ -69,30 +69,30 @@ Partial Public Class MainForm
             line += quote & (index + 1) & quote
             line += "," + quote + AppState.LinkItems(itemIndex).ShortcutName + quote
             line += "," + quote + extension + quote
-            line += "," + quote + Path.GetFileName(AppState.Folders(targetIndex).Path) + quote
-            line += "," + quote + AppState.Folders(targetIndex).SizeText + quote
-            line += "," & quote & AppState.Folders(targetIndex).Bytes & quote
+            line += "," + quote + Path.GetFileName(AppState.TargetItems(targetIndex).Path) + quote
+            line += "," + quote + AppState.TargetItems(targetIndex).SizeText + quote
+            line += "," & quote & AppState.TargetItems(targetIndex).Bytes & quote
             ' Numbers get a suffix (\ for depth, 回 for use count) and dates get a 作成 or 更新 prefix,
             ' so these cells are not plain numbers or dates.
             line += "," & quote & AppState.LinkItems(itemIndex).Depth & "\" & quote
-            line += "," & quote & AppState.Folders(targetIndex).UseCount & "回" & quote
+            line += "," & quote & AppState.TargetItems(targetIndex).UseCount & "回" & quote
             line += "," + quote + "作成" + AppState.LinkItems(itemIndex).CreatedText + quote
             line += "," + quote + "更新" + AppState.LinkItems(itemIndex).ModifiedText + quote
             line += "," + quote + FormatCsvField(AppState.LinkItems(itemIndex).Arguments) + quote
             line += "," + quote + Path.GetFileName(AppState.LinkItems(itemIndex).LinkPath) + quote
             line += "," + quote + AppState.LinkItems(itemIndex).LinkPath + quote
-            status = index & " " & AppState.Folders(targetIndex).Name
+            status = index & " " & AppState.TargetItems(targetIndex).Name
             PrintLine(fileNumber, line)
             ' The counter is zero-based, so with 100 items the last shown value is 99/100.
-            AppState.AppTitle = "短切　ＣＳＶ出力中　" & index & "/" & AppState.LinkItems.Length
-            AppState.SelectedPath = status
-            AppState.LastPath = ""
-            AppState.Navigator.UpdateElapsedTime()
+            AppState.ProgressCaption = "短切　ＣＳＶ出力中　" & index & "/" & AppState.LinkItems.Length
+            AppState.ProgressMessage = status
+            AppState.ProgressDetail = ""
+            AppState.ProgressWindow.UpdateElapsedTime()
             ' DoEvents lets the progress window repaint during the loop.
             Application.DoEvents()
         Next index
         FileClose(fileNumber)
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressWindow.UpdateElapsedTime()
         Application.DoEvents()
         My.Computer.Audio.PlaySystemSound(SystemSounds.Asterisk)
         ' Cleared between files and set again once the next file opens.
@@ -117,40 +117,40 @@ Partial Public Class MainForm
         line += "," + quote + "更新日時" + quote
         line += "," + quote + "フルパス" + quote
         PrintLine(fileNumber, line)
-        For index = 0 To AppState.Folders.Length - 1
+        For index = 0 To AppState.TargetItems.Length - 1
             targetIndex = CInt(GetItemValue(index))
-            extension = AppState.Folders(targetIndex).Extension
-            If AppState.Folders(targetIndex).IsFolder = True Then
+            extension = AppState.TargetItems(targetIndex).Extension
+            If AppState.TargetItems(targetIndex).IsFolder = True Then
                 extension = "フォルダ"
             End If
-            If AppState.Folders(targetIndex).Exists = False Then
+            If AppState.TargetItems(targetIndex).Exists = False Then
                 extension = "存在せず"
             End If
             line = ""
             status = ""
             line += quote & (index + 1) & quote
             line += "," + quote + extension + quote
-            line += "," + quote + Path.GetFileName(AppState.Folders(targetIndex).Path) + quote
-            line += "," + quote + AppState.Folders(targetIndex).SizeText + quote
-            line += "," & quote & AppState.Folders(targetIndex).Depth & "\" & quote
-            line += "," & quote & AppState.Folders(targetIndex).UseCount & "回" & quote
-            line += "," + quote + "作成" + AppState.Folders(targetIndex).CreatedText + quote
-            line += "," + quote + "更新" + AppState.Folders(targetIndex).ModifiedText + quote
-            line += "," + quote + AppState.Folders(targetIndex).Path + quote
-            status = index & " " & AppState.Folders(targetIndex).Name
+            line += "," + quote + Path.GetFileName(AppState.TargetItems(targetIndex).Path) + quote
+            line += "," + quote + AppState.TargetItems(targetIndex).SizeText + quote
+            line += "," & quote & AppState.TargetItems(targetIndex).Depth & "\" & quote
+            line += "," & quote & AppState.TargetItems(targetIndex).UseCount & "回" & quote
+            line += "," + quote + "作成" + AppState.TargetItems(targetIndex).CreatedText + quote
+            line += "," + quote + "更新" + AppState.TargetItems(targetIndex).ModifiedText + quote
+            line += "," + quote + AppState.TargetItems(targetIndex).Path + quote
+            status = index & " " & AppState.TargetItems(targetIndex).Name
             PrintLine(fileNumber, line)
-            AppState.AppTitle = "リンク先　ＣＳＶ出力中　" & index & "/" & AppState.Folders.Length
-            AppState.SelectedPath = status
-            AppState.LastPath = ""
-            AppState.Navigator.UpdateElapsedTime()
+            AppState.ProgressCaption = "リンク先　ＣＳＶ出力中　" & index & "/" & AppState.TargetItems.Length
+            AppState.ProgressMessage = status
+            AppState.ProgressDetail = ""
+            AppState.ProgressWindow.UpdateElapsedTime()
             Application.DoEvents()
         Next index
         FileClose(fileNumber)
-        ' The icon list is written only when LoggingEnabled is set; otherwise the export ends
+        ' The icon list is written only when IconSurveyEnabled is set; otherwise the export ends
         ' after the second file.
-        If AppState.LoggingEnabled = False Then
+        If AppState.IconSurveyEnabled = False Then
         Else
-            AppState.Navigator.UpdateElapsedTime()
+            AppState.ProgressWindow.UpdateElapsedTime()
             Application.DoEvents()
             My.Computer.Audio.PlaySystemSound(SystemSounds.Asterisk)
             filePath = Environment.GetFolderPath(Environment.SpecialFolder.Desktop) + "\" + "アイコン一覧.csv"
@@ -173,43 +173,43 @@ Partial Public Class MainForm
             line += "," + quote + "更新日時" + quote
             line += "," + quote + "フルパス" + quote
             PrintLine(fileNumber, line)
-            For index = 0 To AppState.FolderCache.Length - 1
+            For index = 0 To AppState.IconItems.Length - 1
                 targetIndex = CInt(GetSortValue2(index))
-                iconExtension = AppState.FolderCache(targetIndex).Extension
-                If AppState.FolderCache(targetIndex).Exists = False Then
+                iconExtension = AppState.IconItems(targetIndex).Extension
+                If AppState.IconItems(targetIndex).Exists = False Then
                     iconExtension = "存在せず"
                 End If
                 line = ""
                 status = ""
                 line += quote & (index + 1) & quote
                 line += "," + quote + iconExtension + quote
-                line += "," + quote + Path.GetFileName(AppState.FolderCache(targetIndex).Path) + quote
-                line += "," + quote + AppState.FolderCache(targetIndex).SizeText + quote
-                line += "," & quote & AppState.FolderCache(targetIndex).Depth & "\" & quote
-                line += "," & quote & AppState.FolderCache(targetIndex).UseCount & "回" & quote
-                line += "," + quote + "作成" + AppState.FolderCache(targetIndex).CreatedText + quote
-                line += "," + quote + "更新" + AppState.FolderCache(targetIndex).ModifiedText + quote
-                line += "," + quote + AppState.FolderCache(targetIndex).Path + quote
-                status = index & " " & AppState.FolderCache(targetIndex).Name
+                line += "," + quote + Path.GetFileName(AppState.IconItems(targetIndex).Path) + quote
+                line += "," + quote + AppState.IconItems(targetIndex).SizeText + quote
+                line += "," & quote & AppState.IconItems(targetIndex).Depth & "\" & quote
+                line += "," & quote & AppState.IconItems(targetIndex).UseCount & "回" & quote
+                line += "," + quote + "作成" + AppState.IconItems(targetIndex).CreatedText + quote
+                line += "," + quote + "更新" + AppState.IconItems(targetIndex).ModifiedText + quote
+                line += "," + quote + AppState.IconItems(targetIndex).Path + quote
+                status = index & " " & AppState.IconItems(targetIndex).Name
                 PrintLine(fileNumber, line)
-                AppState.AppTitle = "アイコン　ＣＳＶ出力中　" & index & "/" & AppState.FolderCache.Length
-                AppState.SelectedPath = status
-                AppState.LastPath = ""
-                AppState.Navigator.UpdateElapsedTime()
+                AppState.ProgressCaption = "アイコン　ＣＳＶ出力中　" & index & "/" & AppState.IconItems.Length
+                AppState.ProgressMessage = status
+                AppState.ProgressDetail = ""
+                AppState.ProgressWindow.UpdateElapsedTime()
                 Application.DoEvents()
             Next index
             FileClose(fileNumber)
         End If
-        AppState.AppTitle = "ＣＳＶ出力終了"
-        AppState.SelectedPath = "保存終了"
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressCaption = "ＣＳＶ出力終了"
+        AppState.ProgressMessage = "保存終了"
+        AppState.ProgressWindow.UpdateElapsedTime()
         Application.DoEvents()
         My.Computer.Audio.PlaySystemSound(SystemSounds.Asterisk)
         ' The two-second pause blocks the UI thread so the final status stays readable before the
         ' progress window hides.
         Thread.Sleep(2000)
         _exporting = False
-        AppState.Navigator.Hide()
+        AppState.ProgressWindow.Hide()
         Application.DoEvents()
     End Sub
 
@@ -246,24 +246,24 @@ Partial Public Class MainForm
     ''' Each option checkbox copies its state into AppState and repaints the views that use it.
     ''' </summary>
     Private Sub OnOptionOneCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox短切表示.CheckedChanged
-        AppState.IsSorted = CheckBox短切表示.Checked
+        AppState.ShowShortcutNames = CheckBox短切表示.Checked
         PictureBoxLink.Refresh()
         PictureBoxFile.Refresh()
     End Sub
 
     Private Sub OnOptionTwoCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBoxオプション前に.CheckedChanged
-        AppState.AutoRefresh = CheckBoxオプション前に.Checked
+        AppState.ArgumentsFirst = CheckBoxオプション前に.Checked
         PictureBoxLink.Refresh()
     End Sub
 
     Private Sub OnOptionThreeCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox時間と回数表示.CheckedChanged
-        AppState.ConfirmDelete = CheckBox時間と回数表示.Checked
+        AppState.ShowTimesAndCounts = CheckBox時間と回数表示.Checked
         PictureBoxLink.Refresh()
         PictureBoxFile.Refresh()
     End Sub
 
     Private Sub OnOptionFourCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox出し入れ自動.CheckedChanged
-        AppState.KeepOnTop = CheckBox出し入れ自動.Checked
+        AppState.AutoSlidePanels = CheckBox出し入れ自動.Checked
         CheckBox出し入れ自動.BackColor = Control.DefaultBackColor
     End Sub
 
@@ -281,7 +281,7 @@ Partial Public Class MainForm
         Static firstRun As Boolean = True
 
         ' The Static flag survives between calls, so the client size is set only on the first
-        ' layout and later calls keep the window's current size. With ScaleY 1.25 the size becomes
+        ' layout and later calls keep the window's current size. With UiScale 1.25 the size becomes
         ' 1008 by 714.
         If firstRun Then
             firstRun = False
@@ -329,13 +329,13 @@ Partial Public Class MainForm
         PictureBoxFile.Width = Panel全体.Width
         PictureBoxLink.Refresh()
         PictureBoxFile.Refresh()
-        If AppState.LoggingEnabled = True Then
+        If AppState.IconSurveyEnabled = True Then
             PictureBoxIcon.Width = Panel全体.Width
             PictureBoxIcon.Refresh()
         End If
-        AppState.Timeout = 0
-        AppState.RetryCount = 0
-        AppState.MaxDepth = 0
+        AppState.SearchPanelSlideState = 0
+        AppState.LinkPanelSlideState = 0
+        AppState.FilePanelSlideState = 0
         ' Each scroll bar keeps its left edge and ends where Panel全体's width ends.
         HScrollBarFileX.Width = Panel全体.Width - HScrollBarFileX.Left
         HScrollBarLinkX.Width = Panel全体.Width - HScrollBarLinkX.Left
@@ -360,7 +360,7 @@ Partial Public Class MainForm
         ' It is cut, not rounded, to six decimals, so 1.2345678 becomes 1.234567.
         ScaleFactor = referenceWidth / measuredWidth
         ScaleFactor = Int(ScaleFactor * precision) / precision
-        measuredWidth = Control.DefaultFont.Size * ScaleFactor * ScaleY
+        measuredWidth = Control.DefaultFont.Size * ScaleFactor * UiScale
     End Sub
 
     Public Sub SetControlGeometry(ByVal target As Object, ByVal posX As String, ByVal posY As String,
@@ -373,8 +373,8 @@ Partial Public Class MainForm
         If target.Equals(SizeLabel) Then
             If sizeW = "-" And sizeH = "-" Then
             Else
-                scaledX = Val(sizeW) * ScaleY
-                scaledY = Val(sizeH) * ScaleY
+                scaledX = Val(sizeW) * UiScale
+                scaledY = Val(sizeH) * UiScale
                 Me.ClientSize = New Size(CInt(scaledX), CInt(scaledY))
             End If
             Me.Refresh()
@@ -391,16 +391,16 @@ Partial Public Class MainForm
             ' so that coordinate becomes 0.
             If posX = "-" And posY = "-" Then
             Else
-                scaledX = Val(posX) * ScaleY
-                scaledY = Val(posY) * ScaleY
+                scaledX = Val(posX) * UiScale
+                scaledY = Val(posY) * UiScale
                 .Location = New Point(CInt(scaledX), CInt(scaledY))
             End If
             If sizeW = "-" And sizeH = "-" Then
             Else
-                ' Positions and sizes are multiplied by ScaleY. CInt rounds halves to even, so 5 ×
+                ' Positions and sizes are multiplied by UiScale. CInt rounds halves to even, so 5 ×
                 ' 1.5 = 7.5 gives 8.
-                scaledX = Val(sizeW) * ScaleY
-                scaledY = Val(sizeH) * ScaleY
+                scaledX = Val(sizeW) * UiScale
+                scaledY = Val(sizeH) * UiScale
                 .Size = New Point(CInt(scaledX), CInt(scaledY))
             End If
             If fontName = "-" And fontSize = "-" And fontStyle = "-" Then

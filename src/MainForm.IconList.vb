@@ -12,18 +12,18 @@ Partial Public Class MainForm
         Dim m As Integer
         Dim displayName As String
 
-        AppState.AppTitle = "使用Icon検索"
-        AppState.SelectedPath = ""
-        AppState.LastPath = ""
-        AppState.StatusMessage = ""
-        AppState.Navigator.UpdateElapsedTime()  'Iconファイル選択フォーム更新
+        AppState.ProgressCaption = "使用Icon検索"
+        AppState.ProgressMessage = ""
+        AppState.ProgressDetail = ""
+        AppState.ProgressCountText = ""
+        AppState.ProgressWindow.UpdateElapsedTime()  'Iconファイル選択フォーム更新
         Application.DoEvents()
 
-        '■FolderCache(i).UseCount=0  '使用回数なのだが、この段階ではまだ0回
-        For i = 0 To AppState.FolderCache.Length - 1
-            AppState.FolderCache(i).UseCount = 0  '使用回数
-            AppState.FolderCache(i).IsVisualStudioIcon = False
-            AppState.FolderCache(i).IsChecked = False
+        '■IconItems(i).UseCount=0  '使用回数なのだが、この段階ではまだ0回
+        For i = 0 To AppState.IconItems.Length - 1
+            AppState.IconItems(i).UseCount = 0  '使用回数
+            AppState.IconItems(i).IsVisualStudioIcon = False
+            AppState.IconItems(i).IsChecked = False
         Next
 
         For i = 0 To AppState.LinkItems.Length - 1
@@ -32,8 +32,8 @@ Partial Public Class MainForm
 
         ' Slot 0 collects every empty path. Its Path " " is never matched because the
         ' duplicate search starts at 1, and the second loop recognises it by that value.
-        AppState.FolderCache(0).Extension = " "
-        AppState.FolderCache(0).Path = " "
+        AppState.IconItems(0).Extension = " "
+        AppState.IconItems(0).Path = " "
 
         For i = 0 To AppState.LinkItems.Length - 1
             Dim matchIndex As Integer = 0
@@ -58,46 +58,46 @@ Partial Public Class MainForm
             End If
 
             If itemPath = "" Then '空白文字・名前の場合
-                AppState.FolderCache(0).UseCount += 1   '空白文字・名前の場合、全てFolderCache(0)に集中.
+                AppState.IconItems(0).UseCount += 1   '空白文字・名前の場合、全てIconItems(0)に集中.
                 matchIndex = 0
             Else
-                '■指定Icon名が既にFolderCacheに登録されているか重複チェック
+                '■指定Icon名が既にIconItemsに登録されているか重複チェック
                 Dim found As Boolean = False
-                ' _entryCount is the highest used index of FolderCache, and this method only
+                ' _lastIconIndex is the highest used index of IconItems, and this method only
                 ' increases it.
-                For m = 1 To _entryCount
-                    Dim cachedPath As String = AppState.FolderCache(m).Path
+                For m = 1 To _lastIconIndex
+                    Dim cachedPath As String = AppState.IconItems(m).Path
                     If cachedPath <> "" Then
                         If itemPath.ToLower = cachedPath.ToLower Then
-                            AppState.FolderCache(m).UseCount += 1 'Iconファイル使用回数, Ver2.0.1.1で修正.
+                            AppState.IconItems(m).UseCount += 1 'Iconファイル使用回数, Ver2.0.1.1で修正.
                             matchIndex = m    '重複している場合の リスト番号
                             found = True    '配列からIcon名称重複を見つけた場合、True
                             ' Pushing m to the limit ends the loop after this pass, so the
                             ' first match wins.
-                            m = _entryCount
+                            m = _lastIconIndex
                         End If
                     End If
                 Next
-                '■Icon名が重複していない場合はFolderCacheに登録
+                '■Icon名が重複していない場合はIconItemsに登録
                 If found = False Then
-                    _entryCount += 1
-                    ReDim Preserve AppState.FolderCache(_entryCount) '※indexカウンタ対策で0から
-                    AppState.FolderCache(_entryCount).Path = itemPath
+                    _lastIconIndex += 1
+                    ReDim Preserve AppState.IconItems(_lastIconIndex) '※indexカウンタ対策で0から
+                    AppState.IconItems(_lastIconIndex).Path = itemPath
                     ' The new element starts from 0 after ReDim Preserve, so this makes its
                     ' count 1.
-                    AppState.FolderCache(_entryCount).UseCount += 1
-                    matchIndex = _entryCount
-                    If hasPrefix = True Then AppState.FolderCache(_entryCount).HasPercentPrefix = True
-                    AppState.SelectedPath = itemPath
-                    AppState.StatusMessage = "+" & _entryCount
-                    AppState.StatusMessage &= " (" & i & "/" & AppState.LinkItems.Length & ")"
+                    AppState.IconItems(_lastIconIndex).UseCount += 1
+                    matchIndex = _lastIconIndex
+                    If hasPrefix = True Then AppState.IconItems(_lastIconIndex).HasPercentPrefix = True
+                    AppState.ProgressMessage = itemPath
+                    AppState.ProgressCountText = "+" & _lastIconIndex
+                    AppState.ProgressCountText &= " (" & i & "/" & AppState.LinkItems.Length & ")"
 
-                    AppState.Navigator.UpdateElapsedTime()
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     Application.DoEvents()
                 End If
             End If
 
-            ' azm holds the FolderCache index of this link, or 0 for an empty path.
+            ' IconIndex holds the IconItems index of this link, or 0 for an empty path.
             ' SelectNextMatch searches on it.
             AppState.LinkItems(i).IconIndex = matchIndex
             progressCounter += 1
@@ -105,45 +105,45 @@ Partial Public Class MainForm
             ' on into the second loop.
             If progressCounter > progressInterval Then
                 progressCounter = 0
-                AppState.SelectedPath = itemPath
-                AppState.StatusMessage = "+" & _entryCount
-                AppState.StatusMessage &= " (" & i & "/" & AppState.LinkItems.Length & ") /1"
-                AppState.Navigator.UpdateElapsedTime()
+                AppState.ProgressMessage = itemPath
+                AppState.ProgressCountText = "+" & _lastIconIndex
+                AppState.ProgressCountText &= " (" & i & "/" & AppState.LinkItems.Length & ") /1"
+                AppState.ProgressWindow.UpdateElapsedTime()
                 Application.DoEvents()
             End If
 
         Next i
 
-        '■FolderCache(i).Nameを仮設定. Iconのサムネールも取得.
+        '■IconItems(i).Nameを仮設定. Iconのサムネールも取得.
         displayName = ""
-        For i = 0 To AppState.FolderCache.Length - 1
-            Dim targetPath As String = AppState.FolderCache(i).Path
+        For i = 0 To AppState.IconItems.Length - 1
+            Dim targetPath As String = AppState.IconItems(i).Path
             ' Paths of at least 13 characters containing both "Visual" and "Studio" from the
             ' third character on, in any case, are flagged. The mouse-up handler treats them
-            ' as having no element when _filterChecked is set.
+            ' as having no element when _ignoreVsIcons is set.
             If Len(targetPath) >= 13 Then
                 If InStr(targetPath, "Visual", CompareMethod.Text) >= 3 Then
                     If InStr(targetPath, "Studio", CompareMethod.Text) >= 3 Then
-                        AppState.FolderCache(i).IsVisualStudioIcon = True
+                        AppState.IconItems(i).IsVisualStudioIcon = True
                     End If
                 End If
             End If
 
             If targetPath = " " Then
-                AppState.FolderCache(i).Exists = False '「 」はIconファイル存在しないと判別
-                AppState.FolderCache(i).Name = "不定"
-                AppState.FolderCache(i).Thumbnail = IconImage.Clone
-                AppState.FolderCache(i).Extension = " "
-                AppState.FolderCache(i).CreatedText = "00/01/01 00:00:00"
-                AppState.FolderCache(i).ModifiedText = "00/01/01 00:00:00"
+                AppState.IconItems(i).Exists = False '「 」はIconファイル存在しないと判別
+                AppState.IconItems(i).Name = "不定"
+                AppState.IconItems(i).Thumbnail = UndefinedIconImage.Clone
+                AppState.IconItems(i).Extension = " "
+                AppState.IconItems(i).CreatedText = "00/01/01 00:00:00"
+                AppState.IconItems(i).ModifiedText = "00/01/01 00:00:00"
                 displayName = "不定"
             ElseIf Mid(targetPath, 1, 1) = "%" Then 'Prefix「%」あり, Native操作で記述されたPathであり.
-                AppState.FolderCache(i).Exists = True 'Native操作で記述されたものとして扱う.
-                AppState.FolderCache(i).Extension = "%"  'Native操作アイテム.
-                AppState.FolderCache(i).CreatedText = "00/01/01 00:00:00"
-                AppState.FolderCache(i).ModifiedText = "00/01/01 00:00:00"
+                AppState.IconItems(i).Exists = True 'Native操作で記述されたものとして扱う.
+                AppState.IconItems(i).Extension = "%"  'Native操作アイテム.
+                AppState.IconItems(i).CreatedText = "00/01/01 00:00:00"
+                AppState.IconItems(i).ModifiedText = "00/01/01 00:00:00"
 
-                If AppState.FolderCache(i).HasPercentPrefix = True Then   'HasPercentPrefix,PreFix「%」ありフラグ
+                If AppState.IconItems(i).HasPercentPrefix = True Then   'HasPercentPrefix,PreFix「%」ありフラグ
                     ' The search starts at the third character, so the leading "%" is skipped
                     ' and the closing one is found. For "%A%\b\c.exe", nameStart is 3 and the
                     ' name part is "\b\c.exe". With no closing "%", nameStart is 0 and the
@@ -152,9 +152,9 @@ Partial Public Class MainForm
                     Dim nativeName As String = Mid(targetPath, nameStart + 1, Len(targetPath) - nameStart)  'Native操作アイテム名称 (%の次の文字から)
                     nativeName = System.IO.Path.GetFileName("c:" & nativeName)    'Native操作アイテムの名 (Name+拡張子)
 
-                    AppState.FolderCache(i).Name = nativeName  'Native操作アイテム名
-                    AppState.FolderCache(i).Extension = "%"     'Native操作アイテム
-                    AppState.FolderCache(i).Thumbnail = GetFileIcon(targetPath)    'アイコン取得
+                    AppState.IconItems(i).Name = nativeName  'Native操作アイテム名
+                    AppState.IconItems(i).Extension = "%"     'Native操作アイテム
+                    AppState.IconItems(i).Thumbnail = GetFileIcon(targetPath)    'アイコン取得
                     displayName = nativeName
                 End If
             Else
@@ -166,35 +166,35 @@ Partial Public Class MainForm
                     GoTo NotFile
                 End If
 
-                AppState.FolderCache(i).Thumbnail = GetFileIcon(targetPath)    'アイコン取得
+                AppState.IconItems(i).Thumbnail = GetFileIcon(targetPath)    'アイコン取得
                 Dim mysize As Int64 = 0
                 mysize = FileLen(targetPath)
-                AppState.FolderCache(i).Bytes = mysize
-                AppState.FolderCache(i).SizeText = FormatFileSize(mysize)
+                AppState.IconItems(i).Bytes = mysize
+                AppState.IconItems(i).SizeText = FormatFileSize(mysize)
 
                 Dim extension As String = System.IO.Path.GetExtension(targetPath)
                 If extension = "" Then extension = " "
 
-                AppState.FolderCache(i).Extension = extension 'ファイル拡張子
+                AppState.IconItems(i).Extension = extension 'ファイル拡張子
 
 Update:
-                AppState.FolderCache(i).Exists = True 'Iconファイルとして取り扱う.  '■
-                AppState.FolderCache(i).Name = System.IO.Path.GetFileNameWithoutExtension(targetPath)
+                AppState.IconItems(i).Exists = True 'Iconファイルとして取り扱う.  '■
+                AppState.IconItems(i).Name = System.IO.Path.GetFileNameWithoutExtension(targetPath)
                 displayName = System.IO.Path.GetFileNameWithoutExtension(targetPath)
-                AppState.FolderCache(i).Depth = CountPathSeparators(targetPath)  'ターゲットPath = targetPath
+                AppState.IconItems(i).Depth = CountPathSeparators(targetPath)  'ターゲットPath = targetPath
 
                 Dim fd As System.DateTime
                 fd = System.IO.File.GetCreationTime(targetPath)
-                AppState.FolderCache(i).CreatedText = FormatTimestamp(fd)             'ファイル作成日付
+                AppState.IconItems(i).CreatedText = FormatTimestamp(fd)             'ファイル作成日付
                 fd = System.IO.File.GetLastWriteTime(targetPath)
-                AppState.FolderCache(i).ModifiedText = FormatTimestamp(fd)             'ファイル更新日付
+                AppState.IconItems(i).ModifiedText = FormatTimestamp(fd)             'ファイル更新日付
 
-                If AppState.FolderCache(i).HasPercentPrefix = True Then   'HasPercentPrefix,PreFix「%」ありフラグ
+                If AppState.IconItems(i).HasPercentPrefix = True Then   'HasPercentPrefix,PreFix「%」ありフラグ
                     Dim nameStart2 As Integer = InStr(3, targetPath, "%", CompareMethod.Text) 'Native操作アイテム名称の開始Index
                     Dim nativeName2 As String = Mid(targetPath, nameStart2 + 1, Len(targetPath) - nameStart2)  'Native操作アイテム名称 (%の次の文字から)
                     nativeName2 = System.IO.Path.GetFileNameWithoutExtension("c:" & nativeName2)    'Native操作アイテムの名 (拡張子は無し)
-                    AppState.FolderCache(i).Name = nativeName2  'Native操作アイテム名(拡張子は無し)
-                    AppState.FolderCache(i).Extension = "%"     'Native操作アイテムの場合は、Extension="%"
+                    AppState.IconItems(i).Name = nativeName2  'Native操作アイテム名(拡張子は無し)
+                    AppState.IconItems(i).Extension = "%"     'Native操作アイテムの場合は、Extension="%"
                     displayName = nativeName2
                 End If
                 GoTo SkipUpdate
@@ -202,27 +202,27 @@ Update:
 NotFile: 'Ver2.0.1.5の対策. 指定Nameは有効なIcon格納フォルダ以外を指定していた.
                 If System.IO.Directory.Exists(targetPath) Then
                     '■フォルダの場合.
-                    AppState.FolderCache(i).Bytes = 0
-                    AppState.FolderCache(i).SizeText = "-"
-                    AppState.FolderCache(i).Thumbnail = My.Resources.FolderIcon.Clone
-                    AppState.FolderCache(i).Extension = "Dir"
+                    AppState.IconItems(i).Bytes = 0
+                    AppState.IconItems(i).SizeText = "-"
+                    AppState.IconItems(i).Thumbnail = My.Resources.FolderIcon.Clone
+                    AppState.IconItems(i).Extension = "Dir"
                     GoTo Update
                 End If
 
                 If Not System.IO.File.Exists(targetPath) Then
                     '■何者でも無い. 存在しない場合
-                    AppState.FolderCache(i).Exists = False
-                    AppState.FolderCache(i).Name = " "
-                    AppState.FolderCache(i).Thumbnail = DefaultIcon.Clone
-                    AppState.FolderCache(i).Extension = " "
-                    AppState.FolderCache(i).CreatedText = "00/01/01 00:00:00"
-                    AppState.FolderCache(i).ModifiedText = "00/01/01 00:00:00"
+                    AppState.IconItems(i).Exists = False
+                    AppState.IconItems(i).Name = " "
+                    AppState.IconItems(i).Thumbnail = DefaultIcon.Clone
+                    AppState.IconItems(i).Extension = " "
+                    AppState.IconItems(i).CreatedText = "00/01/01 00:00:00"
+                    AppState.IconItems(i).ModifiedText = "00/01/01 00:00:00"
 
                     displayName = " "
                     ' Only a path with a backslash yields a display name. Others keep " ".
                     If targetPath <> "" Then
                         If InStr(targetPath, "\") >= 1 Then
-                            AppState.FolderCache(i).Name = System.IO.Path.GetFileName(targetPath)
+                            AppState.IconItems(i).Name = System.IO.Path.GetFileName(targetPath)
                             displayName = System.IO.Path.GetFileName(targetPath)
                         End If
                     End If
@@ -234,19 +234,19 @@ SkipUpdate:
             ' Longer names are split into two lines at half length, so 20 characters become
             ' 10, CRLF, 10. CInt rounds halves to even, so 21 gives 10 and 11.
             If Len(displayName) <= 16 Then
-                AppState.FolderCache(i).WrappedName = displayName
+                AppState.IconItems(i).WrappedName = displayName
             Else
                 Dim half As Integer = CInt(Len(displayName) / 2)  '文字列長さと、Label長さの関係から、改行位置を変更
-                AppState.FolderCache(i).WrappedName = Mid(displayName, 1, half) & vbCrLf & Mid(displayName, half + 1, Len(displayName) - half)
+                AppState.IconItems(i).WrappedName = Mid(displayName, 1, half) & vbCrLf & Mid(displayName, half + 1, Len(displayName) - half)
             End If
 
             progressCounter += 1
             If progressCounter > progressInterval Then
                 progressCounter = 0
-                AppState.SelectedPath = targetPath
-                AppState.StatusMessage = ""
-                AppState.StatusMessage &= " (" & i & "/" & AppState.FolderCache.Length & ") /2"
-                AppState.Navigator.UpdateElapsedTime()
+                AppState.ProgressMessage = targetPath
+                AppState.ProgressCountText = ""
+                AppState.ProgressCountText &= " (" & i & "/" & AppState.IconItems.Length & ") /2"
+                AppState.ProgressWindow.UpdateElapsedTime()
                 Application.DoEvents()
             End If
         Next i
@@ -300,12 +300,12 @@ SkipUpdate:
             If startPos > endPos Then stepSize = -1
             initialStep = stepSize
 
-            AppState.Total = startPos
-            AppState.ShowHidden = True
+            AppState.IconScrollOffset = startPos
+            AppState.IconScrollAnimating = True
 
-            ' When IsEnabled is set, the animation is skipped and the position jumps straight
+            ' When InstantScroll is set, the animation is skipped and the position jumps straight
             ' to endPos.
-            If AppState.IsEnabled = True Then 'ZoomHGT時の処理
+            If AppState.InstantScroll = True Then 'ZoomHGT時の処理
                 GoTo GETEND
             End If
 
@@ -315,8 +315,8 @@ SkipUpdate:
             ' Step 0 makes this loop endless. It ends only through an Exit For below, which
             ' happens once the remaining distance is 0 and the step becomes 0.
             For xo As Integer = 1 To 2 Step 0
-                AppState.Total += stepSize
-                Dim distance As Integer = Math.Abs(AppState.Total - endPos)
+                AppState.IconScrollOffset += stepSize
+                Dim distance As Integer = Math.Abs(AppState.IconScrollOffset - endPos)
                 ' The step shrinks as the target nears. With 1000 pixels left, 1000^0.9/4 is
                 ' about 125. With 10000 left it is about 995, which the ladder below cuts to
                 ' 800.
@@ -348,9 +348,9 @@ SkipUpdate:
         End If
 
 GETEND:
-        AppState.ShowHidden = False '■終端位置への移動フラグ
+        AppState.IconScrollAnimating = False '■終端位置への移動フラグ
         ' The exact target is set last, so any rounding in the stepped movement is discarded.
-        AppState.Total = endPos '最終的に到達するべき位置
+        AppState.IconScrollOffset = endPos '最終的に到達するべき位置
         PictureBoxIcon.Refresh()
 
         CheckBoxスクロール.BackColor = Control.DefaultBackColor '■
@@ -360,25 +360,25 @@ GETEND:
     Public Function GetSortValue2(ByVal index As Integer) As Object
         Dim sortValue As Integer
 
-        ' LastError chooses the field used as the sort key. Any value not listed, such as 7 or
+        ' IconSortMode chooses the field used as the sort key. Any value not listed, such as 7 or
         ' 8, returns 0.
-        Select Case AppState.LastError
+        Select Case AppState.IconSortMode
             Case 1
-                sortValue = AppState.BoundsCache(index).FileNameOrder
+                sortValue = AppState.IconSortOrders(index).FileNameOrder
             Case 0
-                sortValue = AppState.BoundsCache(index).FullPathOrder
+                sortValue = AppState.IconSortOrders(index).FullPathOrder
             Case 2
-                sortValue = AppState.BoundsCache(index).ExtensionOrder
+                sortValue = AppState.IconSortOrders(index).ExtensionOrder
             Case 3
-                sortValue = AppState.BoundsCache(index).UpdatedOrder
+                sortValue = AppState.IconSortOrders(index).UpdatedOrder
             Case 4
-                sortValue = AppState.BoundsCache(index).CreatedOrder
+                sortValue = AppState.IconSortOrders(index).CreatedOrder
             Case 5
-                sortValue = AppState.BoundsCache(index).DepthOrder
+                sortValue = AppState.IconSortOrders(index).DepthOrder
             Case 6
-                sortValue = AppState.BoundsCache(index).UseCountOrder
+                sortValue = AppState.IconSortOrders(index).UseCountOrder
             Case 9
-                sortValue = AppState.BoundsCache(index).SizeOrder
+                sortValue = AppState.IconSortOrders(index).SizeOrder
         End Select
 
         Return sortValue
@@ -400,7 +400,7 @@ GETEND:
         Dim itemValue As Integer
         Dim target As Integer
 
-        target = AppState.PageSize
+        target = AppState.IconSelectedIndex
         foundIndex = -1
         For n = 0 To AppState.LinkItems.Length - 1
             candidate = n + _searchCursor
@@ -434,11 +434,11 @@ GETEND:
             End If
         Next row
 
-        previousPos = AppState.Width '現在の位置
-        AppState.Top = foundIndex
-        AppState.Left = rowIndex
-        AppState.Width = rowIndex * AppState.MaxVisibleRows
-        value = AppState.Width
+        previousPos = AppState.LinkScrollOffset '現在の位置
+        AppState.LinkSelectedIndex = foundIndex
+        AppState.LinkSelectedRow = rowIndex
+        AppState.LinkScrollOffset = rowIndex * AppState.LinkRowHeight
+        value = AppState.LinkScrollOffset
         AnimateVerticalScroll(previousPos, value)
 
         RefreshPathStatus()
@@ -450,23 +450,23 @@ GETEND:
         _mouseDownX = e.X
         _mouseDownY = e.Y
         AppState.IsBusy = False
-        _isLinkMode = False
+        _isScrollBarDrag = False
 
-        _isBusy = True 'ボタンアップ時のフラグ設定
+        _isMouseDown = True 'ボタンアップ時のフラグ設定
 
         '■位置の最終確認用Timer起動中止.
-        If AppState.Height <> 0 Then
-            ' Rounds Width down to a whole multiple of MaxVisibleRows, so 250 with 100 becomes
+        If AppState.LinkScrollSpeed <> 0 Then
+            ' Rounds LinkScrollOffset down to a whole multiple of LinkRowHeight, so 250 with 100 becomes
             ' 200.
-            AppState.Width = Int(AppState.Width / AppState.MaxVisibleRows) * AppState.MaxVisibleRows
-            AppState.Height = 0
+            AppState.LinkScrollOffset = Int(AppState.LinkScrollOffset / AppState.LinkRowHeight) * AppState.LinkRowHeight
+            AppState.LinkScrollSpeed = 0
             PictureBoxLink.Refresh()
         End If
 
         If e.Button = Windows.Forms.MouseButtons.Left Then
             ' A press within _scrollBarWidth of the right edge drags the scroll bar instead of
             ' the list.
-            If e.X > PictureBoxIcon.Width - _scrollBarWidth Then _isLinkMode = True
+            If e.X > PictureBoxIcon.Width - _scrollBarWidth Then _isScrollBarDrag = True
 
             '■Folder/File名検索用に前回クリックからの経過時間を判定
             Static _lastClickTime2 As DateTime = DateAdd(DateInterval.Minute, -1, Now)
@@ -483,27 +483,27 @@ GETEND:
             End If
 
             '■Scroll速度制限
-            If Math.Abs(AppState.Offset) > 10 Then AppState.Offset = 10 * Math.Sign(AppState.Offset)
+            If Math.Abs(AppState.IconScrollSpeed) > 10 Then AppState.IconScrollSpeed = 10 * Math.Sign(AppState.IconScrollSpeed)
 
         End If
 
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            '■強制的にItemsPerPage単位にアジャスト
-            If AppState.Offset <> 0 Then
-                ' Truncates to a row boundary. With ItemsPerPage 40, Total 130 becomes 120.
-                AppState.Total = Int(AppState.Total / AppState.ItemsPerPage) * AppState.ItemsPerPage
-                AppState.Offset = 0
+            '■強制的にTargetAndIconRowHeight単位にアジャスト
+            If AppState.IconScrollSpeed <> 0 Then
+                ' Truncates to a row boundary. With TargetAndIconRowHeight 40, IconScrollOffset 130 becomes 120.
+                AppState.IconScrollOffset = Int(AppState.IconScrollOffset / AppState.TargetAndIconRowHeight) * AppState.TargetAndIconRowHeight
+                AppState.IconScrollSpeed = 0
             End If
 
             ' Always true here after the adjustment above.
-            If AppState.Offset = 0 Then
-                'Offset=0:自然画面スクロールしていない状態
-                Dim row As Integer = Int((AppState.Total + _mouseDownY) / AppState.ItemsPerPage)     'Yフレームビットマップサイズで割り算したindex
+            If AppState.IconScrollSpeed = 0 Then
+                'IconScrollSpeed=0:自然画面スクロールしていない状態
+                Dim row As Integer = Int((AppState.IconScrollOffset + _mouseDownY) / AppState.TargetAndIconRowHeight)     'Yフレームビットマップサイズで割り算したindex
                 If row < 0 Then row = 0
-                If row > AppState.FolderCache.Length - 1 Then row = AppState.FolderCache.Length - 1 '■
+                If row > AppState.IconItems.Length - 1 Then row = AppState.IconItems.Length - 1 '■
 
-                AppState.DisplayMode = row
-                AppState.PageSize = GetSortValue2(row)
+                AppState.IconSelectedRow = row
+                AppState.IconSelectedIndex = GetSortValue2(row)
 
                 PictureBoxIcon.Refresh()
                 RefreshPathStatus()
@@ -514,36 +514,36 @@ GETEND:
     Private Sub OnPanelEnter(sender As Object, e As EventArgs) Handles PictureBoxIcon.MouseEnter
         Panel全体.AutoScroll = False
         Panel全体.Refresh()
-        AppState.IsCancelled = True
+        AppState.PointerOverIconList = True
         ' Focus lets mouse wheel events reach PictureBoxIcon.
         PictureBoxIcon.Focus() '■MOUSEホイールstop問題対策
     End Sub
 
     Private Sub OnPanelLeave(sender As Object, e As EventArgs) Handles PictureBoxIcon.MouseLeave
-        AppState.IsCancelled = False
+        AppState.PointerOverIconList = False
     End Sub
 
     Private Sub OnListMouseMove(sender As Object, e As MouseEventArgs) Handles PictureBoxIcon.MouseMove
         Dim gy As Integer
         gy = e.Y
 
-        If Not AppState.IsConnected Then
+        If Not AppState.IsReloadingLists Then
 
             If e.Button = Windows.Forms.MouseButtons.Left Then
                 '■ Left Button
 
-                If _isLinkMode Then 'Scrollers
-                    If _isBusy = True And AppState.IsEnabled = True Then
+                If _isScrollBarDrag Then 'Scrollers
+                    If _isMouseDown = True And AppState.InstantScroll = True Then
                         ' Maps the Y position across the box to a list position. Height 400, Y
-                        ' 100, 50 entries and ItemsPerPage 40 give 500, rounded down to 480.
-                        Dim targetPos As Integer = CInt((e.Y / PictureBoxIcon.Height * AppState.FolderCache.Length * AppState.ItemsPerPage))
-                        targetPos = Int(targetPos / AppState.ItemsPerPage) * AppState.ItemsPerPage
+                        ' 100, 50 entries and TargetAndIconRowHeight 40 give 500, rounded down to 480.
+                        Dim targetPos As Integer = CInt((e.Y / PictureBoxIcon.Height * AppState.IconItems.Length * AppState.TargetAndIconRowHeight))
+                        targetPos = Int(targetPos / AppState.TargetAndIconRowHeight) * AppState.TargetAndIconRowHeight
 
                         If targetPos < 0 Then targetPos = 0
                         ' The top position stops three entries before the end of the cache.
-                        If targetPos > (AppState.FolderCache.Length - 3) * AppState.ItemsPerPage Then targetPos = (AppState.FolderCache.Length - 3) * AppState.ItemsPerPage
+                        If targetPos > (AppState.IconItems.Length - 3) * AppState.TargetAndIconRowHeight Then targetPos = (AppState.IconItems.Length - 3) * AppState.TargetAndIconRowHeight
 
-                        Dim ms1 As Integer = AppState.Total
+                        Dim ms1 As Integer = AppState.IconScrollOffset
                         Dim ms2 As Integer = targetPos
                         AnimateScrollTo(ms1, ms2) '■
                         Exit Sub
@@ -552,13 +552,13 @@ GETEND:
                     '■
                     Dim speedFactor As Integer = 1
                     If Math.Abs(_mouseDownY - gy) > 250 Then speedFactor = 32 'Deli2.0.1.5
-                    ' Drag distance is divided by 8, so moving up 80 pixels gives Offset 10.
+                    ' Drag distance is divided by 8, so moving up 80 pixels gives IconScrollSpeed 10.
                     ' Beyond 250 pixels the result is 32 times larger and then clamped to
-                    ' ListWidth.
-                    AppState.Offset = -(gy - _mouseDownY) / 2 / 4 * speedFactor
+                    ' MaxScrollSpeed.
+                    AppState.IconScrollSpeed = -(gy - _mouseDownY) / 2 / 4 * speedFactor
 
-                    If AppState.Offset > AppState.ListWidth Then AppState.Offset = AppState.ListWidth
-                    If AppState.Offset < -AppState.ListWidth Then AppState.Offset = -AppState.ListWidth
+                    If AppState.IconScrollSpeed > AppState.MaxScrollSpeed Then AppState.IconScrollSpeed = AppState.MaxScrollSpeed
+                    If AppState.IconScrollSpeed < -AppState.MaxScrollSpeed Then AppState.IconScrollSpeed = -AppState.MaxScrollSpeed
 
                 End If
 
@@ -570,10 +570,10 @@ GETEND:
 
     Private Sub OnListMouseUp(sender As Object, e As MouseEventArgs) Handles PictureBoxIcon.MouseUp
 
-        _isBusy = False  'ボタンアップ時にFalse. スクロール中フラグ
+        _isMouseDown = False  'ボタンアップ時にFalse. スクロール中フラグ
 
         ' A click without movement while the list coasts stops it at the nearest row.
-        If _mouseDownX = e.X And _mouseDownY = e.Y AndAlso Math.Abs(AppState.Offset) >= 1 Then
+        If _mouseDownX = e.X And _mouseDownY = e.Y AndAlso Math.Abs(AppState.IconScrollSpeed) >= 1 Then
             '■スクロールしている時は、スクロール後スクロールを停止.
             If _isSnapping Then Return
             While _isAnimating
@@ -581,62 +581,62 @@ GETEND:
             End While
 
             _isSnapping = True
-            ' Rounds to the nearest row. With ItemsPerPage 40, Total 130 becomes 120 and 145
+            ' Rounds to the nearest row. With TargetAndIconRowHeight 40, IconScrollOffset 130 becomes 120 and 145
             ' becomes 160.
-            AppState.Total = Fix((AppState.Total + AppState.ItemsPerPage / 2) / AppState.ItemsPerPage) * AppState.ItemsPerPage
-            AppState.Offset = 0
+            AppState.IconScrollOffset = Fix((AppState.IconScrollOffset + AppState.TargetAndIconRowHeight / 2) / AppState.TargetAndIconRowHeight) * AppState.TargetAndIconRowHeight
+            AppState.IconScrollSpeed = 0
             PictureBoxIcon.Refresh()
             _isSnapping = False
             Return
         End If
 
         If e.X > PictureBoxIcon.Width - _scrollBarWidth Then 'スクロールバー領域
-            ' With IsEnabled set, the scroll already happened during the drag, so only the
+            ' With InstantScroll set, the scroll already happened during the drag, so only the
             ' other mode jumps on release.
-            If AppState.IsEnabled = False Then
-                Dim targetPos As Integer = CInt((e.Y / PictureBoxIcon.Height * AppState.FolderCache.Length * AppState.ItemsPerPage))
-                targetPos = Int(targetPos / AppState.ItemsPerPage) * AppState.ItemsPerPage
+            If AppState.InstantScroll = False Then
+                Dim targetPos As Integer = CInt((e.Y / PictureBoxIcon.Height * AppState.IconItems.Length * AppState.TargetAndIconRowHeight))
+                targetPos = Int(targetPos / AppState.TargetAndIconRowHeight) * AppState.TargetAndIconRowHeight
 
                 If targetPos < 0 Then targetPos = 0
-                If targetPos > (AppState.FolderCache.Length - 3) * AppState.ItemsPerPage Then targetPos = (AppState.FolderCache.Length - 3) * AppState.ItemsPerPage
-                Dim ms1 As Integer = AppState.Total
+                If targetPos > (AppState.IconItems.Length - 3) * AppState.TargetAndIconRowHeight Then targetPos = (AppState.IconItems.Length - 3) * AppState.TargetAndIconRowHeight
+                Dim ms1 As Integer = AppState.IconScrollOffset
                 Dim ms2 As Integer = targetPos
                 AnimateScrollTo(ms1, ms2)
-                AppState.Offset = 0
+                AppState.IconScrollSpeed = 0
             End If
         ElseIf _mouseDownX = e.X And _mouseDownY = e.Y Then
-            If AppState.Offset = 0 Then
-                '■Offset=0:自然画面スクロールしていない状態
-                Dim previousIndex As Integer = AppState.PageSize
-                Dim row As Integer = Int((AppState.Total + _mouseDownY) / AppState.ItemsPerPage)
+            If AppState.IconScrollSpeed = 0 Then
+                '■IconScrollSpeed=0:自然画面スクロールしていない状態
+                Dim previousIndex As Integer = AppState.IconSelectedIndex
+                Dim row As Integer = Int((AppState.IconScrollOffset + _mouseDownY) / AppState.TargetAndIconRowHeight)
                 If row < 0 Then row = 0
-                If row > AppState.FolderCache.Length - 1 Then row = AppState.FolderCache.Length - 1
-                AppState.DisplayMode = row
-                AppState.PageSize = GetSortValue2(row)
+                If row > AppState.IconItems.Length - 1 Then row = AppState.IconItems.Length - 1
+                AppState.IconSelectedRow = row
+                AppState.IconSelectedIndex = GetSortValue2(row)
 
                 '■Sliderのレベルで中止（要素を持たないItemを選択した場合）
                 Dim noElement As Boolean = False
-                If Not AppState.FolderCache(AppState.PageSize).Exists Then noElement = True 'アイコン不明(=Icon存在しない。文字列が解釈不能やフォルダはアイコン不明なので要素無し)
-                If AppState.FolderCache(AppState.PageSize).IsShared Then noElement = True 'セパレータ;見た目と異なり、Separatorは要素が無いと判断
-                If AppState.FolderCache(AppState.PageSize).IsVisualStudioIcon And _filterChecked Then noElement = True 'Visual Studioはアップグレードできないため要素無し. 但し、作成時に設定機能
-                If AppState.FolderCache(AppState.PageSize).UseCount >= 1 Then noElement = True '使用回数1回以上は、要素無しとする.
+                If Not AppState.IconItems(AppState.IconSelectedIndex).Exists Then noElement = True 'アイコン不明(=Icon存在しない。文字列が解釈不能やフォルダはアイコン不明なので要素無し)
+                If AppState.IconItems(AppState.IconSelectedIndex).IsShared Then noElement = True 'セパレータ;見た目と異なり、Separatorは要素が無いと判断
+                If AppState.IconItems(AppState.IconSelectedIndex).IsVisualStudioIcon And _ignoreVsIcons Then noElement = True 'Visual Studioはアップグレードできないため要素無し. 但し、作成時に設定機能
+                If AppState.IconItems(AppState.IconSelectedIndex).UseCount >= 1 Then noElement = True '使用回数1回以上は、要素無しとする.
 
-                ' The zone is 15 units wide, which is 0.6 of ItemsPerPage. ItemsPerPage 50
-                ' gives a 30-pixel zone starting at _barLeft.
-                Dim sliderUnit As Single = 1 * AppState.ItemsPerPage / 25 'より小さい値の方が厳しくなる
+                ' The zone is 15 units wide, which is 0.6 of TargetAndIconRowHeight. TargetAndIconRowHeight 50
+                ' gives a 30-pixel zone starting at _checkBoxLeft.
+                Dim sliderUnit As Single = 1 * AppState.TargetAndIconRowHeight / 25 'より小さい値の方が厳しくなる
 
                 '■請求された”Sliderゾーン”の場合
                 If noElement Then
-                    If _barLeft <= _mouseDownX And _mouseDownX <= _barLeft + 15 * sliderUnit Then
+                    If _checkBoxLeft <= _mouseDownX And _mouseDownX <= _checkBoxLeft + 15 * sliderUnit Then
                         My.Computer.Audio.PlaySystemSound(System.Media.SystemSounds.Beep)
                     End If
-                ElseIf previousIndex = AppState.PageSize AndAlso AppState.Height = 0 AndAlso (_barLeft <= _mouseDownX And _mouseDownX <= _barLeft + 15 * sliderUnit) Then 'Slider･phase
+                ElseIf previousIndex = AppState.IconSelectedIndex AndAlso AppState.LinkScrollSpeed = 0 AndAlso (_checkBoxLeft <= _mouseDownX And _mouseDownX <= _checkBoxLeft + 15 * sliderUnit) Then 'Slider･phase
                     '■同じDrawer内のアイテム. 2回目選択時、開閉を切替.
-                    Dim isOpen As Boolean = AppState.FolderCache(AppState.PageSize).IsChecked
+                    Dim isOpen As Boolean = AppState.IconItems(AppState.IconSelectedIndex).IsChecked
                     ' Reached only on a second click of the same entry inside the zone while
-                    ' Height is 0.
+                    ' LinkScrollSpeed is 0.
                     isOpen = Not isOpen
-                    AppState.FolderCache(AppState.PageSize).IsChecked = isOpen
+                    AppState.IconItems(AppState.IconSelectedIndex).IsChecked = isOpen
                     CheckBox消したい.Checked = True
                     UpdateIconCountLabel()
                 End If
@@ -645,13 +645,13 @@ GETEND:
 
             End If
 
-            If AppState.Offset <> 0 Then
+            If AppState.IconScrollSpeed <> 0 Then
                 ' Keeps the direction but slows to speed 1.
-                AppState.Offset = Math.Sign(AppState.Offset)
+                AppState.IconScrollSpeed = Math.Sign(AppState.IconScrollSpeed)
             End If
 
         Else
-            If AppState.Offset <> 0 Then
+            If AppState.IconScrollSpeed <> 0 Then
                 ' A drag released away from its start while moving sets IsBusy. The next
                 ' mouse-down clears it.
                 AppState.IsBusy = True

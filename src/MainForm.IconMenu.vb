@@ -4,13 +4,13 @@ Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Acts on the current entry at index AppState.PageSize and opens it with its associated
+    ''' Acts on the current entry at index AppState.IconSelectedIndex and opens it with its associated
     ''' program only for .ico or .icon files. Every rejection shows the same failure message.
     ''' </summary>
     Private Sub OpenIconFile(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles アイコンを開くToolStripMenuItem.Click
         Dim I_Path As String
         Dim I_Ext As String
-        I_Path = AppState.FolderCache(AppState.PageSize).Path 'ファイルパス
+        I_Path = AppState.IconItems(AppState.IconSelectedIndex).Path 'ファイルパス
         ' Paths with at most one separator are rejected before any file system call.
         If CountPathSeparators(I_Path) <= 1 Then
             MsgBox("失敗しました")
@@ -43,13 +43,13 @@ Partial Public Class MainForm
 
 
     ''' <summary>
-    ''' Returns silently when Note is "XP"; ShowSelectedInfo hides this menu item in that case.
+    ''' Returns silently when WindowsVersionName is "XP"; ShowSelectedInfo hides this menu item in that case.
     ''' </summary>
     Private Sub OpenIconWithApp(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles アイコンの詳細情報ToolStripMenuItem.Click
         Dim I_Path As String
         Dim I_Ext As String
-        If AppState.Note = "XP" Then Exit Sub
-        I_Path = AppState.FolderCache(AppState.PageSize).Path 'ファイルパス
+        If AppState.WindowsVersionName = "XP" Then Exit Sub
+        I_Path = AppState.IconItems(AppState.IconSelectedIndex).Path 'ファイルパス
         If CountPathSeparators(I_Path) <= 1 Then
             MsgBox("失敗しました")
             Exit Sub
@@ -85,15 +85,15 @@ Partial Public Class MainForm
         Dim I_CntH As Integer
 
         '表示チェックON
-        For I_CntH = 0 To AppState.FolderCache.Length - 1
-            If AppState.FolderCache(I_CntH).Exists = True Then
-                If (AppState.FolderCache(I_CntH).IsShared = False) And (AppState.FolderCache(I_CntH).UseCount = 0) Then
-                    If Me._filterChecked = True Then
-                        If AppState.FolderCache(I_CntH).IsVisualStudioIcon = False Then
-                            AppState.FolderCache(I_CntH).IsChecked = True
+        For I_CntH = 0 To AppState.IconItems.Length - 1
+            If AppState.IconItems(I_CntH).Exists = True Then
+                If (AppState.IconItems(I_CntH).IsShared = False) And (AppState.IconItems(I_CntH).UseCount = 0) Then
+                    If Me._ignoreVsIcons = True Then
+                        If AppState.IconItems(I_CntH).IsVisualStudioIcon = False Then
+                            AppState.IconItems(I_CntH).IsChecked = True
                         End If
                     Else
-                        AppState.FolderCache(I_CntH).IsChecked = True
+                        AppState.IconItems(I_CntH).IsChecked = True
                     End If
                 End If
 
@@ -113,8 +113,8 @@ Partial Public Class MainForm
         Dim I_CntH As Integer
 
         '表示チェックOFF
-        For I_CntH = 0 To AppState.FolderCache.Length - 1
-            AppState.FolderCache(I_CntH).IsChecked = False
+        For I_CntH = 0 To AppState.IconItems.Length - 1
+            AppState.IconItems(I_CntH).IsChecked = False
         Next
 
         PictureBoxIcon.Refresh()
@@ -129,12 +129,12 @@ Partial Public Class MainForm
     Private Sub ToggleCheckFilter(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles VisualStudioのアイコンを無視するToolStripMenuItem.Click
         Dim I_CntH As Integer
 
-        Me._filterChecked = Not Me._filterChecked
-        Me.VisualStudioのアイコンを無視するToolStripMenuItem.Checked = Me._filterChecked
-        If Me._filterChecked = True Then
-            For I_CntH = 0 To AppState.FolderCache.Length - 1
-                If AppState.FolderCache(I_CntH).IsVisualStudioIcon = True Then
-                    AppState.FolderCache(I_CntH).IsChecked = False
+        Me._ignoreVsIcons = Not Me._ignoreVsIcons
+        Me.VisualStudioのアイコンを無視するToolStripMenuItem.Checked = Me._ignoreVsIcons
+        If Me._ignoreVsIcons = True Then
+            For I_CntH = 0 To AppState.IconItems.Length - 1
+                If AppState.IconItems(I_CntH).IsVisualStudioIcon = True Then
+                    AppState.IconItems(I_CntH).IsChecked = False
                 End If
             Next
         End If
@@ -156,10 +156,10 @@ Partial Public Class MainForm
 
         '出来ないのチェック
         bl = False
-        If AppState.FolderCache(AppState.PageSize).Exists = False Then bl = True
-        If AppState.FolderCache(AppState.PageSize).IsShared = True Then bl = True
-        If AppState.FolderCache(AppState.PageSize).IsVisualStudioIcon = True And Me._filterChecked = True Then bl = True
-        If AppState.FolderCache(AppState.PageSize).UseCount >= 1 Then bl = True
+        If AppState.IconItems(AppState.IconSelectedIndex).Exists = False Then bl = True
+        If AppState.IconItems(AppState.IconSelectedIndex).IsShared = True Then bl = True
+        If AppState.IconItems(AppState.IconSelectedIndex).IsVisualStudioIcon = True And Me._ignoreVsIcons = True Then bl = True
+        If AppState.IconItems(AppState.IconSelectedIndex).UseCount >= 1 Then bl = True
         If bl = True Then
             MsgBox("この行は削除できません")
             Exit Sub
@@ -173,15 +173,15 @@ Partial Public Class MainForm
             Exit Sub
         End If
 
-        I_FilePath = AppState.FolderCache(AppState.PageSize).Path
+        I_FilePath = AppState.IconItems(AppState.IconSelectedIndex).Path
 
-        AppState.AppTitle = "アイコン削除"
-        AppState.SelectedPath = "アイコン削除中"
-        AppState.LastPath = I_FilePath
-        AppState.StatusMessage = ""
-        AppState.Navigator.Show()
-        AppState.Navigator.CenterOnScreen()
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressCaption = "アイコン削除"
+        AppState.ProgressMessage = "アイコン削除中"
+        AppState.ProgressDetail = I_FilePath
+        AppState.ProgressCountText = ""
+        AppState.ProgressWindow.Show()
+        AppState.ProgressWindow.CenterOnScreen()
+        AppState.ProgressWindow.UpdateElapsedTime()
 
         bl = False
         If File.Exists(I_FilePath) = True Then
@@ -189,19 +189,19 @@ Partial Public Class MainForm
             Dim I_Idx As Integer
             ' The index is taken once, so the entry marked as deleted is the one whose path was
             ' passed to MoveToRecycleBin.
-            I_Idx = AppState.PageSize
+            I_Idx = AppState.IconSelectedIndex
             Try
-                If Me._deleteTargetFiles = True Then
-                    AppState.Linker.MoveToRecycleBin(I_FilePath)
+                If Me._moveFilesToTrash = True Then
+                    AppState.RecycleBin.MoveToRecycleBin(I_FilePath)
                     ' Waits 200 ms, then marks the entry as deleted only if the file is actually
                     ' gone.
                     System.Threading.Thread.Sleep(200)
                     If Not File.Exists(I_FilePath) Then
                         ' Each entry gets its own clone, so disposing one entry's image leaves the
                         ' shared DefaultIcon intact.
-                        AppState.FolderCache(I_Idx).Thumbnail = CType(Me.DefaultIcon.Clone(), Bitmap)
-                        AppState.FolderCache(I_Idx).Exists = False
-                        AppState.FolderCache(I_Idx).IsChecked = False
+                        AppState.IconItems(I_Idx).Thumbnail = CType(Me.DefaultIcon.Clone(), Bitmap)
+                        AppState.IconItems(I_Idx).Exists = False
+                        AppState.IconItems(I_Idx).IsChecked = False
                     End If
 
                 End If
@@ -220,34 +220,34 @@ Partial Public Class MainForm
         Me.SelectNextMatch()
 
         '読込中にする
-        AppState.IsConnected = True
+        AppState.IsReloadingLists = True
 
-        AppState.Navigator.Show()
-        AppState.Navigator.CenterOnScreen()
+        AppState.ProgressWindow.Show()
+        AppState.ProgressWindow.CenterOnScreen()
         ' Sleep blocks the UI thread for 2 s, so the timer does not tick and the progress window
         ' shows what was last painted.
         System.Threading.Thread.Sleep(2000)
-        AppState.Navigator.Show()
-        AppState.Navigator.CenterOnScreen()
+        AppState.ProgressWindow.Show()
+        AppState.ProgressWindow.CenterOnScreen()
 
-        AppState.AppTitle = "短切削除"
-        AppState.SelectedPath = "短切削除終了"
-        AppState.LastPath = ""
-        AppState.StatusMessage = ""
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressCaption = "短切削除"
+        AppState.ProgressMessage = "短切削除終了"
+        AppState.ProgressDetail = ""
+        AppState.ProgressCountText = ""
+        AppState.ProgressWindow.UpdateElapsedTime()
         System.Threading.Thread.Sleep(2000)
 
         '一覧表の再取得
         Me.ApplyAllSortOrders()
         ' The loading flag set above is cleared here, before the selection and repaint run.
-        AppState.IsConnected = False
+        AppState.IsReloadingLists = False
         Me.SelectNextMatch()
         PictureBoxIcon.Refresh()
         Me.UpdateIconCountLabel()
         PictureBoxIcon.Enabled = True
         PictureBoxLink.Enabled = True
-        AppState.IsConnected = False
-        AppState.Navigator.Hide()
+        AppState.IsReloadingLists = False
+        AppState.ProgressWindow.Hide()
 
         ' A file still there after the move was not deleted either.
         If File.Exists(I_FilePath) Then bl = True
@@ -273,14 +273,14 @@ Partial Public Class MainForm
 
 
         '出来ないのチェック
-        For I_CntH = 0 To AppState.FolderCache.Length - 1
-            If AppState.FolderCache(I_CntH).IsChecked = True Then
+        For I_CntH = 0 To AppState.IconItems.Length - 1
+            If AppState.IconItems(I_CntH).IsChecked = True Then
 
                 bl = False
-                If AppState.FolderCache(I_CntH).Exists = False Then bl = True
-                If AppState.FolderCache(I_CntH).IsFolder = True Then bl = True
-                If AppState.FolderCache(I_CntH).IsVisualStudioIcon = True And Me._filterChecked = True Then bl = True
-                If AppState.FolderCache(I_CntH).UseCount >= 1 Then bl = True
+                If AppState.IconItems(I_CntH).Exists = False Then bl = True
+                If AppState.IconItems(I_CntH).IsFolder = True Then bl = True
+                If AppState.IconItems(I_CntH).IsVisualStudioIcon = True And Me._ignoreVsIcons = True Then bl = True
+                If AppState.IconItems(I_CntH).UseCount >= 1 Then bl = True
                 If bl = False Then
                     I_MoveCnt = I_MoveCnt + 1
                 End If
@@ -304,13 +304,13 @@ Partial Public Class MainForm
         PictureBoxIcon.Enabled = False
         PictureBoxLink.Enabled = False
 
-        AppState.AppTitle = "アイコン削除"
-        AppState.SelectedPath = "アイコン削除中"
-        AppState.LastPath = ""
-        AppState.StatusMessage = ""
-        AppState.Navigator.Show()
-        AppState.Navigator.CenterOnScreen()
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressCaption = "アイコン削除"
+        AppState.ProgressMessage = "アイコン削除中"
+        AppState.ProgressDetail = ""
+        AppState.ProgressCountText = ""
+        AppState.ProgressWindow.Show()
+        AppState.ProgressWindow.CenterOnScreen()
+        AppState.ProgressWindow.UpdateElapsedTime()
 
 
         Dim bl_Err As Boolean
@@ -321,18 +321,18 @@ Partial Public Class MainForm
 
         I_ErrCnt = 0
         ' I_FilePath is read for every entry but used only for ticked ones.
-        For I_CntF = 0 To AppState.FolderCache.Length - 1
+        For I_CntF = 0 To AppState.IconItems.Length - 1
 
             Dim I_FilePath As String
-            I_FilePath = AppState.FolderCache(I_CntF).Path
+            I_FilePath = AppState.IconItems(I_CntF).Path
 
-            If AppState.FolderCache(I_CntF).IsChecked = True Then
+            If AppState.IconItems(I_CntF).IsChecked = True Then
 
                 bl = False
-                If AppState.FolderCache(I_CntF).Exists = False Then bl = True
-                If AppState.FolderCache(I_CntF).IsFolder = True Then bl = True
-                If AppState.FolderCache(I_CntF).IsVisualStudioIcon = True And Me._filterChecked = True Then bl = True
-                If AppState.FolderCache(I_CntF).UseCount >= 1 Then bl = True
+                If AppState.IconItems(I_CntF).Exists = False Then bl = True
+                If AppState.IconItems(I_CntF).IsFolder = True Then bl = True
+                If AppState.IconItems(I_CntF).IsVisualStudioIcon = True And Me._ignoreVsIcons = True Then bl = True
+                If AppState.IconItems(I_CntF).UseCount >= 1 Then bl = True
 
                 If bl = False Then
 
@@ -341,13 +341,13 @@ Partial Public Class MainForm
                         Try
 
 
-                            If Me._deleteTargetFiles = True Then
-                                AppState.Linker.MoveToRecycleBin(I_FilePath)
+                            If Me._moveFilesToTrash = True Then
+                                AppState.RecycleBin.MoveToRecycleBin(I_FilePath)
 
                                 If Not File.Exists(I_FilePath) Then
-                                    AppState.FolderCache(I_CntF).Thumbnail = CType(Me.DefaultIcon.Clone(), Bitmap)
-                                    AppState.FolderCache(I_CntF).Exists = False
-                                    AppState.FolderCache(I_CntF).IsChecked = False
+                                    AppState.IconItems(I_CntF).Thumbnail = CType(Me.DefaultIcon.Clone(), Bitmap)
+                                    AppState.IconItems(I_CntF).Exists = False
+                                    AppState.IconItems(I_CntF).IsChecked = False
                                     ' I_MosCnt counts only entries whose file is gone after
                                     ' MoveToRecycleBin. I_ErrCnt counts only exceptions. A file that
                                     ' survives without an exception adds to neither.
@@ -366,11 +366,11 @@ Partial Public Class MainForm
                 End If
 
                 ' With 2 deleted and 1 failed out of 10 eligible entries, the title shows "+3/10".
-                AppState.StatusMessage = "+" & (I_MosCnt + I_ErrCnt)
-                AppState.StatusMessage = AppState.StatusMessage & "/" & I_MoveCnt
-                AppState.SelectedPath = I_FilePath
-                AppState.LastPath = ""
-                AppState.Navigator.UpdateElapsedTime()
+                AppState.ProgressCountText = "+" & (I_MosCnt + I_ErrCnt)
+                AppState.ProgressCountText = AppState.ProgressCountText & "/" & I_MoveCnt
+                AppState.ProgressMessage = I_FilePath
+                AppState.ProgressDetail = ""
+                AppState.ProgressWindow.UpdateElapsedTime()
                 ' DoEvents lets the progress window repaint between files. Canvas, list and
                 ' preview are disabled above, so clicks on them are ignored meanwhile.
                 Application.DoEvents()
@@ -381,27 +381,27 @@ Partial Public Class MainForm
 
         System.Threading.Thread.Sleep(2000)
 
-        AppState.Navigator.Show()
-        AppState.Navigator.CenterOnScreen()
+        AppState.ProgressWindow.Show()
+        AppState.ProgressWindow.CenterOnScreen()
 
-        AppState.AppTitle = "アイコン削除"
-        AppState.SelectedPath = "アイコン削除終了"
-        AppState.LastPath = ""
-        AppState.StatusMessage = ""
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressCaption = "アイコン削除"
+        AppState.ProgressMessage = "アイコン削除終了"
+        AppState.ProgressDetail = ""
+        AppState.ProgressCountText = ""
+        AppState.ProgressWindow.UpdateElapsedTime()
 
         '短切する
         System.Threading.Thread.Sleep(2000)
         Me.LoadFileList()
         Me.SortLinks()
 
-        ' ApplyAllSortOrders runs here only when LoggingEnabled is True.
-        If AppState.LoggingEnabled = True Then
+        ' ApplyAllSortOrders runs here only when IconSurveyEnabled is True.
+        If AppState.IconSurveyEnabled = True Then
             Me.ApplyAllSortOrders()
         End If
 
 
-        AppState.Navigator.Hide()
+        AppState.ProgressWindow.Hide()
 
         'アイコン一覧作成
         Me.UpdateIconCountLabel()
@@ -409,7 +409,7 @@ Partial Public Class MainForm
         PictureBoxFile.Enabled = True
         PictureBoxIcon.Enabled = True
         PictureBoxLink.Enabled = True
-        AppState.IsConnected = False
+        AppState.IsReloadingLists = False
 
         '順序も作成
         Me.SelectMatchingItem()
@@ -437,35 +437,35 @@ Partial Public Class MainForm
         Dim I_FileN As String
         Dim I_FileExt As String
 
-        I_FileP = AppState.FolderCache(AppState.PageSize).Path
-        I_FileN = AppState.FolderCache(AppState.PageSize).Name
+        I_FileP = AppState.IconItems(AppState.IconSelectedIndex).Path
+        I_FileN = AppState.IconItems(AppState.IconSelectedIndex).Name
         ' An empty name, a single-space name, or a single-space Extension all show the "no name"
         ' caption.
         If I_FileN = "" Then
             I_FileN = "アイコン名なし"
         ElseIf I_FileN = " " Then
             I_FileN = "アイコン名なし"
-        ElseIf AppState.FolderCache(AppState.PageSize).Extension = " " Then
+        ElseIf AppState.IconItems(AppState.IconSelectedIndex).Extension = " " Then
             I_FileN = "アイコン名なし"
         Else
-            I_FileN = I_FileN & AppState.FolderCache(AppState.PageSize).Extension
+            I_FileN = I_FileN & AppState.IconItems(AppState.IconSelectedIndex).Extension
         End If
         アイコン名ToolStripMenuItem.Text = I_FileN
 
-        ' Batch delete is enabled only when _pageCount is non-zero.
-        If Me._pageCount = 0 Then
+        ' Batch delete is enabled only when _checkedIconCount is non-zero.
+        If Me._checkedIconCount = 0 Then
             チェックのあるアイコンを全部削除ToolStripMenuItem.Enabled = False
         Else
             チェックのあるアイコンを全部削除ToolStripMenuItem.Enabled = True
         End If
 
-        If AppState.FolderCache(AppState.PageSize).Exists = False Then
+        If AppState.IconItems(AppState.IconSelectedIndex).Exists = False Then
             アイコン1行を削除ToolStripMenuItem.Enabled = False
-        ElseIf AppState.FolderCache(AppState.PageSize).IsShared = True Then
+        ElseIf AppState.IconItems(AppState.IconSelectedIndex).IsShared = True Then
             アイコン1行を削除ToolStripMenuItem.Enabled = False
-        ElseIf AppState.FolderCache(AppState.PageSize).UseCount >= 1 Then
+        ElseIf AppState.IconItems(AppState.IconSelectedIndex).UseCount >= 1 Then
             アイコン1行を削除ToolStripMenuItem.Enabled = False
-        ElseIf AppState.FolderCache(AppState.PageSize).IsVisualStudioIcon = True And Me._filterChecked = True Then
+        ElseIf AppState.IconItems(AppState.IconSelectedIndex).IsVisualStudioIcon = True And Me._ignoreVsIcons = True Then
             アイコン1行を削除ToolStripMenuItem.Enabled = False
         Else
             アイコン1行を削除ToolStripMenuItem.Enabled = True
@@ -510,16 +510,16 @@ Partial Public Class MainForm
 
         End If
 
-        If AppState.Note = "XP" Then
+        If AppState.WindowsVersionName = "XP" Then
             アイコンの詳細情報ToolStripMenuItem.Visible = False
         Else
 
 
             ' Runs after the checks above and overrides them: with IconCount of 1 or less the
             ' viewer item is disabled even when the file exists.
-            If AppState.FolderCache(AppState.PageSize).Depth <= 1 Then
+            If AppState.IconItems(AppState.IconSelectedIndex).Depth <= 1 Then
                 アイコンの詳細情報ToolStripMenuItem.Enabled = False
-            ElseIf AppState.FolderCache(AppState.PageSize).Exists = False Then
+            ElseIf AppState.IconItems(AppState.IconSelectedIndex).Exists = False Then
                 アイコンの詳細情報ToolStripMenuItem.Enabled = False
             End If
         End If
@@ -527,7 +527,7 @@ Partial Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Scans from AppState.Left forward when I_Y is below _hoverY, otherwise backward, while
+    ''' Scans from AppState.LinkSelectedRow forward when I_Y is below _selectedRowY, otherwise backward, while
     ''' entries share the group key (sorted) or the folder name (unsorted). Setting I_Cnt to I_End
     ''' makes the next step leave the loop.
     ''' </summary>
@@ -544,19 +544,19 @@ Partial Public Class MainForm
         Dim s_Key2 As String
         Dim s_Name2 As String
 
-        s_Key = AppState.LinkItems(AppState.Top).DisplayName
-        s_Name = AppState.Folders(AppState.LinkItems(AppState.Top).FolderIndex).Name
+        s_Key = AppState.LinkItems(AppState.LinkSelectedIndex).DisplayName
+        s_Name = AppState.TargetItems(AppState.LinkItems(AppState.LinkSelectedIndex).FolderIndex).Name
         I_Step = -1
         I_End = 0
-        If I_Y > Me._hoverY Then
+        If I_Y > Me._selectedRowY Then
             I_End = AppState.LinkItems.Length - 1
             I_Step = 1
         End If
-        I_Found = AppState.Left
+        I_Found = AppState.LinkSelectedRow
 
-        For I_Cnt = AppState.Left To I_End Step I_Step
+        For I_Cnt = AppState.LinkSelectedRow To I_End Step I_Step
             I_Sort = GetSortValue(I_Cnt)
-            If AppState.IsSorted Then
+            If AppState.ShowShortcutNames Then
                 s_Key2 = AppState.LinkItems(I_Sort).DisplayName
                 If s_Key = s_Key2 Then
                     I_Found = I_Cnt
@@ -564,7 +564,7 @@ Partial Public Class MainForm
                     I_Cnt = I_End
                 End If
             Else
-                s_Name2 = AppState.Folders(AppState.LinkItems(I_Sort).FolderIndex).Name
+                s_Name2 = AppState.TargetItems(AppState.LinkItems(I_Sort).FolderIndex).Name
                 If s_Name = s_Name2 Then
                     I_Found = I_Cnt
                 Else
@@ -573,63 +573,63 @@ Partial Public Class MainForm
             End If
         Next
 
-        ' No neighbour matched, so the view scrolls one MaxVisibleRows unit and Left moves by one.
-        If I_Found = AppState.Left Then
-            I_OldY = AppState.Width
+        ' No neighbour matched, so the view scrolls one LinkRowHeight unit and LinkSelectedRow moves by one.
+        If I_Found = AppState.LinkSelectedRow Then
+            I_OldY = AppState.LinkScrollOffset
             If I_Step >= 1 Then
-                I_NewY = I_OldY + AppState.MaxVisibleRows
-                ' The scroll limit is (SavedBounds.Length - 3) * MaxVisibleRows; with 10 bounds
+                I_NewY = I_OldY + AppState.LinkRowHeight
+                ' The scroll limit is (LinkSortOrders.Length - 3) * LinkRowHeight; with 10 bounds
                 ' and 20 rows that is 140.
-                If I_NewY > (AppState.SavedBounds.Length - 1 - 2) * AppState.MaxVisibleRows Then
-                    I_NewY = (AppState.SavedBounds.Length - 1 - 2) * AppState.MaxVisibleRows
+                If I_NewY > (AppState.LinkSortOrders.Length - 1 - 2) * AppState.LinkRowHeight Then
+                    I_NewY = (AppState.LinkSortOrders.Length - 1 - 2) * AppState.LinkRowHeight
                 End If
                 AnimateVerticalScroll(I_OldY, I_NewY)
-                AppState.Left = I_Found + 1
+                AppState.LinkSelectedRow = I_Found + 1
             Else
-                I_NewY = I_OldY - AppState.MaxVisibleRows
+                I_NewY = I_OldY - AppState.LinkRowHeight
                 If I_NewY < 0 Then
                     I_NewY = 0
                 End If
                 AnimateVerticalScroll(I_OldY, I_NewY)
-                AppState.Left = I_Found - 1
+                AppState.LinkSelectedRow = I_Found - 1
             End If
-            If AppState.Left < 0 Then
-                AppState.Left = 0
+            If AppState.LinkSelectedRow < 0 Then
+                AppState.LinkSelectedRow = 0
             End If
-            If AppState.Left > AppState.SavedBounds.Length - 1 Then
-                AppState.Left = AppState.SavedBounds.Length - 1
+            If AppState.LinkSelectedRow > AppState.LinkSortOrders.Length - 1 Then
+                AppState.LinkSelectedRow = AppState.LinkSortOrders.Length - 1
             End If
-            ' Top is always re-derived from Left through GetSortValue so the two stay consistent.
-            AppState.Top = GetSortValue(AppState.Left)
+            ' LinkSelectedIndex is always re-derived from LinkSelectedRow through GetSortValue so the two stay consistent.
+            AppState.LinkSelectedIndex = GetSortValue(AppState.LinkSelectedRow)
             PictureBoxLink.Refresh()
             Exit Sub
         End If
 
-        I_OldY = AppState.Width
+        I_OldY = AppState.LinkScrollOffset
         ' Both directions subtract one unit, so a match at index 5 with 20 rows scrolls to 80
         ' before clamping.
-        I_NewY = I_Found * AppState.MaxVisibleRows
+        I_NewY = I_Found * AppState.LinkRowHeight
         If I_Step = -1 Then
-            I_NewY = I_NewY - AppState.MaxVisibleRows
+            I_NewY = I_NewY - AppState.LinkRowHeight
         End If
         If I_Step = 1 Then
-            I_NewY = I_NewY - AppState.MaxVisibleRows
+            I_NewY = I_NewY - AppState.LinkRowHeight
         End If
         If I_NewY < 0 Then
             I_NewY = 0
         End If
-        If I_NewY > (AppState.SavedBounds.Length - 1 - 2) * AppState.MaxVisibleRows Then
-            I_NewY = (AppState.SavedBounds.Length - 1 - 2) * AppState.MaxVisibleRows
+        If I_NewY > (AppState.LinkSortOrders.Length - 1 - 2) * AppState.LinkRowHeight Then
+            I_NewY = (AppState.LinkSortOrders.Length - 1 - 2) * AppState.LinkRowHeight
         End If
         AnimateVerticalScroll(I_OldY, I_NewY)
-        AppState.Left = I_Found
-        If AppState.Left < 0 Then
-            AppState.Left = 0
+        AppState.LinkSelectedRow = I_Found
+        If AppState.LinkSelectedRow < 0 Then
+            AppState.LinkSelectedRow = 0
         End If
-        If AppState.Left > AppState.SavedBounds.Length - 1 Then
-            AppState.Left = AppState.SavedBounds.Length - 1
+        If AppState.LinkSelectedRow > AppState.LinkSortOrders.Length - 1 Then
+            AppState.LinkSelectedRow = AppState.LinkSortOrders.Length - 1
         End If
-        AppState.Top = GetSortValue(AppState.Left)
+        AppState.LinkSelectedIndex = GetSortValue(AppState.LinkSelectedRow)
         PictureBoxLink.Refresh()
 
     End Sub

@@ -2,8 +2,8 @@ Partial Public Class MainForm
     Inherits Form
 
     ''' <summary>
-    ''' Builds eight display orders of AppState.FolderCache and stores them in
-    ''' AppState.BoundsCache. It runs on the UI thread and shows progress between and during the
+    ''' Builds eight display orders of AppState.IconItems and stores them in
+    ''' AppState.IconSortOrders. It runs on the UI thread and shows progress between and during the
     ''' sorts.
     ''' </summary>
     Public Sub ApplyAllSortOrders()
@@ -28,18 +28,18 @@ Partial Public Class MainForm
         Dim progressInterval As Integer
         Dim isFirstPass As Boolean
         '順番を入れ替える番号の初期化
-        ReDim order(AppState.FolderCache.Length - 1)
+        ReDim order(AppState.IconItems.Length - 1)
         ' 照合用フルパスと日付の初期化
-        ReDim fullPaths(AppState.FolderCache.Length - 1)
-        ReDim createdDates(AppState.FolderCache.Length - 1)
-        ReDim modifiedDates(AppState.FolderCache.Length - 1)
-        ReDim extensions(AppState.FolderCache.Length - 1)
-        ReDim relativePaths(AppState.FolderCache.Length - 1)
+        ReDim fullPaths(AppState.IconItems.Length - 1)
+        ReDim createdDates(AppState.IconItems.Length - 1)
+        ReDim modifiedDates(AppState.IconItems.Length - 1)
+        ReDim extensions(AppState.IconItems.Length - 1)
+        ReDim relativePaths(AppState.IconItems.Length - 1)
         ' 照合用フルパスの取得
         '   大文字小文字の区別をなくすために、小文字に統一
-        For i = 0 To AppState.FolderCache.Length - 1
+        For i = 0 To AppState.IconItems.Length - 1
             order(i) = i
-            fullPaths(i) = AppState.FolderCache(i).Path
+            fullPaths(i) = AppState.IconItems(i).Path
             If fullPaths(i) = "" Then
                 ' フルパスはもともと小文字にしてあるのだが,ルートファイル類は小文字に変換されていないのを修正-05.03.28
                 fullPaths(i) = " "
@@ -47,7 +47,7 @@ Partial Public Class MainForm
                 fullPaths(i) = fullPaths(i).ToLower
             End If
 
-            dateText = AppState.FolderCache(i).CreatedText
+            dateText = AppState.IconItems(i).CreatedText
             century = "20"
             ' Only a leading "9" gives the 19 prefix; any other first character gives 20. Text
             ' starting "98" becomes "1998…" and sorts before text starting "05", which becomes
@@ -58,14 +58,14 @@ Partial Public Class MainForm
             End If
             createdDates(i) = century & dateText
 
-            dateText = AppState.FolderCache(i).ModifiedText
+            dateText = AppState.IconItems(i).ModifiedText
             century = "20"
             If (Mid(dateText, 1, 1) = "9") Then
                 century = "19"
             End If
             modifiedDates(i) = century & dateText
 
-            extensions(i) = AppState.FolderCache(i).Extension
+            extensions(i) = AppState.IconItems(i).Extension
             ' An empty extension becomes " ", so all items without an extension compare equal
             ' and are then ordered by relative path.
             If extensions(i) = "" Then
@@ -75,7 +75,7 @@ Partial Public Class MainForm
                 extensions(i) = extensions(i).ToLower
             End If
 
-            relativePaths(i) = AppState.FolderCache(i).Name
+            relativePaths(i) = AppState.IconItems(i).Name
             ' An empty relative path and "不定" both become " ", so they compare equal and keep
             ' their previous relative order.
             If relativePaths(i) = "" Then
@@ -91,18 +91,18 @@ Partial Public Class MainForm
         ' the four after it. Adding or removing a sort changes this count.
         stepTotal = 12
         ' 順序データの初期化
-        ReDim AppState.BoundsCache(AppState.FolderCache.Length - 1)
-        AppState.AppTitle = "アイコン順番設定中"
-        AppState.SelectedPath = ""
-        AppState.LastPath = ""
-        AppState.StatusMessage = ""
+        ReDim AppState.IconSortOrders(AppState.IconItems.Length - 1)
+        AppState.ProgressCaption = "アイコン順番設定中"
+        AppState.ProgressMessage = ""
+        AppState.ProgressDetail = ""
+        AppState.ProgressCountText = ""
         progressCount = 0 ' *の出力頻度用
         ' A star appears about every n²/32 comparisons. Each sort makes n×(n−1) comparisons,
         ' so the twelve sorts give about 384 stars in all. With n = 100 the interval is 312
         ' and each sort adds about 31 stars. With n below 6 the result is 0 and is raised to
         ' 1. CInt throws OverflowException once n²/32 passes Integer.MaxValue, at about n =
         ' 262,144.
-        progressInterval = CInt(Int(AppState.FolderCache.Length ^ 2 / 32)) : If progressInterval <= 0 Then progressInterval = 1
+        progressInterval = CInt(Int(AppState.IconItems.Length ^ 2 / 32)) : If progressInterval <= 0 Then progressInterval = 1
         ' ---------------------------
         '         基本並び順
         ' ---------------------------
@@ -122,13 +122,13 @@ Partial Public Class MainForm
             System.Threading.Thread.Sleep(100)
             ' カウント値の表示
             stepCount += 1
-            AppState.StatusMessage = stepCount & "/" & stepTotal
+            AppState.ProgressCountText = stepCount & "/" & stepTotal
             ' ===
-            AppState.SelectedPath = "フォルダ順並び替え"
-            AppState.Navigator.UpdateElapsedTime()
+            AppState.ProgressMessage = "フォルダ順並び替え"
+            AppState.ProgressWindow.UpdateElapsedTime()
             ' DoEvents lets the progress text repaint while the sort holds the UI thread. It
             ' also runs pending input handlers in the middle of the sort, and any change they
-            ' make to AppState.FolderCache or BoundsCache is seen here.
+            ' make to AppState.IconItems or IconSortOrders is seen here.
             Application.DoEvents()
             ' ========================
             ' フォルダ順並び替え-フルパス順
@@ -136,7 +136,7 @@ Partial Public Class MainForm
             For pass = 0 To fullPaths.Length - 1
                 ' Each sort is a full bubble sort: n passes of n−1 neighbour comparisons,
                 ' always n×(n−1) comparisons even when the list is already sorted. With an
-                ' empty FolderCache every array has length 0 and no loop body runs.
+                ' empty IconItems every array has length 0 and no loop body runs.
                 For j = 0 To fullPaths.Length - 1 - 1
                     ' The swap happens only on strict less-than, so items with equal keys keep
                     ' the order they had before this sort. Each sort starts from the previous
@@ -156,8 +156,8 @@ Partial Public Class MainForm
                     ' may come early. The star string itself restarts with each step label.
                     If progressCount > progressInterval Then
                         progressCount = 0
-                        AppState.SelectedPath = AppState.SelectedPath & "*"
-                        AppState.Navigator.UpdateElapsedTime()
+                        AppState.ProgressMessage = AppState.ProgressMessage & "*"
+                        AppState.ProgressWindow.UpdateElapsedTime()
                         Application.DoEvents()
                     End If
                     ' ---------------------
@@ -169,17 +169,17 @@ Partial Public Class MainForm
             For i = 0 To fullPaths.Length - 1
                 ' Slot i receives the item index found at position i, not the position of item
                 ' i. Each sort writes the field named for its order.
-                AppState.BoundsCache(i).FullPathOrder = order(i)
+                AppState.IconSortOrders(i).FullPathOrder = order(i)
             Next
             ' ファイル
             ' 待機のためのスリープ
             System.Threading.Thread.Sleep(100)
             ' カウント値の表示
             stepCount += 1
-            AppState.StatusMessage = stepCount & "/" & stepTotal
+            AppState.ProgressCountText = stepCount & "/" & stepTotal
             ' ===
-            AppState.SelectedPath = "ファイル順並び替え"
-            AppState.Navigator.UpdateElapsedTime()
+            AppState.ProgressMessage = "ファイル順並び替え"
+            AppState.ProgressWindow.UpdateElapsedTime()
             Application.DoEvents()
             ' ========================
             ' ファイル順並び替え-相対パス順
@@ -198,8 +198,8 @@ Partial Public Class MainForm
                     progressCount += 1
                     If progressCount > progressInterval Then
                         progressCount = 0
-                        AppState.SelectedPath = AppState.SelectedPath & "*"
-                        AppState.Navigator.UpdateElapsedTime()
+                        AppState.ProgressMessage = AppState.ProgressMessage & "*"
+                        AppState.ProgressWindow.UpdateElapsedTime()
                         Application.DoEvents()
                     End If
                     ' ---------------------
@@ -209,17 +209,17 @@ Partial Public Class MainForm
             ' ソート順序データの振り分け
             ' ---------------------------
             For i = 0 To fullPaths.Length - 1
-                AppState.BoundsCache(i).FileNameOrder = order(i)
+                AppState.IconSortOrders(i).FileNameOrder = order(i)
             Next
             ' ファイルサイズ
             ' 待機のためのスリープ
             System.Threading.Thread.Sleep(100)
             ' カウント値の表示
             stepCount += 1
-            AppState.StatusMessage = stepCount & "/" & stepTotal
+            AppState.ProgressCountText = stepCount & "/" & stepTotal
             ' ===
-            AppState.SelectedPath = "ファイルサイズ順並び替え"
-            AppState.Navigator.UpdateElapsedTime()
+            AppState.ProgressMessage = "ファイルサイズ順並び替え"
+            AppState.ProgressWindow.UpdateElapsedTime()
             Application.DoEvents()
             ' 前回の状態復元
             If isFirstPass = False Then
@@ -232,7 +232,7 @@ Partial Public Class MainForm
             ' ========================
             For pass = 0 To fullPaths.Length - 1
                 For j = 0 To fullPaths.Length - 1 - 1
-                    If AppState.FolderCache(order(j + 1)).Bytes < AppState.FolderCache(order(j)).Bytes Then
+                    If AppState.IconItems(order(j + 1)).Bytes < AppState.IconItems(order(j)).Bytes Then
                         swap1 = order(j)
                         swap2 = order(j + 1)
                         order(j + 1) = swap1
@@ -244,8 +244,8 @@ Partial Public Class MainForm
                     progressCount += 1
                     If progressCount > progressInterval Then
                         progressCount = 0
-                        AppState.SelectedPath = AppState.SelectedPath & "*"
-                        AppState.Navigator.UpdateElapsedTime()
+                        AppState.ProgressMessage = AppState.ProgressMessage & "*"
+                        AppState.ProgressWindow.UpdateElapsedTime()
                         Application.DoEvents()
                     End If
                     ' ---------------------
@@ -255,17 +255,17 @@ Partial Public Class MainForm
             ' ソート順序データの振り分け
             ' ---------------------------
             For i = 0 To fullPaths.Length - 1
-                AppState.BoundsCache(i).SizeOrder = order(i)
+                AppState.IconSortOrders(i).SizeOrder = order(i)
             Next
             ' 拡張子
             ' 待機のためのスリープ
             System.Threading.Thread.Sleep(100)
             ' カウント値の表示
             stepCount += 1
-            AppState.StatusMessage = stepCount & "/" & stepTotal
+            AppState.ProgressCountText = stepCount & "/" & stepTotal
             ' ===
-            AppState.SelectedPath = "拡張子順並び替え"
-            AppState.Navigator.UpdateElapsedTime()
+            AppState.ProgressMessage = "拡張子順並び替え"
+            AppState.ProgressWindow.UpdateElapsedTime()
             Application.DoEvents()
             ' ========================
             ' 拡張子順並び替え
@@ -291,8 +291,8 @@ Partial Public Class MainForm
                     progressCount += 1
                     If progressCount > progressInterval Then
                         progressCount = 0
-                        AppState.SelectedPath = AppState.SelectedPath & "*"
-                        AppState.Navigator.UpdateElapsedTime()
+                        AppState.ProgressMessage = AppState.ProgressMessage & "*"
+                        AppState.ProgressWindow.UpdateElapsedTime()
                         Application.DoEvents()
                     End If
                     ' ---------------------
@@ -302,7 +302,7 @@ Partial Public Class MainForm
             ' ソート順序データの振り分け
             ' ---------------------------
             For i = 0 To fullPaths.Length - 1
-                AppState.BoundsCache(i).ExtensionOrder = order(i)
+                AppState.IconSortOrders(i).ExtensionOrder = order(i)
             Next
             ' ***************************************
             ' 前回の状態を保存
@@ -323,10 +323,10 @@ Partial Public Class MainForm
         System.Threading.Thread.Sleep(100)
         ' カウント値の表示
         stepCount += 1
-        AppState.StatusMessage = stepCount & "/" & stepTotal
+        AppState.ProgressCountText = stepCount & "/" & stepTotal
         ' ===
-        AppState.SelectedPath = "作成順並び替え"
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressMessage = "作成順並び替え"
+        AppState.ProgressWindow.UpdateElapsedTime()
         Application.DoEvents()
         ' ========================
         ' 作成順並び替えーフルパス作成日付順
@@ -347,8 +347,8 @@ Partial Public Class MainForm
                 progressCount += 1
                 If progressCount > progressInterval Then
                     progressCount = 0
-                    AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.UpdateElapsedTime()
+                    AppState.ProgressMessage = AppState.ProgressMessage & "*"
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     Application.DoEvents()
                 End If
                 ' ---------------------
@@ -359,16 +359,16 @@ Partial Public Class MainForm
         ' ソート順序データの振り分け
         ' ---------------------------
         For i = 0 To fullPaths.Length - 1
-            AppState.BoundsCache(i).CreatedOrder = order(i)
+            AppState.IconSortOrders(i).CreatedOrder = order(i)
         Next
         ' 待機のためのスリープ
         System.Threading.Thread.Sleep(100)
         ' カウント値の表示
         stepCount += 1
-        AppState.StatusMessage = stepCount & "/" & stepTotal
+        AppState.ProgressCountText = stepCount & "/" & stepTotal
         ' ===
-        AppState.SelectedPath = "更新順並び替え"
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressMessage = "更新順並び替え"
+        AppState.ProgressWindow.UpdateElapsedTime()
         Application.DoEvents()
         ' 前回の状態復元
         For i = 0 To fullPaths.Length - 1
@@ -393,8 +393,8 @@ Partial Public Class MainForm
                 progressCount += 1
                 If progressCount > progressInterval Then
                     progressCount = 0
-                    AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.UpdateElapsedTime()
+                    AppState.ProgressMessage = AppState.ProgressMessage & "*"
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     Application.DoEvents()
                 End If
                 ' ---------------------
@@ -404,16 +404,16 @@ Partial Public Class MainForm
         ' ソート順序データの振り分け
         ' ---------------------------
         For i = 0 To fullPaths.Length - 1
-            AppState.BoundsCache(i).UpdatedOrder = order(i)
+            AppState.IconSortOrders(i).UpdatedOrder = order(i)
         Next
         ' 待機のためのスリープ
         System.Threading.Thread.Sleep(100)
         ' カウント値の表示
         stepCount += 1
-        AppState.StatusMessage = stepCount & "/" & stepTotal
+        AppState.ProgressCountText = stepCount & "/" & stepTotal
         ' ===
-        AppState.SelectedPath = "階層順並び替え"
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressMessage = "階層順並び替え"
+        AppState.ProgressWindow.UpdateElapsedTime()
         Application.DoEvents()
         ' 前回の状態復元
         For i = 0 To fullPaths.Length - 1
@@ -424,7 +424,7 @@ Partial Public Class MainForm
         ' ========================
         For pass = 0 To fullPaths.Length - 1
             For j = 0 To fullPaths.Length - 1 - 1
-                If AppState.FolderCache(order(j + 1)).Depth < AppState.FolderCache(order(j)).Depth Then
+                If AppState.IconItems(order(j + 1)).Depth < AppState.IconItems(order(j)).Depth Then
                     swap1 = order(j)
                     swap2 = order(j + 1)
                     order(j + 1) = swap1
@@ -436,8 +436,8 @@ Partial Public Class MainForm
                 progressCount += 1
                 If progressCount > progressInterval Then
                     progressCount = 0
-                    AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.UpdateElapsedTime()
+                    AppState.ProgressMessage = AppState.ProgressMessage & "*"
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     Application.DoEvents()
                 End If
                 ' ---------------------
@@ -447,16 +447,16 @@ Partial Public Class MainForm
         ' ソート順序データの振り分け
         ' ---------------------------
         For i = 0 To fullPaths.Length - 1
-            AppState.BoundsCache(i).DepthOrder = order(i)
+            AppState.IconSortOrders(i).DepthOrder = order(i)
         Next
         ' 待機のためのスリープ
         System.Threading.Thread.Sleep(100)
         ' カウント値の表示
         stepCount += 1
-        AppState.StatusMessage = stepCount & "/" & stepTotal
+        AppState.ProgressCountText = stepCount & "/" & stepTotal
         ' ===
-        AppState.SelectedPath = "使用回数順並び替え"
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressMessage = "使用回数順並び替え"
+        AppState.ProgressWindow.UpdateElapsedTime()
         Application.DoEvents()
         ' 前回の状態復元
         For i = 0 To fullPaths.Length - 1
@@ -469,7 +469,7 @@ Partial Public Class MainForm
             For j = 0 To fullPaths.Length - 1 - 1
                 ' Greater-than puts the highest use count first. Ties still keep the saved
                 ' order.
-                If AppState.FolderCache(order(j + 1)).UseCount > AppState.FolderCache(order(j)).UseCount Then
+                If AppState.IconItems(order(j + 1)).UseCount > AppState.IconItems(order(j)).UseCount Then
                     swap1 = order(j)
                     swap2 = order(j + 1)
                     order(j + 1) = swap1
@@ -481,8 +481,8 @@ Partial Public Class MainForm
                 progressCount += 1
                 If progressCount > progressInterval Then
                     progressCount = 0
-                    AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.UpdateElapsedTime()
+                    AppState.ProgressMessage = AppState.ProgressMessage & "*"
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     Application.DoEvents()
                 End If
                 ' ---------------------
@@ -492,7 +492,7 @@ Partial Public Class MainForm
         ' ソート順序データの振り分け
         ' ---------------------------
         For i = 0 To fullPaths.Length - 1
-            AppState.BoundsCache(i).UseCountOrder = order(i)
+            AppState.IconSortOrders(i).UseCountOrder = order(i)
         Next
     End Sub
 
@@ -515,13 +515,13 @@ Partial Public Class MainForm
         Dim folderIndex As Integer
         Dim created As String
         Dim modified As String
-        AppState.AppTitle = "link順番設定中"
-        AppState.SelectedPath = ""
-        AppState.LastPath = ""
+        AppState.ProgressCaption = "link順番設定中"
+        AppState.ProgressMessage = ""
+        AppState.ProgressDetail = ""
         ' 最大の長さを切り上げる
         maxLength = 0
         ReDim sortbuf(AppState.LinkItems.Length - 1)
-        ReDim AppState.SavedBounds(AppState.LinkItems.Length - 1)
+        ReDim AppState.LinkSortOrders(AppState.LinkItems.Length - 1)
         ReDim fullPaths(AppState.LinkItems.Length - 1)
         ReDim fileNames(AppState.LinkItems.Length - 1)
         ReDim extensions(AppState.LinkItems.Length - 1)
@@ -548,18 +548,18 @@ Partial Public Class MainForm
             ' unlike in ApplyAllSortOrders, it is not lowercased. In .NET 4.0 GetFileName and
             ' GetExtension throw ArgumentException for paths with invalid characters.
             extensions(i) = System.IO.Path.GetExtension(AppState.LinkItems(i).LinkPath)
-            ' FolderIndex must be a valid index into AppState.Folders. The dates and use count
+            ' FolderIndex must be a valid index into AppState.TargetItems. The dates and use count
             ' are taken from the owning folder, not from the link itself.
             folderIndex = AppState.LinkItems(i).FolderIndex
-            created = AppState.Folders(folderIndex).CreatedText
-            modified = AppState.Folders(folderIndex).ModifiedText
+            created = AppState.TargetItems(folderIndex).CreatedText
+            modified = AppState.TargetItems(folderIndex).ModifiedText
             ' These dates are stored as given, without the century prefix that
             ' ApplyAllSortOrders adds. They are not comparable with the prefixed dates built
             ' there.
             createdDates(i) = created
             modifiedDates(i) = modified
             depths(i) = AppState.LinkItems(i).Depth
-            useCounts(i) = AppState.Folders(folderIndex).UseCount
+            useCounts(i) = AppState.TargetItems(folderIndex).UseCount
         Next
     End Sub
 End Class

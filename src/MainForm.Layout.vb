@@ -8,8 +8,8 @@ Partial Public Class MainForm
     Private Sub InitializeControls()
         ' A call made while a layout pass is running returns here without doing anything, so the
         ' two passes never interleave.
-        If _isLoadingPages Then Exit Sub
-        _isLoadingPages = True
+        If _isLayingOutControls Then Exit Sub
+        _isLayingOutControls = True
         ' FontLabel receives only font values; all four geometry slots are passed "-".
         SetControlGeometry(FontLabel, "-", "-", "-", "-", "MS UI Gothic", 9, "R")
         SetControlGeometry(Label動き検索, 288, 0, 408, 16, "-", "-", "-")
@@ -174,6 +174,6 @@ Partial Public Class MainForm
         SetControlGeometry(Label大きさ文字, 280, 57, 32, 11, "MS UI Gothic", 7, "R")
 
         ' Cleared only after the last control, so the next call runs the full layout again.
-        _isLoadingPages = False
+        _isLayingOutControls = False
     End Sub
 End Class

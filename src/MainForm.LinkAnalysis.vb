@@ -2,7 +2,7 @@ Partial Public Class MainForm
     Inherits Form
 
     Public Sub ProcessEntry(ByVal index As Integer)
-        AppState.AppTitle = "Link解析中"
+        AppState.ProgressCaption = "Link解析中"
 
         '名前からフルパスに変換
         Dim starupstr1 As String
@@ -39,12 +39,12 @@ Partial Public Class MainForm
         ReadShortcut(startstr2, shortstr2, shortstr1, ishosei)
 
         ' Copies the current global settings onto this item.
-        AppState.LinkItems(index).Arguments = AppState.Filter
-        AppState.LinkItems(index).IconLocation = AppState.SortKey
-        AppState.LinkItems(index).Comment = AppState.Category
-        AppState.LinkItems(index).Hotkey = AppState.Owner
-        AppState.LinkItems(index).WindowStyle = AppState.Revision
-        AppState.LinkItems(index).WorkingDir = AppState.Status
+        AppState.LinkItems(index).Arguments = AppState.ShortcutArguments
+        AppState.LinkItems(index).IconLocation = AppState.ShortcutIconLocation
+        AppState.LinkItems(index).Comment = AppState.ShortcutDescription
+        AppState.LinkItems(index).Hotkey = AppState.ShortcutHotkey
+        AppState.LinkItems(index).WindowStyle = AppState.ShortcutWindowStyle
+        AppState.LinkItems(index).WorkingDir = AppState.ShortcutWorkingDirectory
 
         'Linkファイル本体、ファイルタイプ
         fukugenerr = IO.Path.GetExtension(shortstr2)
@@ -308,23 +308,23 @@ labelI:
             AppState.LinkItems(index).WrappedName = Mid(ss, 1, k) + vbCrLf + Mid(ss, k + 1, Len(ss) - k)
         End If
 
-        ' Status reads "+index/total".
-        AppState.StatusMessage = "+" + CStr(index)
-        AppState.StatusMessage = AppState.StatusMessage + "/" + CStr(_entryPaths.Length)
-        AppState.SelectedPath = startstr2
+        ' ShortcutWorkingDirectory reads "+index/total".
+        AppState.ProgressCountText = "+" + CStr(index)
+        AppState.ProgressCountText = AppState.ProgressCountText + "/" + CStr(_entryPaths.Length)
+        AppState.ProgressMessage = startstr2
         ' Progress and DoEvents run only on every third link. DoEvents lets queued UI events run
         ' in the middle of the scan.
         Static _scanTick As Integer = 0
         _scanTick = (_scanTick + 1) Mod 3
         If _scanTick = 0 Then
-            AppState.Navigator.UpdateElapsedTime()
+            AppState.ProgressWindow.UpdateElapsedTime()
             Application.DoEvents()
         End If
         Exit Sub
     End Sub
 
     ''' <summary>
-    ''' Returns the index of entry in AppState.ExcludedFolders and appends it if it is new. Matching
+    ''' Returns the index of entry in AppState.TargetPaths and appends it if it is new. Matching
     ''' ignores case. The static state lives for the whole program run.
     ''' </summary>
     Private Function FindOrAddPath(ByVal entry As String) As Integer
@@ -349,21 +349,21 @@ labelI:
         Else
             Dim s As Integer
             'All Read Search
-            For s = 0 To AppState.ExcludedFolders.Length - 1
-                b = AppState.ExcludedFolders(s)
+            For s = 0 To AppState.TargetPaths.Length - 1
+                b = AppState.TargetPaths(s)
                 If entry.ToLower() = b.ToLower() Then
                     i = True
                     _foundIndex = s
                     ' Pushes the counter past the end so the loop stops at the first match.
-                    s = AppState.ExcludedFolders.Length
+                    s = AppState.TargetPaths.Length
                 End If
             Next
         End If
 
         If i = False Then
             _lastPathIndex = _lastPathIndex + 1
-            ReDim Preserve AppState.ExcludedFolders(_lastPathIndex)
-            AppState.ExcludedFolders(_lastPathIndex) = entry
+            ReDim Preserve AppState.TargetPaths(_lastPathIndex)
+            AppState.TargetPaths(_lastPathIndex) = entry
             _foundIndex = _lastPathIndex
 
             _listText = _listText + entry + vbCrLf
@@ -428,29 +428,29 @@ labelI:
         Dim indexto As Integer
         indexto = 0
 
-        Dim bs(AppState.ExcludedFolders.Length - 1) As Integer
-        ReDim AppState.Bounds(AppState.ExcludedFolders.Length - 1)
+        Dim bs(AppState.TargetPaths.Length - 1) As Integer
+        ReDim AppState.TargetSortOrders(AppState.TargetPaths.Length - 1)
         Dim i As Integer
-        For i = 0 To AppState.ExcludedFolders.Length - 1
+        For i = 0 To AppState.TargetPaths.Length - 1
             bs(i) = i
         Next i
-        ReDim AppState.Folders(AppState.ExcludedFolders.Length - 1)
-        For i = 0 To AppState.ExcludedFolders.Length - 1
+        ReDim AppState.TargetItems(AppState.TargetPaths.Length - 1)
+        For i = 0 To AppState.TargetPaths.Length - 1
             LoadFileInfo(i)
         Next i
 
         '汎用表
         For i = 0 To AppState.LinkItems.Length - 1
-            ' Counts links per folder. Every FolderIndex must lie within Folders, so this runs
-            ' only after all ProcessEntry calls have filled ExcludedFolders.
+            ' Counts links per folder. Every FolderIndex must lie within TargetItems, so this runs
+            ' only after all ProcessEntry calls have filled TargetPaths.
             Dim ww = AppState.LinkItems(i).FolderIndex
-            AppState.Folders(ww).UseCount = AppState.Folders(ww).UseCount + 1
+            AppState.TargetItems(ww).UseCount = AppState.TargetItems(ww).UseCount + 1
         Next i
 
         'ヘッダー幅
-        For i = 0 To AppState.Folders.Length - 1
+        For i = 0 To AppState.TargetItems.Length - 1
             Dim hh As String
-            hh = AppState.Folders(i).Path
+            hh = AppState.TargetItems(i).Path
             If indexto < Len(hh) Then
                 indexto = Len(hh)
             End If
@@ -474,7 +474,7 @@ labelI:
         Dim al As Long
         Dim ss As String
 
-        fullpath = AppState.ExcludedFolders(index)
+        fullpath = AppState.TargetPaths(index)
 
         'フレキシブルに取得
         isfile = False
@@ -508,24 +508,24 @@ labelI:
 
 labelA:
         'name
-        AppState.Folders(index).Path = fullpath
-        AppState.Folders(index).Name = IO.Path.GetFileNameWithoutExtension(fullpath)
+        AppState.TargetItems(index).Path = fullpath
+        AppState.TargetItems(index).Name = IO.Path.GetFileNameWithoutExtension(fullpath)
 
-        AppState.Folders(index).Exists = istest
-        AppState.Folders(index).Extension = IO.Path.GetExtension(fullpath)
-        AppState.Folders(index).Depth = CountPathSeparators(fullpath)
-        AppState.Folders(index).Bytes = al
-        AppState.Folders(index).SizeText = ss
+        AppState.TargetItems(index).Exists = istest
+        AppState.TargetItems(index).Extension = IO.Path.GetExtension(fullpath)
+        AppState.TargetItems(index).Depth = CountPathSeparators(fullpath)
+        AppState.TargetItems(index).Bytes = al
+        AppState.TargetItems(index).SizeText = ss
 
 labelM:
         If istest = True Then
             'icon
             Try
-                AppState.Folders(index).Thumbnail = GetFileIcon(fullpath)
-                LoadIconInto(fullpath, AppState.Folders(index).Thumbnail)
-                ApplyOutlineEffect(AppState.Folders(index).Thumbnail)
+                AppState.TargetItems(index).Thumbnail = GetFileIcon(fullpath)
+                LoadIconInto(fullpath, AppState.TargetItems(index).Thumbnail)
+                ApplyOutlineEffect(AppState.TargetItems(index).Thumbnail)
             Catch ex As Exception
-                AppState.Folders(index).Thumbnail = New Bitmap(16, 16)
+                AppState.TargetItems(index).Thumbnail = New Bitmap(16, 16)
             End Try
 
 
@@ -536,7 +536,7 @@ labelM:
             If isdir = True Then
                 t = IO.Directory.GetCreationTime(fullpath)
             End If
-            AppState.Folders(index).CreatedText = FormatTimestamp(t)
+            AppState.TargetItems(index).CreatedText = FormatTimestamp(t)
 
 
             If isfile = True Then
@@ -546,18 +546,18 @@ labelM:
                 t = IO.Directory.GetLastWriteTime(fullpath)
 
                 'Icon変更
-                AppState.Folders(index).Thumbnail = My.Resources.FolderIcon
+                AppState.TargetItems(index).Thumbnail = My.Resources.FolderIcon
 
             End If
-            AppState.Folders(index).ModifiedText = FormatTimestamp(t)
+            AppState.TargetItems(index).ModifiedText = FormatTimestamp(t)
 
             GoTo labelE
         End If
 
         '全般のアイコン
-        AppState.Folders(index).Thumbnail = DirectCast(DefaultIcon.Clone, Bitmap)
-        AppState.Folders(index).CreatedText = "00/01/01 00:00:00"
-        AppState.Folders(index).ModifiedText = "00/01/01 00:00:00"
+        AppState.TargetItems(index).Thumbnail = DirectCast(DefaultIcon.Clone, Bitmap)
+        AppState.TargetItems(index).CreatedText = "00/01/01 00:00:00"
+        AppState.TargetItems(index).ModifiedText = "00/01/01 00:00:00"
 
         'コントロール -> フォルダ表示バグ 1） 
 labelC:
@@ -566,69 +566,69 @@ labelC:
         If istest = False Then
             Dim hit = False
             If fullpath = "コントロール パネル" Then
-                AppState.Folders(index).Thumbnail = My.Resources.ControlPanelIcon
+                AppState.TargetItems(index).Thumbnail = My.Resources.ControlPanelIcon
                 hit = True
             End If
             If fullpath = "ネットワーク" Then
-                AppState.Folders(index).Thumbnail = My.Resources.NetworkIcon
+                AppState.TargetItems(index).Thumbnail = My.Resources.NetworkIcon
                 hit = True
             End If
             If fullpath = "コンピュータ" Then
-                AppState.Folders(index).Thumbnail = My.Resources.ComputerIcon
+                AppState.TargetItems(index).Thumbnail = My.Resources.ComputerIcon
                 hit = True
             End If
             If fullpath = "ごみ箱" Then
-                AppState.Folders(index).Thumbnail = My.Resources.RecycleBinIcon
+                AppState.TargetItems(index).Thumbnail = My.Resources.RecycleBinIcon
                 hit = True
             End If
             If fullpath = "インターネット" Then
-                AppState.Folders(index).Thumbnail = My.Resources.InternetExplorerIcon
+                AppState.TargetItems(index).Thumbnail = My.Resources.InternetExplorerIcon
                 hit = True
             End If
             If fullpath = "OneDriveVault" Then
-                AppState.Folders(index).Thumbnail = My.Resources.VaultOnlyIcon
+                AppState.TargetItems(index).Thumbnail = My.Resources.VaultOnlyIcon
                 hit = True
             End If
             If hit Then
                 'コントロール パネル
-                AppState.Folders(index).Path = fullpath
-                AppState.Folders(index).Name = fullpath
-                AppState.Folders(index).Exists = istest
-                AppState.Folders(index).Extension = "###"
-                AppState.Folders(index).Depth = 0
+                AppState.TargetItems(index).Path = fullpath
+                AppState.TargetItems(index).Name = fullpath
+                AppState.TargetItems(index).Exists = istest
+                AppState.TargetItems(index).Extension = "###"
+                AppState.TargetItems(index).Depth = 0
 
-                AppState.Folders(index).IsSpecial = True
+                AppState.TargetItems(index).IsSpecial = True
 
             End If
         End If
 
 labelE:
         Dim nameText As String
-        nameText = AppState.Folders(index).Name
+        nameText = AppState.TargetItems(index).Name
         If Len(nameText) <= 16 Then
-            AppState.Folders(index).WrappedName = nameText
+            AppState.TargetItems(index).WrappedName = nameText
             GoTo labelF
         End If
         ' Same halving as link names, but without the bracket adjustment.
         Dim w As Integer = Len(nameText) / 2
-        AppState.Folders(index).WrappedName = Mid(nameText, 1, w) + vbCrLf + Mid(nameText, w + 1, Len(nameText) - w)
+        AppState.TargetItems(index).WrappedName = Mid(nameText, 1, w) + vbCrLf + Mid(nameText, w + 1, Len(nameText) - w)
 labelF:
-        AppState.Folders(index).IsFolder = isdir
-        AppState.Folders(index).Position = index
+        AppState.TargetItems(index).IsFolder = isdir
+        AppState.TargetItems(index).Position = index
 
         If _maxPathLength < Len(fullpath) Then
             _maxPathLength = Len(fullpath)
         End If
 
-        AppState.AppTitle = "File解析中"
-        AppState.SelectedPath = fullpath
-        AppState.StatusMessage = "+" + CStr(index)
-        AppState.StatusMessage = AppState.StatusMessage + "/" + CStr(AppState.ExcludedFolders.Length)
+        AppState.ProgressCaption = "File解析中"
+        AppState.ProgressMessage = fullpath
+        AppState.ProgressCountText = "+" + CStr(index)
+        AppState.ProgressCountText = AppState.ProgressCountText + "/" + CStr(AppState.TargetPaths.Length)
 
         ' Every seventh folder refreshes progress and pumps messages.
         _fileTick = (_fileTick + 1) Mod 7
         If _fileTick = 0 Then
-            AppState.Navigator.UpdateElapsedTime()
+            AppState.ProgressWindow.UpdateElapsedTime()
             Application.DoEvents()
         End If
         Exit Sub

@@ -7,17 +7,17 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
 
 
 
-        If Me._isAnimated Then Exit Sub
-        If AppState.IsConnected Then Exit Sub
-        If AppState.IsHidden Then Exit Sub
+        If Me._isStartingUp Then Exit Sub
+        If AppState.IsReloadingLists Then Exit Sub
+        If AppState.IsRewritingShortcut Then Exit Sub
 
         '表示行数を求める
-        Dim rowCount As Integer = Int(Me.PictureBoxLink.Height / AppState.MaxVisibleRows)
+        Dim rowCount As Integer = Int(Me.PictureBoxLink.Height / AppState.LinkRowHeight)
 
 
         'フォント
 
-        Dim unit As Single = 1 * AppState.MaxVisibleRows / 25
+        Dim unit As Single = 1 * AppState.LinkRowHeight / 25
         Dim indexFont As New Font(" ", 10 * Me.ScaleFactor)
 
 
@@ -38,7 +38,7 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
 
 
         '最初以外の空白
-        Dim spacer As String = StrDup(AppState.Generation + 1, " ")
+        Dim spacer As String = StrDup(AppState.LinkTextScroll + 1, " ")
 
         '行の高さを測る文字列
         Dim twoLines As String = "■" & vbCrLf & "■"
@@ -49,15 +49,15 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
         Dim compactFont As Font = New Font(Control.DefaultFont.Name, 9)
         ' Multi-line info is used only once loaded, and only if two or three 9 pt lines fit within
         ' a row.
-        If Me._isLoaded Then
+        If Me._multiLineRows Then
             '複数行が収まるか判断する
             Dim measured As SizeF = e.Graphics.MeasureString(threeLines, compactFont)
-            If measured.Height < AppState.MaxVisibleRows Then
+            If measured.Height < AppState.LinkRowHeight Then
                 fitsThreeLines = True
             End If
 
             measured = e.Graphics.MeasureString(twoLines, compactFont)
-            If measured.Height < AppState.MaxVisibleRows Then
+            If measured.Height < AppState.LinkRowHeight Then
                 fitsTwoLines = True
             End If
 
@@ -67,7 +67,7 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                 For fontSize As Integer = 8 To 30
                     Dim candidateFont As Font = New Font(Control.DefaultFont.Name, fontSize)
                     measured = e.Graphics.MeasureString(threeLines, candidateFont)
-                    If measured.Height < AppState.MaxVisibleRows Then
+                    If measured.Height < AppState.LinkRowHeight Then
                         compactFont = candidateFont
                     Else
                         fontSize = 10000
@@ -96,18 +96,18 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
         Dim offset As Integer
         Dim rowHeight As Integer
 
-        rowHeight = AppState.MaxVisibleRows
-        ' Width holds the scroll position in pixels. It splits into whole rows and a pixel
-        ' remainder. For example, Width 130 with 25 px rows gives firstRow 5 and offset 5, so
+        rowHeight = AppState.LinkRowHeight
+        ' LinkScrollOffset holds the scroll position in pixels. It splits into whole rows and a pixel
+        ' remainder. For example, LinkScrollOffset 130 with 25 px rows gives firstRow 5 and offset 5, so
         ' every row is drawn 5 px higher.
-        firstRow = Int(AppState.Width / rowHeight)
-        offset = AppState.Width - (firstRow * rowHeight)
+        firstRow = Int(AppState.LinkScrollOffset / rowHeight)
+        offset = AppState.LinkScrollOffset - (firstRow * rowHeight)
 
-        Dim sampleFont As New Font(" ", AppState.MinVisibleRows)
+        Dim sampleFont As New Font(" ", AppState.LinkFontSize)
         Dim sampleSize As SizeF
         sampleSize = e.Graphics.MeasureString("#", sampleFont)
         Dim lineRatio As Single
-        lineRatio = sampleSize.Height / AppState.MinVisibleRows
+        lineRatio = sampleSize.Height / AppState.LinkFontSize
 
         Dim nameFontSize As Integer
         Dim itemIndex As Integer
@@ -166,8 +166,8 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
         ' One extra row is painted above and below the visible count so that rows cut off by the
         ' remainder at either edge are still drawn.
         For row = -1 To rowCount + 1
-            categoryFontSize = AppState.MinVisibleRows + 1
-            nameFontSize = AppState.MinVisibleRows + 1
+            categoryFontSize = AppState.LinkFontSize + 1
+            nameFontSize = AppState.LinkFontSize + 1
 
             itemIndex = row + firstRow
             position = itemIndex
@@ -178,44 +178,44 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
 
 
                 ' The numbering here must match GetSortValue: 3 is the update order and 4 is
-                ' usage. Any ItemCount not listed leaves itemIndex equal to the screen position.
-                Select Case AppState.ItemCount
+                ' usage. Any LinkSortMode not listed leaves itemIndex equal to the screen position.
+                Select Case AppState.LinkSortMode
 
                     Case 0
-                        itemIndex = AppState.SavedBounds(itemIndex).FullPathOrder
+                        itemIndex = AppState.LinkSortOrders(itemIndex).FullPathOrder
 
                     Case 1
-                        itemIndex = AppState.SavedBounds(itemIndex).FileNameOrder
+                        itemIndex = AppState.LinkSortOrders(itemIndex).FileNameOrder
 
                     Case 2
-                        itemIndex = AppState.SavedBounds(itemIndex).ExtensionOrder
+                        itemIndex = AppState.LinkSortOrders(itemIndex).ExtensionOrder
 
                     Case 4
-                        itemIndex = AppState.SavedBounds(itemIndex).CreatedOrder
+                        itemIndex = AppState.LinkSortOrders(itemIndex).CreatedOrder
 
                     Case 3
-                        itemIndex = AppState.SavedBounds(itemIndex).UpdatedOrder
+                        itemIndex = AppState.LinkSortOrders(itemIndex).UpdatedOrder
 
                     Case 5
-                        itemIndex = AppState.SavedBounds(itemIndex).DepthOrder
+                        itemIndex = AppState.LinkSortOrders(itemIndex).DepthOrder
 
                     Case 6
-                        itemIndex = AppState.SavedBounds(itemIndex).UseCountOrder
+                        itemIndex = AppState.LinkSortOrders(itemIndex).UseCountOrder
 
                     Case 7
-                        itemIndex = AppState.SavedBounds(itemIndex).TargetPathOrder
+                        itemIndex = AppState.LinkSortOrders(itemIndex).TargetPathOrder
 
                     Case 8
-                        itemIndex = AppState.SavedBounds(itemIndex).ShortcutNameOrder
+                        itemIndex = AppState.LinkSortOrders(itemIndex).ShortcutNameOrder
 
                     Case 10
-                        itemIndex = AppState.SavedBounds(itemIndex).ArgumentsOrder
+                        itemIndex = AppState.LinkSortOrders(itemIndex).ArgumentsOrder
 
                     Case 9
-                        itemIndex = AppState.SavedBounds(itemIndex).SizeOrder
+                        itemIndex = AppState.LinkSortOrders(itemIndex).SizeOrder
 
                     Case 11
-                        itemIndex = AppState.SavedBounds(itemIndex).HotkeyOrder
+                        itemIndex = AppState.LinkSortOrders(itemIndex).HotkeyOrder
 
 
                 End Select
@@ -224,16 +224,16 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                 dateText = "作成 " & AppState.LinkItems(itemIndex).CreatedText
                 ' The date shown switches to the update date only in sort mode 3. Otherwise the
                 ' creation date is shown.
-                If AppState.ItemCount = 3 Then dateText = "更新 " & AppState.LinkItems(itemIndex).ModifiedText
+                If AppState.LinkSortMode = 3 Then dateText = "更新 " & AppState.LinkItems(itemIndex).ModifiedText
 
-                If AppState.ItemCount = 8 Then
+                If AppState.LinkSortMode = 8 Then
                     accessedText = AppState.LinkItems(itemIndex).DisplayName
                 End If
 
                 folderIndex = AppState.LinkItems(itemIndex).FolderIndex
 
-                folderName = AppState.Folders(folderIndex).Name
-                If AppState.IsSorted Then folderName = AppState.LinkItems(itemIndex).DisplayName
+                folderName = AppState.TargetItems(folderIndex).Name
+                If AppState.ShowShortcutNames Then folderName = AppState.LinkItems(itemIndex).DisplayName
 
                 y = (row * rowHeight) + (Int(firstRow / rowHeight) * 0) - offset
                 x = 0
@@ -250,7 +250,7 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                 ' alternating in every sort order.
                 If position Mod 2 = 0 Then
                     Dim stripeBrush As New SolidBrush(System.Drawing.Color.FromArgb(255, 240, 240, 240))
-                    e.Graphics.FillRectangle(stripeBrush, 0, y, PictureBoxLink.Width, AppState.MaxVisibleRows)
+                    e.Graphics.FillRectangle(stripeBrush, 0, y, PictureBoxLink.Width, AppState.LinkRowHeight)
                 End If
 
                 If AppState.LinkItems(itemIndex).LinkExists = False Then
@@ -259,8 +259,8 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
 
                 ' A folder that is both disabled and missing sets state 2, overriding the invalid
                 ' state 1. The highlight colour below depends on this.
-                If AppState.Folders(folderIndex).IsSpecial = False Then
-                    If AppState.Folders(folderIndex).Exists = False Then
+                If AppState.TargetItems(folderIndex).IsSpecial = False Then
+                    If AppState.TargetItems(folderIndex).Exists = False Then
                         textBrush = New SolidBrush(Color.Gray)
                         state = 2
                     End If
@@ -268,7 +268,7 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
 
                 ' The row and y position of the selected item are kept so the markers after the
                 ' loop can be placed around it.
-                If itemIndex = AppState.Top Then
+                If itemIndex = AppState.LinkSelectedIndex Then
                     Me._lastClickX = row
                     Dim highlightColor As System.Drawing.Color
 
@@ -276,46 +276,46 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                     If state = 1 Then highlightColor = Color.Red
                     If state = 2 Then highlightColor = Color.Gray
 
-                    e.Graphics.FillRectangle(New SolidBrush(highlightColor), x, y, Me.PictureBoxFile.Width, AppState.MaxVisibleRows + 2)
+                    e.Graphics.FillRectangle(New SolidBrush(highlightColor), x, y, Me.PictureBoxFile.Width, AppState.LinkRowHeight + 2)
                     textBrush = New SolidBrush(Color.White)
-                    Me._hoverY = y
+                    Me._selectedRowY = y
 
                 End If
 
 
-                folderNameLength = Len(AppState.Folders(folderIndex).Name)
+                folderNameLength = Len(AppState.TargetItems(folderIndex).Name)
                 displayNameLength = Len(AppState.LinkItems(itemIndex).DisplayName)
 
-                fullLabel = "(" & AppState.Folders(folderIndex).Extension & ")  " & AppState.Folders(folderIndex).Name & AppState.Folders(folderIndex).Extension
-                categoryText = "(" & AppState.Folders(folderIndex).Extension & ")"
-                nameText = AppState.Folders(folderIndex).Name & AppState.Folders(folderIndex).Extension
+                fullLabel = "(" & AppState.TargetItems(folderIndex).Extension & ")  " & AppState.TargetItems(folderIndex).Name & AppState.TargetItems(folderIndex).Extension
+                categoryText = "(" & AppState.TargetItems(folderIndex).Extension & ")"
+                nameText = AppState.TargetItems(folderIndex).Name & AppState.TargetItems(folderIndex).Extension
 
                 ' An extension of "###" means no extension is appended to the name.
-                If AppState.Folders(folderIndex).Extension = "###" Then
-                    fullLabel = "(" & AppState.Folders(folderIndex).Extension & ")  " & AppState.Folders(folderIndex).Name
-                    nameText = AppState.Folders(folderIndex).Name
+                If AppState.TargetItems(folderIndex).Extension = "###" Then
+                    fullLabel = "(" & AppState.TargetItems(folderIndex).Extension & ")  " & AppState.TargetItems(folderIndex).Name
+                    nameText = AppState.TargetItems(folderIndex).Name
                 End If
 
 
-                If AppState.Folders(folderIndex).IsFolder Then
+                If AppState.TargetItems(folderIndex).IsFolder Then
                     categoryText = "(Dir)"
-                ElseIf AppState.Folders(folderIndex).Exists = False Then
+                ElseIf AppState.TargetItems(folderIndex).Exists = False Then
                     categoryText = "( - )"
                 End If
 
 
                 ' In these sort modes the category column shows the value being sorted on,
                 ' replacing the Dir or missing marker.
-                If AppState.ItemCount = 6 Then
-                    useCountText = AppState.Folders(folderIndex).UseCount.ToString
+                If AppState.LinkSortMode = 6 Then
+                    useCountText = AppState.TargetItems(folderIndex).UseCount.ToString
                     categoryText = "(" & useCountText & "回)"
-                ElseIf AppState.ItemCount = 5 Then
+                ElseIf AppState.LinkSortMode = 5 Then
                     amountText = AppState.LinkItems(itemIndex).Depth.ToString
                     categoryText = "(" & amountText & "\)"
-                ElseIf AppState.ItemCount = 9 Then
-                    fileTypeText = AppState.Folders(folderIndex).SizeText.ToString
+                ElseIf AppState.LinkSortMode = 9 Then
+                    fileTypeText = AppState.TargetItems(folderIndex).SizeText.ToString
                     categoryText = "(" & fileTypeText & ")"
-                ElseIf AppState.ItemCount = 11 Then
+                ElseIf AppState.LinkSortMode = 11 Then
                     ' Only the last character of the hot key is shown. An empty key shows "( - )".
                     Dim lastKey As String = Microsoft.VisualBasic.Right(AppState.LinkItems(itemIndex).Hotkey, 1)
                     If lastKey = "" Then
@@ -326,15 +326,15 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
 
                 End If
                 If Me._showIndex Then categoryText = itemIndex
-                If AppState.IsSorted Then nameText = AppState.LinkItems(itemIndex).DisplayName
+                If AppState.ShowShortcutNames Then nameText = AppState.LinkItems(itemIndex).DisplayName
 
 
                 measureFont = New Font(Control.DefaultFont.Name, 9)
                 nameMeasure = e.Graphics.MeasureString(nameText, measureFont)
                 If nameMeasure.Width > nameWidth Then
                     suffix = ""
-                    suffix = AppState.Folders(folderIndex).Extension
-                    If AppState.Folders(folderIndex).IsFolder Then
+                    suffix = AppState.TargetItems(folderIndex).Extension
+                    If AppState.TargetItems(folderIndex).IsFolder Then
                         suffix = " フォルダ"
                     End If
                     ' Cutting starts five characters short and steps down one at a time until the
@@ -357,10 +357,10 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                 ' At a grid scale above 35, a name longer than 22 characters is replaced by its
                 ' short form. This overrides the truncation above.
                 If Me._gridScale > 35 Then
-                    If AppState.IsSorted = False Then
+                    If AppState.ShowShortcutNames = False Then
                         If folderNameLength > 22 Then
-                            nameText = AppState.Folders(folderIndex).WrappedName
-                            If AppState.Folders(folderIndex).Extension <> "###" Then nameText = nameText & AppState.Folders(folderIndex).Extension
+                            nameText = AppState.TargetItems(folderIndex).WrappedName
+                            If AppState.TargetItems(folderIndex).Extension <> "###" Then nameText = nameText & AppState.TargetItems(folderIndex).Extension
                         End If
                     Else
                         If displayNameLength > 22 Then
@@ -372,11 +372,11 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                 End If
 
 
-                If AppState.Folders(folderIndex).IsFolder Then If AppState.IsSorted = False Then nameText = nameText & " フォルダ"
+                If AppState.TargetItems(folderIndex).IsFolder Then If AppState.ShowShortcutNames = False Then nameText = nameText & " フォルダ"
 
 
                 indexSize = e.Graphics.MeasureString("100", indexFont)
-                indexTop = (AppState.ItemsPerPage - indexSize.Height) / 2
+                indexTop = (AppState.TargetAndIconRowHeight - indexSize.Height) / 2
 
                 ' An empty extension produces "()", which is widened so the column keeps a visible
                 ' width.
@@ -385,7 +385,7 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
 
                 End If
 
-' Starting one above MinVisibleRows, the size steps down until the category text fits both the
+' Starting one above LinkFontSize, the size steps down until the category text fits both the
 ' column width and the row height.
 ShrinkCategoryFont:
                 categoryFontSize = categoryFontSize - 1
@@ -393,9 +393,9 @@ ShrinkCategoryFont:
                 categorySize = e.Graphics.MeasureString(categoryText, categoryFont)
 
                 If categorySize.Width >= categoryWidth Then GoTo ShrinkCategoryFont
-                If categorySize.Height >= AppState.MaxVisibleRows Then GoTo ShrinkCategoryFont
+                If categorySize.Height >= AppState.LinkRowHeight Then GoTo ShrinkCategoryFont
 
-                categoryTop = (AppState.MaxVisibleRows / 2) - (categorySize.Height / 2)
+                categoryTop = (AppState.LinkRowHeight / 2) - (categorySize.Height / 2)
 
 ShrinkNameFont:
                 nameFontSize = nameFontSize - 1
@@ -406,13 +406,13 @@ ShrinkNameFont:
                 nameSize = e.Graphics.MeasureString(nameText, nameFont)
                 ' The width check gives up at size 4, but the height check still keeps shrinking.
                 If nameSize.Width >= nameWidth And nameFontSize > 4 Then GoTo ShrinkNameFont
-                If nameSize.Height >= AppState.MaxVisibleRows Then GoTo ShrinkNameFont
+                If nameSize.Height >= AppState.LinkRowHeight Then GoTo ShrinkNameFont
 
-                nameTop = (AppState.MaxVisibleRows / 2) - (nameSize.Height / 2)
+                nameTop = (AppState.LinkRowHeight / 2) - (nameSize.Height / 2)
 
                 x = 0
-                ' The displayed number is the screen position shifted by Zoom, not the data index.
-                e.Graphics.DrawString(" " & (position + AppState.Zoom).ToString, indexFont, textBrush, x, y + indexTop + 1)
+                ' The displayed number is the screen position shifted by RowNumberBase, not the data index.
+                e.Graphics.DrawString(" " & (position + AppState.RowNumberBase).ToString, indexFont, textBrush, x, y + indexTop + 1)
                 x += spaceWidth
 
                 x += 15
@@ -423,15 +423,15 @@ ShrinkNameFont:
                 x += checkWidth
                 ' No icon is drawn when the folder icon is 4 px wide or less. In sorted mode the
                 ' item's own icon is used instead of the folder's.
-                If AppState.Folders(folderIndex).Thumbnail.Width > 4 Then
+                If AppState.TargetItems(folderIndex).Thumbnail.Width > 4 Then
 
-                    If AppState.IsSorted Then
+                    If AppState.ShowShortcutNames Then
                         e.Graphics.DrawImage(AppState.LinkItems(itemIndex).Icon, x + 1, y + 1, rowHeight - 2, rowHeight - 2)
 
                         If AppState.LinkItems(itemIndex).LinkExists = False Then
 
                             ' The cross line scales with the row: a 25 px row gives 3 px.
-                            Dim crossWidth As Integer = 3 * AppState.MaxVisibleRows / 25
+                            Dim crossWidth As Integer = 3 * AppState.LinkRowHeight / 25
                             Dim crossPen As New Pen(Color.FromArgb(100, 0, 0, 0), crossWidth)
                             e.Graphics.DrawLine(crossPen, x + 1, y + 1, x + 1 + rowHeight - 2, y + 1 + rowHeight - 2)
                             e.Graphics.DrawLine(crossPen, x + 1 + rowHeight - 2, y + 1, x + 1, y + 1 + rowHeight - 2)
@@ -439,7 +439,7 @@ ShrinkNameFont:
                         End If
 
                     Else
-                        e.Graphics.DrawImage(AppState.Folders(folderIndex).Thumbnail, x + 1, y + 1, rowHeight - 2, rowHeight - 2)
+                        e.Graphics.DrawImage(AppState.TargetItems(folderIndex).Thumbnail, x + 1, y + 1, rowHeight - 2, rowHeight - 2)
                     End If
 
 
@@ -458,26 +458,26 @@ ShrinkNameFont:
                 e.Graphics.DrawString(nameText, nameFont, textBrush, x, y + nameTop)
 
                 'タスク情報
-                Dim infoFont As New Font(Control.DefaultFont.Name, 0.36 * AppState.MaxVisibleRows)
+                Dim infoFont As New Font(Control.DefaultFont.Name, 0.36 * AppState.LinkRowHeight)
 
                 ' The info font is 0.36 of the row height, so a 25 px row gives 9 pt. Once loaded,
                 ' the fitted compact font replaces it.
-                If Me._isLoaded Then infoFont = compactFont
+                If Me._multiLineRows Then infoFont = compactFont
                 Dim markSize As SizeF
                 markSize = e.Graphics.MeasureString("■", infoFont)
                 Dim infoTop As Integer
-                infoTop = (AppState.MaxVisibleRows - markSize.Height) / 2 + 1
+                infoTop = (AppState.LinkRowHeight - markSize.Height) / 2 + 1
 
                 info = AppState.LinkItems(itemIndex).LinkPath
                 details = ""
-                If AppState.ConfirmDelete Then
+                If AppState.ShowTimesAndCounts Then
                     amountLabel = AppState.LinkItems(itemIndex).Depth & "\"
-                    useLabel = "使用" & AppState.Folders(folderIndex).UseCount & "回"
+                    useLabel = "使用" & AppState.TargetItems(folderIndex).UseCount & "回"
                     keyLabel = ""
-                    fileType = AppState.Folders(folderIndex).SizeText
-                    If AppState.ItemCount = 9 Then
-                        keyLabel = AppState.Folders(folderIndex).SizeText & " "
-                    ElseIf AppState.ItemCount = 11 Then
+                    fileType = AppState.TargetItems(folderIndex).SizeText
+                    If AppState.LinkSortMode = 9 Then
+                        keyLabel = AppState.TargetItems(folderIndex).SizeText & " "
+                    ElseIf AppState.LinkSortMode = 11 Then
                         Dim keyText As String
                         keyText = AppState.LinkItems(itemIndex).Hotkey.ToString
                         If keyText = "" Then
@@ -496,12 +496,12 @@ ShrinkNameFont:
                 ' With three lines the layout is details, then info, then the comment. With two
                 ' lines, a comment is joined to the info on one line; without one, details go
                 ' above the info.
-                If Me._isLoaded And fitsTwoLines Then  '複数行表示
+                If Me._multiLineRows And fitsTwoLines Then  '複数行表示
 
-                    info = Mid((info & spacer), AppState.Generation, Len(info) + Len(spacer) - AppState.Generation + 1)
+                    info = Mid((info & spacer), AppState.LinkTextScroll, Len(info) + Len(spacer) - AppState.LinkTextScroll + 1)
                     If details <> "" Then
                         details = " ( " & details & " ) "
-                        details = Mid((details & spacer), AppState.Generation, Len(details) + Len(spacer) - AppState.Generation + 1)
+                        details = Mid((details & spacer), AppState.LinkTextScroll, Len(details) + Len(spacer) - AppState.LinkTextScroll + 1)
                     End If
 
                     If fitsThreeLines Then
@@ -509,10 +509,10 @@ ShrinkNameFont:
 
                         If AppState.LinkItems(itemIndex).Arguments <> "" Then
                             If details <> "" Then
-                                commentText = Mid((commentText & spacer), AppState.Generation, Len(commentText) + Len(spacer) - AppState.Generation + 1)
+                                commentText = Mid((commentText & spacer), AppState.LinkTextScroll, Len(commentText) + Len(spacer) - AppState.LinkTextScroll + 1)
                                 info = details & vbCrLf & info & vbCrLf & commentText
                             Else
-                                commentText = Mid((commentText & spacer), AppState.Generation, Len(commentText) + Len(spacer) - AppState.Generation + 1)
+                                commentText = Mid((commentText & spacer), AppState.LinkTextScroll, Len(commentText) + Len(spacer) - AppState.LinkTextScroll + 1)
                                 info = info & vbCrLf & commentText
                             End If
                         Else
@@ -524,7 +524,7 @@ ShrinkNameFont:
                     Else
                         If AppState.LinkItems(itemIndex).Arguments <> "" Then
 
-                            info = Mid((info & commentText & spacer), AppState.Generation, Len(info) + Len(commentText) + Len(spacer) - AppState.Generation + 1)
+                            info = Mid((info & commentText & spacer), AppState.LinkTextScroll, Len(info) + Len(commentText) + Len(spacer) - AppState.LinkTextScroll + 1)
                         Else
                             info = details & vbCrLf & info
 
@@ -533,15 +533,15 @@ ShrinkNameFont:
                     End If
 
                     infoSize = e.Graphics.MeasureString(info, infoFont)
-                    infoTop = (AppState.MaxVisibleRows / 2) - (infoSize.Height / 2)
+                    infoTop = (AppState.LinkRowHeight / 2) - (infoSize.Height / 2)
 
                     x += nameWidth
                     e.Graphics.DrawString(info, infoFont, textBrush, x, y + infoTop)
 
                 Else
-                    ' On a single line, AutoRefresh puts the comment before the info. Otherwise
+                    ' On a single line, ArgumentsFirst puts the comment before the info. Otherwise
                     ' the details are bracketed and the comment goes after the info.
-                    If AppState.AutoRefresh Then
+                    If AppState.ArgumentsFirst Then
                         If AppState.LinkItems(itemIndex).Arguments <> "" Then
                             info = details & " " & commentText & "  " & info
                         Else
@@ -563,7 +563,7 @@ ShrinkNameFont:
 
 
                     info = info & spacer
-                    info = Mid(info, AppState.Generation, Len(info) - AppState.Generation + 1)
+                    info = Mid(info, AppState.LinkTextScroll, Len(info) - AppState.LinkTextScroll + 1)
 
                     x += nameWidth
                     e.Graphics.DrawString(info, infoFont, textBrush, x, y + infoTop)
@@ -572,12 +572,12 @@ ShrinkNameFont:
                 ' The status box goes back into the gap left after the number column, and its left
                 ' edge is stored for later use.
                 x = boxLeft
-                Me._barLeft = x
+                Me._checkBoxLeft = x
 
 
                 boxSize = 15 * unit
                 ' From here y is the top of the centred box, not the row top.
-                y = y + ((AppState.MaxVisibleRows / 2) - (boxSize / 2))
+                y = y + ((AppState.LinkRowHeight / 2) - (boxSize / 2))
 
 
                 Dim isGrayed As Boolean = False
@@ -630,10 +630,10 @@ ShrinkNameFont:
                 End If
 
 
-                ' The row whose data index equals Left publishes its displayed text, which may be
+                ' The row whose data index equals LinkSelectedRow publishes its displayed text, which may be
                 ' shortened or carry the folder word, into SourcePath. This happens only if that
                 ' row is painted.
-                If itemIndex = AppState.Left Then
+                If itemIndex = AppState.LinkSelectedRow Then
                     AppState.SourcePath = nameText
                 End If
 
@@ -644,16 +644,16 @@ ShrinkNameFont:
 
         ' The markers sit one row above and one row below the selected row's last painted y. If
         ' the selected row is off screen, the previous y is reused.
-        If Me._hasChanges Then
-            halfRow = AppState.MaxVisibleRows / 2
+        If Me._showMoveMarkers Then
+            halfRow = AppState.LinkRowHeight / 2
             markerSize = 12
             repeatCount = 1
-            If Me._isClosing Then repeatCount = 3
+            If Me._isMarkerPressed Then repeatCount = 3
             ' Repeated draws stack, so any partial transparency in the images shows stronger when
             ' closing.
             For repeatIndex = 1 To repeatCount
-                e.Graphics.DrawImage(Me._bufferImage, 0, Me._hoverY - AppState.MaxVisibleRows + halfRow - markerSize, markerSize + markerSize, markerSize + markerSize)
-                e.Graphics.DrawImage(Me._backImage, 0, Me._hoverY + AppState.MaxVisibleRows + halfRow - markerSize, markerSize + markerSize, markerSize + markerSize)
+                e.Graphics.DrawImage(Me._upMarkerImage, 0, Me._selectedRowY - AppState.LinkRowHeight + halfRow - markerSize, markerSize + markerSize, markerSize + markerSize)
+                e.Graphics.DrawImage(Me._downMarkerImage, 0, Me._selectedRowY + AppState.LinkRowHeight + halfRow - markerSize, markerSize + markerSize, markerSize + markerSize)
 
             Next
         End If
@@ -663,10 +663,10 @@ ShrinkNameFont:
 
         barColor = Color.FromArgb(100, 0, 0, 0)
         ' The thumb top is the first visible row as a fraction of the item count. The thumb spans
-        ' three rows. For example, Width 250, 25 px rows, 100 items and a 400 px box give a top of
+        ' three rows. For example, LinkScrollOffset 250, 25 px rows, 100 items and a 400 px box give a top of
         ' 40 and a bottom of 52.
-        barTop = (AppState.Width / rowHeight / AppState.LinkItems.Length) * Me.PictureBoxLink.Height
-        barBottom = (((AppState.Width / rowHeight) + 3) / AppState.LinkItems.Length) * Me.PictureBoxLink.Height
+        barTop = (AppState.LinkScrollOffset / rowHeight / AppState.LinkItems.Length) * Me.PictureBoxLink.Height
+        barBottom = (((AppState.LinkScrollOffset / rowHeight) + 3) / AppState.LinkItems.Length) * Me.PictureBoxLink.Height
         barLeft = Me.PictureBoxFile.Width - Me._scrollBarWidth
 
         trackColor = Color.FromArgb(50, 0, 0, 0)
@@ -675,8 +675,8 @@ ShrinkNameFont:
         e.Graphics.FillRectangle(New SolidBrush(barColor), barLeft, barTop - 1 - 1, Me._scrollBarWidth, (barBottom - barTop + 2 + 2))
 
 
-        ' The thumb is drawn red when Height is nonzero or the state is saved.
-        If AppState.Height <> 0 Or AppState.IsSaved Then
+        ' The thumb is drawn red when LinkScrollSpeed is nonzero or the state is saved.
+        If AppState.LinkScrollSpeed <> 0 Or AppState.LinkScrollAnimating Then
             trackColor = Color.FromArgb(255, 255, 0, 0)
             e.Graphics.FillRectangle(New SolidBrush(trackColor), barLeft, barTop - 1 - 1, Me._scrollBarWidth, (barBottom - barTop + 2 + 2))
         End If
@@ -693,7 +693,7 @@ ShrinkNameFont:
 
         ' This changes only the order and repaints. Unlike the radio handlers, the selection and
         ' scroll position are not recalculated.
-        AppState.ItemCount = 0
+        AppState.LinkSortMode = 0
         PictureBoxLink.Refresh()
 
     End Sub
@@ -701,60 +701,60 @@ ShrinkNameFont:
     Private Sub OnSortByCreatedClick(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles Buttonファイル.Click
 
-        AppState.ItemCount = 1
+        AppState.LinkSortMode = 1
         PictureBoxLink.Refresh()
 
     End Sub
 
     Private Sub OnSortByCategoryClick(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles Button拡張子.Click
-        AppState.ItemCount = 2
+        AppState.LinkSortMode = 2
         PictureBoxLink.Refresh()
     End Sub
 
     Private Sub OnSortByUsageClick(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles Button作成日時.Click
-        AppState.ItemCount = 4
+        AppState.LinkSortMode = 4
         PictureBoxLink.Refresh()
     End Sub
     Private Sub OnSortByUpdatedClick(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles Button更新日時.Click
-        AppState.ItemCount = 3
+        AppState.LinkSortMode = 3
         PictureBoxLink.Refresh()
     End Sub
 
     ''' <summary>
-    ''' The value comes from Bounds, chosen by SelectedIndex. Modes not listed return 0.
+    ''' The value comes from TargetSortOrders, chosen by TargetSortMode. Modes not listed return 0.
     ''' </summary>
     Public Function GetItemValue(ByVal index As Integer)
 
         Dim result As Integer
 
-        Select Case AppState.SelectedIndex
+        Select Case AppState.TargetSortMode
 
             Case 1
-                result = AppState.Bounds(index).FileNameOrder
+                result = AppState.TargetSortOrders(index).FileNameOrder
 
             Case 0
-                result = AppState.Bounds(index).FullPathOrder
+                result = AppState.TargetSortOrders(index).FullPathOrder
 
             Case 2
-                result = AppState.Bounds(index).ExtensionOrder
+                result = AppState.TargetSortOrders(index).ExtensionOrder
 
             Case 3
-                result = AppState.Bounds(index).UpdatedOrder
+                result = AppState.TargetSortOrders(index).UpdatedOrder
 
             Case 4
-                result = AppState.Bounds(index).CreatedOrder
+                result = AppState.TargetSortOrders(index).CreatedOrder
 
             Case 5
-                result = AppState.Bounds(index).DepthOrder
+                result = AppState.TargetSortOrders(index).DepthOrder
 
             Case 6
-                result = AppState.Bounds(index).UseCountOrder
+                result = AppState.TargetSortOrders(index).UseCountOrder
 
             Case 9
-                result = AppState.Bounds(index).SizeOrder
+                result = AppState.TargetSortOrders(index).SizeOrder
 
         End Select
 
@@ -768,43 +768,43 @@ ShrinkNameFont:
     ''' </summary>
     Public Function GetSortValue(ByVal index As Integer) As Integer
         Dim result As Integer
-        Select Case AppState.ItemCount
+        Select Case AppState.LinkSortMode
 
             Case 1
-                result = AppState.SavedBounds(index).FileNameOrder
+                result = AppState.LinkSortOrders(index).FileNameOrder
 
             Case 0
-                result = AppState.SavedBounds(index).FullPathOrder
+                result = AppState.LinkSortOrders(index).FullPathOrder
 
             Case 2
-                result = AppState.SavedBounds(index).ExtensionOrder
+                result = AppState.LinkSortOrders(index).ExtensionOrder
 
             Case 3
-                result = AppState.SavedBounds(index).UpdatedOrder
+                result = AppState.LinkSortOrders(index).UpdatedOrder
 
             Case 4
-                result = AppState.SavedBounds(index).CreatedOrder
+                result = AppState.LinkSortOrders(index).CreatedOrder
 
             Case 5
-                result = AppState.SavedBounds(index).DepthOrder
+                result = AppState.LinkSortOrders(index).DepthOrder
 
             Case 6
-                result = AppState.SavedBounds(index).UseCountOrder
+                result = AppState.LinkSortOrders(index).UseCountOrder
 
             Case 7
-                result = AppState.SavedBounds(index).TargetPathOrder
+                result = AppState.LinkSortOrders(index).TargetPathOrder
 
             Case 8
-                result = AppState.SavedBounds(index).ShortcutNameOrder
+                result = AppState.LinkSortOrders(index).ShortcutNameOrder
 
             Case 10
-                result = AppState.SavedBounds(index).ArgumentsOrder
+                result = AppState.LinkSortOrders(index).ArgumentsOrder
 
             Case 9
-                result = AppState.SavedBounds(index).SizeOrder
+                result = AppState.LinkSortOrders(index).SizeOrder
 
             Case 11
-                result = AppState.SavedBounds(index).HotkeyOrder
+                result = AppState.LinkSortOrders(index).HotkeyOrder
 
         End Select
         Return result
@@ -817,27 +817,27 @@ ShrinkNameFont:
         ' the newly checked option goes on.
         If Me.RadioButtonL短切フォルダ.Checked = False Then Exit Sub
         Dim targetY As Integer
-        Dim startY As Integer = AppState.Width
+        Dim startY As Integer = AppState.LinkScrollOffset
         Me.CheckBox短切表示.Checked = True
         Me.CheckBoxオプション前に.Checked = False
         Me.CheckBox時間と回数表示.Checked = False
 
-        Dim currentValue As Integer = AppState.Left
-        ' GetSortValue must run before ItemCount changes, because it reads the data index of the
+        Dim currentValue As Integer = AppState.LinkSelectedRow
+        ' GetSortValue must run before LinkSortMode changes, because it reads the data index of the
         ' selected row under the old order. The loop then finds the row holding that same data
         ' index under the new order. Setting index to 1000000 stops at the first match, and if
-        ' nothing matches, Left keeps its old value.
-        currentValue = Me.GetSortValue(AppState.Left)
+        ' nothing matches, LinkSelectedRow keeps its old value.
+        currentValue = Me.GetSortValue(AppState.LinkSelectedRow)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
-            value = AppState.SavedBounds(index).FullPathOrder
-            If currentValue = value Then AppState.Left = index : index = 1000000
+            value = AppState.LinkSortOrders(index).FullPathOrder
+            If currentValue = value Then AppState.LinkSelectedRow = index : index = 1000000
         Next
         ' The scroll offset is the row number times the row height in pixels, so the selected row
-        ' ends up at the top. For example, Left 8 with 25 px rows gives 200.
-        AppState.Width = AppState.Left * AppState.MaxVisibleRows
-        targetY = AppState.Width
-        AppState.ItemCount = 0
+        ' ends up at the top. For example, LinkSelectedRow 8 with 25 px rows gives 200.
+        AppState.LinkScrollOffset = AppState.LinkSelectedRow * AppState.LinkRowHeight
+        targetY = AppState.LinkScrollOffset
+        AppState.LinkSortMode = 0
 
         Me.AnimateVerticalScroll(startY, targetY)
 
@@ -847,18 +847,18 @@ ShrinkNameFont:
         Handles RadioButtonLファイル.CheckedChanged
         If Me.RadioButtonLファイル.Checked = False Then Exit Sub
         Dim targetY As Integer
-        Dim startY As Integer = AppState.Width
+        Dim startY As Integer = AppState.LinkScrollOffset
         Me.CheckBox短切表示.Checked = False
-        Dim currentValue As Integer = AppState.Left
-        currentValue = Me.GetSortValue(AppState.Left)
+        Dim currentValue As Integer = AppState.LinkSelectedRow
+        currentValue = Me.GetSortValue(AppState.LinkSelectedRow)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
-            value = AppState.SavedBounds(index).FileNameOrder
-            If currentValue = value Then AppState.Left = index : index = 1000000
+            value = AppState.LinkSortOrders(index).FileNameOrder
+            If currentValue = value Then AppState.LinkSelectedRow = index : index = 1000000
         Next
-        AppState.Width = AppState.Left * AppState.MaxVisibleRows
-        targetY = AppState.Width
-        AppState.ItemCount = 1
+        AppState.LinkScrollOffset = AppState.LinkSelectedRow * AppState.LinkRowHeight
+        targetY = AppState.LinkScrollOffset
+        AppState.LinkSortMode = 1
 
         Me.AnimateVerticalScroll(startY, targetY)
 
@@ -867,17 +867,17 @@ ShrinkNameFont:
         Handles RadioButtonL拡張子.CheckedChanged
         If Me.RadioButtonL拡張子.Checked = False Then Exit Sub
         Dim targetY As Integer
-        Dim startY As Integer = AppState.Width
-        Dim currentValue As Integer = AppState.Left
-        currentValue = Me.GetSortValue(AppState.Left)
+        Dim startY As Integer = AppState.LinkScrollOffset
+        Dim currentValue As Integer = AppState.LinkSelectedRow
+        currentValue = Me.GetSortValue(AppState.LinkSelectedRow)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
-            value = AppState.SavedBounds(index).ExtensionOrder
-            If currentValue = value Then AppState.Left = index : index = 1000000
+            value = AppState.LinkSortOrders(index).ExtensionOrder
+            If currentValue = value Then AppState.LinkSelectedRow = index : index = 1000000
         Next
-        AppState.Width = AppState.Left * AppState.MaxVisibleRows
-        targetY = AppState.Width
-        AppState.ItemCount = 2
+        AppState.LinkScrollOffset = AppState.LinkSelectedRow * AppState.LinkRowHeight
+        targetY = AppState.LinkScrollOffset
+        AppState.LinkSortMode = 2
 
         Me.AnimateVerticalScroll(startY, targetY)
     End Sub
@@ -888,17 +888,17 @@ ShrinkNameFont:
         If Me.RadioButtonL作成日時.Checked = False Then Exit Sub
 
         Dim targetY As Integer
-        Dim startY As Integer = AppState.Width
-        Dim currentValue As Integer = AppState.Left
-        currentValue = Me.GetSortValue(AppState.Left)
+        Dim startY As Integer = AppState.LinkScrollOffset
+        Dim currentValue As Integer = AppState.LinkSelectedRow
+        currentValue = Me.GetSortValue(AppState.LinkSelectedRow)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
-            value = AppState.SavedBounds(index).CreatedOrder
-            If currentValue = value Then AppState.Left = index : index = 1000000
+            value = AppState.LinkSortOrders(index).CreatedOrder
+            If currentValue = value Then AppState.LinkSelectedRow = index : index = 1000000
         Next
-        AppState.Width = AppState.Left * AppState.MaxVisibleRows
-        targetY = AppState.Width
-        AppState.ItemCount = 4
+        AppState.LinkScrollOffset = AppState.LinkSelectedRow * AppState.LinkRowHeight
+        targetY = AppState.LinkScrollOffset
+        AppState.LinkSortMode = 4
         Me.CheckBox時間と回数表示.Checked = True
 
         Me.AnimateVerticalScroll(startY, targetY)
@@ -912,17 +912,17 @@ ShrinkNameFont:
         If Me.RadioButtonL更新日時.Checked = False Then Exit Sub
 
         Dim targetY As Integer
-        Dim startY As Integer = AppState.Width
-        Dim currentValue As Integer = AppState.Left
-        currentValue = Me.GetSortValue(AppState.Left)
+        Dim startY As Integer = AppState.LinkScrollOffset
+        Dim currentValue As Integer = AppState.LinkSelectedRow
+        currentValue = Me.GetSortValue(AppState.LinkSelectedRow)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
-            value = AppState.SavedBounds(index).UpdatedOrder
-            If currentValue = value Then AppState.Left = index : index = 1000000
+            value = AppState.LinkSortOrders(index).UpdatedOrder
+            If currentValue = value Then AppState.LinkSelectedRow = index : index = 1000000
         Next
-        AppState.Width = AppState.Left * AppState.MaxVisibleRows
-        targetY = AppState.Width
-        AppState.ItemCount = 3
+        AppState.LinkScrollOffset = AppState.LinkSelectedRow * AppState.LinkRowHeight
+        targetY = AppState.LinkScrollOffset
+        AppState.LinkSortMode = 3
         Me.CheckBox時間と回数表示.Checked = True
 
         Me.AnimateVerticalScroll(startY, targetY)
@@ -935,17 +935,17 @@ ShrinkNameFont:
         If Me.RadioButtonL階層.Checked = False Then Exit Sub
 
         Dim targetY As Integer
-        Dim startY As Integer = AppState.Width
-        Dim currentValue As Integer = AppState.Left
-        currentValue = Me.GetSortValue(AppState.Left)
+        Dim startY As Integer = AppState.LinkScrollOffset
+        Dim currentValue As Integer = AppState.LinkSelectedRow
+        currentValue = Me.GetSortValue(AppState.LinkSelectedRow)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
-            value = AppState.SavedBounds(index).DepthOrder
-            If currentValue = value Then AppState.Left = index : index = 1000000
+            value = AppState.LinkSortOrders(index).DepthOrder
+            If currentValue = value Then AppState.LinkSelectedRow = index : index = 1000000
         Next
-        AppState.Width = AppState.Left * AppState.MaxVisibleRows
-        targetY = AppState.Width
-        AppState.ItemCount = 5
+        AppState.LinkScrollOffset = AppState.LinkSelectedRow * AppState.LinkRowHeight
+        targetY = AppState.LinkScrollOffset
+        AppState.LinkSortMode = 5
 
         Me.AnimateVerticalScroll(startY, targetY)
     End Sub

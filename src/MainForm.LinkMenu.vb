@@ -10,8 +10,8 @@ Partial Public Class MainForm
     'マウスが入ったら強調表示
     Private Sub HighlightOnEnter(sender As Object, e As EventArgs) Handles Label動き検索.MouseEnter
         ' Highlighting happens only while the keep-on-top setting is on.
-        If AppState.KeepOnTop = False Then Exit Sub
-        _isFirstRun = True
+        If AppState.AutoSlidePanels = False Then Exit Sub
+        _resetSearchPanelGesture = True
         CheckBox出し入れ自動.BackColor = Color.Yellow
 
     End Sub
@@ -25,15 +25,15 @@ Partial Public Class MainForm
         Dim namedir As String
         Dim linkNo As Integer
 
-        linkkoumoku = AppState.LinkItems(AppState.Top).LinkPath
-        namedestination = AppState.LinkItems(AppState.Top).Target
-        linkNo = AppState.LinkItems(AppState.Top).IconIndex
-        nameordinal = AppState.FolderCache(linkNo).Path
+        linkkoumoku = AppState.LinkItems(AppState.LinkSelectedIndex).LinkPath
+        namedestination = AppState.LinkItems(AppState.LinkSelectedIndex).Target
+        linkNo = AppState.LinkItems(AppState.LinkSelectedIndex).IconIndex
+        nameordinal = AppState.IconItems(linkNo).Path
 
         linkdir = Path.GetDirectoryName(linkkoumoku)
-        AppState.CurrentFolder = linkkoumoku
-        AppState.CurrentLink = namedestination
-        AppState.SearchText = nameordinal
+        AppState.ContextLinkPath = linkkoumoku
+        AppState.ContextTargetPath = namedestination
+        AppState.ContextIconPath = nameordinal
 
         linkkoumoku = Path.GetFileName(linkkoumoku)
         namedestination = Path.GetFileName(namedestination)
@@ -50,7 +50,7 @@ Partial Public Class MainForm
         ToolStripMenuItemファイルの詳細情報.Text = "ファイルの詳細情報"
 
         ' The save-copy item needs both the shortcut file here and the target below to exist.
-        If File.Exists(AppState.CurrentFolder) Then
+        If File.Exists(AppState.ContextLinkPath) Then
             'リンク元に該当するファイルパスが存在する。
 
             ToolStripMenuItemリンクフォルダを開く.Enabled = True
@@ -59,14 +59,14 @@ Partial Public Class MainForm
             ToolStripMenuItemリンクをフォルダに保存.Enabled = False
             ' A missing shortcut file clears the folder flag on the entry itself, not just the
             ' menu.
-            AppState.LinkItems(AppState.Top).TargetFound = False
+            AppState.LinkItems(AppState.LinkSelectedIndex).TargetFound = False
             If Directory.Exists(linkdir) = False Then
                 ToolStripMenuItemリンクフォルダを開く.Enabled = False
             End If
         End If
 
-        namedir = Path.GetDirectoryName(AppState.CurrentLink)
-        If File.Exists(AppState.CurrentLink) = True Then
+        namedir = Path.GetDirectoryName(AppState.ContextTargetPath)
+        If File.Exists(AppState.ContextTargetPath) = True Then
             'ファイルのパスが存在する場合
             ToolStripMenuItemファイルフォルダを開く.Enabled = True
             ToolStripMenuItemファイルを開く.Enabled = True
@@ -74,14 +74,14 @@ Partial Public Class MainForm
             ToolStripMenuItemファイルの詳細情報.Enabled = True
 
             Dim str1 As String
-            str1 = GetExtension(AppState.CurrentLink)
+            str1 = GetExtension(AppState.ContextTargetPath)
             If str1 <> "" Then
                 If str1.ToLower = ".exe" Then
                     ToolStripMenuItemファイルを開く.Text = "リンクを実行"
                 End If
             End If
 
-        ElseIf Directory.Exists(AppState.CurrentLink) = True Then
+        ElseIf Directory.Exists(AppState.ContextTargetPath) = True Then
             'フォルダのパスが存在する場合
 
             ToolStripMenuItemファイルの詳細情報.Enabled = True
@@ -96,16 +96,16 @@ Partial Public Class MainForm
             ToolStripMenuItemファイルフォルダを開く.Enabled = True
         End If
 
-        If File.Exists(AppState.CurrentLink) = True Then
-        ElseIf Directory.Exists(AppState.CurrentLink) = True Then
+        If File.Exists(AppState.ContextTargetPath) = True Then
+        ElseIf Directory.Exists(AppState.ContextTargetPath) = True Then
         Else
             ToolStripMenuItemリンクをフォルダに保存.Enabled = False
         End If
 
         ' Delete is offered only for entries that are pinned and not expanded.
-        If AppState.LinkItems(AppState.Top).IsSpecial Then
+        If AppState.LinkItems(AppState.LinkSelectedIndex).IsSpecial Then
             ToolStripMenuItemリンクを削除.Enabled = False
-        ElseIf AppState.LinkItems(AppState.Top).LinkExists = False Then
+        ElseIf AppState.LinkItems(AppState.LinkSelectedIndex).LinkExists = False Then
             ToolStripMenuItemリンクを削除.Enabled = False
         Else
             ToolStripMenuItemリンクを削除.Enabled = True
@@ -113,14 +113,14 @@ Partial Public Class MainForm
 
         ' A single space marks an entry with no path; a path needs more than one separator and an
         ' existing folder to be shown.
-        If AppState.SearchText = " " Then
+        If AppState.ContextIconPath = " " Then
             ToolStripMenuItemアイコンフォルダ開く_リンクから.Enabled = False
-        ElseIf CountPathSeparators(AppState.SearchText) <= 1 Then
+        ElseIf CountPathSeparators(AppState.ContextIconPath) <= 1 Then
             ToolStripMenuItemアイコンフォルダ開く_リンクから.Enabled = False
         Else
-            ' Side effect: ConfigPath is set each time the menu opens.
-            AppState.ConfigPath = GetDirectoryName(AppState.SearchText)
-            If Directory.Exists(AppState.ConfigPath) = True Then
+            ' Side effect: ContextIconFolder is set each time the menu opens.
+            AppState.ContextIconFolder = GetDirectoryName(AppState.ContextIconPath)
+            If Directory.Exists(AppState.ContextIconFolder) = True Then
                 ToolStripMenuItemアイコンフォルダ開く_リンクから.Enabled = True
             Else
                 ToolStripMenuItemアイコンフォルダ開く_リンクから.Enabled = False
@@ -141,18 +141,18 @@ Partial Public Class MainForm
         Dim strq As String
         strq = Chr(34)
         ' Quotes keep a path with spaces as one argument to Explorer's /select.
-        Shell("Explorer.exe /select, " & strq & AppState.CurrentFolder & strq, AppWinStyle.NormalFocus)
+        Shell("Explorer.exe /select, " & strq & AppState.ContextLinkPath & strq, AppWinStyle.NormalFocus)
     End Sub
 
     'リンク先のある場所を開く
     Private Sub OpenLinkTarget(sender As Object, e As EventArgs) Handles ToolStripMenuItemファイルフォルダを開く.Click
         Dim strq As String
         strq = Chr(34)
-        If File.Exists(AppState.CurrentLink) = True Or Directory.Exists(AppState.CurrentLink) = True Then
-            Shell("Explorer.exe /select, " & strq & AppState.CurrentLink & strq, AppWinStyle.NormalFocus)
+        If File.Exists(AppState.ContextTargetPath) = True Or Directory.Exists(AppState.ContextTargetPath) = True Then
+            Shell("Explorer.exe /select, " & strq & AppState.ContextTargetPath & strq, AppWinStyle.NormalFocus)
         Else
             Dim parent As String
-            parent = GetDirectoryName(AppState.CurrentLink)
+            parent = GetDirectoryName(AppState.ContextTargetPath)
             If Directory.Exists(parent) = True Then
                 Shell("Explorer.exe " & strq & parent & strq, AppWinStyle.NormalFocus)
             Else
@@ -165,15 +165,15 @@ Partial Public Class MainForm
     Private Sub ShowSelectedInExplorer(sender As Object, e As EventArgs) Handles ToolStripMenuItemアイコンフォルダ開く_リンクから.Click
         Dim linkmeiindex1 As Integer
         Dim namepathlinkordinal1 As String
-        linkmeiindex1 = AppState.LinkItems(AppState.Top).IconIndex
-        namepathlinkordinal1 = AppState.FolderCache(linkmeiindex1).Path
+        linkmeiindex1 = AppState.LinkItems(AppState.LinkSelectedIndex).IconIndex
+        namepathlinkordinal1 = AppState.IconItems(linkmeiindex1).Path
         ShowPathInExplorer(namepathlinkordinal1)
     End Sub
 
     '表示位置の項目の場所を開く
     Private Sub ShowIndexedInExplorer(sender As Object, e As EventArgs) Handles アイコンのあるフォルダ開くToolStripMenuItemアイコンから.Click
         Dim namepathlinkordinal1 As String
-        namepathlinkordinal1 = AppState.FolderCache(AppState.PageSize).Path
+        namepathlinkordinal1 = AppState.IconItems(AppState.IconSelectedIndex).Path
         ShowPathInExplorer(namepathlinkordinal1)
     End Sub
 
@@ -219,11 +219,11 @@ Partial Public Class MainForm
     '詳細情報を表示
     Private Sub LaunchShortcut(sender As Object, e As EventArgs) Handles ToolStripMenuItemファイルの詳細情報.Click
         Dim koumoku As String
-        koumoku = AppState.CurrentFolder
+        koumoku = AppState.ContextLinkPath
         ' When the shortcut file is missing, details are shown for the target instead.
         If File.Exists(koumoku) = False Then
-            koumoku = AppState.Folders(AppState.Top).Path
-            koumoku = AppState.CurrentLink
+            koumoku = AppState.TargetItems(AppState.LinkSelectedIndex).Path
+            koumoku = AppState.ContextTargetPath
             If File.Exists(koumoku) = False Then
                 If Directory.Exists(koumoku) = False Then
                     MsgBox("リンク元、リンク先ともに見つかりません")
@@ -243,7 +243,7 @@ Partial Public Class MainForm
     Private Sub ConfirmOpenWithArgs(sender As Object, e As EventArgs) Handles ToolStripMenuItemファイルを開く.Click
         Dim opset1 As String
         ' Leading space keeps the arguments apart from the path when appended.
-        opset1 = " " & AppState.LinkItems(AppState.Top).Arguments
+        opset1 = " " & AppState.LinkItems(AppState.LinkSelectedIndex).Arguments
         ConfirmAndOpen(opset1)
     End Sub
     Private Sub ConfirmOpen(sender As Object, e As EventArgs) Handles ToolStripMenuItemFファイルを開く.Click
@@ -255,27 +255,27 @@ Partial Public Class MainForm
 
         Dim namep As String
 
-        namep = Path.GetFileName(AppState.CurrentLink)
+        namep = Path.GetFileName(AppState.ContextTargetPath)
         Dim dest As String
         dest = ""
         Dim yesnomess As String
         yesnomess = " を開きますか"
-        If File.Exists(AppState.CurrentLink) = True Then
+        If File.Exists(AppState.ContextTargetPath) = True Then
             dest = " ファイル "
             Dim extest As String
-            extest = GetExtension(AppState.CurrentLink)
+            extest = GetExtension(AppState.ContextTargetPath)
             If extest <> "" Then
                 If extest.ToLower = ".exe" Then
                     yesnomess = " を実行しますか"
                 End If
             End If
 
-        ElseIf Directory.Exists(AppState.CurrentLink) = True Then
+        ElseIf Directory.Exists(AppState.ContextTargetPath) = True Then
             dest = " フォルダ "
             yesnomess = " を開きますか"
         Else
             Dim str8 As String
-            str8 = Path.GetExtension(AppState.CurrentLink)
+            str8 = Path.GetExtension(AppState.ContextTargetPath)
             ' With no target left, a name without an extension is reported as a missing folder.
             If str8 = "" Then
                 MsgBox(namep & " フォルダが見つかりません")
@@ -294,21 +294,21 @@ Partial Public Class MainForm
         Me.WindowState = FormWindowState.Minimized
 
         Try
-            If Directory.Exists(AppState.CurrentLink) = True Then
-                System.Diagnostics.Process.Start(AppState.CurrentLink)
-            ElseIf File.Exists(AppState.CurrentLink) Then
-                If GetExtension(AppState.CurrentLink).ToLower = ".exe" Then
+            If Directory.Exists(AppState.ContextTargetPath) = True Then
+                System.Diagnostics.Process.Start(AppState.ContextTargetPath)
+            ElseIf File.Exists(AppState.ContextTargetPath) Then
+                If GetExtension(AppState.ContextTargetPath).ToLower = ".exe" Then
                     ' Task Manager is started without the extra arguments; other .exe files get
                     ' them through Shell.
-                    If GetFileName(AppState.CurrentLink).ToLower = "taskmgr.exe" Then
-                        System.Diagnostics.Process.Start(AppState.CurrentLink)
+                    If GetFileName(AppState.ContextTargetPath).ToLower = "taskmgr.exe" Then
+                        System.Diagnostics.Process.Start(AppState.ContextTargetPath)
                     Else
 
-                        Shell(AppState.CurrentLink & opset1, AppWinStyle.NormalFocus)
+                        Shell(AppState.ContextTargetPath & opset1, AppWinStyle.NormalFocus)
 
                     End If
                 Else
-                    System.Diagnostics.Process.Start(AppState.CurrentLink)
+                    System.Diagnostics.Process.Start(AppState.ContextTargetPath)
                 End If
             End If
         Catch ex As Exception
@@ -322,8 +322,8 @@ Partial Public Class MainForm
     '新規リンク作成
     Private Sub SaveShortcutCopy(sender As Object, e As EventArgs) Handles ToolStripMenuItemリンクをフォルダに保存.Click
 
-        If File.Exists(AppState.CurrentLink) = False Then
-            If Directory.Exists(AppState.CurrentLink) = False Then
+        If File.Exists(AppState.ContextTargetPath) = False Then
+            If Directory.Exists(AppState.ContextTargetPath) = False Then
                 MsgBox("リンク先ファイルが見つかりません")
                 Exit Sub
             End If
@@ -341,11 +341,11 @@ Partial Public Class MainForm
         _isSaving = True
 
         'ファイル保存ダイアログボックスの初期フォルダ
-        SaveFileDialogExport.InitialDirectory = AppState.ShortcutFolderName
+        SaveFileDialogExport.InitialDirectory = AppState.ShortcutStoragePath
 
         '項目名・リンク設定リスト項目選択状態
-        sGetNewName = GetFileName(AppState.CurrentFolder)
-        sGetNewName = GetFileNameWithoutExtension(AppState.CurrentFolder)      'リンク項目の新しい名前
+        sGetNewName = GetFileName(AppState.ContextLinkPath)
+        sGetNewName = GetFileNameWithoutExtension(AppState.ContextLinkPath)      'リンク項目の新しい名前
 
         Do
             ' Runs again when the chosen path already exists, so the renamed stem is cleaned again
@@ -371,7 +371,7 @@ Partial Public Class MainForm
             ' メモ(2).lnk present, メモ(3) is proposed.
             Do
                 newname = sGetNewName & B
-                newlink = AppState.ShortcutFolderName & "\" & newname & ".lnk"
+                newlink = AppState.ShortcutStoragePath & "\" & newname & ".lnk"
                 If File.Exists(newlink) = False Then
                     Exit Do
                 Else
@@ -404,33 +404,33 @@ Partial Public Class MainForm
         Loop
 
         '新しいショートカットファイルを作成
-        AppState.AppTitle = "短切保存"
-        AppState.SelectedPath = "短切保存中"
-        AppState.LastPath = sGetNewName
-        AppState.StatusMessage = ""
-        AppState.Navigator.Show()
-        AppState.Navigator.CenterOnScreen()
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressCaption = "短切保存"
+        AppState.ProgressMessage = "短切保存中"
+        AppState.ProgressDetail = sGetNewName
+        AppState.ProgressCountText = ""
+        AppState.ProgressWindow.Show()
+        AppState.ProgressWindow.CenterOnScreen()
+        AppState.ProgressWindow.UpdateElapsedTime()
 
         PictureBoxFile.Enabled = False
         PictureBoxLink.Enabled = False
-        AppState.IsConnected = True
+        AppState.IsReloadingLists = True
         ' Entries marked "###" are copied byte for byte; others get a new shortcut built from the
         ' current target.
-        If AppState.LinkItems(AppState.Top).TargetExtension = "###" Then
-            FileCopy(AppState.CurrentFolder, sGetNewName)
+        If AppState.LinkItems(AppState.LinkSelectedIndex).TargetExtension = "###" Then
+            FileCopy(AppState.ContextLinkPath, sGetNewName)
         Else
-            ReadShortcut(AppState.CurrentFolder, selectmessage, namepath, flagfolder)
-            namepath = AppState.SortKey
-            AppState.Filter = AppState.LinkItems(AppState.Top).Arguments
+            ReadShortcut(AppState.ContextLinkPath, selectmessage, namepath, flagfolder)
+            namepath = AppState.ShortcutIconLocation
+            AppState.ShortcutArguments = AppState.LinkItems(AppState.LinkSelectedIndex).Arguments
             Try
-                WriteShortcut(sGetNewName, AppState.CurrentLink, namepath)
+                WriteShortcut(sGetNewName, AppState.ContextTargetPath, namepath)
             Catch ex As Exception
                 ' Nothing was written, so the list is left as it was, as at the end below.
-                AppState.Navigator.Hide()
+                AppState.ProgressWindow.Hide()
                 PictureBoxFile.Enabled = True
                 PictureBoxLink.Enabled = True
-                AppState.IsConnected = False
+                AppState.IsReloadingLists = False
                 _isSaving = False
                 MsgBox("保存に失敗しました")
                 Exit Sub
@@ -438,21 +438,21 @@ Partial Public Class MainForm
         End If
         Threading.Thread.Sleep(2000)
 
-        AppState.Navigator.Show()
-        AppState.Navigator.CenterOnScreen()
-        AppState.AppTitle = "短切保存"
-        AppState.SelectedPath = "短切保存終了"
-        AppState.LastPath = ""
-        AppState.StatusMessage = ""
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressWindow.Show()
+        AppState.ProgressWindow.CenterOnScreen()
+        AppState.ProgressCaption = "短切保存"
+        AppState.ProgressMessage = "短切保存終了"
+        AppState.ProgressDetail = ""
+        AppState.ProgressCountText = ""
+        AppState.ProgressWindow.UpdateElapsedTime()
         Threading.Thread.Sleep(2000)
 
         Dim elian As Integer
-        elian = AppState.LinkItems(AppState.Top).FolderIndex
+        elian = AppState.LinkItems(AppState.LinkSelectedIndex).FolderIndex
         ' Only a count already above zero is raised; the delete path lowers it under the same
         ' rule.
-        If AppState.Folders(elian).UseCount > 0 Then
-            AppState.Folders(elian).UseCount = AppState.Folders(elian).UseCount + 1
+        If AppState.TargetItems(elian).UseCount > 0 Then
+            AppState.TargetItems(elian).UseCount = AppState.TargetItems(elian).UseCount + 1
         End If
 
         ' Grows the list by one slot; _entryPaths must be resized to match before ProcessEntry
@@ -474,7 +474,7 @@ Partial Public Class MainForm
         For rvi = 0 To AppState.LinkItems.Length - 1
             ipai = AppState.LinkItems(rvi).LinkPath
             If ipai = sGetNewName Then
-                AppState.Top = rvi
+                AppState.LinkSelectedIndex = rvi
                 rvi = AppState.LinkItems.Length
             End If
         Next
@@ -485,30 +485,30 @@ Partial Public Class MainForm
         ' the loop.
         For rvi2 = 0 To AppState.LinkItems.Length - 1
             rvi3 = GetSortValue(rvi2)
-            If rvi3 = AppState.Top Then
-                AppState.Left = rvi2
+            If rvi3 = AppState.LinkSelectedIndex Then
+                AppState.LinkSelectedRow = rvi2
                 rvi2 = 100000
             End If
         Next
 
-        AppState.IsConnected = False
+        AppState.IsReloadingLists = False
 
         Dim indexbefore As Integer
         Dim indexafter As Integer
-        indexbefore = AppState.Width
+        indexbefore = AppState.LinkScrollOffset
         ' Scroll offset is position times rows, e.g. position 3 with 4 rows gives 12; the
         ' animation runs from the old offset to this one.
-        AppState.Width = AppState.Left * AppState.MaxVisibleRows
-        indexafter = AppState.Width
+        AppState.LinkScrollOffset = AppState.LinkSelectedRow * AppState.LinkRowHeight
+        indexafter = AppState.LinkScrollOffset
 
         AnimateVerticalScroll(indexbefore, indexafter)
 
-        AppState.Navigator.Hide()
+        AppState.ProgressWindow.Hide()
         PictureBoxFile.Enabled = True
         PictureBoxLink.Enabled = True
 
         UpdateShortcutCountLabel()
-        AppState.IsConnected = False
+        AppState.IsReloadingLists = False
         _isSaving = False
 
 
@@ -531,7 +531,7 @@ Partial Public Class MainForm
             dpath = GetFileName(sGetNewName)
         End If
         sGetNewName = sGetNewName & "\" & "短切格納庫"
-        AppState.ShortcutFolderName = sGetNewName
+        AppState.ShortcutStoragePath = sGetNewName
         If Directory.Exists(sGetNewName) = False Then
             Directory.CreateDirectory(sGetNewName)
         End If
@@ -831,14 +831,14 @@ Partial Public Class MainForm
 
         Dim failed As Boolean
         Dim linkfile As String
-        linkfile = AppState.LinkItems(AppState.Top).LinkPath
-        AppState.AppTitle = "短切削除"
-        AppState.SelectedPath = "短切削除中"
-        AppState.LastPath = linkfile
-        AppState.StatusMessage = ""
-        AppState.Navigator.Show()
-        AppState.Navigator.CenterOnScreen()
-        AppState.Navigator.UpdateElapsedTime()
+        linkfile = AppState.LinkItems(AppState.LinkSelectedIndex).LinkPath
+        AppState.ProgressCaption = "短切削除"
+        AppState.ProgressMessage = "短切削除中"
+        AppState.ProgressDetail = linkfile
+        AppState.ProgressCountText = ""
+        AppState.ProgressWindow.Show()
+        AppState.ProgressWindow.CenterOnScreen()
+        AppState.ProgressWindow.UpdateElapsedTime()
         failed = False
 
         Dim elian As Integer
@@ -847,30 +847,30 @@ Partial Public Class MainForm
             Try
                 ' The shortcut file on disk is removed only when this flag is set; otherwise the
                 ' entry leaves the list only.
-                If _deleteTargetFiles Then
-                    AppState.Linker.MoveToRecycleBin(linkfile)
+                If _moveFilesToTrash Then
+                    AppState.RecycleBin.MoveToRecycleBin(linkfile)
                 End If
             Catch ex As Exception
                 failed = True
             End Try
-            elian = AppState.LinkItems(AppState.Top).FolderIndex
+            elian = AppState.LinkItems(AppState.LinkSelectedIndex).FolderIndex
             ' Lowered only when the shortcut file existed and the count is above zero, mirroring
             ' the raise on save.
-            If AppState.Folders(elian).UseCount > 0 Then
-                AppState.Folders(elian).UseCount = AppState.Folders(elian).UseCount - 1
+            If AppState.TargetItems(elian).UseCount > 0 Then
+                AppState.TargetItems(elian).UseCount = AppState.TargetItems(elian).UseCount - 1
             End If
         End If
 
         PictureBoxFile.Enabled = False
         PictureBoxLink.Enabled = False
         ApplySelection()
-        AppState.IsConnected = True
-        AppState.Navigator.Show()
-        AppState.Navigator.CenterOnScreen()
+        AppState.IsReloadingLists = True
+        AppState.ProgressWindow.Show()
+        AppState.ProgressWindow.CenterOnScreen()
 
         ' Shifts every later entry, and its path that ProcessEntry reads by the same index, down one
         ' place over the removed one; the last slot is then a duplicate that the ReDim below drops.
-        For rvi = AppState.Top To AppState.LinkItems.Length - 2
+        For rvi = AppState.LinkSelectedIndex To AppState.LinkItems.Length - 2
             AppState.LinkItems(rvi) = AppState.LinkItems(rvi + 1)
             _entryPaths(rvi) = _entryPaths(rvi + 1)
         Next
@@ -880,13 +880,13 @@ Partial Public Class MainForm
         _linkCount = AppState.LinkItems.Length - 2
         Threading.Thread.Sleep(2000)
 
-        AppState.Navigator.Show()
-        AppState.Navigator.CenterOnScreen()
-        AppState.AppTitle = "短切削除"
-        AppState.SelectedPath = "短切削除終了"
-        AppState.LastPath = ""
-        AppState.StatusMessage = ""
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressWindow.Show()
+        AppState.ProgressWindow.CenterOnScreen()
+        AppState.ProgressCaption = "短切削除"
+        AppState.ProgressMessage = "短切削除終了"
+        AppState.ProgressDetail = ""
+        AppState.ProgressCountText = ""
+        AppState.ProgressWindow.UpdateElapsedTime()
         Threading.Thread.Sleep(2000)
 
         ' Zero here means a single entry remains.
@@ -905,10 +905,10 @@ Partial Public Class MainForm
 
         SortLinks()
         SortFiles()
-        If AppState.LoggingEnabled Then
+        If AppState.IconSurveyEnabled Then
             ApplyAllSortOrders()
         End If
-        AppState.IsConnected = False
+        AppState.IsReloadingLists = False
         SelectMatchingItem()
         ApplySelection()
         SelectMatchingItem()
@@ -917,8 +917,8 @@ Partial Public Class MainForm
         UpdateShortcutCountLabel()
         PictureBoxFile.Enabled = True
         PictureBoxLink.Enabled = True
-        AppState.IsConnected = False
-        AppState.Navigator.Hide()
+        AppState.IsReloadingLists = False
+        AppState.ProgressWindow.Hide()
 
         If failed Then
             MsgBox("削除に失敗しました")

@@ -5,10 +5,10 @@ Partial Public Class MainForm
 
     '順番設定ボタン
     Sub SortLinks()
-        AppState.AppTitle = "link順番設定中"
-        AppState.SelectedPath = ""
-        AppState.LastPath = ""
-        AppState.StatusMessage = ""
+        AppState.ProgressCaption = "link順番設定中"
+        AppState.ProgressMessage = ""
+        AppState.ProgressDetail = ""
+        AppState.ProgressCountText = ""
         Dim i, k As Integer
         Dim i1, i2 As Integer
         Dim lc As Integer
@@ -18,10 +18,10 @@ Partial Public Class MainForm
         lc = 0
         Dim ix() As Integer
         ReDim ix(AppState.LinkItems.Length - 1)
-        ' SavedBounds gets one entry per item, and every field set below is a position-to-index
+        ' LinkSortOrders gets one entry per item, and every field set below is a position-to-index
         ' map of that size. With no items, all arrays are empty, every loop is skipped and p5
         ' becomes 1.
-        ReDim AppState.SavedBounds(AppState.LinkItems.Length - 1)
+        ReDim AppState.LinkSortOrders(AppState.LinkItems.Length - 1)
         Dim ik() As Integer
         ReDim ik(AppState.LinkItems.Length - 1)
         Dim p6 As Integer
@@ -55,9 +55,9 @@ Partial Public Class MainForm
         yr = 0
         For i = 0 To AppState.LinkItems.Length - 1
             Dim count As Integer
-            ' FolderIndex must be a valid index into Folders for every item.
+            ' FolderIndex must be a valid index into TargetItems for every item.
             count = AppState.LinkItems(i).FolderIndex
-            zy(i) = AppState.Folders(count).UseCount
+            zy(i) = AppState.TargetItems(count).UseCount
 
             ' ファイル名
             ks(i) = AppState.LinkItems(i).LinkPath
@@ -67,15 +67,15 @@ Partial Public Class MainForm
 
 
             'サイト名
-            l(i) = AppState.Folders(AppState.LinkItems(i).FolderIndex).Name
+            l(i) = AppState.TargetItems(AppState.LinkItems(i).FolderIndex).Name
             If l(i) = "" Then l(i) = " " Else l(i) = l(i).ToLower
 
             ' ページ名
-            z(i) = AppState.Folders(AppState.LinkItems(i).FolderIndex).Path
+            z(i) = AppState.TargetItems(AppState.LinkItems(i).FolderIndex).Path
             If z(i) = "" Then z(i) = " " Else z(i) = z(i).ToLower
 
             ' エントリー名
-            ze(i) = AppState.Folders(AppState.LinkItems(i).FolderIndex).Extension
+            ze(i) = AppState.TargetItems(AppState.LinkItems(i).FolderIndex).Extension
             If ze(i) = "" Then ze(i) = " " Else ze(i) = ze(i).ToLower
 
             ' 作成日から年号と日付の変換
@@ -183,9 +183,9 @@ Partial Public Class MainForm
 Z1:
 
         p6 = p6 + 1
-        AppState.StatusMessage = p6 & "/" & p7
-        AppState.SelectedPath = "フォルダ順並び替え"
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressCountText = p6 & "/" & p7
+        AppState.ProgressMessage = "フォルダ順並び替え"
+        AppState.ProgressWindow.UpdateElapsedTime()
         ' DoEvents lets the form repaint and handle input while the sorts run, so any event raised
         ' now runs before the orders are complete.
         System.Windows.Forms.Application.DoEvents()
@@ -217,25 +217,25 @@ Z1:
                 i1 = i1 + 1
                 If i1 > p5 Then
                     i1 = 0
-                    AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.UpdateElapsedTime()
+                    AppState.ProgressMessage = AppState.ProgressMessage & "*"
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
         Next
 
         For i = 0 To AppState.LinkItems.Length - 1
-            ' Each SavedBounds field keeps one finished order, where entry i holds the LinkItems
+            ' Each LinkSortOrders field keeps one finished order, where entry i holds the LinkItems
             ' index at position i.
-            AppState.SavedBounds(i).FullPathOrder = ix(i)
+            AppState.LinkSortOrders(i).FullPathOrder = ix(i)
         Next
 
         ' ファイル名の順
 
         p6 = p6 + 1
-        AppState.StatusMessage = p6 & "/" & p7
-        AppState.SelectedPath = "ファイル順並び替え"
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressCountText = p6 & "/" & p7
+        AppState.ProgressMessage = "ファイル順並び替え"
+        AppState.ProgressWindow.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         For i = 0 To AppState.LinkItems.Length - 1
@@ -254,24 +254,24 @@ Z1:
                 i1 = i1 + 1
                 If i1 > p5 Then
                     i1 = 0
-                    AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.UpdateElapsedTime()
+                    AppState.ProgressMessage = AppState.ProgressMessage & "*"
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
         Next
 
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).FileNameOrder = ix(i)
+            AppState.LinkSortOrders(i).FileNameOrder = ix(i)
         Next
 
 
         ' ファイルサイズの順
 
         p6 = p6 + 1
-        AppState.StatusMessage = p6 & "/" & p7
-        AppState.SelectedPath = "ファイルサイズ順並び替え"
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressCountText = p6 & "/" & p7
+        AppState.ProgressMessage = "ファイルサイズ順並び替え"
+        AppState.ProgressWindow.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         s_min = 0
@@ -280,9 +280,9 @@ Z1:
 
             For i2 = 0 To AppState.LinkItems.Length - 1 - 1
                 Dim sz1, sz2 As Integer
-                sz1 = AppState.Folders(AppState.LinkItems(ix(i2)).FolderIndex).Bytes
-                sz2 = AppState.Folders(AppState.LinkItems(ix(i2 + 1)).FolderIndex).Bytes
-                If AppState.Folders(AppState.LinkItems(ix(i2 + 1)).FolderIndex).Bytes < AppState.Folders(AppState.LinkItems(ix(i2)).FolderIndex).Bytes Then
+                sz1 = AppState.TargetItems(AppState.LinkItems(ix(i2)).FolderIndex).Bytes
+                sz2 = AppState.TargetItems(AppState.LinkItems(ix(i2 + 1)).FolderIndex).Bytes
+                If AppState.TargetItems(AppState.LinkItems(ix(i2 + 1)).FolderIndex).Bytes < AppState.TargetItems(AppState.LinkItems(ix(i2)).FolderIndex).Bytes Then
                     Dim p1 As Integer
                     p1 = ix(i2)
                     Dim p2 As Integer
@@ -294,22 +294,22 @@ Z1:
                 i1 = i1 + 1
                 If i1 > p5 Then
                     i1 = 0
-                    AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.UpdateElapsedTime()
+                    AppState.ProgressMessage = AppState.ProgressMessage & "*"
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
         Next
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).SizeOrder = ix(i)
+            AppState.LinkSortOrders(i).SizeOrder = ix(i)
         Next
 
         ' 拡張子の順
 
         p6 = p6 + 1
-        AppState.StatusMessage = p6 & "/" & p7
-        AppState.SelectedPath = "拡張子順並び替え"
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressCountText = p6 & "/" & p7
+        AppState.ProgressMessage = "拡張子順並び替え"
+        AppState.ProgressWindow.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         For i = 0 To AppState.LinkItems.Length - 1
@@ -331,15 +331,15 @@ Z1:
                 i1 = i1 + 1
                 If i1 > p5 Then
                     i1 = 0
-                    AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.UpdateElapsedTime()
+                    AppState.ProgressMessage = AppState.ProgressMessage & "*"
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
         Next
 
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).ExtensionOrder = ix(i)
+            AppState.LinkSortOrders(i).ExtensionOrder = ix(i)
         Next
 
         ' line_change sends control back to Z1 once, so the file, site, size and entry sorts run
@@ -357,9 +357,9 @@ Z1:
         ' 作成日の順
 
         p6 = p6 + 1
-        AppState.StatusMessage = p6 & "/" & p7
-        AppState.SelectedPath = "作成順並び替え"
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressCountText = p6 & "/" & p7
+        AppState.ProgressMessage = "作成順並び替え"
+        AppState.ProgressWindow.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         For i = 0 To AppState.LinkItems.Length - 1
@@ -378,21 +378,21 @@ Z1:
                 i1 = i1 + 1
                 If i1 > p5 Then
                     i1 = 0
-                    AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.UpdateElapsedTime()
+                    AppState.ProgressMessage = AppState.ProgressMessage & "*"
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
         Next
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).CreatedOrder = ix(i)
+            AppState.LinkSortOrders(i).CreatedOrder = ix(i)
         Next
 
         ' 更新日時の順
         p6 = p6 + 1
-        AppState.StatusMessage = p6 & "/" & p7
-        AppState.SelectedPath = "更新順並び替え"
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressCountText = p6 & "/" & p7
+        AppState.ProgressMessage = "更新順並び替え"
+        AppState.ProgressWindow.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         For i = 0 To AppState.LinkItems.Length - 1
@@ -416,22 +416,22 @@ Z1:
                 i1 = i1 + 1
                 If i1 > p5 Then
                     i1 = 0
-                    AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.UpdateElapsedTime()
+                    AppState.ProgressMessage = AppState.ProgressMessage & "*"
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
         Next
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).UpdatedOrder = ix(i)
+            AppState.LinkSortOrders(i).UpdatedOrder = ix(i)
         Next
 
         ' 階層の順
 
         p6 = p6 + 1
-        AppState.StatusMessage = p6 & "/" & p7
-        AppState.SelectedPath = "階層順並び替え"
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressCountText = p6 & "/" & p7
+        AppState.ProgressMessage = "階層順並び替え"
+        AppState.ProgressWindow.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         Dim values_max As Integer
@@ -470,14 +470,14 @@ Z1:
                 i1 = i1 + 1
                 If i1 > p5 Then
                     i1 = 0
-                    AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.UpdateElapsedTime()
+                    AppState.ProgressMessage = AppState.ProgressMessage & "*"
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
         Next
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).DepthOrder = ix(i)
+            AppState.LinkSortOrders(i).DepthOrder = ix(i)
         Next
         NumericUpDownK階層.Maximum = values_max
         NumericUpDownK階層.Minimum = values_min
@@ -485,9 +485,9 @@ Z1:
         ' 使用回数の順
 
         p6 = p6 + 1
-        AppState.StatusMessage = p6 & "/" & p7
-        AppState.SelectedPath = "使用回数順並び替え"
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressCountText = p6 & "/" & p7
+        AppState.ProgressMessage = "使用回数順並び替え"
+        AppState.ProgressWindow.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         img_max_val = 0
@@ -501,7 +501,7 @@ Z1:
 
         For i = 0 To AppState.LinkItems.Length - 1
             Dim img_values As Integer
-            img_values = AppState.Folders(AppState.LinkItems(i).FolderIndex).UseCount
+            img_values = AppState.TargetItems(AppState.LinkItems(i).FolderIndex).UseCount
             ' img_max_pos is the first item with the highest count. It stays -1 when no count is
             ' above 0, and then file, domain and folder are left unset.
             If img_values > img_max_val Then
@@ -530,15 +530,15 @@ Z1:
                 i1 = i1 + 1
                 If i1 > p5 Then
                     i1 = 0
-                    AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.UpdateElapsedTime()
+                    AppState.ProgressMessage = AppState.ProgressMessage & "*"
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
         Next
 
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).UseCountOrder = ix(i)
+            AppState.LinkSortOrders(i).UseCountOrder = ix(i)
         Next
 
         ' 日付
@@ -588,8 +588,8 @@ Z1:
         If img_max_pos >= 0 Then
             file = AppState.LinkItems(img_max_pos).LinkPath
             file = IO.Path.GetFileNameWithoutExtension(file)
-            domain = AppState.Folders(AppState.LinkItems(img_max_pos).FolderIndex).Name
-            folder = AppState.Folders(AppState.LinkItems(img_max_pos).FolderIndex).Extension
+            domain = AppState.TargetItems(AppState.LinkItems(img_max_pos).FolderIndex).Name
+            folder = AppState.TargetItems(AppState.LinkItems(img_max_pos).FolderIndex).Extension
         End If
 
 
@@ -681,8 +681,8 @@ Z1:
 
         NumericUpDownK重複回数.Maximum = img_max_val
         NumericUpDownK重複回数.Minimum = img_min_val
-        ' The search boxes are filled from the most used item only when _isAnimated is True.
-        If _isAnimated = True Then
+        ' The search boxes are filled from the most used item only when _isStartingUp is True.
+        If _isStartingUp = True Then
             TextBoxK短切名.Text = file
             TextBoxKファイル名.Text = domain
             TextBoxK拡張子.Text = folder
@@ -692,9 +692,9 @@ Z1:
         ' リンク先フォルダの順
 
         p6 = p6 + 1
-        AppState.StatusMessage = p6 & "/" & p7
-        AppState.SelectedPath = "リンク先フォルダ順並び替え"
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressCountText = p6 & "/" & p7
+        AppState.ProgressMessage = "リンク先フォルダ順並び替え"
+        AppState.ProgressWindow.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         For i = 0 To AppState.LinkItems.Length - 1
@@ -719,23 +719,23 @@ Z1:
                 i1 = i1 + 1
                 If i1 > p5 Then
                     i1 = 0
-                    AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.UpdateElapsedTime()
+                    AppState.ProgressMessage = AppState.ProgressMessage & "*"
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
         Next
 
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).TargetPathOrder = ix(i)
+            AppState.LinkSortOrders(i).TargetPathOrder = ix(i)
         Next
 
         ' 短切の順
 
         p6 = p6 + 1
-        AppState.StatusMessage = p6 & "/" & p7
-        AppState.SelectedPath = "短切順並び替え"
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressCountText = p6 & "/" & p7
+        AppState.ProgressMessage = "短切順並び替え"
+        AppState.ProgressWindow.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         For i = 0 To AppState.LinkItems.Length - 1
@@ -757,23 +757,23 @@ Z1:
                 i1 = i1 + 1
                 If i1 > p5 Then
                     i1 = 0
-                    AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.UpdateElapsedTime()
+                    AppState.ProgressMessage = AppState.ProgressMessage & "*"
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
         Next
 
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).ShortcutNameOrder = ix(i)
+            AppState.LinkSortOrders(i).ShortcutNameOrder = ix(i)
         Next
 
         ' オプションの順
 
         p6 = p6 + 1
-        AppState.StatusMessage = p6 & "/" & p7
-        AppState.SelectedPath = "オプション順並び替え"
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressCountText = p6 & "/" & p7
+        AppState.ProgressMessage = "オプション順並び替え"
+        AppState.ProgressWindow.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         For i = 0 To AppState.LinkItems.Length - 1
@@ -795,23 +795,23 @@ Z1:
                 i1 = i1 + 1
                 If i1 > p5 Then
                     i1 = 0
-                    AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.UpdateElapsedTime()
+                    AppState.ProgressMessage = AppState.ProgressMessage & "*"
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
         Next
 
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).ArgumentsOrder = ix(i)
+            AppState.LinkSortOrders(i).ArgumentsOrder = ix(i)
         Next
 
         ' 短切キーの順
 
         p6 = p6 + 1
-        AppState.StatusMessage = p6 & "/" & p7
-        AppState.SelectedPath = "短切キー順並び替え"
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressCountText = p6 & "/" & p7
+        AppState.ProgressMessage = "短切キー順並び替え"
+        AppState.ProgressWindow.UpdateElapsedTime()
         System.Windows.Forms.Application.DoEvents()
 
         Dim mm1 As String()
@@ -846,14 +846,14 @@ Z1:
                 i1 = i1 + 1
                 If i1 > p5 Then
                     i1 = 0
-                    AppState.SelectedPath = AppState.SelectedPath & "*"
-                    AppState.Navigator.UpdateElapsedTime()
+                    AppState.ProgressMessage = AppState.ProgressMessage & "*"
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Next
         Next
         For i = 0 To AppState.LinkItems.Length - 1
-            AppState.SavedBounds(i).HotkeyOrder = ix(i)
+            AppState.LinkSortOrders(i).HotkeyOrder = ix(i)
         Next
 
     End Sub

@@ -16,8 +16,8 @@ Partial Public Class MainForm
             Return savedFont
         End If
         ' Val gives 0 for non-numeric text, which the fallback below catches. For example, "12"
-        ' with ScaleY 1.25 and ScaleFactor 1 gives 15 points.
-        Dim pointSize As Single = CSng(Val(sizeText) * ScaleY * ScaleFactor)
+        ' with UiScale 1.25 and ScaleFactor 1 gives 15 points.
+        Dim pointSize As Single = CSng(Val(sizeText) * UiScale * ScaleFactor)
         Dim style As FontStyle
         ' Unknown letters are ignored, and R adds nothing since Regular is 0.
         For i As Integer = 1 To Len(styleText)
@@ -33,7 +33,7 @@ Partial Public Class MainForm
         If sizeText = "-" Then pointSize = savedSize
         If styleText = "-" Then style = savedStyle
         'ここでフォントサイズ0チェック
-        If pointSize < 1 Then pointSize = 9 * ScaleY * ScaleFactor
+        If pointSize < 1 Then pointSize = 9 * UiScale * ScaleFactor
         ' This second guard covers a scale product so small that even 9 scaled stays below 1.
         If pointSize < 1 Then pointSize = 9
         Dim newFont As New Font(fontName, pointSize, style)
@@ -46,11 +46,11 @@ Partial Public Class MainForm
         Return newFont
     End Function
     Private Sub OnLayoutRequested(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
-        If _isAnimated = True Then Exit Sub
+        If _isStartingUp = True Then Exit Sub
         ArrangeWindowOnResize()
     End Sub
     Private Sub OnIdleTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
-        If _isAnimated = True Then Exit Sub
+        If _isStartingUp = True Then Exit Sub
     End Sub
     Private Sub UpdateShortcutCountLabel()
         Dim i As Integer
@@ -83,44 +83,44 @@ Partial Public Class MainForm
                 UpdateIconCountLabel()
             Case Else
                 Dim number_akeru As Integer = 0
-                For i = 0 To AppState.Folders.Length - 1
-                    If AppState.Folders(i).Exists = False Then number_akeru += 1
+                For i = 0 To AppState.TargetItems.Length - 1
+                    If AppState.TargetItems(i).Exists = False Then number_akeru += 1
                 Next
                 If number_akeru = 0 Then
-                    Label全リンク先数.Text = "全リンク先数 " & CStr(AppState.Folders.Length)
+                    Label全リンク先数.Text = "全リンク先数 " & CStr(AppState.TargetItems.Length)
                 Else
-                    Label全リンク先数.Text = "全リンク先数 " & CStr(AppState.Folders.Length) & "  ×無効 " & CStr(number_akeru)
+                    Label全リンク先数.Text = "全リンク先数 " & CStr(AppState.TargetItems.Length) & "  ×無効 " & CStr(number_akeru)
                 End If
                 Label全リンク先数.Refresh()
         End Select
     End Sub
     Private Sub UpdateIconCountLabel()
         ' When not dirty, Label全リンク先数 keeps whatever text it already had.
-        If AppState.IsDirty = False Then
+        If AppState.IconListShown = False Then
             Exit Sub
         End If
         Dim i As Integer
         Dim number_sum As Integer = 0
         Dim number_akeru As Integer = 0
         Dim itiban As Integer = 0
-        For i = itiban To AppState.FolderCache.Length - 1
-            If AppState.FolderCache(i).IsChecked = True Then number_sum += 1
-            If AppState.FolderCache(i).Exists = False Then number_akeru += 1
+        For i = itiban To AppState.IconItems.Length - 1
+            If AppState.IconItems(i).IsChecked = True Then number_sum += 1
+            If AppState.IconItems(i).Exists = False Then number_akeru += 1
         Next
         If number_sum = 0 Then
-            Label全リンク先数.Text = "全ｱｲｺﾝ数 " & CStr(AppState.FolderCache.Length)
+            Label全リンク先数.Text = "全ｱｲｺﾝ数 " & CStr(AppState.IconItems.Length)
             If number_akeru >= 1 Then
                 Label全リンク先数.Text &= "  ×無効 " & CStr(number_akeru)
             End If
         Else
-            Label全リンク先数.Text = "全ｱｲｺﾝ数 " & CStr(AppState.FolderCache.Length)
+            Label全リンク先数.Text = "全ｱｲｺﾝ数 " & CStr(AppState.IconItems.Length)
             If number_akeru >= 1 Then
                 Label全リンク先数.Text &= "  ×無効 " & CStr(number_akeru)
             End If
             Label全リンク先数.Text &= "  ✓選択 " & CStr(number_sum)
         End If
         FitLinkLabelFont()
-        _pageCount = number_sum
+        _checkedIconCount = number_sum
     End Sub
     Private Sub FitLinkLabelFont()
         Dim sw As Single = Label全ショートカット数.Font.Size
@@ -152,7 +152,7 @@ Partial Public Class MainForm
         Label全リンク先数.Refresh()
     End Sub
     Private Sub ArrangeWindowFromDrag()
-        If _isAnimated = True Then Exit Sub
+        If _isStartingUp = True Then Exit Sub
         ' The flag is static per method, so a nested call made while this one is still running
         ' returns at once.
         Static 同時処理防止フラグ As Boolean = False
@@ -172,34 +172,34 @@ Partial Public Class MainForm
         Static m_now As Date = Now
         Dim ato_m_kirikae As Boolean = False
         ' The axis that moved more since the last call drives the scale, and the other axis is
-        ' recomputed to keep the client area at the _fileCount2 : _linkCount2 ratio. For example,
+        ' recomputed to keep the client area at the _baseClientWidth : _baseClientHeight ratio. For example,
         ' 800:600 with the width dragged to 1000 gives scale 1.25 and height 750. Both counts must
         ' be nonzero, or CInt of the infinite ratio throws OverflowException.
         If System.Math.Abs(m_old_mouse_width - mouse_width) >= System.Math.Abs(m_old_mouse_height - mouse_height) Then
             If mouse_width <> m_old_mouse_width Then
                 Dim frm_height2 As Integer = frm_height - mouse_height
-                Dim bs_fctr As Single = CSng(mouse_width / _fileCount2)
-                mouse_height = CInt(_linkCount2 * bs_fctr)
+                Dim bs_fctr As Single = CSng(mouse_width / _baseClientWidth)
+                mouse_height = CInt(_baseClientHeight * bs_fctr)
                 frm_height = mouse_height + frm_height2
                 If frm_height > scr_height Then
                     frm_height = scr_height
                     mouse_height = frm_height - frm_height2
-                    bs_fctr = CSng(mouse_height / _linkCount2)
-                    mouse_width = CInt(_fileCount2 * bs_fctr)
+                    bs_fctr = CSng(mouse_height / _baseClientHeight)
+                    mouse_width = CInt(_baseClientWidth * bs_fctr)
                     frm_width = mouse_width + (Me.Width - ClientSize.Height)
-                ElseIf frm_height < _labelTop Then
-                    frm_height = _labelTop
+                ElseIf frm_height < _minClientHeight Then
+                    frm_height = _minClientHeight
                     mouse_height = frm_height - frm_height2
-                    bs_fctr = CSng(mouse_height / _linkCount2)
-                    mouse_width = CInt(_fileCount2 * bs_fctr)
+                    bs_fctr = CSng(mouse_height / _baseClientHeight)
+                    mouse_width = CInt(_baseClientWidth * bs_fctr)
                     frm_width = mouse_width + (Me.Width - ClientSize.Height)
                 End If
 
-                ' ScaleY is only taken when the result fits between the label minimums and the
+                ' UiScale is only taken when the result fits between the label minimums and the
                 ' working area; otherwise the old scale stays.
-                If _labelLeft <= mouse_width And mouse_width <= scr_width Then
-                    If _labelTop <= (mouse_height + 1) And frm_height <= scr_height Then
-                        ScaleY = bs_fctr
+                If _minClientWidth <= mouse_width And mouse_width <= scr_width Then
+                    If _minClientHeight <= (mouse_height + 1) And frm_height <= scr_height Then
+                        UiScale = bs_fctr
                         ato_m_kirikae = True
                     End If
                 End If
@@ -213,26 +213,26 @@ Partial Public Class MainForm
                     frm_height = mouse_height + Me.Height - ClientSize.Height
                 End If
                 Dim frm_width2 As Integer = frm_width - mouse_width
-                Dim bs_fctr As Single = CSng(mouse_height / _linkCount2)
-                mouse_width = CInt(_fileCount2 * bs_fctr)
+                Dim bs_fctr As Single = CSng(mouse_height / _baseClientHeight)
+                mouse_width = CInt(_baseClientWidth * bs_fctr)
                 frm_width = mouse_width + frm_width2
                 If frm_width > scr_width Then
                     frm_width = scr_width
                     mouse_width = frm_width - frm_width2
-                    bs_fctr = CSng(mouse_width / _fileCount2)
-                    mouse_height = CInt(_linkCount2 * bs_fctr)
+                    bs_fctr = CSng(mouse_width / _baseClientWidth)
+                    mouse_height = CInt(_baseClientHeight * bs_fctr)
                     frm_height = mouse_height + (Me.Height - ClientSize.Height)
-                ElseIf frm_width < (_labelLeft + frm_width2) Then
-                    frm_width = _labelLeft + frm_width2
+                ElseIf frm_width < (_minClientWidth + frm_width2) Then
+                    frm_width = _minClientWidth + frm_width2
                     mouse_width = frm_width - frm_width2
-                    bs_fctr = CSng(mouse_width / _fileCount2)
-                    mouse_height = CInt(_linkCount2 * bs_fctr)
+                    bs_fctr = CSng(mouse_width / _baseClientWidth)
+                    mouse_height = CInt(_baseClientHeight * bs_fctr)
                     frm_height = mouse_height + (Me.Height - ClientSize.Height)
                 End If
 
-                If _labelLeft <= mouse_width And mouse_width <= scr_width Then
-                    If _labelTop <= (mouse_height + 1) And mouse_height <= scr_height Then
-                        ScaleY = bs_fctr
+                If _minClientWidth <= mouse_width And mouse_width <= scr_width Then
+                    If _minClientHeight <= (mouse_height + 1) And mouse_height <= scr_height Then
+                        UiScale = bs_fctr
                         ato_m_kirikae = True
                     End If
                 End If
@@ -245,7 +245,7 @@ Partial Public Class MainForm
         ' The panel is hidden while the layout is rebuilt and shown again after.
         Panel検索.Hide()
         ApplyInitialLayout()
-        AppState.Timeout = 0
+        AppState.SearchPanelSlideState = 0
         ' The panel sits directly above the header label.
         Panel検索.Top = Label動き検索.Top - Panel検索.Height
         Dim str As String = "↓　　"
@@ -283,7 +283,7 @@ Partial Public Class MainForm
         同時処理防止フラグ = False
     End Sub
     Private Sub ArrangeWindowOnResize()
-        If _isAnimated = True Then Exit Sub
+        If _isStartingUp = True Then Exit Sub
         ' The flag is static per method, so a nested call made while this one is still running
         ' returns at once.
         Static 同時処理防止フラグ As Boolean = False
@@ -304,7 +304,7 @@ Partial Public Class MainForm
         Static m_old_mouse_height As Integer = ClientSize.Height - 1
         Static m_now As Date = Now
         Dim ato_m_kirikae As Boolean = False
-        Dim bf2 As Single = ScaleY
+        Dim bf2 As Single = UiScale
         If mouse_height <> m_old_mouse_height Then
             'ここで高さを見る
             If mouse_height > scr_height Then
@@ -314,19 +314,19 @@ Partial Public Class MainForm
 
             Dim frm_width2 As Integer = frm_width - mouse_width
             ' Only the client height sets the scale, and the width is derived to keep the
-            ' _fileCount2 : _linkCount2 ratio. A width-only change leaves ScaleY as it was.
-            ' _linkCount2 must be nonzero, or CInt of the infinite ratio throws OverflowException.
-            bf2 = CSng(mouse_height / _linkCount2)
-            mouse_width = CInt(_fileCount2 * bf2)
+            ' _baseClientWidth : _baseClientHeight ratio. A width-only change leaves UiScale as it was.
+            ' _baseClientHeight must be nonzero, or CInt of the infinite ratio throws OverflowException.
+            bf2 = CSng(mouse_height / _baseClientHeight)
+            mouse_width = CInt(_baseClientWidth * bf2)
             frm_width = mouse_width + frm_width2
         End If
-        ScaleY = bf2
-        ' This is a lower bound for ScaleY; anything under 0.05 jumps to 0.2.
-        If ScaleY < 0.05 Then ScaleY = 0.2!
+        UiScale = bf2
+        ' This is a lower bound for UiScale; anything under 0.05 jumps to 0.2.
+        If UiScale < 0.05 Then UiScale = 0.2!
         Panel検索.Hide()
         ApplyInitialLayout()
         FitLinkLabelFont()
-        AppState.Timeout = 0
+        AppState.SearchPanelSlideState = 0
         Panel検索.Top = Label動き検索.Top - Panel検索.Height
         Dim str As String = "↓　　"
         str = str & str & str & str & str & str & str & str
@@ -344,14 +344,14 @@ Partial Public Class MainForm
         同時処理防止フラグ = False
     End Sub
     Private Sub OnZoomTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonLine幅.Click
-        ' These are taken before MaxVisibleRows changes, so Width and ErrorCount keep their
-        ' per-row multiples, truncated to whole numbers, at the new zoom. MaxVisibleRows and
-        ' ItemsPerPage must be nonzero here.
-        Dim icon_s1 As Integer = CInt(Int(AppState.Width / AppState.MaxVisibleRows))
-        Dim icon_s2 As Integer = CInt(Int(AppState.ErrorCount / AppState.ItemsPerPage))
-        ' _isCanceling comes from the pointer position on the button. The right half zooms in by 5
+        ' These are taken before LinkRowHeight changes, so LinkScrollOffset and TargetScrollOffset keep their
+        ' per-row multiples, truncated to whole numbers, at the new zoom. LinkRowHeight and
+        ' TargetAndIconRowHeight must be nonzero here.
+        Dim icon_s1 As Integer = CInt(Int(AppState.LinkScrollOffset / AppState.LinkRowHeight))
+        Dim icon_s2 As Integer = CInt(Int(AppState.TargetScrollOffset / AppState.TargetAndIconRowHeight))
+        ' _isOnZoomInHalf comes from the pointer position on the button. The right half zooms in by 5
         ' while below 70, and the left half zooms out by 5 while above 26.
-        If _isCanceling Then
+        If _isOnZoomInHalf Then
             If _gridScale < 70 Then
                 _gridScale += 5
             End If
@@ -362,15 +362,15 @@ Partial Public Class MainForm
         End If
         Dim scr_size As Integer = My.Computer.Screen.Bounds.Height
         ' Zoom is relative to an 800-pixel screen height. For example, scale 40 on a 1080-pixel
-        ' screen gives 54 rows and MinVisibleRows CInt(43.2) = 43.
-        AppState.MaxVisibleRows = CInt(_gridScale * scr_size / 800)
+        ' screen gives 54 rows and LinkFontSize CInt(43.2) = 43.
+        AppState.LinkRowHeight = CInt(_gridScale * scr_size / 800)
         ButtonLine幅.Text = "- " & CStr(_gridScale) & " +"
-        AppState.Width = icon_s1 * AppState.MaxVisibleRows
-        AppState.MinVisibleRows = CInt(20 * AppState.MaxVisibleRows / 25)
+        AppState.LinkScrollOffset = icon_s1 * AppState.LinkRowHeight
+        AppState.LinkFontSize = CInt(20 * AppState.LinkRowHeight / 25)
         PictureBoxLink.Refresh()
-        AppState.ItemsPerPage = AppState.MaxVisibleRows
-        AppState.ErrorCount = icon_s2 * AppState.ItemsPerPage
-        AppState.RowHeight = CInt(20 * AppState.ItemsPerPage / 25)
+        AppState.TargetAndIconRowHeight = AppState.LinkRowHeight
+        AppState.TargetScrollOffset = icon_s2 * AppState.TargetAndIconRowHeight
+        AppState.TargetAndIconFontSize = CInt(20 * AppState.TargetAndIconRowHeight / 25)
         PictureBoxFile.Refresh()
     End Sub
     Private Sub HidePopup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar大きさ.MouseEnter, Label大きさ文字.MouseEnter
@@ -387,39 +387,39 @@ Partial Public Class MainForm
     End Sub
     Private Sub OnZoomTrackChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar大きさ.Scroll
         TrackBar大きさ.Refresh()
-        ' This follows the same order as OnZoomTick. Total is also rescaled, so ItemsPerPage must
+        ' This follows the same order as OnZoomTick. IconScrollOffset is also rescaled, so TargetAndIconRowHeight must
         ' be nonzero.
-        Dim icon_s1 As Integer = CInt(Int(AppState.Width / AppState.MaxVisibleRows))
-        Dim icon_s2 As Integer = CInt(Int(AppState.ErrorCount / AppState.ItemsPerPage))
-        Dim icon_s3 As Integer = CInt(Int(AppState.Total / AppState.ItemsPerPage))
+        Dim icon_s1 As Integer = CInt(Int(AppState.LinkScrollOffset / AppState.LinkRowHeight))
+        Dim icon_s2 As Integer = CInt(Int(AppState.TargetScrollOffset / AppState.TargetAndIconRowHeight))
+        Dim icon_s3 As Integer = CInt(Int(AppState.IconScrollOffset / AppState.TargetAndIconRowHeight))
         ' Slider positions become multiples of 5 and are taken without the button's limits.
         _gridScale = TrackBar大きさ.Value * 5
         Dim scr_size As Integer = My.Computer.Screen.Bounds.Height
-        AppState.MaxVisibleRows = CInt(_gridScale * scr_size / 800)
+        AppState.LinkRowHeight = CInt(_gridScale * scr_size / 800)
         ButtonLine幅.Text = "- " & CStr(_gridScale) & " +"
-        AppState.Width = icon_s1 * AppState.MaxVisibleRows
-        AppState.MinVisibleRows = CInt(20 * AppState.MaxVisibleRows / 25)
+        AppState.LinkScrollOffset = icon_s1 * AppState.LinkRowHeight
+        AppState.LinkFontSize = CInt(20 * AppState.LinkRowHeight / 25)
         PictureBoxLink.Refresh()
-        AppState.ItemsPerPage = AppState.MaxVisibleRows
-        AppState.ErrorCount = icon_s2 * AppState.ItemsPerPage
-        AppState.RowHeight = CInt(20 * AppState.ItemsPerPage / 25)
+        AppState.TargetAndIconRowHeight = AppState.LinkRowHeight
+        AppState.TargetScrollOffset = icon_s2 * AppState.TargetAndIconRowHeight
+        AppState.TargetAndIconFontSize = CInt(20 * AppState.TargetAndIconRowHeight / 25)
         PictureBoxFile.Refresh()
-        AppState.ItemsPerPage = AppState.MaxVisibleRows
-        AppState.Total = icon_s3 * AppState.ItemsPerPage
-        AppState.RowHeight = CInt(20 * AppState.ItemsPerPage / 25)
+        AppState.TargetAndIconRowHeight = AppState.LinkRowHeight
+        AppState.IconScrollOffset = icon_s3 * AppState.TargetAndIconRowHeight
+        AppState.TargetAndIconFontSize = CInt(20 * AppState.TargetAndIconRowHeight / 25)
         PictureBoxIcon.Refresh()
     End Sub
     Private Sub OnZoomLabelClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ButtonLine幅.MouseMove
         ' This splits the button into halves so a click on the right zooms in and on the left
         ' zooms out.
         If e.X > (ButtonLine幅.Width) / 2 Then
-            _isCanceling = True
+            _isOnZoomInHalf = True
         Else
-            _isCanceling = False
+            _isOnZoomInHalf = False
         End If
     End Sub
     Private Sub OnCheckChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1改行.CheckedChanged
-        _isLoaded = CheckBox1改行.Checked
+        _multiLineRows = CheckBox1改行.Checked
         PictureBoxFile.Refresh()
         PictureBoxLink.Refresh()
     End Sub

@@ -34,8 +34,8 @@ Partial Public Class MainForm
                file = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures) OrElse
                file = Environment.GetFolderPath(Environment.SpecialFolder.MyMusic) OrElse
                file = Environment.GetFolderPath(Environment.SpecialFolder.Personal) OrElse
-                file = _excludedFolder Then
-            ElseIf file = AppState.ShortcutFolderName OrElse
+                file = _publicFolder Then
+            ElseIf file = AppState.ShortcutStoragePath OrElse
                    fileName = "Videos" Then
             Else
                 flagChk = False ' デフォルトではチェックOFFにする
@@ -46,15 +46,15 @@ Partial Public Class MainForm
     End Sub
     '   フォルダー検索
     Private Sub StartScan()
-        AppState.AppTitle = "フォルダ検索中"
-        AppState.SelectedPath = "読み込み中"
-        AppState.ErrorMessage = "[" + CStr(1) + "/" + CStr(AppState.IncludedFolders.Length) + "]"
-        AppState.StatusMessage = "+" + CStr(_directoryCount)
+        AppState.ProgressCaption = "フォルダ検索中"
+        AppState.ProgressMessage = "読み込み中"
+        AppState.ProgressFolderCounter = "[" + CStr(1) + "/" + CStr(AppState.IncludedFolders.Length) + "]"
+        AppState.ProgressCountText = "+" + CStr(_directoryCount)
         AppState.SearchQuery = "+" + CStr(_directoryCount)
-        AppState.Navigator.Show()
-        AppState.Navigator.UpdateElapsedTime()
-        AppState.Navigator.MessageLabel.Refresh()
-        AppState.Navigator.TimeLabel.Refresh()
+        AppState.ProgressWindow.Show()
+        AppState.ProgressWindow.UpdateElapsedTime()
+        AppState.ProgressWindow.MessageLabel.Refresh()
+        AppState.ProgressWindow.TimeLabel.Refresh()
 
         ' Lets the navigator paint before the scan takes over the UI thread.
         Application.DoEvents()
@@ -64,7 +64,7 @@ Partial Public Class MainForm
         For ninLpCnt = 0 To AppState.IncludedFolders.Length - 1
             Dim strXXX As String
             strXXX = AppState.IncludedFolders(ninLpCnt)
-            AppState.ErrorMessage = "[" + CStr(ninLpCnt + 1) + "/" + CStr(AppState.IncludedFolders.Length) + "]"
+            AppState.ProgressFolderCounter = "[" + CStr(ninLpCnt + 1) + "/" + CStr(AppState.IncludedFolders.Length) + "]"
             If strXXX <> "" Then
                 ' Only this folder's own files are read; subfolders are not walked.
                 If strXXX = _rootFolder Then
@@ -72,27 +72,27 @@ Partial Public Class MainForm
                     _directories(1) = _rootFolder
                     CollectFiles()
                     FilterLinkFiles()
-                    If AppState.LoggingEnabled Then CollectIcons()
-                ElseIf strXXX = _extraFolder Then     'ここだけ異質
+                    If AppState.IconSurveyEnabled Then CollectIcons()
+                ElseIf strXXX = _oneDriveFolder Then     'ここだけ異質
                     Dim nk As Integer
                     nk = 1
                     ' Keeps slot 0 and puts the extra folder in slot 1, so only that folder is
                     ' read.
                     ReDim Preserve _directories(nk)
-                    _directories(nk) = _extraFolder
+                    _directories(nk) = _oneDriveFolder
                     CollectFiles()
                     FilterLinkFiles()
-                    If AppState.LoggingEnabled Then CollectIcons()
+                    If AppState.IconSurveyEnabled Then CollectIcons()
                 Else
                     CollectDirectories(strXXX)
                     CollectFiles()
                     FilterLinkFiles()
-                    If AppState.LoggingEnabled Then CollectIcons()
+                    If AppState.IconSurveyEnabled Then CollectIcons()
                 End If
             End If
         Next
         If _entryPaths.Length = 0 Then
-            AppState.Navigator.Close()
+            AppState.ProgressWindow.Close()
             StartDelayedTimer()
             MsgBox("選択フォルダ内にリンクが見つかりませんでした.強制終了します")
             EndApplication()
@@ -118,8 +118,8 @@ Partial Public Class MainForm
 
         Dim sh As String
 
-        AppState.AppTitle = "フォルダ検索中"
-        AppState.SelectedPath = ""
+        AppState.ProgressCaption = "フォルダ検索中"
+        AppState.ProgressMessage = ""
         ' Slot 0 is never used. The list starts again from this folder alone, so a folder that
         ' cannot be listed leaves none of the previous folder's subfolders behind.
         ReDim _directories(1)
@@ -144,7 +144,7 @@ Partial Public Class MainForm
             ' overall, not per call.
             _dirTickCounter = (_dirTickCounter + 1) Mod 7
             If _dirTickCounter = 0 Then
-                AppState.Navigator.UpdateElapsedTime()
+                AppState.ProgressWindow.UpdateElapsedTime()
                 Application.DoEvents()
             End If
             '==================================================
@@ -164,8 +164,8 @@ Partial Public Class MainForm
                 ' onwards; with count 1 and three subfolders they fill slots 2 to 4 and the count
                 ' becomes 4.
                 _directories(ki + 1 + ihrLpCtr) = bf(ihrLpCtr)
-                AppState.SelectedPath = "+" + CStr(_directoryCount) + "  " + bf(ihrLpCtr)
-                AppState.StatusMessage = "+" + CStr(_directoryCount)
+                AppState.ProgressMessage = "+" + CStr(_directoryCount) + "  " + bf(ihrLpCtr)
+                AppState.ProgressCountText = "+" + CStr(_directoryCount)
                 AppState.SearchQuery = "+" + CStr(_directoryCount)
                 sf = bf(ihrLpCtr)
                 sh = System.Environment.GetFolderPath(System.Environment.SpecialFolder.MyPictures)
@@ -175,7 +175,7 @@ Partial Public Class MainForm
                     sssLpCtr = sssLpCtr + 1
                     se = se + CStr(sssLpCtr) + bf(ihrLpCtr) + vbCrLf
                 End If
-                If _isCancelled Then WaitWhilePaused()
+                If _isPaused Then WaitWhilePaused()
             Next
 
             ki = ki + ja
@@ -194,8 +194,8 @@ yugen:
     'ファイル検索
     Private Sub CollectFiles()
         Dim ia As String
-        AppState.AppTitle = "ファイル検索中"
-        AppState.SelectedPath = ""
+        AppState.ProgressCaption = "ファイル検索中"
+        AppState.ProgressMessage = ""
         _fileCount = 0
         ReDim _files(0)
         Dim ps As String()
@@ -207,7 +207,7 @@ yugen:
             Static _fileTickCounter As Integer = 0      ' Static ローカル変数。
             _fileTickCounter = (_fileTickCounter + 1) Mod 7
             If _fileTickCounter = 0 Then
-                AppState.Navigator.UpdateElapsedTime()
+                AppState.ProgressWindow.UpdateElapsedTime()
                 Application.DoEvents()
             End If
             '===========================================
@@ -228,11 +228,11 @@ yugen:
                 Ext = Path.GetExtension(fName).ToLower
                 _fileCount = _fileCount + 1
                 _files(_fileCount) = fName
-                AppState.SelectedPath = "+" + CStr(_fileCount + _directoryCount) + "  " + fName
+                AppState.ProgressMessage = "+" + CStr(_fileCount + _directoryCount) + "  " + fName
                 AppState.SearchQuery = "+" + CStr(_fileCount + _directoryCount)
-                AppState.StatusMessage = "+" + CStr(_fileCount + _directoryCount)
-                AppState.StatusMessage = "+" + CStr(_fileCount) + "(" + CStr(hcLpCtr) + "/" + CStr(_directories.Length) + ")"
-                If _isCancelled Then WaitWhilePaused()
+                AppState.ProgressCountText = "+" + CStr(_fileCount + _directoryCount)
+                AppState.ProgressCountText = "+" + CStr(_fileCount) + "(" + CStr(hcLpCtr) + "/" + CStr(_directories.Length) + ")"
+                If _isPaused Then WaitWhilePaused()
             Next
 
             jo = _fileCount
@@ -242,7 +242,7 @@ yugen:
     End Sub
     Private Sub FilterLinkFiles()
         Dim ft As String
-        AppState.AppTitle = "Link検索"
+        AppState.ProgressCaption = "Link検索"
         For fpc = 0 To _files.Length - 1
             ft = _files(fpc)
             ' Files removed since listing are skipped.
@@ -256,15 +256,15 @@ yugen:
                     _linkCount += 1
                     ReDim Preserve _entryPaths(_linkCount)
                     _entryPaths(_linkCount) = ft
-                    AppState.SelectedPath = ft
-                    AppState.StatusMessage = "+" + CStr(_linkCount)
-                    AppState.StatusMessage = AppState.StatusMessage + " " + "(" + CStr(fpc) + "/" + CStr(_files.Length) + ")"
-                    AppState.Navigator.UpdateElapsedTime()
+                    AppState.ProgressMessage = ft
+                    AppState.ProgressCountText = "+" + CStr(_linkCount)
+                    AppState.ProgressCountText = AppState.ProgressCountText + " " + "(" + CStr(fpc) + "/" + CStr(_files.Length) + ")"
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     Application.DoEvents()
                 ElseIf fpc Mod 97 = 0 Then
-                    AppState.StatusMessage = "+" + CStr(_linkCount)
-                    AppState.StatusMessage = AppState.StatusMessage + " " + "(" + CStr(fpc) + "/" + CStr(_files.Length) + ")"
-                    AppState.Navigator.UpdateElapsedTime()
+                    AppState.ProgressCountText = "+" + CStr(_linkCount)
+                    AppState.ProgressCountText = AppState.ProgressCountText + " " + "(" + CStr(fpc) + "/" + CStr(_files.Length) + ")"
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     Application.DoEvents()
                 End If
             End If
@@ -274,10 +274,10 @@ yugen:
     Private Sub CollectIcons()
         Dim ft As String
         Dim py As String
-        AppState.FolderCache(0).Path = " "
-        AppState.FolderCache(0).Extension = " "
-        AppState.FolderCache(0).Name = "不定"
-        AppState.AppTitle = "Icon検索"
+        AppState.IconItems(0).Path = " "
+        AppState.IconItems(0).Extension = " "
+        AppState.IconItems(0).Name = "不定"
+        AppState.ProgressCaption = "Icon検索"
         For fpc = 0 To _files.Length - 1
             ft = _files(fpc)
             If System.IO.File.Exists(ft) Then
@@ -286,20 +286,20 @@ yugen:
                 If py = ".ico" Or py = ".icon" Then
                     ' Never reset in this method, so icons from each scanned folder keep adding
                     ' after earlier ones; slot 0 holds the placeholder entry.
-                    _entryCount += 1
-                    ReDim Preserve AppState.FolderCache(_entryCount)
-                    AppState.FolderCache(_entryCount).Path = ft
-                    AppState.FolderCache(_entryCount).Name = Path.GetFileName(ft)
-                    AppState.FolderCache(_entryCount).Thumbnail = GetFileIcon(ft)
-                    AppState.SelectedPath = ft
-                    AppState.StatusMessage = "+" + CStr(_entryCount)
-                    AppState.StatusMessage = AppState.StatusMessage + " " + "(" + CStr(fpc) + "/" + CStr(_files.Length) + ")"
-                    AppState.Navigator.UpdateElapsedTime()
+                    _lastIconIndex += 1
+                    ReDim Preserve AppState.IconItems(_lastIconIndex)
+                    AppState.IconItems(_lastIconIndex).Path = ft
+                    AppState.IconItems(_lastIconIndex).Name = Path.GetFileName(ft)
+                    AppState.IconItems(_lastIconIndex).Thumbnail = GetFileIcon(ft)
+                    AppState.ProgressMessage = ft
+                    AppState.ProgressCountText = "+" + CStr(_lastIconIndex)
+                    AppState.ProgressCountText = AppState.ProgressCountText + " " + "(" + CStr(fpc) + "/" + CStr(_files.Length) + ")"
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     Application.DoEvents()
                 ElseIf fpc Mod 97 = 0 Then
-                    AppState.StatusMessage = "+" + CStr(_entryCount)
-                    AppState.StatusMessage = AppState.StatusMessage + " " + "(" + CStr(fpc) + "/" + CStr(_files.Length) + ")"
-                    AppState.Navigator.UpdateElapsedTime()
+                    AppState.ProgressCountText = "+" + CStr(_lastIconIndex)
+                    AppState.ProgressCountText = AppState.ProgressCountText + " " + "(" + CStr(fpc) + "/" + CStr(_files.Length) + ")"
+                    AppState.ProgressWindow.UpdateElapsedTime()
                     Application.DoEvents()
                 End If
             End If
@@ -312,11 +312,11 @@ yugen:
             If _iconSecondSlot <> kkk Then
                 _iconSecondSlot = kkk
                 AppState.ResolveLinks = True
-                AppState.Navigator.UpdateElapsedTime()
+                AppState.ProgressWindow.UpdateElapsedTime()
                 Application.DoEvents()
             End If
         Next
-        AppState.FolderCache(0).Name = "不定"
+        AppState.IconItems(0).Name = "不定"
     End Sub
 
     Private Sub ShowRecentLinks()
@@ -345,8 +345,8 @@ yugen:
     End Function
 
     Private Sub Delay()
-        If ProgressValue > 0 Then
-            System.Threading.Thread.Sleep(ProgressValue)
+        If DelayMilliseconds > 0 Then
+            System.Threading.Thread.Sleep(DelayMilliseconds)
         End If
     End Sub
 
@@ -359,7 +359,7 @@ Fxox:
         If _exitRequested Then End
         System.Threading.Thread.Sleep(1000)
         Application.DoEvents()
-        If _isCancelled Then GoTo Fxox
+        If _isPaused Then GoTo Fxox
     End Sub
 
     Private Sub OnWorkerDoWork(ByVal f As Object, ByVal fc As DoWorkEventArgs) Handles WorkerLoad.DoWork
@@ -411,7 +411,7 @@ Fxox:
 
     'Link重複除去
     Private Sub RemoveDuplicateLinks()
-        AppState.AppTitle = "Link重複除外中"
+        AppState.ProgressCaption = "Link重複除外中"
         Dim fpr(_entryPaths.Length - 1) As String
         Dim hi As Integer
         Dim Ex As Boolean
@@ -435,13 +435,13 @@ Fxox:
                 hi = hi + 1
                 fpr(hi) = _entryPaths(fpc)
             End If
-            AppState.StatusMessage = "+" + CStr(fpc)
-            AppState.StatusMessage = AppState.StatusMessage + "/" + CStr(_entryPaths.Length)
-            AppState.SelectedPath = ff
+            AppState.ProgressCountText = "+" + CStr(fpc)
+            AppState.ProgressCountText = AppState.ProgressCountText + "/" + CStr(_entryPaths.Length)
+            AppState.ProgressMessage = ff
             Static _linkTickCounter As Integer = 0
             _linkTickCounter = (_linkTickCounter + 1) Mod 7
             If _linkTickCounter = 0 Then
-                AppState.Navigator.UpdateElapsedTime()
+                AppState.ProgressWindow.UpdateElapsedTime()
                 Application.DoEvents()
             End If
         Next
@@ -454,7 +454,7 @@ Fxox:
     Private Sub ResolveLinks()
         Dim ja, jb As Integer
         Dim ds, dx As String
-        AppState.AppTitle = "Link解析中"
+        AppState.ProgressCaption = "Link解析中"
         ds = Environment.GetFolderPath(Environment.SpecialFolder.Startup)
         dx = Environment.GetFolderPath(Environment.SpecialFolder.StartMenu)
         jb = Len(ds)

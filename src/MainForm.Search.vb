@@ -24,7 +24,7 @@ Partial Public Class MainForm
 
         Dim ValID As Integer
 
-        EndIndex = AppState.MissCount
+        EndIndex = AppState.TargetSelectedIndex
         StartIndex = -1
         IsHit = False
 
@@ -37,24 +37,24 @@ Partial Public Class MainForm
                 If ValID <= AppState.LinkItems.Length - 1 Then Exit Do
                 ValID -= AppState.LinkItems.Length
             Loop
-            Select Case AppState.SortColumn
+            Select Case AppState.SearchField
                 Case 0
-                    ItemSize = Len(AppState.DisplayName)
+                    ItemSize = Len(AppState.SearchFileName)
                     LinID = AppState.LinkItems(ValID).FolderIndex
-                    Buf = AppState.Folders(LinID).Name
+                    Buf = AppState.TargetItems(LinID).Name
 
                     ' Prefix match, ignoring case. A caption shorter than the search text never
                     ' matches.
                     If Len(Buf) >= ItemSize Then
-                        If Mid(Buf, 1, ItemSize).ToLower = AppState.DisplayName.ToLower Then
+                        If Mid(Buf, 1, ItemSize).ToLower = AppState.SearchFileName.ToLower Then
                             IsHit = True
                         End If
                     End If
 
                 Case 1
-                    ItemSize = Len(AppState.Description)
+                    ItemSize = Len(AppState.SearchExtension)
                     LinID = AppState.LinkItems(ValID).FolderIndex
-                    Buf = AppState.Folders(LinID).Extension
+                    Buf = AppState.TargetItems(LinID).Extension
 
                     ' An empty search text matches only empty notes. Otherwise it matches anywhere
                     ' in the note, ignoring case.
@@ -62,7 +62,7 @@ Partial Public Class MainForm
                         If Len(Buf) = 0 Then IsHit = True
                     Else
                         If Len(Buf) >= ItemSize Then
-                            GroupID = InStr(Buf.ToLower, AppState.Description.ToLower, CompareMethod.Text)
+                            GroupID = InStr(Buf.ToLower, AppState.SearchExtension.ToLower, CompareMethod.Text)
                             If GroupID >= 1 Then
                                 IsHit = True
                             End If
@@ -74,54 +74,54 @@ Partial Public Class MainForm
                     dl = Mid(dl, 1, 5)
                     ' Compared as strings, so the range works only while the first five characters
                     ' are fixed width and zero-padded.
-                    If AppState.IconKey <= dl And dl <= AppState.Tooltip Then
+                    If AppState.SearchCreatedFrom <= dl And dl <= AppState.SearchCreatedTo Then
                         IsHit = True
                     End If
 
                 Case 3  '時刻
                     dl = AppState.LinkItems(ValID).ModifiedText
                     dl = Mid(dl, 1, 5)
-                    If AppState.Separator <= dl And dl <= AppState.Prefix Then
+                    If AppState.SearchModifiedFrom <= dl And dl <= AppState.SearchModifiedTo Then
                         IsHit = True
                     End If
 
 
                 Case 5  '記録レベル(重要度)
                     GroupID = AppState.LinkItems(ValID).Depth
-                    If AppState.Row = GroupID Then
+                    If AppState.SearchDepth = GroupID Then
                         IsHit = True
                     End If
 
                 Case 4  '評価
-                    ItemSize = Len(AppState.DisplayName)
+                    ItemSize = Len(AppState.SearchFileName)
                     LinID = AppState.LinkItems(ValID).FolderIndex
-                    Dim str As String = CStr(AppState.Folders(LinID).UseCount)
-                    ' Rating goes through a string to a Double before it is compared with Column.
-                    If AppState.Column = CDbl(str) Then
+                    Dim str As String = CStr(AppState.TargetItems(LinID).UseCount)
+                    ' Rating goes through a string to a Double before it is compared with SearchUseCount.
+                    If AppState.SearchUseCount = CDbl(str) Then
                         IsHit = True
                     End If
 
                 Case 6  'メモの検索
-                    ItemSize = Len(AppState.Title)
+                    ItemSize = Len(AppState.SearchShortcutName)
 
                     dl = AppState.LinkItems(ValID).ShortcutName
 
                     ' CompareMethod.Text makes this match ignore case.
                     If Len(dl) >= ItemSize Then
-                        Y0 = InStr(dl, AppState.Title, CompareMethod.Text)
+                        Y0 = InStr(dl, AppState.SearchShortcutName, CompareMethod.Text)
                         If Y0 >= 1 Then
                             IsHit = True
                         End If
                     End If
 
                 Case 7  'コマンド部の検索ワード
-                    ItemSize = Len(AppState.Footer)
+                    ItemSize = Len(AppState.SearchArguments)
 
                     dl = AppState.LinkItems(ValID).Arguments
 
                     ' Items with an empty command are skipped, even when the search text is empty.
                     If Len(dl) > 0 Then
-                        Y0 = InStr(dl, AppState.Footer, CompareMethod.Text)
+                        Y0 = InStr(dl, AppState.SearchArguments, CompareMethod.Text)
                         If Y0 >= 1 Then
                             IsHit = True
                         End If
@@ -165,42 +165,42 @@ Partial Public Class MainForm
         Dim FocsToIndex As Integer
         Dim BasePOS As Integer
 
-        ' Read before Width is overwritten, so the scroll animates from the old position to the
+        ' Read before LinkScrollOffset is overwritten, so the scroll animates from the old position to the
         ' new one.
-        BasePOS = AppState.Width
-        ' Top holds the hit item's index, which ShowSelectedDetails and RefreshPathStatus read
+        BasePOS = AppState.LinkScrollOffset
+        ' LinkSelectedIndex holds the hit item's index, which ShowSelectedDetails and RefreshPathStatus read
         ' later.
-        AppState.Top = StartIndex
-        AppState.Left = LineID
+        AppState.LinkSelectedIndex = StartIndex
+        AppState.LinkSelectedRow = LineID
 
-        ' Example: a hit on row 3 with MaxVisibleRows 20 gives 60.
-        AppState.Width = LineID * AppState.MaxVisibleRows
+        ' Example: a hit on row 3 with LinkRowHeight 20 gives 60.
+        AppState.LinkScrollOffset = LineID * AppState.LinkRowHeight
 
-        FocsToIndex = AppState.Width
+        FocsToIndex = AppState.LinkScrollOffset
 
         AnimateVerticalScroll(BasePOS, FocsToIndex)
-        AppState.Height = 0
+        AppState.LinkScrollSpeed = 0
     End Sub
 
     Private Sub ShowSelectedDetails(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button選択行からもらう.Click
         'ヒット中の行を編集したいという
         Dim LinID As Integer
 
-        LinID = AppState.LinkItems(AppState.Top).FolderIndex
-        Dim Str0 As String = AppState.Folders(LinID).Name
-        Dim Str1 As String = AppState.Folders(LinID).Extension
-        Dim Str2 As String = AppState.LinkItems(AppState.Top).ShortcutName
-        Dim Num0 As Integer = AppState.Folders(LinID).UseCount
+        LinID = AppState.LinkItems(AppState.LinkSelectedIndex).FolderIndex
+        Dim Str0 As String = AppState.TargetItems(LinID).Name
+        Dim Str1 As String = AppState.TargetItems(LinID).Extension
+        Dim Str2 As String = AppState.LinkItems(AppState.LinkSelectedIndex).ShortcutName
+        Dim Num0 As Integer = AppState.TargetItems(LinID).UseCount
 
-        Dim Num1 As Integer = AppState.LinkItems(AppState.Top).Depth
+        Dim Num1 As Integer = AppState.LinkItems(AppState.LinkSelectedIndex).Depth
 
-        Dim MRD As String = AppState.LinkItems(AppState.Top).CreatedText
+        Dim MRD As String = AppState.LinkItems(AppState.LinkSelectedIndex).CreatedText
         ' Characters 1-2 are a two-digit year and 4-5 the month. Example: "24" gives 2024.
         ' Non-numeric text gives Val 0, so the year is 2000 and the month 0.
         Dim Y As Integer = CInt(Val(Mid(MRD, 1, 2)) + 2000)
         Dim M As Integer = CInt(Val(Mid(MRD, 4, 2)))
 
-        MRD = AppState.LinkItems(AppState.Top).ModifiedText
+        MRD = AppState.LinkItems(AppState.LinkSelectedIndex).ModifiedText
         Dim H As Integer = CInt(Val(Mid(MRD, 1, 2)) + 2000)
         Dim N As Integer = CInt(Val(Mid(MRD, 4, 2)))
         ' The year inputs hold 2000 to 2079. A "9x" year is a 1900s one, as in the sorts, so it is
@@ -208,7 +208,7 @@ Partial Public Class MainForm
         If Y > NumericUpDownK作成年から.Maximum Then Y = NumericUpDownK作成年から.Minimum
         If H > NumericUpDownK更新年から.Maximum Then H = NumericUpDownK更新年から.Minimum
 
-        Dim Str3 As String = AppState.LinkItems(AppState.Top).Arguments
+        Dim Str3 As String = AppState.LinkItems(AppState.LinkSelectedIndex).Arguments
 
         TextBoxKファイル名.Text = Str0
         TextBoxK拡張子.Text = Str1
@@ -234,34 +234,34 @@ Partial Public Class MainForm
         '対象がファイルかフォルダーかを識別する
         Dim FCH As Boolean = False
         Dim ID As Integer
-        Dim K1 As String = AppState.LinkItems(AppState.Top).Target
+        Dim K1 As String = AppState.LinkItems(AppState.LinkSelectedIndex).Target
 
         ' File.Exists is false for a directory, so a folder target is marked as not existing.
         If Not IO.File.Exists(K1) Then
             'ダイレクトにアクセスするべきファイルは存在しない
-            AppState.LinkItems(AppState.Top).IsTargetFile = False
+            AppState.LinkItems(AppState.LinkSelectedIndex).IsTargetFile = False
             FCH = True
         Else
-            AppState.LinkItems(AppState.Top).IsTargetFile = True
+            AppState.LinkItems(AppState.LinkSelectedIndex).IsTargetFile = True
             FCH = True
         End If
 
 
         '属性をセット
-        ID = AppState.LinkItems(AppState.Top).FolderIndex
-        K1 = AppState.Folders(ID).Path
+        ID = AppState.LinkItems(AppState.LinkSelectedIndex).FolderIndex
+        K1 = AppState.TargetItems(ID).Path
         ' A file is checked before a directory. IsFolder is left unchanged when the path is
         ' missing.
         If IO.File.Exists(K1) Then
-            AppState.Folders(ID).Exists = True
-            AppState.Folders(ID).IsFolder = False
+            AppState.TargetItems(ID).Exists = True
+            AppState.TargetItems(ID).IsFolder = False
             FCH = True
         ElseIf IO.Directory.Exists(K1) Then
-            AppState.Folders(ID).Exists = True
-            AppState.Folders(ID).IsFolder = True
+            AppState.TargetItems(ID).Exists = True
+            AppState.TargetItems(ID).IsFolder = True
             FCH = True
         Else
-            AppState.Folders(ID).Exists = False
+            AppState.TargetItems(ID).Exists = False
             FCH = True
         End If
 
@@ -603,7 +603,7 @@ EXITIH:
 
     Private Sub ToggleOption(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxスクロール.CheckedChanged
         'ctrl down 無視切り替え
-        AppState.IsEnabled = Not CheckBoxスクロール.Checked
+        AppState.InstantScroll = Not CheckBoxスクロール.Checked
     End Sub
 
 End Class

@@ -4,7 +4,7 @@ Partial Public Class MainForm
     Private Sub DeleteCheckedLinks(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox消したい候補を全て削除.CheckedChanged
         ' Resetting the box to unchecked fires this handler again, and the Checked guard makes
         ' that call a no-op. This turns the box into a one-shot trigger.
-        If _isAnimated = True Then Exit Sub
+        If _isStartingUp = True Then Exit Sub
         If CheckBox消したい候補を全て削除.Checked = False Then Exit Sub
         ' Counting first lets an empty selection exit before any control is disabled, and gives
         ' the confirmation its number.
@@ -21,17 +21,17 @@ Partial Public Class MainForm
         PictureBoxFile.Enabled = False
         PictureBoxIcon.Enabled = False
         PictureBoxLink.Enabled = False
-        AppState.AppTitle = "短切削除"
-        AppState.SelectedPath = "短切削除中"
-        AppState.LastPath = "削除数 " & checkedCount
-        AppState.StatusMessage = ""
-        AppState.Navigator.Show()
-        AppState.Navigator.CenterOnScreen()
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressCaption = "短切削除"
+        AppState.ProgressMessage = "短切削除中"
+        AppState.ProgressDetail = "削除数 " & checkedCount
+        AppState.ProgressCountText = ""
+        AppState.ProgressWindow.Show()
+        AppState.ProgressWindow.CenterOnScreen()
+        AppState.ProgressWindow.UpdateElapsedTime()
 
 
         Dim deletedFlags(AppState.LinkItems.Length - 1) As Boolean
-        Dim emptiedFolders(AppState.Folders.Length - 1) As Boolean
+        Dim emptiedFolders(AppState.TargetItems.Length - 1) As Boolean
         Dim deletedList As String = ""
         Dim successCount As Integer = 0
         Dim failCount As Integer = 0
@@ -41,9 +41,9 @@ Partial Public Class MainForm
                 Dim linkPath As String = AppState.LinkItems(itemIndex).LinkPath
                 If System.IO.File.Exists(linkPath) = True Then
                     Try
-                        ' The move is attempted only when _deleteTargetFiles is set. Only a thrown
+                        ' The move is attempted only when _moveFilesToTrash is set. Only a thrown
                         ' exception counts as a failure.
-                        If _deleteTargetFiles = True Then AppState.Linker.MoveToRecycleBin(linkPath) : successCount = successCount + 1
+                        If _moveFilesToTrash = True Then AppState.RecycleBin.MoveToRecycleBin(linkPath) : successCount = successCount + 1
                     Catch ex As Exception
                         failCount = failCount + 1
                     End Try
@@ -52,9 +52,9 @@ Partial Public Class MainForm
 
                     ' UseCount drops by one per removed link and never goes below zero. A folder that
                     ' reaches zero is recorded in emptiedFolders.
-                    If AppState.Folders(folderIndex).UseCount > 0 Then
-                        AppState.Folders(folderIndex).UseCount = AppState.Folders(folderIndex).UseCount - 1
-                        If AppState.Folders(folderIndex).UseCount <= 0 Then
+                    If AppState.TargetItems(folderIndex).UseCount > 0 Then
+                        AppState.TargetItems(folderIndex).UseCount = AppState.TargetItems(folderIndex).UseCount - 1
+                        If AppState.TargetItems(folderIndex).UseCount <= 0 Then
                             emptiedFolders(folderIndex) = True
                         End If
                     End If
@@ -66,19 +66,19 @@ Partial Public Class MainForm
                 End If
                 ' Progress reads "+attempted/checked", e.g. "+3/10" after three move attempts out
                 ' of ten checked links. DoEvents lets the navigator repaint during the loop.
-                AppState.StatusMessage = "+" & successCount + failCount
-                AppState.StatusMessage = AppState.StatusMessage & "/" & checkedCount
-                AppState.SelectedPath = linkPath
-                AppState.LastPath = ""
-                AppState.Navigator.UpdateElapsedTime()
+                AppState.ProgressCountText = "+" & successCount + failCount
+                AppState.ProgressCountText = AppState.ProgressCountText & "/" & checkedCount
+                AppState.ProgressMessage = linkPath
+                AppState.ProgressDetail = ""
+                AppState.ProgressWindow.UpdateElapsedTime()
                 Application.DoEvents()
             End If
         Next
 
         ApplySelection()
-        AppState.IsConnected = True
-        AppState.Navigator.Show()
-        AppState.Navigator.CenterOnScreen()
+        AppState.IsReloadingLists = True
+        AppState.ProgressWindow.Show()
+        AppState.ProgressWindow.CenterOnScreen()
 
         Dim removedCount As Integer = 0
         ' Walks backwards so that shifting later entries down never moves an entry whose flag has
@@ -107,13 +107,13 @@ Partial Public Class MainForm
         Threading.Thread.Sleep(2000)
 
 
-        AppState.Navigator.Show()
-        AppState.Navigator.CenterOnScreen()
-        AppState.AppTitle = "短切削除"
-        AppState.SelectedPath = "短切削除終了"
-        AppState.LastPath = ""
-        AppState.StatusMessage = ""
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressWindow.Show()
+        AppState.ProgressWindow.CenterOnScreen()
+        AppState.ProgressCaption = "短切削除"
+        AppState.ProgressMessage = "短切削除終了"
+        AppState.ProgressDetail = ""
+        AppState.ProgressCountText = ""
+        AppState.ProgressWindow.UpdateElapsedTime()
         Application.DoEvents()
         Threading.Thread.Sleep(2000)
 
@@ -133,24 +133,24 @@ Partial Public Class MainForm
             MsgBox("初期設定選択フォルダ内のリンクが全て削除されたので強制終了します")
             EndApplication()
         End If
-        If AppState.LoggingEnabled = True Then LoadFileList()
+        If AppState.IconSurveyEnabled = True Then LoadFileList()
         SortLinks()
         SortFiles()
-        If AppState.LoggingEnabled = True Then ApplyAllSortOrders()
+        If AppState.IconSurveyEnabled = True Then ApplyAllSortOrders()
 
-        AppState.IsConnected = False
+        AppState.IsReloadingLists = False
 
         SelectMatchingItem()
         ApplySelection()
         SelectMatchingItem()
         CheckBox消したい候補を全て削除.Checked = False
         CheckBox消したい.Checked = False
-        AppState.Navigator.Hide()
+        AppState.ProgressWindow.Hide()
         PictureBoxFile.Enabled = True
         PictureBoxIcon.Enabled = True
         PictureBoxLink.Enabled = True
         UpdateShortcutCountLabel()
-        AppState.IsConnected = False
+        AppState.IsReloadingLists = False
         PictureBoxLink.Refresh()
         PictureBoxFile.Refresh()
         ' The failure message appears only when at least one move threw.
@@ -174,7 +174,7 @@ Partial Public Class MainForm
                 Dim folderIndex As Integer
                 folderIndex = AppState.LinkItems(index).FolderIndex
                 If AppState.LinkItems(index).IsSpecial = False Then
-                    If AppState.Folders(folderIndex).IsSpecial = False Then
+                    If AppState.TargetItems(folderIndex).IsSpecial = False Then
                         AppState.LinkItems(index).IsSelected = True
                     End If
                 End If
@@ -233,14 +233,14 @@ Partial Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' AppState.Top is used as an index into LinkItems and must be in range. Only non-special
+    ''' AppState.LinkSelectedIndex is used as an index into LinkItems and must be in range. Only non-special
     ''' matches are marked. ToolStripMenuItem消したい候補を全て削除 is enabled when anything matched and is otherwise left as
     ''' it was.
     ''' </summary>
     Private Sub SelectSameNameItems(ByVal sender As Object, ByVal e As System.EventArgs) Handles _削除候補に追加ToolStripMenuItem.Click
         Dim matchCount As Integer
         Dim target As String
-        target = AppState.LinkItems(AppState.Top).Target
+        target = AppState.LinkItems(AppState.LinkSelectedIndex).Target
         matchCount = 0
         Dim index As Integer
         For index = 0 To AppState.LinkItems.Length - 1
@@ -263,7 +263,7 @@ Partial Public Class MainForm
     Private Sub DeselectSameNameItems(ByVal sender As Object, ByVal e As System.EventArgs) Handles _削除候補から除外ToolStripMenuItem.Click
         Dim selectedCount As Integer
         Dim target As String
-        target = AppState.LinkItems(AppState.Top).Target
+        target = AppState.LinkItems(AppState.LinkSelectedIndex).Target
         Dim index, countIndex As Integer
         For index = 0 To AppState.LinkItems.Length - 1
             If AppState.LinkItems(index).Target = target Then
@@ -328,13 +328,13 @@ Partial Public Class MainForm
         CheckBox消したい候補を全て削除.Checked = True
     End Sub
     ''' <summary>
-    ''' The path comes from AppState.Folders(AppState.MissCount). It is stored in CurrentLink for
+    ''' The path comes from AppState.TargetItems(AppState.TargetSelectedIndex). It is stored in ContextTargetPath for
     ''' the details and reveal commands.
     ''' </summary>
     Private Sub UpdateOpenMenuItems(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStripFile.Opening
-        Dim targetPath As String = AppState.Folders(AppState.MissCount).Path
+        Dim targetPath As String = AppState.TargetItems(AppState.TargetSelectedIndex).Path
         Dim fileName As String = System.IO.Path.GetFileName(targetPath)
-        AppState.CurrentLink = targetPath
+        AppState.ContextTargetPath = targetPath
         ToolStripMenuItemFファイルを開く.Enabled = True
         ToolStripMenuItemFファイルの詳細情報.Enabled = True
         ToolStripMenuItemFファイルのあるフォルダを開く.Enabled = True
@@ -350,7 +350,7 @@ Partial Public Class MainForm
             ToolStripMenuItemFファイルを開く.Text = "該当フォルダを開く"
             ToolStripMenuItemFファイルの詳細情報.Text = "フォルダの詳細情報"
             ToolStripMenuItemFファイルのあるフォルダを開く.Text = "フォルダのある親フォルダを開く"
-        ElseIf AppState.Folders(AppState.MissCount).Extension = "###" Then
+        ElseIf AppState.TargetItems(AppState.TargetSelectedIndex).Extension = "###" Then
             ToolStripMenuItemFファイルを開く.Enabled = False
             ToolStripMenuItemFファイルを開く.Text = "システム関係は開けず"
             ToolStripMenuItemFファイルの詳細情報.Text = "詳細情報"
@@ -383,10 +383,10 @@ Partial Public Class MainForm
         Dim quote As String
         quote = Chr(&H22)
         ' Passes the path in double quotes so spaces in it stay one argument.
-        Shell(AppState.FileDetailsExeName & "  " & quote & AppState.CurrentLink & quote, AppWinStyle.NormalFocus)
+        Shell(AppState.FileDetailsExeName & "  " & quote & AppState.ContextTargetPath & quote, AppWinStyle.NormalFocus)
     End Sub
     Private Sub MarkSameTargetDeletable(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemF削除候補に追加.Click
-        Dim folderPath As String = AppState.Folders(AppState.MissCount).Path
+        Dim folderPath As String = AppState.TargetItems(AppState.TargetSelectedIndex).Path
         Dim index As Integer
         For index = 0 To AppState.LinkItems.Length - 1
             If AppState.LinkItems(index).Target = folderPath Then
@@ -398,7 +398,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub UnmarkSameTarget(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemF削除候補から除外.Click
-        Dim folderPath As String = AppState.Folders(AppState.MissCount).Path
+        Dim folderPath As String = AppState.TargetItems(AppState.TargetSelectedIndex).Path
         Dim index As Integer
         For index = 0 To AppState.LinkItems.Length - 1
             If AppState.LinkItems(index).Target = folderPath Then
@@ -416,13 +416,13 @@ Partial Public Class MainForm
         Dim quote As String
         quote = Chr(&H22)
 
-        If System.IO.File.Exists(AppState.CurrentLink) = True Then
-            Shell("Explorer.exe /select, " & quote & AppState.CurrentLink & quote, AppWinStyle.NormalFocus)
-        ElseIf System.IO.Directory.Exists(AppState.CurrentLink) = True Then
-            Shell("Explorer.exe /select, " & quote & AppState.CurrentLink & quote, AppWinStyle.NormalFocus)
+        If System.IO.File.Exists(AppState.ContextTargetPath) = True Then
+            Shell("Explorer.exe /select, " & quote & AppState.ContextTargetPath & quote, AppWinStyle.NormalFocus)
+        ElseIf System.IO.Directory.Exists(AppState.ContextTargetPath) = True Then
+            Shell("Explorer.exe /select, " & quote & AppState.ContextTargetPath & quote, AppWinStyle.NormalFocus)
         Else
             Dim parentFolder As String
-            parentFolder = System.IO.Path.GetDirectoryName(AppState.CurrentLink)
+            parentFolder = System.IO.Path.GetDirectoryName(AppState.ContextTargetPath)
             If System.IO.Directory.Exists(parentFolder) = True Then Shell("Explorer.exe  " & quote & parentFolder & quote, AppWinStyle.NormalFocus)
         End If
     End Sub
@@ -443,7 +443,7 @@ Partial Public Class MainForm
         If major = 6 And minor = 0 Then osName = "Vista"
         If major = 6 And minor = 1 Then osName = "Windows7"
         If major = 6 And minor = 2 Then osName = "Windows8"
-        AppState.Note = osName
+        AppState.WindowsVersionName = osName
     End Sub
     Private Sub OnOptionToggled(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox通し番号表示Test.CheckedChanged
         _showIndex = CheckBox通し番号表示Test.Checked
@@ -453,8 +453,8 @@ Partial Public Class MainForm
 
     ''' <summary>
     ''' Disables every criterion control first, then enables only the group for the chosen item, so
-    ''' exactly one group is editable. "重複回数" and "使用回数" share SortColumn 4. Any other item leaves
-    ''' every group disabled and SortColumn unchanged.
+    ''' exactly one group is editable. "重複回数" and "使用回数" share SearchField 4. Any other item leaves
+    ''' every group disabled and SearchField unchanged.
     ''' </summary>
     Private Sub OnFilterChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox検索条件.SelectedIndexChanged
         Dim selectedText As String = CStr(ComboBox検索条件.SelectedItem)
@@ -495,15 +495,15 @@ Partial Public Class MainForm
         isEnabled = True
         Select Case selectedText
             Case "ファイル名"
-                AppState.SortColumn = 0
+                AppState.SearchField = 0
                 LabelKファイル名.Enabled = isEnabled
                 TextBoxKファイル名.Enabled = isEnabled
             Case "拡張子"
-                AppState.SortColumn = 1
+                AppState.SearchField = 1
                 LabelK拡張子.Enabled = isEnabled
                 TextBoxK拡張子.Enabled = isEnabled
             Case "作成日時"
-                AppState.SortColumn = 2
+                AppState.SearchField = 2
                 LabelK作成日時.Enabled = isEnabled
                 NumericUpDownK作成年から.Enabled = isEnabled
                 NumericUpDownK作成年まで.Enabled = isEnabled
@@ -512,7 +512,7 @@ Partial Public Class MainForm
                 LabelK作成波.Enabled = isEnabled
 
             Case "更新日時"
-                AppState.SortColumn = 3
+                AppState.SearchField = 3
                 LabelK更新日時.Enabled = isEnabled
                 NumericUpDownK更新年から.Enabled = isEnabled
                 NumericUpDownK更新年まで.Enabled = isEnabled
@@ -521,22 +521,22 @@ Partial Public Class MainForm
                 LabelK更新波.Enabled = isEnabled
 
             Case "重複回数", "使用回数"
-                AppState.SortColumn = 4
+                AppState.SearchField = 4
                 LabelK重複回数.Enabled = isEnabled
                 NumericUpDownK重複回数.Enabled = isEnabled
 
             Case "階層"
-                AppState.SortColumn = 5
+                AppState.SearchField = 5
                 LabelK階層.Enabled = isEnabled
                 NumericUpDownK階層.Enabled = isEnabled
 
             Case "短切名"
-                AppState.SortColumn = 6
+                AppState.SearchField = 6
                 LabelK短切名.Enabled = isEnabled
                 TextBoxK短切名.Enabled = isEnabled
 
             Case "オプション"
-                AppState.SortColumn = 7
+                AppState.SearchField = 7
                 LabelKオプション.Enabled = isEnabled
                 TextBoxKオプション.Enabled = isEnabled
         End Select
@@ -551,84 +551,84 @@ Partial Public Class MainForm
         Dim head As String
 
 
-        Select Case AppState.SortColumn
+        Select Case AppState.SearchField
             Case 0
-                AppState.DisplayName = TextBoxKファイル名.Text
-                Label条件表示.Text = Label条件表示.Text & quote & AppState.DisplayName & quote
+                AppState.SearchFileName = TextBoxKファイル名.Text
+                Label条件表示.Text = Label条件表示.Text & quote & AppState.SearchFileName & quote
                 Label条件表示2.Text = Label条件表示2.Text & "ファイル名 "
             Case 1
-                AppState.Description = TextBoxK拡張子.Text
+                AppState.SearchExtension = TextBoxK拡張子.Text
                 ' Normalizes the extension to one leading dot. "txt" becomes ".txt", and "..txt"
                 ' or "...txt" loses two dots per pass until ".txt" remains. Input shorter than 2
                 ' characters is kept as typed.
-                Do While Len(AppState.Description) >= 2
-                    head = Mid(AppState.Description, 1, 1)
+                Do While Len(AppState.SearchExtension) >= 2
+                    head = Mid(AppState.SearchExtension, 1, 1)
                     If head <> "." Then
-                        AppState.Description = ("." & AppState.Description)
+                        AppState.SearchExtension = ("." & AppState.SearchExtension)
                     End If
-                    head = Mid(AppState.Description, 1, 2)
+                    head = Mid(AppState.SearchExtension, 1, 2)
                     If head <> ".." Then
                         Exit Do
                     End If
-                    AppState.Description = Mid(AppState.Description, 3, Len(AppState.Description) - 2)
+                    AppState.SearchExtension = Mid(AppState.SearchExtension, 3, Len(AppState.SearchExtension) - 2)
 
                 Loop
                 ' The loop turns "###" into ".###"; this line restores "###" unchanged.
-                If AppState.Description = ".###" Then AppState.Description = "###"
-                Label条件表示.Text = Label条件表示.Text & quote & AppState.Description & quote
+                If AppState.SearchExtension = ".###" Then AppState.SearchExtension = "###"
+                Label条件表示.Text = Label条件表示.Text & quote & AppState.SearchExtension & quote
                 Label条件表示2.Text = Label条件表示2.Text & "拡張子 "
             Case 2
                 ' Keeps the last two digits of the year and a zero-padded month, e.g. 2013 and 5
                 ' give "13/05". The label adds "20" back, so it reads 2013/05 only for years 2000
                 ' to 2099.
-                AppState.IconKey = Mid(NumericUpDownK作成年から.Value, 3, 2) & "/" & Microsoft.VisualBasic.Right("00" & CStr(NumericUpDownK作成月から.Value), 2)
-                AppState.Tooltip = Mid(NumericUpDownK作成年まで.Value, 3, 2) & "/" & Microsoft.VisualBasic.Right("00" & CStr(NumericUpDownK作成月まで.Value), 2)
-                Label条件表示.Text = Label条件表示.Text & "20" & AppState.IconKey & "～20" & AppState.Tooltip
+                AppState.SearchCreatedFrom = Mid(NumericUpDownK作成年から.Value, 3, 2) & "/" & Microsoft.VisualBasic.Right("00" & CStr(NumericUpDownK作成月から.Value), 2)
+                AppState.SearchCreatedTo = Mid(NumericUpDownK作成年まで.Value, 3, 2) & "/" & Microsoft.VisualBasic.Right("00" & CStr(NumericUpDownK作成月まで.Value), 2)
+                Label条件表示.Text = Label条件表示.Text & "20" & AppState.SearchCreatedFrom & "～20" & AppState.SearchCreatedTo
                 Label条件表示2.Text = Label条件表示2.Text & "作成日時 "
             Case 3
-                AppState.Separator = Mid(NumericUpDownK更新年から.Value, 3, 2) & "/" & Microsoft.VisualBasic.Right("00" & CStr(NumericUpDownK更新月から.Value), 2)
-                AppState.Prefix = Mid(NumericUpDownK更新年まで.Value, 3, 2) & "/" & Microsoft.VisualBasic.Right("00" & CStr(NumericUpDownK更新月まで.Value), 2)
-                Label条件表示.Text = Label条件表示.Text & "20" & AppState.Separator & "～20" & AppState.Prefix
+                AppState.SearchModifiedFrom = Mid(NumericUpDownK更新年から.Value, 3, 2) & "/" & Microsoft.VisualBasic.Right("00" & CStr(NumericUpDownK更新月から.Value), 2)
+                AppState.SearchModifiedTo = Mid(NumericUpDownK更新年まで.Value, 3, 2) & "/" & Microsoft.VisualBasic.Right("00" & CStr(NumericUpDownK更新月まで.Value), 2)
+                Label条件表示.Text = Label条件表示.Text & "20" & AppState.SearchModifiedFrom & "～20" & AppState.SearchModifiedTo
                 Label条件表示2.Text = Label条件表示2.Text & "更新日時 "
-            ' Case 5 reads the level input into Row, and case 4 reads the use count into Column.
+            ' Case 5 reads the level input into SearchDepth, and case 4 reads the use count into SearchUseCount.
             ' The order of the cases does not matter.
             Case 5
-                AppState.Row = Convert.ToInt32(NumericUpDownK階層.Value)
-                Label条件表示.Text = Label条件表示.Text & CStr(AppState.Row)
+                AppState.SearchDepth = Convert.ToInt32(NumericUpDownK階層.Value)
+                Label条件表示.Text = Label条件表示.Text & CStr(AppState.SearchDepth)
                 Label条件表示2.Text = Label条件表示2.Text & "階層 "
             Case 4
-                AppState.Column = Convert.ToInt32(NumericUpDownK重複回数.Value)
-                Label条件表示.Text = Label条件表示.Text & CStr(AppState.Column)
+                AppState.SearchUseCount = Convert.ToInt32(NumericUpDownK重複回数.Value)
+                Label条件表示.Text = Label条件表示.Text & CStr(AppState.SearchUseCount)
                 Label条件表示2.Text = Label条件表示2.Text & "使用回数 "
             Case 6
-                AppState.Title = TextBoxK短切名.Text
-                Label条件表示.Text = Label条件表示.Text & quote & AppState.Title & quote
+                AppState.SearchShortcutName = TextBoxK短切名.Text
+                Label条件表示.Text = Label条件表示.Text & quote & AppState.SearchShortcutName & quote
                 Label条件表示2.Text = Label条件表示2.Text & "短切名 "
             Case 7
-                AppState.Footer = TextBoxKオプション.Text
-                Label条件表示.Text = Label条件表示.Text & quote & AppState.Footer & quote
+                AppState.SearchArguments = TextBoxKオプション.Text
+                Label条件表示.Text = Label条件表示.Text & quote & AppState.SearchArguments & quote
                 Label条件表示2.Text = Label条件表示2.Text & "オプション "
         End Select
         Label条件表示2.Text = Label条件表示2.Text & Label条件表示.Text
     End Sub
 
     Private Sub OnNameTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxKファイル名.TextChanged
-        If _isAnimated = True Then Exit Sub
+        If _isStartingUp = True Then Exit Sub
         UpdateSearchConditionLabel()
     End Sub
 
     Private Sub OnExtensionTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxK拡張子.TextChanged
-        If _isAnimated = True Then Exit Sub
+        If _isStartingUp = True Then Exit Sub
         UpdateSearchConditionLabel()
     End Sub
 
     Private Sub OnDateValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxK短切名.TextChanged
-        If _isAnimated = True Then Exit Sub
+        If _isStartingUp = True Then Exit Sub
         UpdateSearchConditionLabel()
     End Sub
 
     Private Sub AdjustOptionTextFont(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxKオプション.TextChanged
-        If _isAnimated = True Then Exit Sub
+        If _isStartingUp = True Then Exit Sub
         Dim optionText As String
         optionText = TextBoxKオプション.Text
         ' A single leading space is dropped when the text is longer than 2 characters and does not
@@ -678,136 +678,136 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub OnLevelValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDownK階層.ValueChanged
-        If _isAnimated = True Then Exit Sub
+        If _isStartingUp = True Then Exit Sub
         UpdateSearchConditionLabel()
     End Sub
     Private Sub OnUsageValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDownK重複回数.ValueChanged
-        If _isAnimated = True Then Exit Sub
+        If _isStartingUp = True Then Exit Sub
         UpdateSearchConditionLabel()
     End Sub
     Private Sub ReadCreatedDateRange()
-        _fontSizeStep = Convert.ToInt32(NumericUpDownK作成年から.Value)
+        _startYear = Convert.ToInt32(NumericUpDownK作成年から.Value)
         _endYear = Convert.ToInt32(NumericUpDownK作成年まで.Value)
         _startMonth = Convert.ToInt32(NumericUpDownK作成月から.Value)
         _endMonth = Convert.ToInt32(NumericUpDownK作成月まで.Value)
         ' Turns year and month into one month count so ranges compare in a single step, e.g.
         ' 2013/05 is 2013*12+5 = 24161. The same fields serve both the created and the updated
         ' range.
-        _minDepth = _fontSizeStep * 12 + _startMonth
+        _startMonthIndex = _startYear * 12 + _startMonth
         _endMonthIndex = _endYear * 12 + _endMonth
     End Sub
     Private Sub ReadUpdatedDateRange()
-        _fontSizeStep = Convert.ToInt32(NumericUpDownK更新年から.Value)
+        _startYear = Convert.ToInt32(NumericUpDownK更新年から.Value)
         _endYear = Convert.ToInt32(NumericUpDownK更新年まで.Value)
         _startMonth = Convert.ToInt32(NumericUpDownK更新月から.Value)
         _endMonth = Convert.ToInt32(NumericUpDownK更新月まで.Value)
-        _minDepth = _fontSizeStep * 12 + _startMonth
+        _startMonthIndex = _startYear * 12 + _startMonth
         _endMonthIndex = _endYear * 12 + _endMonth
     End Sub
     Private Sub OnCreatedStartYearChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDownK作成年から.ValueChanged
-        If _isAnimated = True Then Exit Sub
-        If _isMinimized = True Then Exit Sub
-        ' _isMinimized guards against re-entry. Setting the other inputs below fires their
+        If _isStartingUp = True Then Exit Sub
+        If _isSyncingDateRange = True Then Exit Sub
+        ' _isSyncingDateRange guards against re-entry. Setting the other inputs below fires their
         ' ValueChanged handlers, which return at the line above.
-        _isMinimized = True
+        _isSyncingDateRange = True
         ReadCreatedDateRange()
         ' When the start moves past the end, the end is pulled up to the start. For example, start
         ' 2013/05 (24161) against end 2012/11 (24155) sets the end to 2013/05.
-        If _minDepth > _endMonthIndex Then
+        If _startMonthIndex > _endMonthIndex Then
             NumericUpDownK作成年まで.Value = NumericUpDownK作成年から.Value
             NumericUpDownK作成月まで.Value = NumericUpDownK作成月から.Value
         End If
-        _isMinimized = False
+        _isSyncingDateRange = False
         UpdateSearchConditionLabel()
     End Sub
 
     Private Sub OnCreatedStartMonthChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDownK作成月から.ValueChanged
-        If _isAnimated = True Then Exit Sub
-        If _isMinimized = True Then Exit Sub
-        _isMinimized = True
+        If _isStartingUp = True Then Exit Sub
+        If _isSyncingDateRange = True Then Exit Sub
+        _isSyncingDateRange = True
         ReadCreatedDateRange()
-        If _minDepth > _endMonthIndex Then
+        If _startMonthIndex > _endMonthIndex Then
             NumericUpDownK作成年まで.Value = NumericUpDownK作成年から.Value
             NumericUpDownK作成月まで.Value = NumericUpDownK作成月から.Value
         End If
-        _isMinimized = False
+        _isSyncingDateRange = False
         UpdateSearchConditionLabel()
     End Sub
 
     Private Sub OnCreatedEndYearChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDownK作成年まで.ValueChanged
-        If _isAnimated = True Then Exit Sub
-        If _isMinimized = True Then Exit Sub
-        _isMinimized = True
+        If _isStartingUp = True Then Exit Sub
+        If _isSyncingDateRange = True Then Exit Sub
+        _isSyncingDateRange = True
         ReadCreatedDateRange()
         ' When the end moves before the start, the start is pulled back to the end.
-        If _minDepth > _endMonthIndex Then
+        If _startMonthIndex > _endMonthIndex Then
             NumericUpDownK作成年から.Value = NumericUpDownK作成年まで.Value
             NumericUpDownK作成月から.Value = NumericUpDownK作成月まで.Value
         End If
-        _isMinimized = False
+        _isSyncingDateRange = False
         UpdateSearchConditionLabel()
     End Sub
 
     Private Sub OnCreatedEndMonthChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDownK作成月まで.ValueChanged
-        If _isAnimated = True Then Exit Sub
-        If _isMinimized = True Then Exit Sub
-        _isMinimized = True
+        If _isStartingUp = True Then Exit Sub
+        If _isSyncingDateRange = True Then Exit Sub
+        _isSyncingDateRange = True
         ReadCreatedDateRange()
-        If _minDepth > _endMonthIndex Then
+        If _startMonthIndex > _endMonthIndex Then
             NumericUpDownK作成年から.Value = NumericUpDownK作成年まで.Value
             NumericUpDownK作成月から.Value = NumericUpDownK作成月まで.Value
         End If
-        _isMinimized = False
+        _isSyncingDateRange = False
         UpdateSearchConditionLabel()
     End Sub
 
     Private Sub OnUpdatedStartYearChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDownK更新年から.ValueChanged
-        If _isAnimated = True Then Exit Sub
-        If _isMinimized = True Then Exit Sub
-        _isMinimized = True
+        If _isStartingUp = True Then Exit Sub
+        If _isSyncingDateRange = True Then Exit Sub
+        _isSyncingDateRange = True
         ' Same rule as the created range, applied to inputs 07 to 10.
         ReadUpdatedDateRange()
-        If _minDepth > _endMonthIndex Then
+        If _startMonthIndex > _endMonthIndex Then
             NumericUpDownK更新年まで.Value = NumericUpDownK更新年から.Value
             NumericUpDownK更新月まで.Value = NumericUpDownK更新月から.Value
         End If
-        _isMinimized = False
+        _isSyncingDateRange = False
         UpdateSearchConditionLabel()
     End Sub
     Private Sub OnUpdatedStartMonthChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDownK更新月から.ValueChanged
-        If _isAnimated = True Then Exit Sub
-        If _isMinimized = True Then Exit Sub
-        _isMinimized = True
+        If _isStartingUp = True Then Exit Sub
+        If _isSyncingDateRange = True Then Exit Sub
+        _isSyncingDateRange = True
         ReadUpdatedDateRange()
-        If _minDepth > _endMonthIndex Then
+        If _startMonthIndex > _endMonthIndex Then
             NumericUpDownK更新年まで.Value = NumericUpDownK更新年から.Value
             NumericUpDownK更新月まで.Value = NumericUpDownK更新月から.Value
         End If
-        _isMinimized = False
+        _isSyncingDateRange = False
         UpdateSearchConditionLabel()
     End Sub
     Private Sub OnUpdatedEndYearChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDownK更新年まで.ValueChanged
-        If _isAnimated = True Then Exit Sub
-        If _isMinimized = True Then Exit Sub
-        _isMinimized = True
+        If _isStartingUp = True Then Exit Sub
+        If _isSyncingDateRange = True Then Exit Sub
+        _isSyncingDateRange = True
         ReadUpdatedDateRange()
-        If _minDepth > _endMonthIndex Then
+        If _startMonthIndex > _endMonthIndex Then
             NumericUpDownK更新年から.Value = NumericUpDownK更新年まで.Value
             NumericUpDownK更新月から.Value = NumericUpDownK更新月まで.Value
         End If
-        _isMinimized = False
+        _isSyncingDateRange = False
         UpdateSearchConditionLabel()
     End Sub
     Private Sub OnUpdatedEndMonthChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDownK更新月まで.ValueChanged
-        If _isAnimated = True Then Exit Sub
-        If _isMinimized = True Then Exit Sub
-        _isMinimized = True
+        If _isStartingUp = True Then Exit Sub
+        If _isSyncingDateRange = True Then Exit Sub
+        _isSyncingDateRange = True
         ReadUpdatedDateRange()
-        If _minDepth > _endMonthIndex Then
+        If _startMonthIndex > _endMonthIndex Then
             NumericUpDownK更新年から.Value = NumericUpDownK更新年まで.Value
             NumericUpDownK更新月から.Value = NumericUpDownK更新月まで.Value
         End If
-        _isMinimized = False
+        _isSyncingDateRange = False
         UpdateSearchConditionLabel()
     End Sub
 

@@ -8,30 +8,30 @@ Partial Public Class MainForm
 
         Dim i2, i, j As Integer
         Dim gid As Integer
-        i2 = AppState.Width
-        gid = AppState.Left
+        i2 = AppState.LinkScrollOffset
+        gid = AppState.LinkSelectedRow
 
         'グループID本一覧
-        gid = GetSortValue(AppState.Left)
+        gid = GetSortValue(AppState.LinkSelectedRow)
 
         ' Finds the index whose SortOrder6 equals the sort value of the current page and makes it
-        ' current. If nothing matches, Left keeps its old value and the view scrolls there.
-        ' SavedBounds must hold at least LinkItems.Length entries.
+        ' current. If nothing matches, LinkSelectedRow keeps its old value and the view scrolls there.
+        ' LinkSortOrders must hold at least LinkItems.Length entries.
         For j = 0 To AppState.LinkItems.Length - 1 '並び番号が指定されているページを探す。
-            Dim ID As Integer = AppState.SavedBounds(j).UseCountOrder
+            Dim ID As Integer = AppState.LinkSortOrders(j).UseCountOrder
             If gid = ID Then
-                AppState.Left = j
+                AppState.LinkSelectedRow = j
                 ' Setting the counter past the bound ends the loop after Next, so the first match
                 ' wins. This holds while the list has at most 1,000,001 entries.
                 j = 1000000
             End If
         Next
-        ' The scroll target is the page's row offset: with MaxVisibleRows 20, page 3 starts at 60.
-        AppState.Width = AppState.Left * AppState.MaxVisibleRows
-        i = AppState.Width
-        ' ItemCount records which sort order is shown, 6 here. Each sort handler writes its own
+        ' The scroll target is the page's row offset: with LinkRowHeight 20, page 3 starts at 60.
+        AppState.LinkScrollOffset = AppState.LinkSelectedRow * AppState.LinkRowHeight
+        i = AppState.LinkScrollOffset
+        ' LinkSortMode records which sort order is shown, 6 here. Each sort handler writes its own
         ' number.
-        AppState.ItemCount = 6
+        AppState.LinkSortMode = 6
         AnimateVerticalScroll(i2, i)
     End Sub
 
@@ -41,24 +41,24 @@ Partial Public Class MainForm
         If RadioButtonLリンク先ファイル.Checked = False Then Exit Sub
         Dim i2 As Integer
         Dim gid As Integer
-        i2 = AppState.Width
+        i2 = AppState.LinkScrollOffset
         CheckBox短切表示.Checked = False
         Dim i, j As Integer
-        gid = AppState.Left
+        gid = AppState.LinkSelectedRow
 
 
-        gid = GetSortValue(AppState.Left)
+        gid = GetSortValue(AppState.LinkSelectedRow)
 
         For j = 0 To AppState.LinkItems.Length - 1 '並び番号が指定されているページを探す。
-            Dim ID As Integer = AppState.SavedBounds(j).TargetPathOrder
+            Dim ID As Integer = AppState.LinkSortOrders(j).TargetPathOrder
             If gid = ID Then
-                AppState.Left = j
+                AppState.LinkSelectedRow = j
                 j = 1000000
             End If
         Next
-        AppState.Width = AppState.Left * AppState.MaxVisibleRows
-        i = AppState.Width
-        AppState.ItemCount = 7
+        AppState.LinkScrollOffset = AppState.LinkSelectedRow * AppState.LinkRowHeight
+        i = AppState.LinkScrollOffset
+        AppState.LinkSortMode = 7
         AnimateVerticalScroll(i2, i)
     End Sub
 
@@ -66,29 +66,29 @@ Partial Public Class MainForm
 
     Private Sub OnShortcutSortClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonL短切名.CheckedChanged
 
-        ' This runs before the Checked test, so SelectedPath changes even when RadioButtonL短切名 is
+        ' This runs before the Checked test, so ProgressMessage changes even when RadioButtonL短切名 is
         ' being unchecked.
-        AppState.SelectedPath = "短切順並び替え"
+        AppState.ProgressMessage = "短切順並び替え"
         If RadioButtonL短切名.Checked = False Then Exit Sub
         Dim i2 As Integer
         Dim gid As Integer
-        i2 = AppState.Width
+        i2 = AppState.LinkScrollOffset
         CheckBox短切表示.Checked = True
         Dim i, j As Integer
-        gid = AppState.Left
+        gid = AppState.LinkSelectedRow
 
-        gid = GetSortValue(AppState.Left)
+        gid = GetSortValue(AppState.LinkSelectedRow)
 
         For j = 0 To AppState.LinkItems.Length - 1 '並び番号が指定されているページを探す。
-            Dim ID As Integer = AppState.SavedBounds(j).ShortcutNameOrder
+            Dim ID As Integer = AppState.LinkSortOrders(j).ShortcutNameOrder
             If gid = ID Then
-                AppState.Left = j
+                AppState.LinkSelectedRow = j
                 j = 1000000
             End If
         Next
-        AppState.Width = AppState.Left * AppState.MaxVisibleRows
-        i = AppState.Width
-        AppState.ItemCount = 8
+        AppState.LinkScrollOffset = AppState.LinkSelectedRow * AppState.LinkRowHeight
+        i = AppState.LinkScrollOffset
+        AppState.LinkSortMode = 8
         AnimateVerticalScroll(i2, i)
     End Sub
     Private Sub OnViewStyle10Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonLオプション.CheckedChanged
@@ -96,27 +96,27 @@ Partial Public Class MainForm
         If RadioButtonLオプション.Checked = False Then Exit Sub
         Dim i2 As Integer
         Dim gid As Integer
-        i2 = AppState.Width
+        i2 = AppState.LinkScrollOffset
 
         CheckBoxオプション前に.Checked = True
         CheckBox時間と回数表示.Checked = False
 
         Dim i, j As Integer
-        gid = AppState.Left
+        gid = AppState.LinkSelectedRow
 
-        gid = GetSortValue(AppState.Left)
+        gid = GetSortValue(AppState.LinkSelectedRow)
 
 
         For j = 0 To AppState.LinkItems.Length - 1
-            Dim ID As Integer = AppState.SavedBounds(j).ArgumentsOrder
+            Dim ID As Integer = AppState.LinkSortOrders(j).ArgumentsOrder
             If gid = ID Then
-                AppState.Left = j
+                AppState.LinkSelectedRow = j
                 j = 1000000
             End If
         Next
-        AppState.Width = AppState.Left * AppState.MaxVisibleRows
-        i = AppState.Width
-        AppState.ItemCount = 10
+        AppState.LinkScrollOffset = AppState.LinkSelectedRow * AppState.LinkRowHeight
+        i = AppState.LinkScrollOffset
+        AppState.LinkSortMode = 10
         AnimateVerticalScroll(i2, i)
     End Sub
     Private Sub OnViewStyle11Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonL短切キー.CheckedChanged
@@ -126,24 +126,24 @@ Partial Public Class MainForm
 
         Dim i2 As Integer
         Dim gid As Integer
-        i2 = AppState.Width
+        i2 = AppState.LinkScrollOffset
 
         CheckBox短切表示.Checked = True
         Dim i, j As Integer
-        gid = AppState.Left
+        gid = AppState.LinkSelectedRow
 
-        gid = GetSortValue(AppState.Left)
+        gid = GetSortValue(AppState.LinkSelectedRow)
 
         For j = 0 To AppState.LinkItems.Length - 1
-            Dim ID As Integer = AppState.SavedBounds(j).HotkeyOrder
+            Dim ID As Integer = AppState.LinkSortOrders(j).HotkeyOrder
             If gid = ID Then
-                AppState.Left = j
+                AppState.LinkSelectedRow = j
                 j = 1000000
             End If
         Next
-        AppState.Width = AppState.Left * AppState.MaxVisibleRows
-        i = AppState.Width
-        AppState.ItemCount = 11
+        AppState.LinkScrollOffset = AppState.LinkSelectedRow * AppState.LinkRowHeight
+        i = AppState.LinkScrollOffset
+        AppState.LinkSortMode = 11
         AnimateVerticalScroll(i2, i)
 
     End Sub
@@ -151,75 +151,75 @@ Partial Public Class MainForm
         If RadioButtonLファイルサイズ上Pic.Checked = False Then Exit Sub
         Dim i2 As Integer
         Dim gid As Integer
-        i2 = AppState.Width
+        i2 = AppState.LinkScrollOffset
         CheckBox時間と回数表示.Checked = True
         Dim i, j As Integer
-        gid = AppState.Left
-        gid = GetSortValue(AppState.Left)
+        gid = AppState.LinkSelectedRow
+        gid = GetSortValue(AppState.LinkSelectedRow)
 
         For j = 0 To AppState.LinkItems.Length - 1
-            Dim ID As Integer = AppState.SavedBounds(j).SizeOrder
+            Dim ID As Integer = AppState.LinkSortOrders(j).SizeOrder
             If gid = ID Then
-                AppState.Left = j
+                AppState.LinkSelectedRow = j
                 j = 1000000
             End If
         Next
-        AppState.Width = AppState.Left * AppState.MaxVisibleRows
-        i = AppState.Width
-        AppState.ItemCount = 9
+        AppState.LinkScrollOffset = AppState.LinkSelectedRow * AppState.LinkRowHeight
+        i = AppState.LinkScrollOffset
+        AppState.LinkSortMode = 9
         AnimateVerticalScroll(i2, i)
     End Sub
     Private Sub OnPageIndex0Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonフォルダ.CheckedChanged
         If RadioButtonフォルダ.Checked = False Then Exit Sub
-        ' IsDirty picks the data set. False uses Folders, Bounds, HitCount and ErrorCount with
-        ' AnimateHorizontalScroll. True uses FolderCache, BoundsCache, DisplayMode and Total with
+        ' IconListShown picks the data set. False uses TargetItems, TargetSortOrders, TargetSelectedRow and TargetScrollOffset with
+        ' AnimateHorizontalScroll. True uses IconItems, IconSortOrders, IconSelectedRow and IconScrollOffset with
         ' AnimateScrollTo.
         Dim i2, i, j As Integer
         Dim rid As Integer
 
 
         'ソート表示中
-        If AppState.IsDirty = False Then
-            i2 = AppState.ErrorCount
-            rid = AppState.HitCount
-            rid = GetItemValue(AppState.HitCount)
-            ' The loop runs over Folders.Length but reads Bounds, so Bounds must be at least as
-            ' long. A missing match leaves HitCount unchanged.
-            For j = 0 To AppState.Folders.Length - 1
-                Dim ID As Integer = AppState.Bounds(j).FullPathOrder
+        If AppState.IconListShown = False Then
+            i2 = AppState.TargetScrollOffset
+            rid = AppState.TargetSelectedRow
+            rid = GetItemValue(AppState.TargetSelectedRow)
+            ' The loop runs over TargetItems.Length but reads TargetSortOrders, so TargetSortOrders must be at least as
+            ' long. A missing match leaves TargetSelectedRow unchanged.
+            For j = 0 To AppState.TargetItems.Length - 1
+                Dim ID As Integer = AppState.TargetSortOrders(j).FullPathOrder
                 If rid = ID Then
-                    AppState.HitCount = j
+                    AppState.TargetSelectedRow = j
                     j = 1000000
                 End If
             Next
-            AppState.ErrorCount = AppState.HitCount * AppState.ItemsPerPage
-            i = AppState.ErrorCount
-            ' SelectedIndex already holds 0 while the animation repaints. It and LastError are set
+            AppState.TargetScrollOffset = AppState.TargetSelectedRow * AppState.TargetAndIconRowHeight
+            i = AppState.TargetScrollOffset
+            ' TargetSortMode already holds 0 while the animation repaints. It and IconSortMode are set
             ' again after the If, so both end at 0 on either branch.
-            AppState.SelectedIndex = 0
+            AppState.TargetSortMode = 0
             AnimateHorizontalScroll(i2, i)
         Else
-            i2 = AppState.Total
+            i2 = AppState.IconScrollOffset
             Dim rid2 As Integer
-            rid2 = AppState.DisplayMode
-            rid2 = GetSortValue2(AppState.DisplayMode)
-            ' Same search over the cache set, so BoundsCache must be at least as long as
-            ' FolderCache.
-            For j = 0 To AppState.FolderCache.Length - 1
-                Dim ID As Integer = AppState.BoundsCache(j).FullPathOrder
+            rid2 = AppState.IconSelectedRow
+            rid2 = GetSortValue2(AppState.IconSelectedRow)
+            ' Same search over the cache set, so IconSortOrders must be at least as long as
+            ' IconItems.
+            For j = 0 To AppState.IconItems.Length - 1
+                Dim ID As Integer = AppState.IconSortOrders(j).FullPathOrder
                 If rid2 = ID Then
-                    AppState.DisplayMode = j
+                    AppState.IconSelectedRow = j
                     j = 1000000
                 End If
             Next
-            AppState.Total = AppState.DisplayMode * AppState.ItemsPerPage
-            i = AppState.Total
-            AppState.LastError = 0
+            AppState.IconScrollOffset = AppState.IconSelectedRow * AppState.TargetAndIconRowHeight
+            i = AppState.IconScrollOffset
+            AppState.IconSortMode = 0
             AnimateScrollTo(i2, i)
         End If
 
-        AppState.SelectedIndex = 0
-        AppState.LastError = 0
+        AppState.TargetSortMode = 0
+        AppState.IconSortMode = 0
     End Sub
     Private Sub OnPageIndex1Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonファイル.CheckedChanged
 
@@ -230,42 +230,42 @@ Partial Public Class MainForm
         Dim rid As Integer
 
         'ソート表示中
-        If AppState.IsDirty = False Then
-            i2 = AppState.ErrorCount
-            rid = GetItemValue(AppState.HitCount)
-            For j = 0 To AppState.Folders.Length - 1
-                Dim ID As Integer = AppState.Bounds(j).FileNameOrder
+        If AppState.IconListShown = False Then
+            i2 = AppState.TargetScrollOffset
+            rid = GetItemValue(AppState.TargetSelectedRow)
+            For j = 0 To AppState.TargetItems.Length - 1
+                Dim ID As Integer = AppState.TargetSortOrders(j).FileNameOrder
                 If rid = ID Then
-                    AppState.HitCount = j
+                    AppState.TargetSelectedRow = j
                     j = 1000000
                 End If
             Next
 
-            AppState.SelectedIndex = 1
-            AppState.ErrorCount = AppState.HitCount * AppState.ItemsPerPage
-            i = AppState.ErrorCount
+            AppState.TargetSortMode = 1
+            AppState.TargetScrollOffset = AppState.TargetSelectedRow * AppState.TargetAndIconRowHeight
+            i = AppState.TargetScrollOffset
             AnimateHorizontalScroll(i2, i)
         Else 'ソート表示中
-            i2 = AppState.Total
+            i2 = AppState.IconScrollOffset
             Dim rid2 As Integer
-            rid2 = AppState.DisplayMode
-            rid2 = GetSortValue2(AppState.DisplayMode)
-            For j = 0 To AppState.FolderCache.Length - 1
-                Dim ID As Integer = AppState.BoundsCache(j).FileNameOrder
+            rid2 = AppState.IconSelectedRow
+            rid2 = GetSortValue2(AppState.IconSelectedRow)
+            For j = 0 To AppState.IconItems.Length - 1
+                Dim ID As Integer = AppState.IconSortOrders(j).FileNameOrder
                 If rid2 = ID Then
-                    AppState.DisplayMode = j
+                    AppState.IconSelectedRow = j
                     j = 1000000
                 End If
             Next
-            AppState.Total = AppState.DisplayMode * AppState.ItemsPerPage
-            i = AppState.Total
+            AppState.IconScrollOffset = AppState.IconSelectedRow * AppState.TargetAndIconRowHeight
+            i = AppState.IconScrollOffset
 
-            AppState.LastError = 1
+            AppState.IconSortMode = 1
             AnimateScrollTo(i2, i)
         End If
 
-        AppState.SelectedIndex = 1
-        AppState.LastError = 1
+        AppState.TargetSortMode = 1
+        AppState.IconSortMode = 1
 
     End Sub
     Private Sub OnPageIndex2Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton拡張子.CheckedChanged
@@ -275,86 +275,86 @@ Partial Public Class MainForm
         Dim i2 As Integer
         Dim i, j As Integer
         Dim rid As Integer
-        If AppState.IsDirty = False Then
-            i2 = AppState.ErrorCount
-            rid = AppState.HitCount
-            rid = GetItemValue(AppState.HitCount)
-            For j = 0 To AppState.Folders.Length - 1
-                Dim ID As Integer = AppState.Bounds(j).ExtensionOrder
+        If AppState.IconListShown = False Then
+            i2 = AppState.TargetScrollOffset
+            rid = AppState.TargetSelectedRow
+            rid = GetItemValue(AppState.TargetSelectedRow)
+            For j = 0 To AppState.TargetItems.Length - 1
+                Dim ID As Integer = AppState.TargetSortOrders(j).ExtensionOrder
                 If rid = ID Then
-                    AppState.HitCount = j
+                    AppState.TargetSelectedRow = j
                     j = 1000000
                 End If
             Next
-            AppState.ErrorCount = AppState.HitCount * AppState.ItemsPerPage
-            i = AppState.ErrorCount
-            AppState.SelectedIndex = 2
+            AppState.TargetScrollOffset = AppState.TargetSelectedRow * AppState.TargetAndIconRowHeight
+            i = AppState.TargetScrollOffset
+            AppState.TargetSortMode = 2
             AnimateHorizontalScroll(i2, i)
         Else
             Dim rid2 As Integer
-            i2 = AppState.Total
-            rid2 = AppState.DisplayMode
-            rid2 = GetSortValue2(AppState.DisplayMode)
-            For j = 0 To AppState.FolderCache.Length - 1
-                Dim ID As Integer = AppState.BoundsCache(j).ExtensionOrder
+            i2 = AppState.IconScrollOffset
+            rid2 = AppState.IconSelectedRow
+            rid2 = GetSortValue2(AppState.IconSelectedRow)
+            For j = 0 To AppState.IconItems.Length - 1
+                Dim ID As Integer = AppState.IconSortOrders(j).ExtensionOrder
                 If rid2 = ID Then
-                    AppState.DisplayMode = j
+                    AppState.IconSelectedRow = j
                     j = 1000000
                 End If
             Next
-            AppState.Total = AppState.DisplayMode * AppState.ItemsPerPage
-            i = AppState.Total
-            AppState.LastError = 2
+            AppState.IconScrollOffset = AppState.IconSelectedRow * AppState.TargetAndIconRowHeight
+            i = AppState.IconScrollOffset
+            AppState.IconSortMode = 2
             AnimateScrollTo(i2, i)
         End If
 
 
-        AppState.SelectedIndex = 2
-        AppState.LastError = 2
+        AppState.TargetSortMode = 2
+        AppState.IconSortMode = 2
     End Sub
     Private Sub OnPageIndex4Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton作成日時.CheckedChanged
         If RadioButton作成日時.Checked = False Then Exit Sub
         Dim i2 As Integer
         Dim i, j As Integer
         Dim rid As Integer
-        If AppState.IsDirty = False Then
+        If AppState.IconListShown = False Then
             'ランキングソート中
-            i2 = AppState.ErrorCount
-            rid = AppState.HitCount
-            rid = GetItemValue(AppState.HitCount)
-            For j = 0 To AppState.Folders.Length - 1
-                Dim ID As Integer = AppState.Bounds(j).CreatedOrder
+            i2 = AppState.TargetScrollOffset
+            rid = AppState.TargetSelectedRow
+            rid = GetItemValue(AppState.TargetSelectedRow)
+            For j = 0 To AppState.TargetItems.Length - 1
+                Dim ID As Integer = AppState.TargetSortOrders(j).CreatedOrder
                 If rid = ID Then
-                    AppState.HitCount = j
+                    AppState.TargetSelectedRow = j
                     j = 1000000
                 End If
             Next
-            AppState.ErrorCount = AppState.HitCount * AppState.ItemsPerPage
-            i = AppState.ErrorCount
-            AppState.SelectedIndex = 4
+            AppState.TargetScrollOffset = AppState.TargetSelectedRow * AppState.TargetAndIconRowHeight
+            i = AppState.TargetScrollOffset
+            AppState.TargetSortMode = 4
             CheckBox時間と回数表示.Checked = True
             AnimateHorizontalScroll(i2, i)
         Else
             'ランキングソート中
             Dim rid2 As Integer
-            i2 = AppState.Total
-            rid2 = AppState.DisplayMode
-            rid2 = GetSortValue2(AppState.DisplayMode)
-            For j = 0 To AppState.FolderCache.Length - 1
-                Dim ID As Integer = AppState.BoundsCache(j).CreatedOrder
+            i2 = AppState.IconScrollOffset
+            rid2 = AppState.IconSelectedRow
+            rid2 = GetSortValue2(AppState.IconSelectedRow)
+            For j = 0 To AppState.IconItems.Length - 1
+                Dim ID As Integer = AppState.IconSortOrders(j).CreatedOrder
                 If rid2 = ID Then
-                    AppState.DisplayMode = j
+                    AppState.IconSelectedRow = j
                     j = 1000000
                 End If
             Next
-            AppState.Total = AppState.DisplayMode * AppState.ItemsPerPage
-            i = AppState.Total
-            AppState.LastError = 4
+            AppState.IconScrollOffset = AppState.IconSelectedRow * AppState.TargetAndIconRowHeight
+            i = AppState.IconScrollOffset
+            AppState.IconSortMode = 4
             AnimateScrollTo(i2, i)
         End If
 
-        AppState.SelectedIndex = 4
-        AppState.LastError = 4
+        AppState.TargetSortMode = 4
+        AppState.IconSortMode = 4
     End Sub
 
     Private Sub OnPageIndex3Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton更新日時.CheckedChanged
@@ -364,45 +364,45 @@ Partial Public Class MainForm
         Dim i2 As Integer
         Dim i, j As Integer
         Dim rid As Integer
-        If AppState.IsDirty = False Then
+        If AppState.IconListShown = False Then
             'ランキングソート中
-            i2 = AppState.ErrorCount
-            rid = AppState.HitCount
-            rid = GetItemValue(AppState.HitCount)
-            For j = 0 To AppState.Folders.Length - 1
-                Dim ID As Integer = AppState.Bounds(j).UpdatedOrder
+            i2 = AppState.TargetScrollOffset
+            rid = AppState.TargetSelectedRow
+            rid = GetItemValue(AppState.TargetSelectedRow)
+            For j = 0 To AppState.TargetItems.Length - 1
+                Dim ID As Integer = AppState.TargetSortOrders(j).UpdatedOrder
                 If rid = ID Then
-                    AppState.HitCount = j
+                    AppState.TargetSelectedRow = j
                     j = 1000000
                 End If
             Next
-            AppState.ErrorCount = AppState.HitCount * AppState.ItemsPerPage
-            i = AppState.ErrorCount
-            AppState.SelectedIndex = 3
+            AppState.TargetScrollOffset = AppState.TargetSelectedRow * AppState.TargetAndIconRowHeight
+            i = AppState.TargetScrollOffset
+            AppState.TargetSortMode = 3
             CheckBox時間と回数表示.Checked = True
             AnimateHorizontalScroll(i2, i)
         Else
             'ランキングソート中
             Dim rid2 As Integer
-            i2 = AppState.Total
-            rid2 = AppState.DisplayMode
-            rid2 = GetSortValue2(AppState.DisplayMode)
-            For j = 0 To AppState.FolderCache.Length - 1
-                Dim ID As Integer = AppState.BoundsCache(j).UpdatedOrder
+            i2 = AppState.IconScrollOffset
+            rid2 = AppState.IconSelectedRow
+            rid2 = GetSortValue2(AppState.IconSelectedRow)
+            For j = 0 To AppState.IconItems.Length - 1
+                Dim ID As Integer = AppState.IconSortOrders(j).UpdatedOrder
                 If rid2 = ID Then
-                    AppState.DisplayMode = j
+                    AppState.IconSelectedRow = j
                     j = 1000000
                 End If
             Next
-            AppState.Total = AppState.DisplayMode * AppState.ItemsPerPage
-            i = AppState.Total
-            AppState.LastError = 3
+            AppState.IconScrollOffset = AppState.IconSelectedRow * AppState.TargetAndIconRowHeight
+            i = AppState.IconScrollOffset
+            AppState.IconSortMode = 3
             AnimateScrollTo(i2, i)
         End If
 
 
-        AppState.SelectedIndex = 3
-        AppState.LastError = 3
+        AppState.TargetSortMode = 3
+        AppState.IconSortMode = 3
 
     End Sub
     Private Sub OnPageIndex5Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton階層.CheckedChanged
@@ -413,41 +413,41 @@ Partial Public Class MainForm
         Dim i, j As Integer
         Dim rid As Integer
         '全表示
-        If AppState.IsDirty = False Then
-            i2 = AppState.ErrorCount
-            rid = AppState.HitCount
-            rid = GetItemValue(AppState.HitCount)
-            For j = 0 To AppState.Folders.Length - 1
-                Dim ID As Integer = AppState.Bounds(j).DepthOrder
+        If AppState.IconListShown = False Then
+            i2 = AppState.TargetScrollOffset
+            rid = AppState.TargetSelectedRow
+            rid = GetItemValue(AppState.TargetSelectedRow)
+            For j = 0 To AppState.TargetItems.Length - 1
+                Dim ID As Integer = AppState.TargetSortOrders(j).DepthOrder
                 If rid = ID Then
-                    AppState.HitCount = j
+                    AppState.TargetSelectedRow = j
                     j = 1000000
                 End If
             Next
-            AppState.ErrorCount = AppState.HitCount * AppState.ItemsPerPage
-            i = AppState.ErrorCount
-            AppState.SelectedIndex = 5
+            AppState.TargetScrollOffset = AppState.TargetSelectedRow * AppState.TargetAndIconRowHeight
+            i = AppState.TargetScrollOffset
+            AppState.TargetSortMode = 5
             AnimateHorizontalScroll(i2, i)
         Else
             Dim rid2 As Integer
-            i2 = AppState.Total
-            rid2 = AppState.DisplayMode
-            rid2 = GetSortValue2(AppState.DisplayMode)
-            For j = 0 To AppState.FolderCache.Length - 1
-                Dim ID As Integer = AppState.BoundsCache(j).DepthOrder
+            i2 = AppState.IconScrollOffset
+            rid2 = AppState.IconSelectedRow
+            rid2 = GetSortValue2(AppState.IconSelectedRow)
+            For j = 0 To AppState.IconItems.Length - 1
+                Dim ID As Integer = AppState.IconSortOrders(j).DepthOrder
                 If rid2 = ID Then
-                    AppState.DisplayMode = j
+                    AppState.IconSelectedRow = j
                     j = 1000000
                 End If
             Next
-            AppState.Total = AppState.DisplayMode * AppState.ItemsPerPage
-            i = AppState.Total
-            AppState.LastError = 5
+            AppState.IconScrollOffset = AppState.IconSelectedRow * AppState.TargetAndIconRowHeight
+            i = AppState.IconScrollOffset
+            AppState.IconSortMode = 5
             AnimateScrollTo(i2, i)
         End If
 
-        AppState.SelectedIndex = 5
-        AppState.LastError = 5
+        AppState.TargetSortMode = 5
+        AppState.IconSortMode = 5
     End Sub
 
     Private Sub OnPageIndex6Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton重複数.CheckedChanged
@@ -458,42 +458,42 @@ Partial Public Class MainForm
         Dim i2 As Integer
         Dim i, j As Integer
         Dim rid As Integer
-        If AppState.IsDirty = False Then
-            i2 = AppState.ErrorCount
-            rid = AppState.HitCount
-            rid = GetItemValue(AppState.HitCount)
-            For j = 0 To AppState.Folders.Length - 1
-                Dim ID As Integer = AppState.Bounds(j).UseCountOrder
+        If AppState.IconListShown = False Then
+            i2 = AppState.TargetScrollOffset
+            rid = AppState.TargetSelectedRow
+            rid = GetItemValue(AppState.TargetSelectedRow)
+            For j = 0 To AppState.TargetItems.Length - 1
+                Dim ID As Integer = AppState.TargetSortOrders(j).UseCountOrder
                 If rid = ID Then
-                    AppState.HitCount = j
+                    AppState.TargetSelectedRow = j
                     j = 1000000
                 End If
             Next
-            AppState.ErrorCount = AppState.HitCount * AppState.ItemsPerPage
-            i = AppState.ErrorCount
-            AppState.SelectedIndex = 6
+            AppState.TargetScrollOffset = AppState.TargetSelectedRow * AppState.TargetAndIconRowHeight
+            i = AppState.TargetScrollOffset
+            AppState.TargetSortMode = 6
             AnimateHorizontalScroll(i2, i)
         Else
             Dim rid2 As Integer
-            i2 = AppState.Total
-            rid2 = AppState.DisplayMode
-            rid2 = GetSortValue2(AppState.DisplayMode)
-            For j = 0 To AppState.FolderCache.Length - 1
-                Dim ID As Integer = AppState.BoundsCache(j).UseCountOrder
+            i2 = AppState.IconScrollOffset
+            rid2 = AppState.IconSelectedRow
+            rid2 = GetSortValue2(AppState.IconSelectedRow)
+            For j = 0 To AppState.IconItems.Length - 1
+                Dim ID As Integer = AppState.IconSortOrders(j).UseCountOrder
                 If rid2 = ID Then
-                    AppState.DisplayMode = j
+                    AppState.IconSelectedRow = j
                     j = 1000000
                 End If
             Next
-            AppState.Total = AppState.DisplayMode * AppState.ItemsPerPage
-            i = AppState.Total
+            AppState.IconScrollOffset = AppState.IconSelectedRow * AppState.TargetAndIconRowHeight
+            i = AppState.IconScrollOffset
 
-            AppState.LastError = 6
+            AppState.IconSortMode = 6
             AnimateScrollTo(i2, i)
 
         End If
-        AppState.SelectedIndex = 6
-        AppState.LastError = 6
+        AppState.TargetSortMode = 6
+        AppState.IconSortMode = 6
 
 
     End Sub
@@ -509,48 +509,48 @@ Partial Public Class MainForm
 
 
         '全表示
-        If AppState.IsDirty = False Then
-            i2 = AppState.ErrorCount
-            rid = AppState.HitCount
-            rid = GetItemValue(AppState.HitCount)
-            For j = 0 To AppState.Folders.Length - 1
-                Dim ID As Integer = AppState.Bounds(j).SizeOrder
+        If AppState.IconListShown = False Then
+            i2 = AppState.TargetScrollOffset
+            rid = AppState.TargetSelectedRow
+            rid = GetItemValue(AppState.TargetSelectedRow)
+            For j = 0 To AppState.TargetItems.Length - 1
+                Dim ID As Integer = AppState.TargetSortOrders(j).SizeOrder
                 If rid = ID Then
-                    AppState.HitCount = j
+                    AppState.TargetSelectedRow = j
                     j = 1000000
                 End If
             Next
 
-            AppState.ErrorCount = AppState.HitCount * AppState.ItemsPerPage
-            i = AppState.ErrorCount
-            AppState.SelectedIndex = 9
+            AppState.TargetScrollOffset = AppState.TargetSelectedRow * AppState.TargetAndIconRowHeight
+            i = AppState.TargetScrollOffset
+            AppState.TargetSortMode = 9
             AnimateHorizontalScroll(i2, i)
         Else
             Dim rid2 As Integer
-            i2 = AppState.Total
-            rid2 = AppState.DisplayMode
-            rid2 = GetSortValue2(AppState.DisplayMode)
-            For j = 0 To AppState.FolderCache.Length - 1
-                Dim ID As Integer = AppState.BoundsCache(j).SizeOrder
+            i2 = AppState.IconScrollOffset
+            rid2 = AppState.IconSelectedRow
+            rid2 = GetSortValue2(AppState.IconSelectedRow)
+            For j = 0 To AppState.IconItems.Length - 1
+                Dim ID As Integer = AppState.IconSortOrders(j).SizeOrder
                 If rid2 = ID Then
-                    AppState.DisplayMode = j
+                    AppState.IconSelectedRow = j
                     j = 1000000
                 End If
             Next
-            AppState.Total = AppState.DisplayMode * AppState.ItemsPerPage
-            i = AppState.Total
-            AppState.LastError = 9
+            AppState.IconScrollOffset = AppState.IconSelectedRow * AppState.TargetAndIconRowHeight
+            i = AppState.IconScrollOffset
+            AppState.IconSortMode = 9
             AnimateScrollTo(i2, i)
         End If
 
-        AppState.SelectedIndex = 9
-        AppState.LastError = 9
+        AppState.TargetSortMode = 9
+        AppState.IconSortMode = 9
     End Sub
 
     '____ランキングソフトスクロールハンドル
     Public Sub AnimateHorizontalScroll(ByVal i2 As Integer, ByVal i As Integer)
-        ' Moves ErrorCount from i2 to i in easing steps, repainting PictureBoxFile after each.
-        ' ErrorCount ends equal to i on every path.
+        ' Moves TargetScrollOffset from i2 to i in easing steps, repainting PictureBoxFile after each.
+        ' TargetScrollOffset ends equal to i on every path.
         If i2 = i Then  '動かす必要は無い
         Else
             Dim speed As Single = 1
@@ -559,14 +559,14 @@ Partial Public Class MainForm
             End If
             Dim speedp As Integer = speed
             ' The position is rewound to the start value so the loop animates from i2 toward i.
-            AppState.ErrorCount = i2
+            AppState.TargetScrollOffset = i2
 
-            ' Verbose stays True until SCROLL2, and every path clears it there, including the
-            ' IsEnabled jump.
-            AppState.Verbose = True '長步行スクロール中
-            ' When IsEnabled is True the animation is skipped and the view jumps straight to i.
+            ' TargetScrollAnimating stays True until SCROLL2, and every path clears it there, including the
+            ' InstantScroll jump.
+            AppState.TargetScrollAnimating = True '長步行スクロール中
+            ' When InstantScroll is True the animation is skipped and the view jumps straight to i.
             ' The yellow highlight is never shown but is still reset at SCROLL2.
-            If AppState.IsEnabled = True Then GoTo SCROLL2
+            If AppState.InstantScroll = True Then GoTo SCROLL2
             ' The Refresh is needed because the loop below blocks the message pump, so the colour
             ' change would not paint before the animation ends.
             CheckBoxスクロール.BackColor = Color.Yellow
@@ -578,8 +578,8 @@ Partial Public Class MainForm
             ' on i rather than passing it.
             While True
                 Dim i3 As Integer
-                AppState.ErrorCount = AppState.ErrorCount + speed
-                i3 = Math.Abs(AppState.ErrorCount - i)
+                AppState.TargetScrollOffset = AppState.TargetScrollOffset + speed
+                i3 = Math.Abs(AppState.TargetScrollOffset - i)
                 ' Speed eases with the remaining distance as d^0.9 / 4. That is about 15.8 for 100
                 ' units, 125 for 1000 and 995 for 10000. The sign of the previous speed is kept,
                 ' so the direction never reverses.
@@ -621,15 +621,15 @@ Partial Public Class MainForm
 ' Runs on every path, including i2 = i. It forces the position to exactly i and clears the
 ' highlight.
 SCROLL2:
-        AppState.Verbose = False 'スクロールフラグオフ
-        AppState.ErrorCount = i
+        AppState.TargetScrollAnimating = False 'スクロールフラグオフ
+        AppState.TargetScrollOffset = i
         PictureBoxFile.Refresh()
         CheckBoxスクロール.BackColor = Control.DefaultBackColor
         CheckBoxスクロール.Refresh()
     End Sub
     Public Sub AnimateVerticalScroll(ByVal i2 As Integer, ByVal i As Integer)
-        ' Same easing as AnimateHorizontalScroll, applied to Width and PictureBoxLink, with
-        ' IsSaved as the in-progress flag. Keep the two in step when changing either.
+        ' Same easing as AnimateHorizontalScroll, applied to LinkScrollOffset and PictureBoxLink, with
+        ' LinkScrollAnimating as the in-progress flag. Keep the two in step when changing either.
         If i2 = i Then  '動かす必要は無い
         Else 'スクロールが必要
             Dim speed As Single = 1
@@ -637,18 +637,18 @@ SCROLL2:
                 speed = -1
             End If
             Dim speedp As Integer = speed
-            AppState.Width = i2
+            AppState.LinkScrollOffset = i2
 
-            AppState.IsSaved = True '長步行スクロール中
-            If AppState.IsEnabled = True Then GoTo SCROLL2
+            AppState.LinkScrollAnimating = True '長步行スクロール中
+            If AppState.InstantScroll = True Then GoTo SCROLL2
             CheckBoxスクロール.BackColor = Color.Yellow
             CheckBoxスクロール.Refresh()
 
             Dim vidx As Integer = 1
             While True
                 Dim i3 As Integer
-                AppState.Width = AppState.Width + speed
-                i3 = Math.Abs(AppState.Width - i)
+                AppState.LinkScrollOffset = AppState.LinkScrollOffset + speed
+                i3 = Math.Abs(AppState.LinkScrollOffset - i)
                 speed = Math.Sign(speed) * (i3 ^ 0.9) / 4
                 If speed > 0 And speed < 1 Then
                     speed = 1
@@ -678,8 +678,8 @@ SCROLL2:
             End While
         End If
 SCROLL2:
-        AppState.IsSaved = False 'スクロールフラグオフ
-        AppState.Width = i
+        AppState.LinkScrollAnimating = False 'スクロールフラグオフ
+        AppState.LinkScrollOffset = i
         PictureBoxLink.Refresh()
         CheckBoxスクロール.BackColor = Control.DefaultBackColor
         CheckBoxスクロール.Refresh()
@@ -689,13 +689,13 @@ SCROLL2:
         ' and every fourth tick takes one off each speed. A list that reaches an end stops there.
         Static tickCount As Integer = 0
         tickCount = tickCount + 1
-        CoastList(AppState.Width, AppState.Height, AppState.LinkItems, AppState.MaxVisibleRows, PictureBoxLink, tickCount) 'リンク一覧
-        CoastList(AppState.ErrorCount, AppState.WarningCount, AppState.Folders, AppState.ItemsPerPage, PictureBoxFile, tickCount) 'リンク先一覧
-        CoastList(AppState.Total, AppState.Offset, AppState.FolderCache, AppState.ItemsPerPage, PictureBoxIcon, tickCount) 'アイコン一覧
+        CoastList(AppState.LinkScrollOffset, AppState.LinkScrollSpeed, AppState.LinkItems, AppState.LinkRowHeight, PictureBoxLink, tickCount) 'リンク一覧
+        CoastList(AppState.TargetScrollOffset, AppState.TargetScrollSpeed, AppState.TargetItems, AppState.TargetAndIconRowHeight, PictureBoxFile, tickCount) 'リンク先一覧
+        CoastList(AppState.IconScrollOffset, AppState.IconScrollSpeed, AppState.IconItems, AppState.TargetAndIconRowHeight, PictureBoxIcon, tickCount) 'アイコン一覧
         ' The strips' handlers put a panel at its start and set state 1 (slide in) or 3 (slide out).
-        SlidePanel(AppState.MaxDepth, PanelFile, True, Label動き.Left - PanelFile.Width, Label動き.Left + Label動き.Width)
-        SlidePanel(AppState.RetryCount, PanelLink, True, Label動きLink.Left - PanelLink.Width, Label動きLink.Left + Label動きLink.Width)
-        SlidePanel(AppState.Timeout, Panel検索, False, Label動き検索.Top + Label動き検索.Height, Label動き検索.Top - Panel検索.Height)
+        SlidePanel(AppState.FilePanelSlideState, PanelFile, True, Label動き.Left - PanelFile.Width, Label動き.Left + Label動き.Width)
+        SlidePanel(AppState.LinkPanelSlideState, PanelLink, True, Label動きLink.Left - PanelLink.Width, Label動きLink.Left + Label動きLink.Width)
+        SlidePanel(AppState.SearchPanelSlideState, Panel検索, False, Label動き検索.Top + Label動き検索.Height, Label動き検索.Top - Panel検索.Height)
     End Sub
     ''' <summary>
     ''' Moves a sliding panel one step: in state 1 toward where it is shown, in state 3 toward where
@@ -730,14 +730,14 @@ SCROLL2:
     End Sub
     Private Sub OnHorizontalScrolled(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBarFileX.Scroll
         '___ランキングによる移動量設定再描画
-        AppState.Version = HScrollBarFileX.Value
+        AppState.TargetAndIconTextScroll = HScrollBarFileX.Value
         PictureBoxFile.Refresh()
         PictureBoxIcon.Refresh()
     End Sub
 
     Private Sub OnVerticalScrolled(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBarLinkX.Scroll
         'リンクによる移動量設定再描画
-        AppState.Generation = HScrollBarLinkX.Value '移動位置設定
+        AppState.LinkTextScroll = HScrollBarLinkX.Value '移動位置設定
         PictureBoxLink.Refresh() '再描画
     End Sub
 
@@ -833,9 +833,9 @@ SCROLL2:
         '***********移動速度の一致した時だけ表示するよう設定されている場合***********
         'マウスダウンでない場合にだけ処理
         If e.Button <> MouseButtons.Left Then
-            If AppState.KeepOnTop = False Then Exit Sub
+            If AppState.AutoSlidePanels = False Then Exit Sub
             ' Static values persist between events for this form and are first set from the event
-            ' that first reaches them. The _keepOpen flag from MouseEnter resets them to the entry
+            ' that first reaches them. The _resetFilePanelGesture flag from MouseEnter resets them to the entry
             ' point.
             Static lastX As Integer = e.X
             Static lastY As Integer = e.Y
@@ -843,8 +843,8 @@ SCROLL2:
             Dim ix As Integer = e.X
 
             '初期化
-            If _keepOpen = True Then
-                _keepOpen = False
+            If _resetFilePanelGesture = True Then
+                _resetFilePanelGesture = False
                 startX = e.X
                 lastX = e.X
                 lastY = e.Y
@@ -856,7 +856,7 @@ SCROLL2:
                 Exit Sub
             End If
             '移動量が一致していない場合は更新だけで終了
-            If AppState.MaxDepth = 0 Then
+            If AppState.FilePanelSlideState = 0 Then
                 If lastX <= ix Then
                     lastX = e.X
                     lastY = e.Y
@@ -866,7 +866,7 @@ SCROLL2:
                         Exit Sub
                     End If
                 End If
-            ElseIf AppState.MaxDepth = 2 Then
+            ElseIf AppState.FilePanelSlideState = 2 Then
                 If lastX >= ix Then
                     lastX = e.X
                     lastY = e.Y
@@ -881,9 +881,9 @@ SCROLL2:
             lastY = e.Y
 
 
-            ' Docking is held off while Height or WarningCount is nonzero, though the point has
+            ' Docking is held off while LinkScrollSpeed or TargetScrollSpeed is nonzero, though the point has
             ' already been recorded.
-            If AppState.Height <> 0 Or AppState.WarningCount <> 0 Then Exit Sub
+            If AppState.LinkScrollSpeed <> 0 Or AppState.TargetScrollSpeed <> 0 Then Exit Sub
 
         End If
 
@@ -891,16 +891,16 @@ SCROLL2:
         ' State 0 puts the panel's top-left corner on the label's and moves to 1. State 2 puts the
         ' panel to the label's left and moves to 3. States 1 and 3 are left alone, and each If
         ' changes the state away from the other's trigger, so only one runs per event.
-        If AppState.MaxDepth = 0 Then
+        If AppState.FilePanelSlideState = 0 Then
             PanelFile.Left = Label動き.Left
             PanelFile.Top = Label動き.Top
-            AppState.MaxDepth = 1
+            AppState.FilePanelSlideState = 1
         End If
         '横幅より大きければ左右入れ替え
-        If AppState.MaxDepth = 2 Then
+        If AppState.FilePanelSlideState = 2 Then
             PanelFile.Left = Label動き.Left - PanelFile.Width
             PanelFile.Top = Label動き.Top
-            AppState.MaxDepth = 3
+            AppState.FilePanelSlideState = 3
         End If
 
     End Sub
@@ -909,16 +909,16 @@ SCROLL2:
 
         ' A click docks without the gesture filter. Keep this placement identical to the end of
         ' OnDockMouseMove.
-        If AppState.MaxDepth = 0 Then
+        If AppState.FilePanelSlideState = 0 Then
             PanelFile.Left = Label動き.Left
             PanelFile.Top = Label動き.Top
-            AppState.MaxDepth = 1
+            AppState.FilePanelSlideState = 1
         End If
         '横幅より大きければ左右入れ替え
-        If AppState.MaxDepth = 2 Then
+        If AppState.FilePanelSlideState = 2 Then
             PanelFile.Left = Label動き.Left - PanelFile.Width
             PanelFile.Top = Label動き.Top
-            AppState.MaxDepth = 3
+            AppState.FilePanelSlideState = 3
         End If
 
     End Sub
@@ -926,8 +926,8 @@ SCROLL2:
 
 
         '連続した同じ座標記録型ならmouseenterで初期化廃止
-        If AppState.KeepOnTop = True Then
-            _keepOpen = True
+        If AppState.AutoSlidePanels = True Then
+            _resetFilePanelGesture = True
             CheckBox出し入れ自動.BackColor = Color.Yellow
         End If
     End Sub
@@ -939,7 +939,7 @@ SCROLL2:
         '***********移動速度の一致した時だけ表示するよう設定されている場合***********
         'マウスダウンでない場合にだけ処理
         If e.Button <> MouseButtons.Left Then
-            If AppState.KeepOnTop = False Then Exit Sub
+            If AppState.AutoSlidePanels = False Then Exit Sub
             Static lastX As Integer = e.X
             Static lastY As Integer = e.Y
             Static startX As Integer = e.X
@@ -947,8 +947,8 @@ SCROLL2:
             '初期化
 
 
-            If _autoRefresh = True Then
-                _autoRefresh = False
+            If _resetLinkPanelGesture = True Then
+                _resetLinkPanelGesture = False
                 startX = e.X
                 lastX = e.X
                 lastY = e.Y
@@ -961,7 +961,7 @@ SCROLL2:
                 Exit Sub
             End If
             '移動量が一致していない場合は更新だけで終了
-            If AppState.RetryCount = 0 Then
+            If AppState.LinkPanelSlideState = 0 Then
                 If lastX <= ix Then
                     lastX = e.X
                     lastY = e.Y
@@ -971,7 +971,7 @@ SCROLL2:
                         Exit Sub
                     End If
                 End If
-            ElseIf AppState.RetryCount = 2 Then
+            ElseIf AppState.LinkPanelSlideState = 2 Then
                 If lastX >= ix Then
                     lastX = e.X
                     lastY = e.Y
@@ -984,20 +984,20 @@ SCROLL2:
             End If
             lastX = e.X
             lastY = e.Y
-            If AppState.Height <> 0 Or AppState.WarningCount <> 0 Then Exit Sub
+            If AppState.LinkScrollSpeed <> 0 Or AppState.TargetScrollSpeed <> 0 Then Exit Sub
 
         End If
 
-        If AppState.RetryCount = 0 Then
+        If AppState.LinkPanelSlideState = 0 Then
             PanelLink.Left = Label動きLink.Left
             PanelLink.Top = Label動きLink.Top
-            AppState.RetryCount = 1
+            AppState.LinkPanelSlideState = 1
         End If
         '横幅より大きければ左右入れ替え
-        If AppState.RetryCount = 2 Then
+        If AppState.LinkPanelSlideState = 2 Then
             PanelLink.Left = Label動きLink.Left - PanelLink.Width
             PanelLink.Top = Label動きLink.Top
-            AppState.RetryCount = 3
+            AppState.LinkPanelSlideState = 3
         End If
 
     End Sub
@@ -1006,16 +1006,16 @@ SCROLL2:
     ''' </summary>
     Private Sub ApplySecondDockLayout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label動きLink.Click
         '横幅より小さければ
-        If AppState.RetryCount = 0 Then
+        If AppState.LinkPanelSlideState = 0 Then
             PanelLink.Left = Label動きLink.Left
             PanelLink.Top = Label動きLink.Top
-            AppState.RetryCount = 1
+            AppState.LinkPanelSlideState = 1
         End If
         '横幅より大きければ左右入れ替え
-        If AppState.RetryCount = 2 Then
+        If AppState.LinkPanelSlideState = 2 Then
             PanelLink.Left = Label動きLink.Left - PanelLink.Width
             PanelLink.Top = Label動きLink.Top
-            AppState.RetryCount = 3
+            AppState.LinkPanelSlideState = 3
         End If
 
     End Sub
@@ -1023,8 +1023,8 @@ SCROLL2:
 
 
         '連続した同じ座標記録型ならmouseenterで初期化廃止
-        If AppState.KeepOnTop = True Then
-            _autoRefresh = True
+        If AppState.AutoSlidePanels = True Then
+            _resetLinkPanelGesture = True
             CheckBox出し入れ自動.BackColor = Color.Yellow
         End If
     End Sub
@@ -1034,14 +1034,14 @@ SCROLL2:
         '***********移動速度の一致した時だけ表示するよう設定されている場合***********
         'マウスダウンでない場合にだけ処理
         If e.Button <> MouseButtons.Left Then
-            If AppState.KeepOnTop = False Then Exit Sub
+            If AppState.AutoSlidePanels = False Then Exit Sub
             Static lastX As Integer = e.X
             Static lastY As Integer = e.Y
             Static startY As Integer = e.Y
             Dim iiy As Integer = e.Y
             '初期化
-            If _isFirstRun = True Then
-                _isFirstRun = False
+            If _resetSearchPanelGesture = True Then
+                _resetSearchPanelGesture = False
                 startY = e.Y
                 lastX = e.X
                 lastY = e.Y
@@ -1053,7 +1053,7 @@ SCROLL2:
                 Exit Sub
             End If
             '移動量が一致していない場合は更新だけで終了
-            If AppState.Timeout = 0 Then
+            If AppState.SearchPanelSlideState = 0 Then
                 If lastY >= iiy Then
                     lastX = e.X
                     lastY = e.Y
@@ -1064,7 +1064,7 @@ SCROLL2:
                     End If
                 End If
 
-            ElseIf AppState.Timeout = 2 Then
+            ElseIf AppState.SearchPanelSlideState = 2 Then
                 If lastY <= iiy Then
                     lastX = e.X
                     lastY = e.Y
@@ -1078,22 +1078,22 @@ SCROLL2:
             End If
             lastX = e.X
             lastY = e.Y
-            If AppState.Height <> 0 Or AppState.WarningCount <> 0 Then Exit Sub
+            If AppState.LinkScrollSpeed <> 0 Or AppState.TargetScrollSpeed <> 0 Then Exit Sub
 
         End If
 
         ' State 0 puts Panel検索 directly above the label, and state 2 puts it directly
         ' below.
-        If AppState.Timeout = 0 Then
+        If AppState.SearchPanelSlideState = 0 Then
             Panel検索.Left = Label動き検索.Left
             Panel検索.Top = Label動き検索.Top - Panel検索.Height
-            AppState.Timeout = 1
+            AppState.SearchPanelSlideState = 1
         End If
         '横幅より大きければ左右入れ替え
-        If AppState.Timeout = 2 Then
+        If AppState.SearchPanelSlideState = 2 Then
             Panel検索.Left = Label動き検索.Left
             Panel検索.Top = Label動き検索.Top + Label動き検索.Height
-            AppState.Timeout = 3
+            AppState.SearchPanelSlideState = 3
         End If
 
 
@@ -1103,16 +1103,16 @@ SCROLL2:
     ''' </summary>
     Private Sub ApplyThirdDockLayout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label動き検索.Click
         '横幅より小さければ
-        If AppState.Timeout = 0 Then
+        If AppState.SearchPanelSlideState = 0 Then
             Panel検索.Left = Label動き検索.Left
             Panel検索.Top = Label動き検索.Top - Panel検索.Height
-            AppState.Timeout = 1
+            AppState.SearchPanelSlideState = 1
         End If
         '横幅より大きければ左右入れ替え
-        If AppState.Timeout = 2 Then
+        If AppState.SearchPanelSlideState = 2 Then
             Panel検索.Left = Label動き検索.Left
             Panel検索.Top = Label動き検索.Top + Label動き検索.Height
-            AppState.Timeout = 3
+            AppState.SearchPanelSlideState = 3
         End If
     End Sub
 

@@ -52,31 +52,31 @@ Partial Public Class MainForm
         screenHeight = My.Computer.Screen.Bounds.Height
         ' This allows 25 rows per 800 pixels of screen height; a 1080-pixel screen gives 25 * 1080
         ' / 800 = 33.75.
-        AppState.MaxVisibleRows = _baseSize * screenHeight / 800
-        AppState.ItemsPerPage = AppState.MaxVisibleRows
+        AppState.LinkRowHeight = _baseSize * screenHeight / 800
+        AppState.TargetAndIconRowHeight = AppState.LinkRowHeight
 
         Call DetectOsName()
 
-        If AppState.Note = "XP" Then
+        If AppState.WindowsVersionName = "XP" Then
             ToolStripMenuItemファイルの詳細情報.Visible = False
             ToolStripMenuItemFファイルの詳細情報.Visible = False
         End If
 
         Me.Icon = System.Drawing.Icon.ExtractAssociatedIcon(Application.ExecutablePath)
 
-        AppState.AppTitle = "リンク追跡"
+        AppState.ProgressCaption = "リンク追跡"
 
         Call ResolveRequiredFiles()
 
-        AppState.Navigator.Show()
+        AppState.ProgressWindow.Show()
         ' Sleep blocks the UI thread, so the navigator stays on screen for one second without
         ' processing input.
         Call System.Threading.Thread.Sleep(1000)
-        AppState.Navigator.Hide()
+        AppState.ProgressWindow.Hide()
 
         Call CreateMarkImages()
 
-        ' LoadDrives must run before ScanSpecialFolders, which reads AppState.RecentPaths to add
+        ' LoadDrives must run before ScanSpecialFolders, which reads AppState.DrivePaths to add
         ' the other drives.
         Call LoadDrives()
         Call EnsureStorageFolder()
@@ -84,33 +84,33 @@ Partial Public Class MainForm
         ' growth need no Nothing check.
         ReDim _entryPaths(-1)
 
-        ReDim AppState.SavedBounds(-1)
+        ReDim AppState.LinkSortOrders(-1)
         Call ScanSpecialFolders()
         Call ShowFolderSelection()
 
-        AppState.Navigator.Show()
+        AppState.ProgressWindow.Show()
         Call StartScan()
 
-        AppState.ErrorMessage = ""
+        AppState.ProgressFolderCounter = ""
         Call RemoveDuplicateLinks()
         Call ResolveLinks()
 
         Call InitializeEntries()
         '-------------------
-        If AppState.LoggingEnabled Then
+        If AppState.IconSurveyEnabled Then
             Call LoadFileList()
         End If
         Call SortFiles()
 
-        If AppState.LoggingEnabled = False Then
+        If AppState.IconSurveyEnabled = False Then
             PictureBoxIcon.Hide()
         End If
 
-        If AppState.LoggingEnabled = False Then
+        If AppState.IconSurveyEnabled = False Then
             ComboBoxアイコンorFile.Visible = False
         End If
 
-        If AppState.LoggingEnabled Then
+        If AppState.IconSurveyEnabled Then
             Call ApplyAllSortOrders()
         End If
 
@@ -118,13 +118,13 @@ Partial Public Class MainForm
         '------------
 
         Label全ショートカット数.Text = "全ショートカット数 " & AppState.LinkItems.Length
-        Label全リンク先数.Text = "全リンク先数 " & AppState.Folders.Length
+        Label全リンク先数.Text = "全リンク先数 " & AppState.TargetItems.Length
 
         TitleLabel17.Hide()
 
         PictureBoxIcon.BackColor = Color.White
-        _filterChecked = True
-        VisualStudioのアイコンを無視するToolStripMenuItem.Checked = _filterChecked
+        _ignoreVsIcons = True
+        VisualStudioのアイコンを無視するToolStripMenuItem.Checked = _ignoreVsIcons
         CheckBox出し入れ自動.Checked = True
 
         Label動きLink.Left += 1
@@ -137,19 +137,19 @@ Partial Public Class MainForm
         HScrollBarFileX.Visible = True
         HScrollBarLinkX.Visible = True
         ContentPanel01.Visible = True
-        AppState.StatusMessage = ""
+        AppState.ProgressCountText = ""
 
-        AppState.AppTitle = "設定終了"
-        AppState.SelectedPath = "ファイルフォルダの読込設定終了"
+        AppState.ProgressCaption = "設定終了"
+        AppState.ProgressMessage = "ファイルフォルダの読込設定終了"
 
-        AppState.Navigator.UpdateElapsedTime()
+        AppState.ProgressWindow.UpdateElapsedTime()
 
         Application.DoEvents()
 
         CheckBoxスクロール.Checked = True
-        _isAnimated = False
+        _isStartingUp = False
 
-        AppState.HitCount = 1
+        AppState.TargetSelectedRow = 1
         _iconCount = Me.Width
 
         ApplyInitialLayout()
@@ -163,9 +163,9 @@ Partial Public Class MainForm
 
         RadioButtonL短切フォルダ.Checked = True
 
-        AppState.ItemCount = 0
-        linkIndex = Int(((AppState.Width + Me._mouseDownY
-            ) / AppState.MaxVisibleRows))
+        AppState.LinkSortMode = 0
+        linkIndex = Int(((AppState.LinkScrollOffset + Me._mouseDownY
+            ) / AppState.LinkRowHeight))
 
         If linkIndex < 0 Then linkIndex = 0
         If linkIndex > AppState.LinkItems.Length - 1 Then linkIndex = AppState.LinkItems.Length - 1
@@ -173,18 +173,18 @@ Partial Public Class MainForm
         ' this puts the index back to 0.
         If linkIndex < 0 Then linkIndex = 0
 
-        AppState.Left = linkIndex
-        AppState.Top = GetSortValue(linkIndex)
+        AppState.LinkSelectedRow = linkIndex
+        AppState.LinkSelectedIndex = GetSortValue(linkIndex)
 
-        AppState.SelectedIndex = 1
-        folderIndex = Int((AppState.ErrorCount + _mouseDownY
-                 ) / AppState.ItemsPerPage)
+        AppState.TargetSortMode = 1
+        folderIndex = Int((AppState.TargetScrollOffset + _mouseDownY
+                 ) / AppState.TargetAndIconRowHeight)
 
         If folderIndex < 0 Then folderIndex = 0
-        If folderIndex > AppState.Folders.Length - 1 Then folderIndex = AppState.Folders.Length - 1
-        AppState.HitCount = folderIndex
+        If folderIndex > AppState.TargetItems.Length - 1 Then folderIndex = AppState.TargetItems.Length - 1
+        AppState.TargetSelectedRow = folderIndex
 
-        AppState.MissCount = GetItemValue(folderIndex)
+        AppState.TargetSelectedIndex = GetItemValue(folderIndex)
 
         RadioButtonファイル.Checked = True
 
@@ -196,28 +196,28 @@ Partial Public Class MainForm
         Call UpdateShortcutCountLabel()
 
         Call System.Threading.Thread.Sleep(2000)
-        AppState.Navigator.ProgressPicture.Visible = False
-        AppState.Navigator.TickTimer.Enabled = False
-        AppState.Navigator.Hide()
+        AppState.ProgressWindow.ProgressPicture.Visible = False
+        AppState.ProgressWindow.TickTimer.Enabled = False
+        AppState.ProgressWindow.Hide()
 
         Me.BringToFront()
         Me.BringToFront()
 
         ComboBox検索条件.SelectedIndex = 0
 
-        ' RetryCount, MaxDepth and Timeout are 2 only while the three enter handlers run for the
+        ' LinkPanelSlideState, FilePanelSlideState and SearchPanelSlideState are 2 only while the three enter handlers run for the
         ' first time, and are reset to 0 right after, so those handlers can tell this initial call
         ' from a real enter event.
-        AppState.RetryCount = 2
-        AppState.MaxDepth = 2
-        AppState.Timeout = 2
+        AppState.LinkPanelSlideState = 2
+        AppState.FilePanelSlideState = 2
+        AppState.SearchPanelSlideState = 2
         Me.OnSecondDockEnter(sender, e)
         Me.OnDockEnter(sender, e)
         Me.HighlightOnEnter(sender, e)
 
-        AppState.RetryCount = 0
-        AppState.MaxDepth = 0
-        AppState.Timeout = 0
+        AppState.LinkPanelSlideState = 0
+        AppState.FilePanelSlideState = 0
+        AppState.SearchPanelSlideState = 0
 
         screenBounds = My.Computer.Screen.Bounds
         ' Only landscape screens are offered the automatic setup; AndAlso keeps the question from
@@ -227,26 +227,26 @@ Partial Public Class MainForm
             CheckBox短切表示.Checked = True
             CheckBox1改行.Checked = True
             Dim previewRows, canvasRows As Integer
-            ' Row positions are taken with the old row size before MaxVisibleRows changes, then
+            ' Row positions are taken with the old row size before LinkRowHeight changes, then
             ' multiplied by the new size. The view therefore stays on the same row: with 33-pixel
-            ' rows and Width 330, previewRows is 10 and Width becomes 10 times the new row size.
-            previewRows = Int(AppState.Width / AppState.MaxVisibleRows)
-            canvasRows = Int(AppState.ErrorCount / AppState.ItemsPerPage)
+            ' rows and LinkScrollOffset 330, previewRows is 10 and LinkScrollOffset becomes 10 times the new row size.
+            previewRows = Int(AppState.LinkScrollOffset / AppState.LinkRowHeight)
+            canvasRows = Int(AppState.TargetScrollOffset / AppState.TargetAndIconRowHeight)
             _gridScale = 55
             Dim fullHeight As Integer
             fullHeight = My.Computer.Screen.Bounds.Height
             ' This is the same 800-pixel rule with 55 instead of 25; a 1080-pixel screen gives 55
             ' * 1080 / 800 = 74.25.
-            AppState.MaxVisibleRows = _gridScale * fullHeight / 800
-            AppState.ItemsPerPage = AppState.MaxVisibleRows
-            AppState.Width = previewRows * AppState.MaxVisibleRows
-            ' The minimum is 20/25 (80%) of the new maximum; RowHeight below uses the same ratio.
-            AppState.MinVisibleRows = 20 * AppState.MaxVisibleRows / 25
+            AppState.LinkRowHeight = _gridScale * fullHeight / 800
+            AppState.TargetAndIconRowHeight = AppState.LinkRowHeight
+            AppState.LinkScrollOffset = previewRows * AppState.LinkRowHeight
+            ' The minimum is 20/25 (80%) of the new maximum; TargetAndIconFontSize below uses the same ratio.
+            AppState.LinkFontSize = 20 * AppState.LinkRowHeight / 25
             PictureBoxLink.Refresh()
 
-            AppState.ItemsPerPage = AppState.MaxVisibleRows
-            AppState.ErrorCount = canvasRows * AppState.ItemsPerPage
-            AppState.RowHeight = 20 * AppState.ItemsPerPage / 25
+            AppState.TargetAndIconRowHeight = AppState.LinkRowHeight
+            AppState.TargetScrollOffset = canvasRows * AppState.TargetAndIconRowHeight
+            AppState.TargetAndIconFontSize = 20 * AppState.TargetAndIconRowHeight / 25
             PictureBoxFile.Refresh()
 
             Me.WindowState = FormWindowState.Maximized
@@ -286,24 +286,24 @@ Partial Public Class MainForm
                 If entries.Length < 1 Then Continue For
                 ' This grows by one per drive that lists at least one entry. Drives that throw
                 ' (such as a drive that is not ready) or are empty are skipped.
-                ReDim Preserve AppState.RecentPaths(AppState.RecentPaths.Length)
-                AppState.RecentPaths(AppState.RecentPaths.Length - 1) = drivePath
+                ReDim Preserve AppState.DrivePaths(AppState.DrivePaths.Length)
+                AppState.DrivePaths(AppState.DrivePaths.Length - 1) = drivePath
             Catch ex As Exception
 
             End Try
         Next
 
-        ' Pages has the same length and order as RecentPaths, so an index in one matches the
+        ' Pages has the same length and order as DrivePaths, so an index in one matches the
         ' other.
-        ReDim AppState.Pages(AppState.RecentPaths.Length - 1)
+        ReDim AppState.Pages(AppState.DrivePaths.Length - 1)
 
         ' These are the first three characters of the startup path, such as "D:\", in the same
         ' form as the roots from GetLogicalDrives.
         startupDrive = Mid(System.Windows.Forms.Application.StartupPath, 1, 3)
 
-        For pathIndex = 0 To AppState.RecentPaths.Length - 1
+        For pathIndex = 0 To AppState.DrivePaths.Length - 1
 
-            drivePath = AppState.RecentPaths(pathIndex)
+            drivePath = AppState.DrivePaths(pathIndex)
             AppState.Pages(pathIndex).Url = drivePath
             If drivePath <> "" Then
                 driveKind = My.Computer.FileSystem.GetDriveInfo(drivePath).DriveType
@@ -325,33 +325,33 @@ Partial Public Class MainForm
         Dim delta As Double
         ' One standard wheel notch (Delta 120) gives -4, and rolling toward the user gives +4.
         delta = (0 - e.Delta) / 30
-        ' The order of checks sets the priority: IsConnected ignores the wheel, IsRunning comes
-        ' before ShowIcons, and IsCancelled is used only when ShowIcons is off.
-        If AppState.IsConnected = True Then Exit Sub
+        ' The order of checks sets the priority: IsReloadingLists ignores the wheel, PointerOverLinkList comes
+        ' before PointerOverTargetList, and PointerOverIconList is used only when PointerOverTargetList is off.
+        If AppState.IsReloadingLists = True Then Exit Sub
 
-        If AppState.IsRunning Then
+        If AppState.PointerOverLinkList Then
 
             If PictureBoxLink.Enabled = False Then
 
             Else
-                AppState.Height = delta
+                AppState.LinkScrollSpeed = delta
 
             End If
             Exit Sub
 
         End If
-        If AppState.ShowIcons Then
+        If AppState.PointerOverTargetList Then
 
             If PictureBoxFile.Enabled = False Then
                 Exit Sub
             End If
-            AppState.WarningCount = delta
+            AppState.TargetScrollSpeed = delta
 
-        ElseIf AppState.IsCancelled Then
+        ElseIf AppState.PointerOverIconList Then
             If PictureBoxIcon.Enabled = False Then
                 Exit Sub
             End If
-            AppState.Offset = delta
+            AppState.IconScrollSpeed = delta
 
         End If
     End Sub
@@ -378,7 +378,7 @@ Partial Public Class MainForm
 
     End Sub
     ''' <summary>
-    ''' ScaleFactor must already be set by ComputeFontScale, and _bufferImage and _backImage must
+    ''' ScaleFactor must already be set by ComputeFontScale, and _upMarkerImage and _downMarkerImage must
     ''' already hold bitmaps.
     ''' </summary>
     Private Sub CreateMarkImages()
@@ -403,7 +403,7 @@ Partial Public Class MainForm
 
         Call DrawOutlinedTextOnBitmap("▲", 2, 3, 5, markFont, Color.White, Color.Yellow, markImage)
         Call DrawOutlinedTextOnBitmap("▲", 2, 3, 3, markFont, Color.Cyan, Color.Yellow, markImage)
-        IconImage = markImage.Clone
+        UndefinedIconImage = markImage.Clone
 
         Dim levelImage As Bitmap
         Dim textSize As SizeF
@@ -412,7 +412,7 @@ Partial Public Class MainForm
 
         levelImage = New Bitmap(64, 64)
         Dim levelCanvas As Graphics
-        levelCanvas = Graphics.FromImage(_bufferImage)
+        levelCanvas = Graphics.FromImage(_upMarkerImage)
 
         textSize = levelCanvas.MeasureString("■", measureFont)
 
@@ -424,15 +424,15 @@ Partial Public Class MainForm
             levelCanvas.DrawLine(Pens.Red, 32, 4, lineX, 57)
         Next
         levelCanvas.Dispose()
-        Call ApplyAlpha(_bufferImage, 100)
+        Call ApplyAlpha(_upMarkerImage, 100)
 
-        levelCanvas = Graphics.FromImage(_backImage)
+        levelCanvas = Graphics.FromImage(_downMarkerImage)
 
         For lineX = 0 To 63
             levelCanvas.DrawLine(Pens.Red, 32, 60, lineX, 7)
         Next
         levelCanvas.Dispose()
-        Call ApplyAlpha(_backImage, 100)
+        Call ApplyAlpha(_downMarkerImage, 100)
 
     End Sub
 
@@ -564,21 +564,21 @@ Partial Public Class MainForm
         Next
         ' Public sits beside the profile folder. When the root is the OneDrive folder itself, one
         ' more level up is taken first.
-        _excludedFolder = System.IO.Path.GetDirectoryName(_rootFolder)
-        If System.IO.Path.GetFileName(_rootFolder).ToLower = "onedrive" Then _excludedFolder = System.IO.Path.GetDirectoryName(_excludedFolder)
-        _excludedFolder &= "\Public"
+        _publicFolder = System.IO.Path.GetDirectoryName(_rootFolder)
+        If System.IO.Path.GetFileName(_rootFolder).ToLower = "onedrive" Then _publicFolder = System.IO.Path.GetDirectoryName(_publicFolder)
+        _publicFolder &= "\Public"
 
-        If System.IO.Directory.Exists(_excludedFolder) Then
+        If System.IO.Directory.Exists(_publicFolder) Then
             ReDim Preserve AppState.IncludedFolders(nextIndex)
-            AppState.IncludedFolders(nextIndex) = _excludedFolder
+            AppState.IncludedFolders(nextIndex) = _publicFolder
             nextIndex += 1
         End If
-        For folderIndex = 0 To AppState.RecentPaths.Length - 1
-            shortName = AppState.RecentPaths(folderIndex)
+        For folderIndex = 0 To AppState.DrivePaths.Length - 1
+            shortName = AppState.DrivePaths(folderIndex)
             ' Every drive except "C:\" is added whole. The comparison is exact and case-sensitive.
             If shortName <> "C:\" And shortName <> "" Then
                 ReDim Preserve AppState.IncludedFolders(nextIndex)
-                AppState.IncludedFolders(nextIndex) = AppState.RecentPaths(folderIndex)
+                AppState.IncludedFolders(nextIndex) = AppState.DrivePaths(folderIndex)
                 nextIndex += 1
             End If
         Next
@@ -609,7 +609,7 @@ Partial Public Class MainForm
             If parentName.ToLower = "onedrive" Then
                 parentPath = System.IO.Path.GetDirectoryName(parentPath)
                 profilePath = parentPath
-                _isHovering = True
+                _profileUnderOneDrive = True
                 index = 100000
             End If
         Next
@@ -617,13 +617,13 @@ Partial Public Class MainForm
         _rootFolder = System.Environment.GetFolderPath(
                 System.Environment.SpecialFolder.Desktop)
         _rootFolder = System.IO.Path.GetDirectoryName(_rootFolder)
-        If _isHovering Then
+        If _profileUnderOneDrive Then
             _rootFolder = profilePath
 
         End If
 
 
-        _extraFolder = _rootFolder & "\OneDrive"
+        _oneDriveFolder = _rootFolder & "\OneDrive"
         subFolders = System.IO.Directory.GetDirectories(_rootFolder)
         Dim listing As String
 
@@ -631,7 +631,7 @@ Partial Public Class MainForm
 
         ' The OneDrive folder and its subfolders go into candidates before the profile's own
         ' subfolders.
-        If _isHovering Then
+        If _profileUnderOneDrive Then
             ReDim Preserve candidates(candidates.Length)
             candidates(candidates.Length - 1) = _rootFolder & "\OneDrive"
             subFolders = System.IO.Directory.GetDirectories(_rootFolder & "\OneDrive")
@@ -800,20 +800,20 @@ Partial Public Class MainForm
             End Try
 SkipFolder:
         Next
-        _excludedFolder = System.IO.Path.GetDirectoryName(_rootFolder)
-        If System.IO.Path.GetFileName(_rootFolder).ToLower = "onedrive" Then _excludedFolder = System.IO.Path.GetDirectoryName(_excludedFolder)
-        _excludedFolder &= "\Public"
+        _publicFolder = System.IO.Path.GetDirectoryName(_rootFolder)
+        If System.IO.Path.GetFileName(_rootFolder).ToLower = "onedrive" Then _publicFolder = System.IO.Path.GetDirectoryName(_publicFolder)
+        _publicFolder &= "\Public"
 
-        If System.IO.Directory.Exists(_excludedFolder) Then
+        If System.IO.Directory.Exists(_publicFolder) Then
             ReDim Preserve AppState.IncludedFolders(nextIndex)
-            AppState.IncludedFolders(nextIndex) = _excludedFolder
+            AppState.IncludedFolders(nextIndex) = _publicFolder
             nextIndex += 1
         End If
-        For index = 0 To AppState.RecentPaths.Length - 1
-            drivePath = AppState.RecentPaths(index)
+        For index = 0 To AppState.DrivePaths.Length - 1
+            drivePath = AppState.DrivePaths(index)
             If drivePath <> "C:\" And drivePath <> "" Then
                 ReDim Preserve AppState.IncludedFolders(nextIndex)
-                AppState.IncludedFolders(nextIndex) = AppState.RecentPaths(index)
+                AppState.IncludedFolders(nextIndex) = AppState.DrivePaths(index)
                 nextIndex += 1
             End If
         Next

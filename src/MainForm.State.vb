@@ -1,13 +1,13 @@
 Partial Public Class MainForm
     Inherits Form
 
-    Private _isBusy As Boolean = False
+    Private _isMouseDown As Boolean = False
     Private _scrollBarWidth As Integer = 40
-    Public ProgressValue As Integer = 100
+    Public DelayMilliseconds As Integer = 100
     Private _directoryCount As Integer = 0
     Private _fileCount As Integer = 0
 
-    Private _isCancelled As Boolean = False
+    Private _isPaused As Boolean = False
     Private _exitRequested As Boolean = False
 
     ''' <summary>
@@ -18,54 +18,54 @@ Partial Public Class MainForm
     Private _files(1) As String
 
     Private _linkCount As Integer = -1
-    Private _entryCount As Integer = 0
+    Private _lastIconIndex As Integer = 0
 
-    Private _isAnimated As Boolean = True
+    Private _isStartingUp As Boolean = True
 
-    Private _deleteTargetFiles As Boolean = True
+    Private _moveFilesToTrash As Boolean = True
 
     Private _showIndex As Boolean = False
 
-    Private _bufferImage As New Bitmap(64, 64)
-    Private _backImage As New Bitmap(64, 64)
-    Private _fileCount2 As Integer = 806
-    Private _linkCount2 As Integer = 571
+    Private _upMarkerImage As New Bitmap(64, 64)
+    Private _downMarkerImage As New Bitmap(64, 64)
+    Private _baseClientWidth As Integer = 806
+    Private _baseClientHeight As Integer = 571
     Private _iconCount As Integer = 822
     Private _deletedCount As Integer = 608
     Private _frameWidth As Integer = 822
     Private _frameHeight As Integer = 608
-    Private _labelLeft As Integer = 403
-    Private _labelTop As Integer = 286
-    Private _isLoaded As Boolean = False
-    Private _isHovering As Boolean = False
-    Private _extraFolder As String = ""
+    Private _minClientWidth As Integer = 403
+    Private _minClientHeight As Integer = 286
+    Private _multiLineRows As Boolean = False
+    Private _profileUnderOneDrive As Boolean = False
+    Private _oneDriveFolder As String = ""
     Private _isAnimating As Boolean = False
     Private _isSnapping As Boolean = False
-    Private _isLinkMode As Boolean = False
-    Private _ignoreEvents As Boolean = False
-    Private _hoverY As Integer = 0
+    Private _isScrollBarDrag As Boolean = False
+    Private _isLinkScrollBarDrag As Boolean = False
+    Private _selectedRowY As Integer = 0
 
-    Private _hasChanges As Boolean = False
+    Private _showMoveMarkers As Boolean = False
     Private _isDirty As Boolean = False
-    Private _isClosing As Boolean = False
+    Private _isMarkerPressed As Boolean = False
     Private _lastClickX As Integer = 0
-    Private _keepOpen As Boolean = False
-    Private _autoRefresh As Boolean = False
-    Private _isFirstRun As Boolean = False
-    Private _isMinimized As Boolean = False
+    Private _resetFilePanelGesture As Boolean = False
+    Private _resetLinkPanelGesture As Boolean = False
+    Private _resetSearchPanelGesture As Boolean = False
+    Private _isSyncingDateRange As Boolean = False
     Private _exporting As Boolean = False
 
     Public ScaleFactor As Single = 1
-    Public ScaleY As Single = 1
+    Public UiScale As Single = 1
 
     Private SizeLabel As New Label
     Private FontLabel As New Label
     Private _checkedCount As Integer = 0
-    Private _pageCount As Integer = 0
+    Private _checkedIconCount As Integer = 0
     Private _gridScale As Integer = 55
-    Private _isCanceling As Boolean = False
-    Private _isLoadingPages As Boolean = False
-    Private _filterChecked As Boolean = False
+    Private _isOnZoomInHalf As Boolean = False
+    Private _isLayingOutControls As Boolean = False
+    Private _ignoreVsIcons As Boolean = False
 
     ''' <summary>
     ''' Code that touches designer controls must come after InitializeComponent, which creates them.

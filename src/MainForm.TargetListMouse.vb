@@ -25,44 +25,44 @@ Partial Public Class MainForm
             ショートファイル名 = ""
             ' Without a readable target, every field is reset and the status falls back to the
             ' shortcut's own folder.
-            AppState.Filter = ""
-            AppState.Category = ""
-            AppState.Owner = ""
-            AppState.Revision = 1
-            AppState.Status = IO.Path.GetDirectoryName(ショート元フルパス)
+            AppState.ShortcutArguments = ""
+            AppState.ShortcutDescription = ""
+            AppState.ShortcutHotkey = ""
+            AppState.ShortcutWindowStyle = 1
+            AppState.ShortcutWorkingDirectory = IO.Path.GetDirectoryName(ショート元フルパス)
             ショート先アイコン = ""
-            AppState.SortKey = ""
+            AppState.ShortcutIconLocation = ""
             Exit Sub
         End Try
 
         Try
-            AppState.Filter = 詳細.arguments '属性文字列を取得する
+            AppState.ShortcutArguments = 詳細.arguments '属性文字列を取得する
         Catch ex As Exception
-            AppState.Filter = ""
+            AppState.ShortcutArguments = ""
         End Try
 
         Try
-            AppState.Category = 詳細.Description 'ディスクリプションを取得
+            AppState.ShortcutDescription = 詳細.Description 'ディスクリプションを取得
         Catch ex As Exception
-            AppState.Category = ""
+            AppState.ShortcutDescription = ""
         End Try
 
         Try
-            AppState.Owner = 詳細.Hotkey 'ホットキーを取得
+            AppState.ShortcutHotkey = 詳細.Hotkey 'ホットキーを取得
         Catch ex As Exception
-            AppState.Owner = ""
+            AppState.ShortcutHotkey = ""
         End Try
 
         Try
-            AppState.Revision = 詳細.windowstyle
+            AppState.ShortcutWindowStyle = 詳細.windowstyle
         Catch ex As Exception
-            AppState.Revision = 1
+            AppState.ShortcutWindowStyle = 1
         End Try
 
         Try
-            AppState.Status = 詳細.WorkingDirectory
+            AppState.ShortcutWorkingDirectory = 詳細.WorkingDirectory
         Catch ex As Exception
-            AppState.Status = IO.Path.GetDirectoryName(ショート先)
+            AppState.ShortcutWorkingDirectory = IO.Path.GetDirectoryName(ショート先)
         End Try
 
         ショートディレクトリだった = False
@@ -71,8 +71,8 @@ Partial Public Class MainForm
         If IO.Directory.Exists(ショートファイル名) = True Then ショートディレクトリだった = True
 
         ショート先アイコン = 詳細.Iconlocation.ToString
-        ' SortKey keeps the full icon location, index included.
-        AppState.SortKey = ショート先アイコン
+        ' ShortcutIconLocation keeps the full icon location, index included.
+        AppState.ShortcutIconLocation = ショート先アイコン
 
         'ショート先アイコンは 0の場合に困るため、カンマまで取り出し
         Dim かんままので As String = 詳細.Iconlocation.ToString
@@ -118,23 +118,23 @@ Partial Public Class MainForm
         End Try
 
         Try
-            ショート先設定ファイル.Description = AppState.Category
+            ショート先設定ファイル.Description = AppState.ShortcutDescription
         Catch ex As Exception
 
         End Try
         Try
-            ショート先設定ファイル.Hotkey = AppState.Owner
+            ショート先設定ファイル.Hotkey = AppState.ShortcutHotkey
         Catch ex As Exception
 
         End Try
         Try
-            ショート先設定ファイル.windowstyle = AppState.Revision
+            ショート先設定ファイル.windowstyle = AppState.ShortcutWindowStyle
         Catch ex As Exception
 
         End Try
 
         Try
-            ショート先設定ファイル.WorkingDirectory = AppState.Status
+            ショート先設定ファイル.WorkingDirectory = AppState.ShortcutWorkingDirectory
         Catch ex As Exception
 
         End Try
@@ -143,9 +143,9 @@ Partial Public Class MainForm
         ' and the error goes on to the caller, which has not been told the shortcut was written.
         Try
             ショート先設定ファイル.targetpath = ショート先
-            ' An empty Filter leaves any arguments already stored in an existing shortcut.
-            If AppState.Filter <> "" Then
-                ショート先設定ファイル.arguments = AppState.Filter
+            ' An empty ShortcutArguments leaves any arguments already stored in an existing shortcut.
+            If AppState.ShortcutArguments <> "" Then
+                ショート先設定ファイル.arguments = AppState.ShortcutArguments
             End If
             ショート先設定ファイル.save() 'セーブ
         Catch ex As Exception
@@ -186,7 +186,7 @@ Partial Public Class MainForm
     Private Sub SelectMatchingItem()
         Static _nextScanIndex As Integer = 0 '次に検索を始める項目の番号
 
-        Dim 探す番号 As Integer = AppState.MissCount
+        Dim 探す番号 As Integer = AppState.TargetSelectedIndex
         Dim 見つかった位置 As Integer = -1
 
         For 件 As Integer = 0 To AppState.LinkItems.Length - 1
@@ -224,12 +224,12 @@ Partial Public Class MainForm
             End If
         Next
 
-        Dim 移動元 As Integer = AppState.Width
-        AppState.Top = 見つかった位置
-        AppState.Left = 表示位置
+        Dim 移動元 As Integer = AppState.LinkScrollOffset
+        AppState.LinkSelectedIndex = 見つかった位置
+        AppState.LinkSelectedRow = 表示位置
         ' Display position 7 with 5 visible rows gives 35.
-        AppState.Width = 表示位置 * AppState.MaxVisibleRows
-        Dim 移動先 As Integer = AppState.Width
+        AppState.LinkScrollOffset = 表示位置 * AppState.LinkRowHeight
+        Dim 移動先 As Integer = AppState.LinkScrollOffset
         AnimateVerticalScroll(移動元, 移動先)
         RefreshPathStatus()
 
@@ -241,13 +241,13 @@ Partial Public Class MainForm
         _mouseDownY = e.Y
 
         AppState.ShowPaths = False
-        _isLinkMode = False
-        _isBusy = True
+        _isScrollBarDrag = False
+        _isMouseDown = True
 
-        If AppState.Height <> 0 Then '押し込められていた場合
-            ' Floors Width to a multiple of MaxVisibleRows, so 37 with 5 rows becomes 35.
-            AppState.Width = Int(AppState.Width / AppState.MaxVisibleRows) * AppState.MaxVisibleRows ' 押し込みをリセット
-            AppState.Height = 0
+        If AppState.LinkScrollSpeed <> 0 Then '押し込められていた場合
+            ' Floors LinkScrollOffset to a multiple of LinkRowHeight, so 37 with 5 rows becomes 35.
+            AppState.LinkScrollOffset = Int(AppState.LinkScrollOffset / AppState.LinkRowHeight) * AppState.LinkRowHeight ' 押し込みをリセット
+            AppState.LinkScrollSpeed = 0
 
             PictureBoxLink.Refresh()
         End If
@@ -256,7 +256,7 @@ Partial Public Class MainForm
 
             ' Presses in the rightmost _scrollBarWidth pixels drive the scroll thumb.
             If e.X > PictureBoxFile.Width - _scrollBarWidth Then
-                _isLinkMode = True
+                _isScrollBarDrag = True
             End If
 
             Static _lastClickTime As Date = DateAdd(DateInterval.Minute, -1, Now) '前回左クリックした時間
@@ -278,9 +278,9 @@ Partial Public Class MainForm
                 SelectMatchingItem()
             End If
 
-            If Math.Abs(AppState.WarningCount) > 10 Then
+            If Math.Abs(AppState.TargetScrollSpeed) > 10 Then
 
-                AppState.WarningCount = 10 * Math.Sign(AppState.WarningCount)
+                AppState.TargetScrollSpeed = 10 * Math.Sign(AppState.TargetScrollSpeed)
 
             End If
 
@@ -288,21 +288,21 @@ Partial Public Class MainForm
 
         If e.Button = Windows.Forms.MouseButtons.Right Then
 
-            If AppState.WarningCount <> 0 Then
-                AppState.ErrorCount = Int(AppState.ErrorCount / AppState.ItemsPerPage) * AppState.ItemsPerPage
-                AppState.WarningCount = 0
+            If AppState.TargetScrollSpeed <> 0 Then
+                AppState.TargetScrollOffset = Int(AppState.TargetScrollOffset / AppState.TargetAndIconRowHeight) * AppState.TargetAndIconRowHeight
+                AppState.TargetScrollSpeed = 0
             End If
-            If AppState.WarningCount = 0 Then
+            If AppState.TargetScrollSpeed = 0 Then
 
-                ' Row under the pointer is (scroll offset + y) divided by the row height. Offset
-                ' 120, y 45 and ItemsPerPage 30 give row 5, which is then clamped to the folder
+                ' SearchDepth under the pointer is (scroll offset + y) divided by the row height. Offset
+                ' 120, y 45 and TargetAndIconRowHeight 30 give row 5, which is then clamped to the folder
                 ' range.
-                Dim R下った数 As Integer = Int((AppState.ErrorCount + _mouseDownY) / AppState.ItemsPerPage)
+                Dim R下った数 As Integer = Int((AppState.TargetScrollOffset + _mouseDownY) / AppState.TargetAndIconRowHeight)
                 If R下った数 < 0 Then R下った数 = 0
-                If R下った数 > AppState.Folders.Length - 1 Then R下った数 = AppState.Folders.Length - 1
-                AppState.HitCount = R下った数
-                AppState.MissCount = Me.GetItemValue(R下った数)
-                Dim Name As String = AppState.Folders(R下った数).Name
+                If R下った数 > AppState.TargetItems.Length - 1 Then R下った数 = AppState.TargetItems.Length - 1
+                AppState.TargetSelectedRow = R下った数
+                AppState.TargetSelectedIndex = Me.GetItemValue(R下った数)
+                Dim Name As String = AppState.TargetItems(R下った数).Name
 
                 PictureBoxFile.Refresh()
                 RefreshPathStatus()
@@ -320,14 +320,14 @@ Partial Public Class MainForm
 
         Panel全体.AutoScroll = False
         Panel全体.Refresh()
-        AppState.ShowIcons = True
+        AppState.PointerOverTargetList = True
         PictureBoxFile.Focus()
 
     End Sub
 
     Private Sub HandleFormDeactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxFile.MouseLeave
 
-        AppState.ShowIcons = False
+        AppState.PointerOverTargetList = False
 
     End Sub
 
@@ -338,26 +338,26 @@ Partial Public Class MainForm
 
 
         ' While connected, mouse moves are ignored.
-        If AppState.IsConnected = True Then
+        If AppState.IsReloadingLists = True Then
         Else
 
             If e.Button = Windows.Forms.MouseButtons.Left Then
 
-                If _isLinkMode = True Then
+                If _isScrollBarDrag = True Then
 
-                    If _isBusy = True And AppState.IsEnabled = True Then
+                    If _isMouseDown = True And AppState.InstantScroll = True Then
                         ' VB "/" divides as Double. y 150 on a 600-pixel canvas with 20 folders
                         ' and 30 per row gives 0.25 × 600 = 150, which is then floored to a row
                         ' boundary.
-                        Dim top As Integer = e.Y / PictureBoxFile.Height * AppState.Folders.Length * AppState.ItemsPerPage  '上から何番目に行くか
+                        Dim top As Integer = e.Y / PictureBoxFile.Height * AppState.TargetItems.Length * AppState.TargetAndIconRowHeight  '上から何番目に行くか
 
-                        top = Int(top / AppState.ItemsPerPage) * AppState.ItemsPerPage
+                        top = Int(top / AppState.TargetAndIconRowHeight) * AppState.TargetAndIconRowHeight
 
                         If top < 0 Then top = 0
                         ' The upper clamp keeps the scroll three rows short of the last folder.
-                        If top > (AppState.Folders.Length - 3) * AppState.ItemsPerPage Then top = (AppState.Folders.Length - 3) * AppState.ItemsPerPage
+                        If top > (AppState.TargetItems.Length - 3) * AppState.TargetAndIconRowHeight Then top = (AppState.TargetItems.Length - 3) * AppState.TargetAndIconRowHeight
 
-                        AnimateHorizontalScroll(AppState.ErrorCount, top)
+                        AnimateHorizontalScroll(AppState.TargetScrollOffset, top)
 
                     End If
 
@@ -368,12 +368,12 @@ Partial Public Class MainForm
                         If Math.Abs(_mouseDownY - CNOW_Y) > 250 Then scale = 32
                         ' Eight pixels of drag make one step, so a 40-pixel drag gives 5. Beyond
                         ' 250 pixels each step counts 32 times.
-                        AppState.WarningCount = -(CNOW_Y - _mouseDownY) / 2 / 4 * scale
+                        AppState.TargetScrollSpeed = -(CNOW_Y - _mouseDownY) / 2 / 4 * scale
 
-                        If AppState.WarningCount > AppState.ListWidth Then
-                            AppState.WarningCount = AppState.ListWidth
+                        If AppState.TargetScrollSpeed > AppState.MaxScrollSpeed Then
+                            AppState.TargetScrollSpeed = AppState.MaxScrollSpeed
                         End If
-                        If AppState.WarningCount < -AppState.ListWidth Then AppState.WarningCount = -AppState.ListWidth
+                        If AppState.TargetScrollSpeed < -AppState.MaxScrollSpeed Then AppState.TargetScrollSpeed = -AppState.MaxScrollSpeed
 
                     End If
 
@@ -388,11 +388,11 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub HandleMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxFile.MouseUp
-        _isBusy = False
+        _isMouseDown = False
 
         ' A release at the press point with the list still drifting snaps it instead of selecting.
         If e.X = _mouseDownX And e.Y = _mouseDownY Then
-            If Math.Abs(AppState.WarningCount) >= 1 Then
+            If Math.Abs(AppState.TargetScrollSpeed) >= 1 Then
 
                 ' A snap already in progress ends this release without another one.
                 If _isSnapping = True Then
@@ -406,10 +406,10 @@ Partial Public Class MainForm
 
                 _isSnapping = True
 
-                ' Rounds to the nearest page boundary. With ItemsPerPage 30, an offset of 130
+                ' Rounds to the nearest page boundary. With TargetAndIconRowHeight 30, an offset of 130
                 ' becomes 120 and 140 becomes 150.
-                AppState.ErrorCount = Fix((AppState.ErrorCount + AppState.ItemsPerPage / 2) / AppState.ItemsPerPage) * AppState.ItemsPerPage
-                AppState.WarningCount = 0
+                AppState.TargetScrollOffset = Fix((AppState.TargetScrollOffset + AppState.TargetAndIconRowHeight / 2) / AppState.TargetAndIconRowHeight) * AppState.TargetAndIconRowHeight
+                AppState.TargetScrollSpeed = 0
                 PictureBoxFile.Refresh()
 
                 _isSnapping = False
@@ -421,19 +421,19 @@ Partial Public Class MainForm
 
         If e.X > PictureBoxFile.Width - _scrollBarWidth Then 'つまみエリアがクリック
 
-            If AppState.IsEnabled = True Then '何もしない
+            If AppState.InstantScroll = True Then '何もしない
 
             Else
 
-                Dim top As Integer = e.Y / PictureBoxFile.Height * AppState.Folders.Length * AppState.ItemsPerPage  '上から何番目に行くか
+                Dim top As Integer = e.Y / PictureBoxFile.Height * AppState.TargetItems.Length * AppState.TargetAndIconRowHeight  '上から何番目に行くか
 
-                top = Int(top / AppState.ItemsPerPage) * AppState.ItemsPerPage
+                top = Int(top / AppState.TargetAndIconRowHeight) * AppState.TargetAndIconRowHeight
 
                 If top < 0 Then top = 0
-                If top > (AppState.Folders.Length - 3) * AppState.ItemsPerPage Then top = (AppState.Folders.Length - 3) * AppState.ItemsPerPage
+                If top > (AppState.TargetItems.Length - 3) * AppState.TargetAndIconRowHeight Then top = (AppState.TargetItems.Length - 3) * AppState.TargetAndIconRowHeight
 
-                AnimateHorizontalScroll(AppState.ErrorCount, top)
-                AppState.WarningCount = 0
+                AnimateHorizontalScroll(AppState.TargetScrollOffset, top)
+                AppState.TargetScrollSpeed = 0
 
                 Exit Sub
 
@@ -442,27 +442,27 @@ Partial Public Class MainForm
             '範囲内クリックならば
         ElseIf _mouseDownX = e.X And _mouseDownY = e.Y Then 'クリック処理
 
-            If AppState.WarningCount = 0 Then ' 動いていない場合
+            If AppState.TargetScrollSpeed = 0 Then ' 動いていない場合
 
-                Dim R下った数 As Integer = Int((AppState.ErrorCount + _mouseDownY) / AppState.ItemsPerPage)
+                Dim R下った数 As Integer = Int((AppState.TargetScrollOffset + _mouseDownY) / AppState.TargetAndIconRowHeight)
                 If R下った数 < 0 Then R下った数 = 0
-                If R下った数 > AppState.Folders.Length - 1 Then R下った数 = AppState.Folders.Length - 1
-                AppState.HitCount = R下った数
-                AppState.MissCount = Me.GetItemValue(R下った数)
-                Dim Name As String = AppState.Folders(R下った数).Name
+                If R下った数 > AppState.TargetItems.Length - 1 Then R下った数 = AppState.TargetItems.Length - 1
+                AppState.TargetSelectedRow = R下った数
+                AppState.TargetSelectedIndex = Me.GetItemValue(R下った数)
+                Dim Name As String = AppState.TargetItems(R下った数).Name
                 PictureBoxFile.Refresh()
 
             End If
-            If AppState.WarningCount <> 0 Then '動いていた場合
+            If AppState.TargetScrollSpeed <> 0 Then '動いていた場合
                 ' A moving list is not selected. Its drift is cut to one step in the same
                 ' direction.
-                AppState.WarningCount = Math.Sign(AppState.WarningCount)
+                AppState.TargetScrollSpeed = Math.Sign(AppState.TargetScrollSpeed)
                 Exit Sub
             End If
 
             Exit Sub
 
-        ElseIf AppState.WarningCount <> 0 Then '動いていた場合
+        ElseIf AppState.TargetScrollSpeed <> 0 Then '動いていた場合
 
             ' A release after a drag turns path display back on.
             AppState.ShowPaths = True

@@ -4,19 +4,19 @@ Partial Public Class MainForm
     Inherits Form
 
     Private Sub DrawList(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBoxFile.Paint
-        If _isAnimated Then
+        If _isStartingUp Then
             Exit Sub
         End If
 
-        If AppState.IsConnected Then
+        If AppState.IsReloadingLists Then
             Exit Sub
         End If
 
-        If AppState.IsHidden Then
+        If AppState.IsRewritingShortcut Then
             Exit Sub
         End If
 
-        Dim count As Integer = Int(PictureBoxFile.Height / AppState.ItemsPerPage)
+        Dim count As Integer = Int(PictureBoxFile.Height / AppState.TargetAndIconRowHeight)
 
         Dim W As Integer
         Dim H As Integer
@@ -37,14 +37,14 @@ Partial Public Class MainForm
 
         ' Column widths scale against a 25 px row. At 50 px rows, ratio is 2, so the tag
         ' column is 80, the icon column 60 and the name column 240.
-        ratio = 1 * AppState.ItemsPerPage / 25
+        ratio = 1 * AppState.TargetAndIconRowHeight / 25
         wc2 = 40 * ratio
         xc1 = 30
         xc2 = 30 * ratio
         wc1 = 120 * ratio
-        ' Version + 1 spaces of padding keep every string passed to Mid longer than its start
+        ' TargetAndIconTextScroll + 1 spaces of padding keep every string passed to Mid longer than its start
         ' position, so a short comment still draws as blanks instead of an empty string.
-        bu = StrDup(AppState.Version + 1, " ")
+        bu = StrDup(AppState.TargetAndIconTextScroll + 1, " ")
         mark2 = "■" + vbCrLf + "■"
         mark3 = "■" + vbCrLf + "■" + vbCrLf + "■"
         fits2 = False
@@ -57,14 +57,14 @@ Partial Public Class MainForm
         Dim fs As Integer
         Dim fontTry As Font
 
-        If _isLoaded Then
+        If _multiLineRows Then
             fontChk = New Font(Control.DefaultFont.Name, 9)
             szChk = e.Graphics.MeasureString(mark3, fontChk)
-            If szChk.Height < AppState.ItemsPerPage Then
+            If szChk.Height < AppState.TargetAndIconRowHeight Then
                 fits3 = True
             End If
             szChk = e.Graphics.MeasureString(mark2, fontChk)
-            If szChk.Height < AppState.ItemsPerPage Then
+            If szChk.Height < AppState.TargetAndIconRowHeight Then
                 fits2 = True
             End If
             If fits3 Then
@@ -74,7 +74,7 @@ Partial Public Class MainForm
                 For fs = 8 To 30
                     fontTry = New Font(Control.DefaultFont.Name, fs)
                     szChk = e.Graphics.MeasureString(mark3, fontTry)
-                    If szChk.Height < AppState.ItemsPerPage Then
+                    If szChk.Height < AppState.TargetAndIconRowHeight Then
                         fontSmall = fontTry
                     Else
                         fs = 10000
@@ -86,11 +86,11 @@ Partial Public Class MainForm
         Dim rowTop As Integer
         Dim rowOffset As Integer
 
-        lineH = AppState.ItemsPerPage
-        ' ErrorCount is the list's scroll offset in pixels. It splits into whole rows and a
+        lineH = AppState.TargetAndIconRowHeight
+        ' TargetScrollOffset is the list's scroll offset in pixels. It splits into whole rows and a
         ' pixel remainder: 130 px at 25 px rows gives rowTop 5 and rowOffset 5.
-        rowTop = Int(AppState.ErrorCount / lineH)
-        rowOffset = AppState.ErrorCount - rowTop * lineH
+        rowTop = Int(AppState.TargetScrollOffset / lineH)
+        rowOffset = AppState.TargetScrollOffset - rowTop * lineH
 
         Dim fontb As Font
 
@@ -149,9 +149,9 @@ Partial Public Class MainForm
 
         Dim col As Color
 
-        fontGh = New Font(" ", AppState.RowHeight)
+        fontGh = New Font(" ", AppState.TargetAndIconFontSize)
         fontGhq = e.Graphics.MeasureString("#", fontGh)
-        fy11 = fontGhq.Height / AppState.RowHeight
+        fy11 = fontGhq.Height / AppState.TargetAndIconFontSize
 
         'リスト表示
         j = -1
@@ -161,45 +161,45 @@ Partial Public Class MainForm
         ' rowOffset.
         For i = j To count + 1
 
-            H = AppState.RowHeight + 1
+            H = AppState.TargetAndIconFontSize + 1
 
-            W = AppState.RowHeight + 1
+            W = AppState.TargetAndIconFontSize + 1
 
             n = i + rowTop
             ' m keeps the on-screen position, used for stripes and the row number. n becomes
             ' the data index for the current sort mode, so sort mode values with no Case leave
             ' rows in stored order.
             m = n
-            If (n <= AppState.Folders.Length - 1) And (n >= 0) Then
+            If (n <= AppState.TargetItems.Length - 1) And (n >= 0) Then
 
                 '情報表示モード
-                Select Case AppState.SelectedIndex
+                Select Case AppState.TargetSortMode
 
                     Case 0
-                        n = AppState.Bounds(n).FullPathOrder
+                        n = AppState.TargetSortOrders(n).FullPathOrder
                     Case 1
-                        n = AppState.Bounds(n).FileNameOrder
+                        n = AppState.TargetSortOrders(n).FileNameOrder
                     Case 2
-                        n = AppState.Bounds(n).ExtensionOrder
+                        n = AppState.TargetSortOrders(n).ExtensionOrder
                     Case 4
-                        n = AppState.Bounds(n).CreatedOrder
+                        n = AppState.TargetSortOrders(n).CreatedOrder
 
                     Case 3
-                        n = AppState.Bounds(n).UpdatedOrder
+                        n = AppState.TargetSortOrders(n).UpdatedOrder
 
                     Case 5
-                        n = AppState.Bounds(n).DepthOrder
+                        n = AppState.TargetSortOrders(n).DepthOrder
                     Case 6
-                        n = AppState.Bounds(n).UseCountOrder
+                        n = AppState.TargetSortOrders(n).UseCountOrder
                     Case 9
-                        n = AppState.Bounds(n).SizeOrder
+                        n = AppState.TargetSortOrders(n).SizeOrder
 
                 End Select
 
-                strS = "作成 " + AppState.Folders(n).CreatedText
+                strS = "作成 " + AppState.TargetItems(n).CreatedText
                 '情報表示モードの時
-                If AppState.SelectedIndex = 3 Then
-                    strS = "更新 " + AppState.Folders(n).ModifiedText
+                If AppState.TargetSortMode = 3 Then
+                    strS = "更新 " + AppState.TargetItems(n).ModifiedText
                 End If
 
                 ' This is the row's top edge in pixels. With row 2, a 25 px line height and
@@ -216,27 +216,27 @@ Partial Public Class MainForm
                     Dim l0 As SolidBrush
                     l0 = New SolidBrush(Color.FromArgb(255, 240, 240, 240))
 
-                    e.Graphics.FillRectangle(l0, 0, y, PictureBoxLink.Width, AppState.MaxVisibleRows)
+                    e.Graphics.FillRectangle(l0, 0, y, PictureBoxLink.Width, AppState.LinkRowHeight)
 
                 End If
 
                 '文字色 ディレクトに含まれる項目
-                If Not AppState.Folders(n).IsSpecial Then
-                    If Not AppState.Folders(n).Exists Then
+                If Not AppState.TargetItems(n).IsSpecial Then
+                    If Not AppState.TargetItems(n).Exists Then
                         q7 = New SolidBrush(Color.Gray)
                     End If
                 End If
 
                 ' An unused entry is drawn blue even if it was grayed above. A selected row
                 ' still turns white.
-                If AppState.Folders(n).UseCount <= 0 Then
+                If AppState.TargetItems(n).UseCount <= 0 Then
                     q7 = New SolidBrush(Color.Blue)
                 End If
 
                 '選択している時
-                If n = AppState.MissCount Then
+                If n = AppState.TargetSelectedIndex Then
 
-                    If Not AppState.Folders(n).Exists Then
+                    If Not AppState.TargetItems(n).Exists Then
                         hgw = 1
                     End If
                     col = Color.Blue
@@ -246,38 +246,38 @@ Partial Public Class MainForm
                     If hgw = 1 Then
                         col = Color.Gray
                     End If
-                    e.Graphics.FillRectangle(New SolidBrush(col), x, y, PictureBoxFile.Width, AppState.ItemsPerPage + 2)
+                    e.Graphics.FillRectangle(New SolidBrush(col), x, y, PictureBoxFile.Width, AppState.TargetAndIconRowHeight + 2)
                     q7 = New SolidBrush(Color.White)
                 End If
 
-                wwe = Len(AppState.Folders(n).Name)
+                wwe = Len(AppState.TargetItems(n).Name)
 
-                strAVt = "(" + AppState.Folders(n).Extension.ToLower + ")"
+                strAVt = "(" + AppState.TargetItems(n).Extension.ToLower + ")"
 
-                hj = AppState.Folders(n).Name + AppState.Folders(n).Extension
+                hj = AppState.TargetItems(n).Name + AppState.TargetItems(n).Extension
                 ' "###" marks an entry whose extension is not added to the name.
-                If AppState.Folders(n).Extension = "###" Then
-                    hj = AppState.Folders(n).Name
+                If AppState.TargetItems(n).Extension = "###" Then
+                    hj = AppState.TargetItems(n).Name
                 End If
 
-                If AppState.Folders(n).IsFolder Then
+                If AppState.TargetItems(n).IsFolder Then
                     strAVt = "(Dir)"
 
-                ElseIf Not AppState.Folders(n).Exists Then
+                ElseIf Not AppState.TargetItems(n).Exists Then
                     strAVt = "( - )"
                 End If
 
                 '使用回数
-                If AppState.SelectedIndex = 6 Then
-                    sig = AppState.Folders(n).UseCount.ToString
+                If AppState.TargetSortMode = 6 Then
+                    sig = AppState.TargetItems(n).UseCount.ToString
                     strAVt = "(" + sig + "回)"
-                ElseIf AppState.SelectedIndex = 5 Then
-                    sat = AppState.Folders(n).Depth.ToString
+                ElseIf AppState.TargetSortMode = 5 Then
+                    sat = AppState.TargetItems(n).Depth.ToString
 
                     strAVt = "(" + sat + "\)"
                     '使用日
-                ElseIf AppState.SelectedIndex = 9 Then
-                    shig = AppState.Folders(n).SizeText
+                ElseIf AppState.TargetSortMode = 9 Then
+                    shig = AppState.TargetItems(n).SizeText
 
                     strAVt = "(" + shig + ")"
                 End If
@@ -291,9 +291,9 @@ Partial Public Class MainForm
 
                 If szSize.Width > wc1 Then
                     strT = ""
-                    strT = AppState.Folders(n).Extension
+                    strT = AppState.TargetItems(n).Extension
 
-                    If AppState.Folders(n).IsFolder Then
+                    If AppState.TargetItems(n).IsFolder Then
                         strT = " フォルダ"
                     End If
 
@@ -315,19 +315,19 @@ Partial Public Class MainForm
                 ' by ShortName, overriding the shortening above.
                 If _gridScale > 35 Then
                     If wwe > 22 Then
-                        hj = AppState.Folders(n).WrappedName
-                        If AppState.Folders(n).Extension <> "###" Then
-                            hj = hj + AppState.Folders(n).Extension
+                        hj = AppState.TargetItems(n).WrappedName
+                        If AppState.TargetItems(n).Extension <> "###" Then
+                            hj = hj + AppState.TargetItems(n).Extension
                         End If
                     End If
                 End If
 
-                If AppState.Folders(n).IsFolder Then
+                If AppState.TargetItems(n).IsFolder Then
                     hj = hj + " フォルダ"
                 End If
 
                 szSize3 = e.Graphics.MeasureString("100", font9)
-                wc8 = CInt((AppState.ItemsPerPage - szSize3.Height) / 2)
+                wc8 = CInt((AppState.TargetAndIconRowHeight - szSize3.Height) / 2)
 
                 If strAVt = "()" Then
                     strAVt = "(     )"
@@ -341,11 +341,11 @@ SrinkFont30:
                 If szSize.Width >= wc2 Then
                     GoTo SrinkFont30
                 End If
-                If szSize.Height >= AppState.ItemsPerPage Then
+                If szSize.Height >= AppState.TargetAndIconRowHeight Then
                     GoTo SrinkFont30
                 End If
 
-                wc4 = CInt((AppState.ItemsPerPage - szSize.Height) / 2)
+                wc4 = CInt((AppState.TargetAndIconRowHeight - szSize.Height) / 2)
 
                 '名前
 SrinkFont10:
@@ -357,22 +357,22 @@ SrinkFont10:
                 If szSize2.Width >= wc1 And W > 4 Then
                     GoTo SrinkFont10
                 End If
-                If szSize2.Height >= AppState.ItemsPerPage Then
+                If szSize2.Height >= AppState.TargetAndIconRowHeight Then
                     GoTo SrinkFont10
                 End If
 
-                wc3 = CInt((AppState.ItemsPerPage - szSize2.Height) / 2)
+                wc3 = CInt((AppState.TargetAndIconRowHeight - szSize2.Height) / 2)
 
                 x = 0
 
-                e.Graphics.DrawString(" " + CStr(m + AppState.Zoom), font9, q7, x, y + wc8 + 1)
+                e.Graphics.DrawString(" " + CStr(m + AppState.RowNumberBase), font9, q7, x, y + wc8 + 1)
 
                 x = x + xc1
                 x = x + 10
 
                 ' Icons 4 px wide or narrower are not drawn.
-                If AppState.Folders(n).Thumbnail.Width > 4 Then
-                    e.Graphics.DrawImage(AppState.Folders(n).Thumbnail, x + 1, y + 1, lineH - 2, lineH - 2)
+                If AppState.TargetItems(n).Thumbnail.Width > 4 Then
+                    e.Graphics.DrawImage(AppState.TargetItems(n).Thumbnail, x + 1, y + 1, lineH - 2, lineH - 2)
                 End If
 
                 x = x + xc2
@@ -384,9 +384,9 @@ SrinkFont10:
 
                 strT = ""
 
-                If AppState.ConfirmDelete Then
-                    wc5 = CStr(AppState.Folders(n).Depth) + "\"
-                    wc7 = "使用" + CStr(AppState.Folders(n).UseCount) + "回"
+                If AppState.ShowTimesAndCounts Then
+                    wc5 = CStr(AppState.TargetItems(n).Depth) + "\"
+                    wc7 = "使用" + CStr(AppState.TargetItems(n).UseCount) + "回"
 
                     If Len(wc5) = 2 Then
                         wc5 = wc5 + "  "
@@ -404,37 +404,37 @@ SrinkFont10:
                     strT = " ( " + strT + " ) "
                 End If
 
-                fontb = New Font(Control.DefaultFont.Name, 0.36 * AppState.MaxVisibleRows)
+                fontb = New Font(Control.DefaultFont.Name, 0.36 * AppState.LinkRowHeight)
 
-                If _isLoaded Then
+                If _multiLineRows Then
                     fontb = fontSmall
                 End If
 
                 szSize = e.Graphics.MeasureString("■", fontb)
 
-                hc1 = CInt((AppState.MaxVisibleRows - szSize.Height) / 2 + 1)
-                shi = AppState.Folders(n).Path
+                hc1 = CInt((AppState.LinkRowHeight - szSize.Height) / 2 + 1)
+                shi = AppState.TargetItems(n).Path
 
                 ' In two-line mode the comment and the summary are each scrolled on their own,
                 ' and the summary goes on the second line. Otherwise the summary is put in
                 ' front of the comment on one line.
-                If _isLoaded And fits2 Then
+                If _multiLineRows And fits2 Then
 
                     If strT = "" Then
-                        ' Mid keeps the text from character Version onward, which scrolls the
-                        ' comment sideways by Version - 1 characters. With Version 3, "abcdef"
-                        ' padded to "abcdef    " becomes "cdef    ". Version must be at least
+                        ' Mid keeps the text from character TargetAndIconTextScroll onward, which scrolls the
+                        ' comment sideways by TargetAndIconTextScroll - 1 characters. With TargetAndIconTextScroll 3, "abcdef"
+                        ' padded to "abcdef    " becomes "cdef    ". TargetAndIconTextScroll must be at least
                         ' 1, because Mid needs a start of 1 or more.
-                        shi = Mid(shi + bu, AppState.Version, Len(shi) + Len(bu) - AppState.Version + 1)
+                        shi = Mid(shi + bu, AppState.TargetAndIconTextScroll, Len(shi) + Len(bu) - AppState.TargetAndIconTextScroll + 1)
                     Else
 
-                        strT = Mid(strT + bu, AppState.Version, Len(strT) + Len(bu) - AppState.Version + 1)
-                        shi = Mid(shi + bu, AppState.Version, Len(shi) + Len(bu) - AppState.Version + 1)
+                        strT = Mid(strT + bu, AppState.TargetAndIconTextScroll, Len(strT) + Len(bu) - AppState.TargetAndIconTextScroll + 1)
+                        shi = Mid(shi + bu, AppState.TargetAndIconTextScroll, Len(shi) + Len(bu) - AppState.TargetAndIconTextScroll + 1)
 
                         shi = shi + vbCrLf + strT
                     End If
                     szSize = e.Graphics.MeasureString(shi, fontb)
-                    hc1 = CInt((AppState.MaxVisibleRows - szSize.Height) / 2 + 1)
+                    hc1 = CInt((AppState.LinkRowHeight - szSize.Height) / 2 + 1)
 
                     x = x + wc1
                     e.Graphics.DrawString(shi, fontb, q7, x, y + hc1)
@@ -444,15 +444,15 @@ SrinkFont10:
 
                     shi = shi + bu
 
-                    shi = Mid(shi, AppState.Version, Len(shi) - AppState.Version + 1)
+                    shi = Mid(shi, AppState.TargetAndIconTextScroll, Len(shi) - AppState.TargetAndIconTextScroll + 1)
 
                     x = x + wc1
                     e.Graphics.DrawString(shi, fontb, q7, x, y + hc1)
                 End If
 
                 ' Painting has a side effect: SourcePath takes the name as drawn, possibly
-                ' shortened, of the item at HitCount. It stays current only after a repaint.
-                If n = AppState.HitCount Then
+                ' shortened, of the item at TargetSelectedRow. It stays current only after a repaint.
+                If n = AppState.TargetSelectedRow Then
                     AppState.SourcePath = hj
                 End If
             End If
@@ -466,8 +466,8 @@ SrinkFont10:
         ' Thumb top = rows scrolled / total rows * canvas height. The thumb covers three rows'
         ' worth. With 100 items, 20 rows scrolled and a 500 px canvas, it spans 100 to 115
         ' before the 2 px margins are added.
-        hdw = CInt(AppState.ErrorCount / lineH / AppState.Folders.Length * PictureBoxFile.Height)
-        hg = CInt(((AppState.ErrorCount / lineH) + 3) / AppState.Folders.Length * PictureBoxFile.Height)
+        hdw = CInt(AppState.TargetScrollOffset / lineH / AppState.TargetItems.Length * PictureBoxFile.Height)
+        hg = CInt(((AppState.TargetScrollOffset / lineH) + 3) / AppState.TargetItems.Length * PictureBoxFile.Height)
 
         Dim W2 As Integer
         W2 = PictureBoxFile.Width - _scrollBarWidth
@@ -478,9 +478,9 @@ SrinkFont10:
 
         e.Graphics.FillRectangle(New SolidBrush(Colors), W2, hdw - 1 - 1, _scrollBarWidth, hg - hdw + 2 + 2)
 
-        ' The thumb turns red while WarningCount is non-zero or Verbose is set. MouseDown
-        ' clears WarningCount.
-        If ((AppState.WarningCount = 0) = False) Or AppState.Verbose Then
+        ' The thumb turns red while TargetScrollSpeed is non-zero or TargetScrollAnimating is set. MouseDown
+        ' clears TargetScrollSpeed.
+        If ((AppState.TargetScrollSpeed = 0) = False) Or AppState.TargetScrollAnimating Then
             xxc = Color.FromArgb(255, 255, 0, 0)
             e.Graphics.FillRectangle(New SolidBrush(xxc), W2, hdw - 1 - 1, _scrollBarWidth, hg - hdw + 2 + 2)
         End If
@@ -531,19 +531,19 @@ SrinkFont10:
 
     Private Sub ApplySelection()
 
-        ' Top is clamped to the last link so the lookups below stay in range.
-        If AppState.Top >= AppState.LinkItems.Length - 1 Then
-            AppState.Top = AppState.LinkItems.Length - 1
+        ' LinkSelectedIndex is clamped to the last link so the lookups below stay in range.
+        If AppState.LinkSelectedIndex >= AppState.LinkItems.Length - 1 Then
+            AppState.LinkSelectedIndex = AppState.LinkItems.Length - 1
         End If
 
         Dim i As Integer
         Dim vw As Integer
         Dim sw As Integer
 
-        sw = AppState.LinkItems(AppState.Top).FolderIndex
+        sw = AppState.LinkItems(AppState.LinkSelectedIndex).FolderIndex
         ' This finds the list position whose item value matches the selected link. If there is
         ' no match, vw stays 0.
-        For i = 0 To AppState.Folders.Length - 1
+        For i = 0 To AppState.TargetItems.Length - 1
             Dim ki As Integer
             ki = CInt(GetItemValue(i))
             If ki = sw Then
@@ -558,9 +558,9 @@ SrinkFont10:
         Dim sc As Integer
 
         Dim index As Integer
-        sc = AppState.LinkItems(AppState.Top).IconIndex
+        sc = AppState.LinkItems(AppState.LinkSelectedIndex).IconIndex
 
-        For i = 0 To AppState.FolderCache.Length - 1
+        For i = 0 To AppState.IconItems.Length - 1
             Dim fd As Integer
             fd = CInt(GetSortValue2(i))
             If fd = sc Then
@@ -572,25 +572,25 @@ SrinkFont10:
 
         Next
 
-        If Not AppState.IsDirty Then
+        If Not AppState.IconListShown Then
             Dim t1 As Integer
-            ' The old offset is read before ErrorCount changes, so the animation starts from
-            ' where the list was. ErrorCount = vw * ItemsPerPage puts row vw at the top.
-            t1 = AppState.ErrorCount
+            ' The old offset is read before TargetScrollOffset changes, so the animation starts from
+            ' where the list was. TargetScrollOffset = vw * TargetAndIconRowHeight puts row vw at the top.
+            t1 = AppState.TargetScrollOffset
 
-            AppState.MissCount = sw
-            AppState.HitCount = vw
-            AppState.ErrorCount = vw * AppState.ItemsPerPage
+            AppState.TargetSelectedIndex = sw
+            AppState.TargetSelectedRow = vw
+            AppState.TargetScrollOffset = vw * AppState.TargetAndIconRowHeight
             Dim t2 As Integer
-            t2 = AppState.ErrorCount
+            t2 = AppState.TargetScrollOffset
             AnimateHorizontalScroll(t1, t2)
 
             RefreshPathStatus()
 
-            AppState.PageSize = sc
+            AppState.IconSelectedIndex = sc
 
-            AppState.DisplayMode = index
-            AppState.Total = index * AppState.ItemsPerPage
+            AppState.IconSelectedRow = index
+            AppState.IconScrollOffset = index * AppState.TargetAndIconRowHeight
 
             Exit Sub
         End If
@@ -598,33 +598,33 @@ SrinkFont10:
         ' In this branch the page scroll animates, and the selection and list offset are set
         ' only after it.
         Dim t11 As Integer
-        t11 = AppState.Total
+        t11 = AppState.IconScrollOffset
 
-        AppState.PageSize = sc
-        AppState.DisplayMode = index
+        AppState.IconSelectedIndex = sc
+        AppState.IconSelectedRow = index
 
-        AppState.Total = index * AppState.ItemsPerPage
+        AppState.IconScrollOffset = index * AppState.TargetAndIconRowHeight
 
         Dim t3 As Integer
-        t3 = AppState.Total
+        t3 = AppState.IconScrollOffset
         AnimateScrollTo(t11, t3)
 
-        AppState.MissCount = sw
-        AppState.HitCount = vw
-        AppState.ErrorCount = vw * AppState.ItemsPerPage
+        AppState.TargetSelectedIndex = sw
+        AppState.TargetSelectedRow = vw
+        AppState.TargetScrollOffset = vw * AppState.TargetAndIconRowHeight
 
     End Sub
 
     Private Sub HandleScrollTick(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxLink.Click
-        If AppState.Height = 0 Then
+        If AppState.LinkScrollSpeed = 0 Then
             Exit Sub
         End If
 
-        If AppState.Height = 0 Then
+        If AppState.LinkScrollSpeed = 0 Then
 
             Dim hi As Integer
 
-            hi = Int((AppState.Width + _mouseDownY) / AppState.MaxVisibleRows)
+            hi = Int((AppState.LinkScrollOffset + _mouseDownY) / AppState.LinkRowHeight)
 
             If hi < 0 Then
                 hi = 0
@@ -633,10 +633,10 @@ SrinkFont10:
             If hi > AppState.LinkItems.Length - 1 Then
                 hi = AppState.LinkItems.Length - 1
             End If
-            AppState.Left = hi
-            AppState.Top = GetSortValue(hi)
+            AppState.LinkSelectedRow = hi
+            AppState.LinkSelectedIndex = GetSortValue(hi)
             Dim hlk As String
-            hlk = AppState.LinkItems(AppState.Top).LinkPath
+            hlk = AppState.LinkItems(AppState.LinkSelectedIndex).LinkPath
             PictureBoxFile.Refresh()
 
             RefreshPathStatus()
@@ -652,36 +652,36 @@ SrinkFont10:
 
         AppState.IsLoaded = False
 
-        _ignoreEvents = False
-        _isBusy = True
+        _isLinkScrollBarDrag = False
+        _isMouseDown = True
 
-        _isClosing = False
+        _isMarkerPressed = False
 
-        If AppState.WarningCount Then
+        If AppState.TargetScrollSpeed Then
 
             ' The offset is rounded down to a whole row: 130 at 25 px rows becomes 125.
-            AppState.ErrorCount = Int(AppState.ErrorCount / AppState.ItemsPerPage) * AppState.ItemsPerPage
+            AppState.TargetScrollOffset = Int(AppState.TargetScrollOffset / AppState.TargetAndIconRowHeight) * AppState.TargetAndIconRowHeight
 
-            AppState.WarningCount = 0
+            AppState.TargetScrollSpeed = 0
 
             PictureBoxFile.Refresh()
         End If
         If e.X > PictureBoxLink.Width - _scrollBarWidth Then
             '終点
-            _ignoreEvents = True
+            _isLinkScrollBarDrag = True
         End If
 
         Dim x As Integer
 
-        If _hasChanges Then
-            If AppState.Height = 0 Then
+        If _showMoveMarkers Then
+            If AppState.LinkScrollSpeed = 0 Then
                 x = 4 + 4 + 4
                 ' x is 12, so this is a press within 24 px of the left edge. It must be near
                 ' the hover row but not on it, and it is finished by MoveSelection in MouseUp.
                 If e.X < x + x Then
-                    If _hoverY - AppState.MaxVisibleRows < e.Y And e.Y < _hoverY + (AppState.MaxVisibleRows * 2) Then
-                        If Not (_hoverY < e.Y And e.Y < _hoverY + (AppState.MaxVisibleRows * 1)) Then
-                            _isClosing = True
+                    If _selectedRowY - AppState.LinkRowHeight < e.Y And e.Y < _selectedRowY + (AppState.LinkRowHeight * 2) Then
+                        If Not (_selectedRowY < e.Y And e.Y < _selectedRowY + (AppState.LinkRowHeight * 1)) Then
+                            _isMarkerPressed = True
                             PictureBoxLink.Refresh()
                             Exit Sub
                         End If
@@ -721,33 +721,33 @@ SrinkFont10:
             ' scroll track.
             If e.X > PictureBoxLink.Width - 8 - 8 - 10 Then
 
-                _ignoreEvents = True
+                _isLinkScrollBarDrag = True
 
             End If
 
-            If Math.Abs(AppState.Height) > 10 Then
-                AppState.Height = 10 * Math.Sign(AppState.Height)
+            If Math.Abs(AppState.LinkScrollSpeed) > 10 Then
+                AppState.LinkScrollSpeed = 10 * Math.Sign(AppState.LinkScrollSpeed)
             End If
 
         End If
 
         If e.Button = Windows.Forms.MouseButtons.Right Then
             '右クリック
-            If AppState.Height <> 0 Then
+            If AppState.LinkScrollSpeed <> 0 Then
 
                 ' A right click first stops any coasting and snaps the offset down to a whole
                 ' row, so the hit test below lands on a row boundary.
-                AppState.Width = Int(AppState.Width / AppState.MaxVisibleRows) * AppState.MaxVisibleRows
-                AppState.Height = 0
+                AppState.LinkScrollOffset = Int(AppState.LinkScrollOffset / AppState.LinkRowHeight) * AppState.LinkRowHeight
+                AppState.LinkScrollSpeed = 0
             End If
 
-            If AppState.Height = 0 Then
+            If AppState.LinkScrollSpeed = 0 Then
 
                 Dim hi As Integer
 
                 ' Row under the pointer = (scroll offset + y) / row height. With offset 200, y
                 ' 60 and 25 px rows, that is row 10, clamped to the list.
-                hi = Int((AppState.Width + _mouseDownY) / AppState.MaxVisibleRows)
+                hi = Int((AppState.LinkScrollOffset + _mouseDownY) / AppState.LinkRowHeight)
 
                 If hi < 0 Then
                     hi = 0
@@ -758,14 +758,14 @@ SrinkFont10:
 
                 End If
 
-                AppState.Left = hi
-                AppState.Top = GetSortValue(hi)
+                AppState.LinkSelectedRow = hi
+                AppState.LinkSelectedIndex = GetSortValue(hi)
                 Dim hlk As String
-                hlk = AppState.LinkItems(AppState.Top).LinkPath
-                AppState.SourcePath = AppState.LinkItems(AppState.Top).LinkPath
+                hlk = AppState.LinkItems(AppState.LinkSelectedIndex).LinkPath
+                AppState.SourcePath = AppState.LinkItems(AppState.LinkSelectedIndex).LinkPath
 
-                If AppState.LoggingEnabled Then
-                    AppState.TargetPath = AppState.LinkItems(AppState.Top).Target
+                If AppState.IconSurveyEnabled Then
+                    AppState.TargetPath = AppState.LinkItems(AppState.LinkSelectedIndex).Target
                 End If
 
                 PictureBoxFile.Refresh()
@@ -784,7 +784,7 @@ SrinkFont10:
 
         Panel全体.Refresh()
 
-        AppState.IsRunning = True
+        AppState.PointerOverLinkList = True
 
         PictureBoxLink.Focus()
 
@@ -792,7 +792,7 @@ SrinkFont10:
 
     Private Sub HandleLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxLink.MouseLeave
 
-        AppState.IsRunning = False
+        AppState.PointerOverLinkList = False
 
     End Sub
 
@@ -805,20 +805,20 @@ SrinkFont10:
         If e.Button = Windows.Forms.MouseButtons.None Then
             Dim sa As Boolean
             sa = False
-            If e.X > AppState.MaxVisibleRows Then
+            If e.X > AppState.LinkRowHeight Then
                 sa = False
             Else
                 ' The left-edge handle shows only while the list is not coasting. The preview
                 ' repaints only when visibility changes.
-                If e.Y >= _hoverY - AppState.MaxVisibleRows And e.Y <= _hoverY + (AppState.MaxVisibleRows * 2) Then
-                    If AppState.Height = 0 Then
+                If e.Y >= _selectedRowY - AppState.LinkRowHeight And e.Y <= _selectedRowY + (AppState.LinkRowHeight * 2) Then
+                    If AppState.LinkScrollSpeed = 0 Then
                         sa = True
                     End If
                 End If
             End If
 
-            If _hasChanges <> sa Then
-                _hasChanges = sa
+            If _showMoveMarkers <> sa Then
+                _showMoveMarkers = sa
                 PictureBoxLink.Refresh()
 
             End If
@@ -831,14 +831,14 @@ SrinkFont10:
         wc = e.X
         wc2 = e.Y
 
-        If Not AppState.IsConnected Then
+        If Not AppState.IsReloadingLists Then
 
             If e.Button = Windows.Forms.MouseButtons.Left Then
 
-                If _ignoreEvents Then
+                If _isLinkScrollBarDrag Then
 
                     '拡張ボタンだったら
-                    If _isBusy And AppState.IsEnabled Then
+                    If _isMouseDown And AppState.InstantScroll Then
 
                         Dim sh As Integer
 
@@ -846,20 +846,20 @@ SrinkFont10:
                         ' whole list, snapped to a row. The upper limit leaves the last three
                         ' rows showing. With 100 items, 25 px rows and a 500 px control, y 250
                         ' gives 1250, which is row 50.
-                        sh = e.Y / PictureBoxLink.Height * AppState.LinkItems.Length * AppState.MaxVisibleRows
+                        sh = e.Y / PictureBoxLink.Height * AppState.LinkItems.Length * AppState.LinkRowHeight
 
-                        sh = Int(sh / AppState.MaxVisibleRows) * AppState.MaxVisibleRows
+                        sh = Int(sh / AppState.LinkRowHeight) * AppState.LinkRowHeight
                         If sh < 0 Then
                             sh = 0
                         End If
 
-                        If sh > (AppState.LinkItems.Length - 3) * AppState.MaxVisibleRows Then
-                            sh = (AppState.LinkItems.Length - 3) * AppState.MaxVisibleRows
+                        If sh > (AppState.LinkItems.Length - 3) * AppState.LinkRowHeight Then
+                            sh = (AppState.LinkItems.Length - 3) * AppState.LinkRowHeight
 
                         End If
 
                         Dim ay1 As Integer
-                        ay1 = AppState.Width
+                        ay1 = AppState.LinkScrollOffset
 
                         TimerRefresh.Enabled = False
 
@@ -877,7 +877,7 @@ SrinkFont10:
                 Else
                     ' The drag distance sets the speed: distance / 8, times 1, then 32 past
                     ' 250 px, then 128 past 500 px. Dragging up 80 px gives +10. The result is
-                    ' clamped to plus or minus ListWidth.
+                    ' clamped to plus or minus MaxScrollSpeed.
                     Dim sa = 1
                     If Math.Abs(_mouseDownY - wc2) > 250 Then
                         sa = 32
@@ -886,14 +886,14 @@ SrinkFont10:
                         sa = 128
                     End If
 
-                    AppState.Height = ((-(wc2 - _mouseDownY)) / 2 / 4 * sa)
+                    AppState.LinkScrollSpeed = ((-(wc2 - _mouseDownY)) / 2 / 4 * sa)
 
-                    If AppState.Height > AppState.ListWidth Then
-                        AppState.Height = AppState.ListWidth
+                    If AppState.LinkScrollSpeed > AppState.MaxScrollSpeed Then
+                        AppState.LinkScrollSpeed = AppState.MaxScrollSpeed
                     End If
 
-                    If AppState.Height < -AppState.ListWidth Then
-                        AppState.Height = -AppState.ListWidth
+                    If AppState.LinkScrollSpeed < -AppState.MaxScrollSpeed Then
+                        AppState.LinkScrollSpeed = -AppState.MaxScrollSpeed
                     End If
 
                 End If
@@ -906,22 +906,22 @@ SrinkFont10:
 
     Private Sub HandleMouseUp2(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxLink.MouseUp
 
-        _isBusy = False
+        _isMouseDown = False
         ' A press in the handle band starts this path, which moves the selection instead of
         ' scrolling or selecting.
-        If _isClosing Then
+        If _isMarkerPressed Then
 
-            _isClosing = False
+            _isMarkerPressed = False
 
-            _hasChanges = False
+            _showMoveMarkers = False
             MoveSelection(e.Y)
             Exit Sub
         End If
 
-        _isClosing = False
+        _isMarkerPressed = False
 
         If _mouseDownX = e.X And _mouseDownY = e.Y Then
-            If Math.Abs(AppState.Height) >= 1 Then
+            If Math.Abs(AppState.LinkScrollSpeed) >= 1 Then
                 ' The snap flag keeps a second click from entering here while a snap is still
                 ' running.
                 If _isSnapping Then
@@ -935,8 +935,8 @@ SrinkFont10:
 
                 ' A click while coasting stops the list and snaps to the nearest row, with
                 ' halves rounding up. At 25 px rows, 137 goes to 125 and 140 goes to 150.
-                AppState.Width = Fix((AppState.Width + (AppState.MaxVisibleRows / 2)) / AppState.MaxVisibleRows) * AppState.MaxVisibleRows
-                AppState.Height = 0
+                AppState.LinkScrollOffset = Fix((AppState.LinkScrollOffset + (AppState.LinkRowHeight / 2)) / AppState.LinkRowHeight) * AppState.LinkRowHeight
+                AppState.LinkScrollSpeed = 0
 
                 PictureBoxLink.Refresh()
 
@@ -949,27 +949,27 @@ SrinkFont10:
         If e.X > PictureBoxLink.Width - _scrollBarWidth Then
 
             '拡張じゃなかったら
-            If AppState.IsEnabled = False Then
+            If AppState.InstantScroll = False Then
 
                 Dim wcs As Integer
 
-                wcs = e.Y / PictureBoxLink.Height * AppState.LinkItems.Length * AppState.MaxVisibleRows
+                wcs = e.Y / PictureBoxLink.Height * AppState.LinkItems.Length * AppState.LinkRowHeight
 
-                wcs = Int(wcs / AppState.MaxVisibleRows) * AppState.MaxVisibleRows
+                wcs = Int(wcs / AppState.LinkRowHeight) * AppState.LinkRowHeight
                 If wcs < 0 Then
                     wcs = 0
                 End If
 
-                If wcs > (AppState.LinkItems.Length - 3) * AppState.MaxVisibleRows Then
-                    wcs = (AppState.LinkItems.Length - 3) * AppState.MaxVisibleRows
+                If wcs > (AppState.LinkItems.Length - 3) * AppState.LinkRowHeight Then
+                    wcs = (AppState.LinkItems.Length - 3) * AppState.LinkRowHeight
 
                 End If
 
                 Dim wc2 As Integer
-                wc2 = AppState.Width
+                wc2 = AppState.LinkScrollOffset
 
                 AnimateVerticalScroll(wc2, wcs)
-                AppState.Height = 0
+                AppState.LinkScrollSpeed = 0
                 Exit Sub
             End If
 
@@ -977,16 +977,16 @@ SrinkFont10:
 
             If _mouseDownX = e.X And _mouseDownY = e.Y Then
 
-                If AppState.Height = 0 Then
+                If AppState.LinkScrollSpeed = 0 Then
                     Dim vw As Integer
                     Dim hi As Integer
                     Dim hlk As String
 
-                    ' Top is saved before the hit test, so the pin can be toggled only on an
+                    ' LinkSelectedIndex is saved before the hit test, so the pin can be toggled only on an
                     ' item that was already selected.
-                    vw = AppState.Top
+                    vw = AppState.LinkSelectedIndex
 
-                    hi = Int((AppState.Width + _mouseDownY) / AppState.MaxVisibleRows)
+                    hi = Int((AppState.LinkScrollOffset + _mouseDownY) / AppState.LinkRowHeight)
 
                     If hi < 0 Then
                         hi = 0
@@ -995,26 +995,26 @@ SrinkFont10:
                     If hi > AppState.LinkItems.Length - 1 Then
                         hi = AppState.LinkItems.Length - 1
                     End If
-                    AppState.Left = hi
-                    AppState.Top = GetSortValue(hi)
+                    AppState.LinkSelectedRow = hi
+                    AppState.LinkSelectedIndex = GetSortValue(hi)
                     hlk = AppState.LinkItems(hi).LinkPath
 
-                    If AppState.LinkItems(AppState.Top).IsSpecial = False Then
-                        If AppState.LinkItems(AppState.Top).LinkExists Then
+                    If AppState.LinkItems(AppState.LinkSelectedIndex).IsSpecial = False Then
+                        If AppState.LinkItems(AppState.LinkSelectedIndex).LinkExists Then
 
-                            If vw = AppState.Top Then
+                            If vw = AppState.LinkSelectedIndex Then
 
-                                If AppState.Height = 0 Then
+                                If AppState.LinkScrollSpeed = 0 Then
 
                                     '固定ボタン
-                                    Dim hg As Single = (AppState.MaxVisibleRows / 25 * 1)
-                                    If _barLeft <= _mouseDownX And _mouseDownX <= _barLeft + (15 * hg) Then
+                                    Dim hg As Single = (AppState.LinkRowHeight / 25 * 1)
+                                    If _checkBoxLeft <= _mouseDownX And _mouseDownX <= _checkBoxLeft + (15 * hg) Then
 
                                         Dim gf As Boolean
-                                        gf = AppState.LinkItems(AppState.Top).IsSelected
+                                        gf = AppState.LinkItems(AppState.LinkSelectedIndex).IsSelected
                                         gf = Not gf
 
-                                        AppState.LinkItems(AppState.Top).IsSelected = gf
+                                        AppState.LinkItems(AppState.LinkSelectedIndex).IsSelected = gf
                                         CheckBox消したい.Checked = True
 
                                         UpdateShortcutCountLabel()
@@ -1030,14 +1030,14 @@ SrinkFont10:
                     PictureBoxLink.Refresh()
 
                 End If
-                If AppState.Height Then
+                If AppState.LinkScrollSpeed Then
 
-                    AppState.Height = Math.Sign(AppState.Height)
+                    AppState.LinkScrollSpeed = Math.Sign(AppState.LinkScrollSpeed)
                 End If
                 Exit Sub
             End If
 
-            If AppState.Height Then
+            If AppState.LinkScrollSpeed Then
                 AppState.IsLoaded = True
             End If
         End If

@@ -199,7 +199,7 @@ Partial Public Class MainForm
     ''' or the next, the old one stays allocated until it is disposed or finalized.
     ''' </summary>
     Public DefaultIcon As System.Drawing.Bitmap
-    Public IconImage As System.Drawing.Bitmap
+    Public UndefinedIconImage As System.Drawing.Bitmap
     Private _borderWidth As Integer
     Private _borderHeight As Integer
     ''' <summary>
@@ -207,12 +207,12 @@ Partial Public Class MainForm
     ''' than being collected and having its handle closed by finalization.
     ''' </summary>
     Public SingleInstanceMutex As System.Threading.Mutex
-    Private _excludedFolder As String
-    Private _barLeft As Integer
-    Private _fontSizeStep As Integer
+    Private _publicFolder As String
+    Private _checkBoxLeft As Integer
+    Private _startYear As Integer
     Private _endYear As Integer
     Private _startMonth As Integer
     Private _endMonth As Integer
-    Private _minDepth As Integer
+    Private _startMonthIndex As Integer
     Private _endMonthIndex As Integer
 End Class

@@ -27,8 +27,8 @@ Partial Public Class ProgressForm
         If bl_Now = True Then Exit Sub
         bl_Now = True
 
-        Me.Text = AppState.AppTitle & " " & AppState.StatusMessage & " " & AppState.ErrorMessage
-        Me.MessageLabel.Text = AppState.SelectedPath & vbNewLine & AppState.LastPath
+        Me.Text = AppState.ProgressCaption & " " & AppState.ProgressCountText & " " & AppState.ProgressFolderCounter
+        Me.MessageLabel.Text = AppState.ProgressMessage & vbNewLine & AppState.ProgressDetail
 
 
         ' 3725 seconds gives 62 minutes and 5 seconds, shown as "62：05".
@@ -42,7 +42,7 @@ Partial Public Class ProgressForm
         TimeLabel.Text = str & "：" & Strings.Right("00" & I_D.ToString, 2)
 
 
-        If AppState.IsHidden = True Then
+        If AppState.IsRewritingShortcut = True Then
             TopMost = True
         End If
 

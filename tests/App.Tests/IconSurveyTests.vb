@@ -17,16 +17,16 @@ Public Class IconSurveyTests
         form.WriteShortcut(Path.Combine(icons, "a.lnk"), icon, "")
 
         AppState.IncludedFolders = {icons, Path.Combine(folder, "empty")}
-        AppState.LoggingEnabled = True
+        AppState.IconSurveyEnabled = True
         Try
             ScanTests.RunPrivate(form, "CreateMarkImages", "StartScan")
         Finally
-            AppState.LoggingEnabled = False
-            AppState.Navigator.Hide()
+            AppState.IconSurveyEnabled = False
+            AppState.ProgressWindow.Hide()
             Directory.Delete(folder, True)
         End Try
 
-        Assert.AreEqual(1, Array.FindAll(AppState.FolderCache, Function(item) item.Path = icon).Length)
+        Assert.AreEqual(1, Array.FindAll(AppState.IconItems, Function(item) item.Path = icon).Length)
     End Sub
 
 End Class

@@ -21,9 +21,9 @@ Public Class RecycleBinTests
     Public Sub MoveToRecycleBinMovesFilesWithoutOverwritingAndThrowsForMissingPath()
         Dim first As String = Path.Combine(_folder, "links", "a.lnk")
         File.WriteAllText(first, "first")
-        AppState.Linker.MoveToRecycleBin(first)
+        AppState.RecycleBin.MoveToRecycleBin(first)
         File.WriteAllText(first, "second")
-        AppState.Linker.MoveToRecycleBin(first)
+        AppState.RecycleBin.MoveToRecycleBin(first)
 
         Assert.IsFalse(File.Exists(first))
         Dim trashed As String() = Directory.GetFiles(TrashLocation.TrashFolderPath)
@@ -32,7 +32,7 @@ Public Class RecycleBinTests
         Assert.AreEqual("first", File.ReadAllText(Path.Combine(TrashLocation.TrashFolderPath, "a.lnk")))
         Assert.AreEqual("second", File.ReadAllText(Path.Combine(TrashLocation.TrashFolderPath, "a (2).lnk")))
 
-        Assert.Throws(Of FileNotFoundException)(Sub() AppState.Linker.MoveToRecycleBin(first))
+        Assert.Throws(Of FileNotFoundException)(Sub() AppState.RecycleBin.MoveToRecycleBin(first))
     End Sub
 
 End Class

@@ -30,7 +30,7 @@ Public Class ScanTests
         form.SortFiles()
         form.SortLinks()
         ' The start ends by letting the search inputs' change handlers run.
-        GetType(MainForm).GetField("_isAnimated", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(form, False)
+        GetType(MainForm).GetField("_isStartingUp", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(form, False)
     End Sub
 
     Private Sub WriteLink(link As String, target As String, updated As Date)
@@ -49,11 +49,11 @@ Public Class ScanTests
         File.WriteAllBytes(Path.Combine(_targets, "aa.dat"), New Byte(1199) {})
         File.WriteAllText(Path.Combine(_scan, "readme.txt"), "not a shortcut")
 
-        AppState.Filter = "-x" : AppState.Category = "note" : AppState.Owner = "Ctrl+Alt+K"
-        AppState.Revision = 3 : AppState.Status = _targets
+        AppState.ShortcutArguments = "-x" : AppState.ShortcutDescription = "note" : AppState.ShortcutHotkey = "Ctrl+Alt+K"
+        AppState.ShortcutWindowStyle = 3 : AppState.ShortcutWorkingDirectory = _targets
         Form.WriteShortcut(Path.Combine(_scan, "alpha.lnk"), Path.Combine(_targets, "zz.txt"), Path.Combine(_targets, "aa.dat") & ",2")
         File.SetLastWriteTime(Path.Combine(_scan, "alpha.lnk"), New Date(2003, 1, 1))
-        AppState.Filter = "" : AppState.Category = "" : AppState.Owner = "" : AppState.Revision = 1 : AppState.Status = ""
+        AppState.ShortcutArguments = "" : AppState.ShortcutDescription = "" : AppState.ShortcutHotkey = "" : AppState.ShortcutWindowStyle = 1 : AppState.ShortcutWorkingDirectory = ""
         WriteLink(Path.Combine(_scan, "epsilon.lnk"), Path.Combine(_targets, "zz.txt"), New Date(2010, 1, 1))
         WriteLink(Path.Combine(_scan, "sub", "beta.lnk"), Path.Combine(_targets, "aa.dat"), New Date(2015, 1, 1))
         WriteLink(Path.Combine(_scan, "gamma.lnk"), _targets, New Date(1999, 5, 1))
@@ -66,7 +66,7 @@ Public Class ScanTests
 
     <OneTimeTearDown>
     Public Sub RemoveFolder()
-        AppState.Navigator.Hide()
+        AppState.ProgressWindow.Hide()
         Directory.Delete(_folder, True)
     End Sub
 
@@ -103,7 +103,7 @@ Public Class ScanTests
         Assert.AreEqual(3, alpha.WindowStyle)
         Assert.AreEqual(Path.Combine(_targets, "aa.dat") & ",2", alpha.IconLocation)
 
-        Dim target As AppState.FolderItem = AppState.Folders(alpha.FolderIndex)
+        Dim target As AppState.FolderItem = AppState.TargetItems(alpha.FolderIndex)
         Assert.AreEqual(Path.Combine(_targets, "zz.txt"), target.Path)
         Assert.AreEqual("zz", target.Name)
         Assert.AreEqual(".txt", target.Extension)
@@ -118,13 +118,13 @@ Public Class ScanTests
     ' The target list tells a folder and a missing target from a file.
     <Test>
     Public Sub TargetListMarksFolderAndMissingTargets()
-        Dim folder As AppState.FolderItem = AppState.Folders(Link("gamma.lnk").FolderIndex)
+        Dim folder As AppState.FolderItem = AppState.TargetItems(Link("gamma.lnk").FolderIndex)
         Assert.AreEqual(_targets, folder.Path)
         Assert.IsTrue(folder.Exists)
         Assert.IsTrue(folder.IsFolder)
         Assert.AreEqual("Dir", folder.SizeText)
 
-        Dim missing As AppState.FolderItem = AppState.Folders(Link("delta.lnk").FolderIndex)
+        Dim missing As AppState.FolderItem = AppState.TargetItems(Link("delta.lnk").FolderIndex)
         Assert.IsFalse(missing.Exists)
         Assert.AreEqual(-1, missing.Bytes)
         Assert.AreEqual(" - ", missing.SizeText)
@@ -136,13 +136,13 @@ Public Class ScanTests
         Dim item As AppState.LinkItem = Link("コントロール パネル.lnk")
         Assert.AreEqual("コントロール パネル", item.Target)
         Assert.AreEqual("###", item.TargetExtension)
-        Dim place As AppState.FolderItem = AppState.Folders(item.FolderIndex)
+        Dim place As AppState.FolderItem = AppState.TargetItems(item.FolderIndex)
         Assert.AreEqual("###", place.Extension)
         Assert.IsTrue(place.IsSpecial)
     End Sub
 
     Private Function LinkRows(mode As Integer) As String()
-        AppState.ItemCount = mode
+        AppState.LinkSortMode = mode
         Dim rows(AppState.LinkItems.Length - 1) As String
         For row As Integer = 0 To rows.Length - 1
             rows(row) = Path.GetFileName(AppState.LinkItems(Form.GetSortValue(row)).LinkPath)
@@ -172,26 +172,26 @@ Public Class ScanTests
     <Test>
     Public Sub SearchTakesTheChosenShortcutsUpdateDateAndFindsIt()
         Form.ComboBox検索条件.SelectedItem = "更新日時"
-        AppState.Top = LinkIndex("gamma.lnk")
+        AppState.LinkSelectedIndex = LinkIndex("gamma.lnk")
         Click(Form.Button選択行からもらう)
         Assert.AreEqual(2000, Form.NumericUpDownK更新年から.Value)
         Assert.AreEqual(5, Form.NumericUpDownK更新月から.Value)
 
-        AppState.Top = LinkIndex("beta.lnk")
+        AppState.LinkSelectedIndex = LinkIndex("beta.lnk")
         Click(Form.Button選択行からもらう)
         Assert.AreEqual(2015, Form.NumericUpDownK更新年から.Value)
         Assert.AreEqual(1, Form.NumericUpDownK更新月から.Value)
 
-        AppState.Top = LinkIndex("alpha.lnk")
+        AppState.LinkSelectedIndex = LinkIndex("alpha.lnk")
         Click(Form.Button次を検索)
-        Assert.AreEqual(LinkIndex("beta.lnk"), AppState.Top)
+        Assert.AreEqual(LinkIndex("beta.lnk"), AppState.LinkSelectedIndex)
     End Sub
 
     ' The target menu's ここを指すもの全部を 削除候補に追加 marks both shortcuts of zz.txt in the count,
     ' which the link menu's delete reads; 除外 takes them out again.
     <Test>
     Public Sub TargetMenuMarksAndUnmarksItsShortcutsInTheCount()
-        AppState.MissCount = Link("alpha.lnk").FolderIndex
+        AppState.TargetSelectedIndex = Link("alpha.lnk").FolderIndex
         Form.ToolStripMenuItemF削除候補に追加.PerformClick()
         StringAssert.EndsWith("✓選択 2", Form.Label全ショートカット数.Text)
         Form.ToolStripMenuItemF削除候補から除外.PerformClick()
@@ -201,10 +201,10 @@ Public Class ScanTests
     ' Mode 9 of the target list orders by size: missing places (-1), the folder (0), then files.
     <Test>
     Public Sub TargetListSortsBySize()
-        AppState.SelectedIndex = 9
-        Dim sizes(AppState.Folders.Length - 1) As Long
+        AppState.TargetSortMode = 9
+        Dim sizes(AppState.TargetItems.Length - 1) As Long
         For row As Integer = 0 To sizes.Length - 1
-            sizes(row) = AppState.Folders(Form.GetItemValue(row)).Bytes
+            sizes(row) = AppState.TargetItems(Form.GetItemValue(row)).Bytes
         Next
         Assert.AreEqual(New Long() {-1, -1, 0, 10, 1200}, sizes)
     End Sub

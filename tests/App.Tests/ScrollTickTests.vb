@@ -5,8 +5,8 @@ Public Class ScrollTickTests
     Public Sub TimerTickMovesTheLinkListByItsSpeedAndSlowsIt()
         Dim form As MainForm = App.My.MyProject.Forms.MainForm
         ReDim AppState.LinkItems(39)
-        AppState.Width = 0
-        AppState.Height = 10
+        AppState.LinkScrollOffset = 0
+        AppState.LinkScrollSpeed = 10
 
         ' Timer.OnTick raises Tick, so this runs whatever handler the program binds to it.
         Dim onTick = GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
@@ -14,9 +14,9 @@ Public Class ScrollTickTests
             onTick.Invoke(form.TimerRefresh, {EventArgs.Empty})
         Next
 
-        Assert.Greater(AppState.Width, 0)
-        Assert.Less(AppState.Height, 10)
-        AppState.Height = 0
+        Assert.Greater(AppState.LinkScrollOffset, 0)
+        Assert.Less(AppState.LinkScrollSpeed, 10)
+        AppState.LinkScrollSpeed = 0
     End Sub
 
     <Test>
@@ -24,20 +24,20 @@ Public Class ScrollTickTests
         Dim form As MainForm = App.My.MyProject.Forms.MainForm
         Dim onClick = GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Dim onTick = GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        AppState.MaxDepth = 0
+        AppState.FilePanelSlideState = 0
 
         onClick.Invoke(form.Label動き, {EventArgs.Empty})
         For i = 1 To 10
             onTick.Invoke(form.TimerRefresh, {EventArgs.Empty})
         Next
-        Assert.AreEqual(2, AppState.MaxDepth)
+        Assert.AreEqual(2, AppState.FilePanelSlideState)
         Assert.AreEqual(form.Label動き.Left - form.PanelFile.Width, form.PanelFile.Left)
 
         onClick.Invoke(form.Label動き, {EventArgs.Empty})
         For i = 1 To 10
             onTick.Invoke(form.TimerRefresh, {EventArgs.Empty})
         Next
-        Assert.AreEqual(0, AppState.MaxDepth)
+        Assert.AreEqual(0, AppState.FilePanelSlideState)
         Assert.AreEqual(form.Label動き.Left + form.Label動き.Width, form.PanelFile.Left)
     End Sub
 

@@ -21,8 +21,8 @@ Public Class ShortcutEditTests
         Dim form As MainForm = App.My.MyProject.Forms.MainForm
         form.WriteShortcut(link, Path.Combine(folder, "old.txt"), icon & ",0")
         ScanTests.ScanAsTheStartDoes(folder)
-        Dim rows As Integer = AppState.Folders.Length
-        AppState.Top = 0
+        Dim rows As Integer = AppState.TargetItems.Length
+        AppState.LinkSelectedIndex = 0
 
         ' Answers the message boxes (the first-time note and the question before the save) with Yes.
         Dim answer As New Timer With {.Interval = 200}
@@ -42,7 +42,7 @@ Public Class ShortcutEditTests
         Finally
             answer.Dispose()
             editor.Dispose()
-            AppState.Navigator.Hide()
+            AppState.ProgressWindow.Hide()
         End Try
 
         Dim readTarget As String = Nothing, readIcon As String = Nothing, exists As Boolean
@@ -50,9 +50,9 @@ Public Class ShortcutEditTests
         Directory.Delete(folder, True)
         Assert.AreEqual(newTarget, readTarget)
         Assert.AreEqual(newTarget, AppState.LinkItems(0).Target)
-        Assert.AreEqual(rows + 1, AppState.Folders.Length)
-        Assert.AreEqual(newTarget, AppState.Folders(AppState.LinkItems(0).FolderIndex).Path)
-        Dim shown(AppState.Folders.Length - 1) As Integer
+        Assert.AreEqual(rows + 1, AppState.TargetItems.Length)
+        Assert.AreEqual(newTarget, AppState.TargetItems(AppState.LinkItems(0).FolderIndex).Path)
+        Dim shown(AppState.TargetItems.Length - 1) As Integer
         For row As Integer = 0 To shown.Length - 1
             shown(row) = form.GetItemValue(row)
         Next

@@ -16,11 +16,11 @@ Public Class ShortcutTests
 
     Private Function WriteLink(name As String, target As String) As String
         Dim link As String = Path.Combine(_folder, name)
-        AppState.Filter = "-a ""b c"""
-        AppState.Category = "コメント"
-        AppState.Owner = "Ctrl+Alt+K"
-        AppState.Revision = 7
-        AppState.Status = _folder
+        AppState.ShortcutArguments = "-a ""b c"""
+        AppState.ShortcutDescription = "コメント"
+        AppState.ShortcutHotkey = "Ctrl+Alt+K"
+        AppState.ShortcutWindowStyle = 7
+        AppState.ShortcutWorkingDirectory = _folder
         App.My.MyProject.Forms.MainForm.WriteShortcut(link, target, Path.Combine(_folder, "icon.ico") & ",3")
         Return link
     End Function
@@ -32,8 +32,8 @@ Public Class ShortcutTests
         Dim target As String = Path.Combine(_folder, "target.txt")
         File.WriteAllText(target, "x")
         Dim link As String = WriteLink("a.lnk", target)
-        AppState.Filter = "" : AppState.Category = "" : AppState.Owner = "" : AppState.Revision = 0
-        AppState.Status = "" : AppState.SortKey = ""
+        AppState.ShortcutArguments = "" : AppState.ShortcutDescription = "" : AppState.ShortcutHotkey = "" : AppState.ShortcutWindowStyle = 0
+        AppState.ShortcutWorkingDirectory = "" : AppState.ShortcutIconLocation = ""
 
         Dim readTarget As String = Nothing, icon As String = Nothing, exists As Boolean
         App.My.MyProject.Forms.MainForm.ReadShortcut(link, readTarget, icon, exists)
@@ -41,12 +41,12 @@ Public Class ShortcutTests
         Assert.AreEqual(target, readTarget)
         Assert.IsTrue(exists)
         Assert.AreEqual(Path.Combine(_folder, "icon.ico"), icon)
-        Assert.AreEqual(Path.Combine(_folder, "icon.ico") & ",3", AppState.SortKey)
-        Assert.AreEqual("-a ""b c""", AppState.Filter)
-        Assert.AreEqual("コメント", AppState.Category)
-        Assert.AreEqual("Ctrl+Alt+K", AppState.Owner)
-        Assert.AreEqual(7, AppState.Revision)
-        Assert.AreEqual(_folder, AppState.Status)
+        Assert.AreEqual(Path.Combine(_folder, "icon.ico") & ",3", AppState.ShortcutIconLocation)
+        Assert.AreEqual("-a ""b c""", AppState.ShortcutArguments)
+        Assert.AreEqual("コメント", AppState.ShortcutDescription)
+        Assert.AreEqual("Ctrl+Alt+K", AppState.ShortcutHotkey)
+        Assert.AreEqual(7, AppState.ShortcutWindowStyle)
+        Assert.AreEqual(_folder, AppState.ShortcutWorkingDirectory)
     End Sub
 
     ' The scan copies AppState onto each item right after ReadShortcut, so a damaged shortcut must
@@ -63,12 +63,12 @@ Public Class ShortcutTests
 
         Assert.AreEqual("", readTarget)
         Assert.AreEqual("", icon)
-        Assert.AreEqual("", AppState.Filter)
-        Assert.AreEqual("", AppState.Category)
-        Assert.AreEqual("", AppState.Owner)
-        Assert.AreEqual(1, AppState.Revision)
-        Assert.AreEqual(_folder, AppState.Status)
-        Assert.AreEqual("", AppState.SortKey)
+        Assert.AreEqual("", AppState.ShortcutArguments)
+        Assert.AreEqual("", AppState.ShortcutDescription)
+        Assert.AreEqual("", AppState.ShortcutHotkey)
+        Assert.AreEqual(1, AppState.ShortcutWindowStyle)
+        Assert.AreEqual(_folder, AppState.ShortcutWorkingDirectory)
+        Assert.AreEqual("", AppState.ShortcutIconLocation)
     End Sub
 
 End Class
