@@ -1,5 +1,3 @@
-Imports System.ComponentModel
-Imports System.IO
 Imports System.IO.Path
 
 Partial Public Class MainForm

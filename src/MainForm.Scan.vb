@@ -1,5 +1,3 @@
-Imports System.ComponentModel
-Imports System.IO
 Imports System.Threading
 Imports Microsoft.VisualBasic.FileIO
 
