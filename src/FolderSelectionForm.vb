@@ -176,7 +176,7 @@ Public Class FolderSelectionForm
         ' to "" with the = operator.
         If Wあらかじめ取得している値.Length <= 1 Then
             If Wあらかじめ取得している値(0) = "" Then
-                MainForm.StartDelayedTimer()
+                MainForm.ScheduleForcedExit()
                 MsgBox("フォルダが選択されていないので強制終了します")
                 MainForm.EndApplication()
             End If

@@ -639,7 +639,7 @@ Public Class LinkInfoForm
 
         '引用符の数の確認
         Dim stu_moji_suu As Integer
-        stu_moji_suu = Me.js_stu数(EditedTargetPath)
+        stu_moji_suu = Me.CountQuotes(EditedTargetPath)
 
         ' An odd quote count, e.g. a single quote at the start of a path, leaves an unclosed quote
         ' and disables the button.
@@ -647,7 +647,7 @@ Public Class LinkInfoForm
             r = False
         End If
 
-        stu_moji_suu = Me.js_stu数(EditedName)
+        stu_moji_suu = Me.CountQuotes(EditedName)
 
         If stu_moji_suu Mod 2 = 1 Then
             r = False
@@ -693,7 +693,7 @@ Public Class LinkInfoForm
 
     End Sub
     '==================
-    Private Function js_stu数(ByVal moji As Object) As Integer
+    Private Function CountQuotes(ByVal moji As Object) As Integer
         '==================
         '引用符の数
 
@@ -956,7 +956,7 @@ Public Class LinkInfoForm
 
         Dim 一時_y可変 As Integer = AppState.LinkScrollOffset
 
-        Call My.Forms.MainForm.AnimateVerticalScroll(一時_Y軸, 一時_y可変)
+        Call My.Forms.MainForm.AnimateLinkScroll(一時_Y軸, 一時_y可変)
 
         '----------------------------------------------
         '前のリンク先の表示位置を決定
@@ -983,7 +983,7 @@ Public Class LinkInfoForm
         AppState.TargetScrollOffset = tangiri2 * AppState.TargetAndIconRowHeight
         Dim win_Y可変 As Integer = AppState.TargetScrollOffset
 
-        Call My.Forms.MainForm.AnimateHorizontalScroll(win_X定位, win_Y可変)            'main選択窓表示定位
+        Call My.Forms.MainForm.AnimateTargetScroll(win_X定位, win_Y可変)            'main選択窓表示定位
 
         '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
         'main表示更新

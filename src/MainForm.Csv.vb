@@ -266,7 +266,7 @@ Partial Public Class MainForm
         CheckBox出し入れ自動.BackColor = Control.DefaultBackColor
     End Sub
 
-    Private Sub OnOptionsClick(ByVal sender As Object, ByVal e As EventArgs) Handles リンク詳細情報ToolStripMenuItem.Click
+    Private Sub ShowLinkInfoForm(ByVal sender As Object, ByVal e As EventArgs) Handles リンク詳細情報ToolStripMenuItem.Click
         Me.Hide()
         Dim infoForm As New LinkInfoForm
         infoForm.ShowDialog()

@@ -2,7 +2,7 @@ Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub LoadFileList()
+    Private Sub BuildIconList()
 
         Dim progressInterval As Integer = 17
 
@@ -291,7 +291,7 @@ SkipUpdate:
     End Function
 
 
-    Public Sub AnimateScrollTo(ByVal startPos As Integer, ByVal endPos As Integer) '現在位置から移動先位置までスクロールする。
+    Public Sub AnimateIconScroll(ByVal startPos As Integer, ByVal endPos As Integer) '現在位置から移動先位置までスクロールする。
 
         If startPos <> endPos Then
             Dim stepSize As Single = 1
@@ -439,7 +439,7 @@ GETEND:
         AppState.LinkSelectedRow = rowIndex
         AppState.LinkScrollOffset = rowIndex * AppState.LinkRowHeight
         value = AppState.LinkScrollOffset
-        AnimateVerticalScroll(previousPos, value)
+        AnimateLinkScroll(previousPos, value)
 
         RefreshPathStatus()
 
@@ -545,7 +545,7 @@ GETEND:
 
                         Dim ms1 As Integer = AppState.IconScrollOffset
                         Dim ms2 As Integer = targetPos
-                        AnimateScrollTo(ms1, ms2) '■
+                        AnimateIconScroll(ms1, ms2) '■
                         Exit Sub
                     End If
                 ElseIf _mouseDownY - gy <> 0 Then
@@ -601,7 +601,7 @@ GETEND:
                 If targetPos > (AppState.IconItems.Length - 3) * AppState.TargetAndIconRowHeight Then targetPos = (AppState.IconItems.Length - 3) * AppState.TargetAndIconRowHeight
                 Dim ms1 As Integer = AppState.IconScrollOffset
                 Dim ms2 As Integer = targetPos
-                AnimateScrollTo(ms1, ms2)
+                AnimateIconScroll(ms1, ms2)
                 AppState.IconScrollSpeed = 0
             End If
         ElseIf _mouseDownX = e.X And _mouseDownY = e.Y Then

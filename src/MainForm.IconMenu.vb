@@ -41,9 +41,9 @@ Partial Public Class MainForm
 
 
     ''' <summary>
-    ''' Returns silently when WindowsVersionName is "XP"; ShowSelectedInfo hides this menu item in that case.
+    ''' Returns silently when WindowsVersionName is "XP"; OnIconMenuOpening hides this menu item in that case.
     ''' </summary>
-    Private Sub OpenIconWithApp(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles アイコンの詳細情報ToolStripMenuItem.Click
+    Private Sub ShowIconFileDetails(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles アイコンの詳細情報ToolStripMenuItem.Click
         Dim I_Path As String
         Dim I_Ext As String
         If AppState.WindowsVersionName = "XP" Then Exit Sub
@@ -79,7 +79,7 @@ Partial Public Class MainForm
     ''' on, hidden items are left unticked. Entries that were ticked earlier but no longer qualify
     ''' keep their tick.
     ''' </summary>
-    Private Sub SelectAll(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles 未使用アイコンにチェックいれるToolStripMenuItem.Click
+    Private Sub CheckUnusedIcons(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles 未使用アイコンにチェックいれるToolStripMenuItem.Click
         Dim I_CntH As Integer
 
         '表示チェックON
@@ -107,7 +107,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Clears every tick, whether the entry is eligible or not.
     ''' </summary>
-    Private Sub ClearSelection2(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles 全アイコンのチェックを外すToolStripMenuItem.Click
+    Private Sub UncheckAllIcons(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles 全アイコンのチェックを外すToolStripMenuItem.Click
         Dim I_CntH As Integer
 
         '表示チェックOFF
@@ -146,7 +146,7 @@ Partial Public Class MainForm
 
     ''' <summary>
     ''' The four "cannot delete" rules here match DeleteCheckedIcons and the アイコン1行を削除ToolStripMenuItem enabling in
-    ''' ShowSelectedInfo, so a change must be made in all three places.
+    ''' OnIconMenuOpening, so a change must be made in all three places.
     ''' </summary>
     Private Sub DeleteIcon(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles アイコン1行を削除ToolStripMenuItem.Click
         Dim bl As Boolean
@@ -390,7 +390,7 @@ Partial Public Class MainForm
 
         '短切する
         System.Threading.Thread.Sleep(2000)
-        Me.LoadFileList()
+        Me.BuildIconList()
         Me.SortLinks()
 
         ' ApplyAllSortOrders runs here only when IconSurveyEnabled is True.
@@ -430,7 +430,7 @@ Partial Public Class MainForm
     ''' Rebuilds the context menu's caption and enabled states for the current entry each time the
     ''' menu opens.
     ''' </summary>
-    Private Sub ShowSelectedInfo(ByVal 送り主 As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStripIcon.Opening
+    Private Sub OnIconMenuOpening(ByVal 送り主 As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStripIcon.Opening
         Dim I_FileP As String
         Dim I_FileN As String
         Dim I_FileExt As String
@@ -581,14 +581,14 @@ Partial Public Class MainForm
                 If I_NewY > (AppState.LinkSortOrders.Length - 1 - 2) * AppState.LinkRowHeight Then
                     I_NewY = (AppState.LinkSortOrders.Length - 1 - 2) * AppState.LinkRowHeight
                 End If
-                AnimateVerticalScroll(I_OldY, I_NewY)
+                AnimateLinkScroll(I_OldY, I_NewY)
                 AppState.LinkSelectedRow = I_Found + 1
             Else
                 I_NewY = I_OldY - AppState.LinkRowHeight
                 If I_NewY < 0 Then
                     I_NewY = 0
                 End If
-                AnimateVerticalScroll(I_OldY, I_NewY)
+                AnimateLinkScroll(I_OldY, I_NewY)
                 AppState.LinkSelectedRow = I_Found - 1
             End If
             If AppState.LinkSelectedRow < 0 Then
@@ -619,7 +619,7 @@ Partial Public Class MainForm
         If I_NewY > (AppState.LinkSortOrders.Length - 1 - 2) * AppState.LinkRowHeight Then
             I_NewY = (AppState.LinkSortOrders.Length - 1 - 2) * AppState.LinkRowHeight
         End If
-        AnimateVerticalScroll(I_OldY, I_NewY)
+        AnimateLinkScroll(I_OldY, I_NewY)
         AppState.LinkSelectedRow = I_Found
         If AppState.LinkSelectedRow < 0 Then
             AppState.LinkSelectedRow = 0

@@ -688,7 +688,7 @@ ShrinkNameFont:
     End Sub
 
 
-    Private Sub OnSortByNameClick(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Private Sub OnLinkSortByFolderClick(ByVal sender As Object, ByVal e As System.EventArgs) _
            Handles Buttonフォルダ.Click
 
         ' This changes only the order and repaints. Unlike the radio handlers, the selection and
@@ -698,7 +698,7 @@ ShrinkNameFont:
 
     End Sub
 
-    Private Sub OnSortByCreatedClick(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Private Sub OnLinkSortByFileNameClick(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles Buttonファイル.Click
 
         AppState.LinkSortMode = 1
@@ -706,13 +706,13 @@ ShrinkNameFont:
 
     End Sub
 
-    Private Sub OnSortByCategoryClick(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Private Sub OnLinkSortByExtensionClick(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles Button拡張子.Click
         AppState.LinkSortMode = 2
         PictureBoxLink.Refresh()
     End Sub
 
-    Private Sub OnSortByUsageClick(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Private Sub OnLinkSortByCreatedClick(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles Button作成日時.Click
         AppState.LinkSortMode = 4
         PictureBoxLink.Refresh()
@@ -810,7 +810,7 @@ ShrinkNameFont:
         Return result
     End Function
 
-    Private Sub OnSortByNameChecked(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Private Sub OnLinkSortByFolderChecked(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles RadioButtonL短切フォルダ.CheckedChanged
 
         ' CheckedChanged fires both on the radio being cleared and on the one being set, so only
@@ -839,11 +839,11 @@ ShrinkNameFont:
         targetY = AppState.LinkScrollOffset
         AppState.LinkSortMode = 0
 
-        Me.AnimateVerticalScroll(startY, targetY)
+        Me.AnimateLinkScroll(startY, targetY)
 
     End Sub
 
-    Private Sub OnSortByCreatedChecked(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Private Sub OnLinkSortByFileNameChecked(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles RadioButtonLファイル.CheckedChanged
         If Me.RadioButtonLファイル.Checked = False Then Exit Sub
         Dim targetY As Integer
@@ -860,10 +860,10 @@ ShrinkNameFont:
         targetY = AppState.LinkScrollOffset
         AppState.LinkSortMode = 1
 
-        Me.AnimateVerticalScroll(startY, targetY)
+        Me.AnimateLinkScroll(startY, targetY)
 
     End Sub
-    Private Sub OnSortByCategoryChecked(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Private Sub OnLinkSortByExtensionChecked(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles RadioButtonL拡張子.CheckedChanged
         If Me.RadioButtonL拡張子.Checked = False Then Exit Sub
         Dim targetY As Integer
@@ -879,11 +879,11 @@ ShrinkNameFont:
         targetY = AppState.LinkScrollOffset
         AppState.LinkSortMode = 2
 
-        Me.AnimateVerticalScroll(startY, targetY)
+        Me.AnimateLinkScroll(startY, targetY)
     End Sub
 
 
-    Private Sub OnSortByUsageChecked(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Private Sub OnLinkSortByCreatedChecked(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles RadioButtonL作成日時.CheckedChanged
         If Me.RadioButtonL作成日時.Checked = False Then Exit Sub
 
@@ -901,7 +901,7 @@ ShrinkNameFont:
         AppState.LinkSortMode = 4
         Me.CheckBox時間と回数表示.Checked = True
 
-        Me.AnimateVerticalScroll(startY, targetY)
+        Me.AnimateLinkScroll(startY, targetY)
 
     End Sub
 
@@ -925,11 +925,11 @@ ShrinkNameFont:
         AppState.LinkSortMode = 3
         Me.CheckBox時間と回数表示.Checked = True
 
-        Me.AnimateVerticalScroll(startY, targetY)
+        Me.AnimateLinkScroll(startY, targetY)
 
     End Sub
 
-    Private Sub OnSortByCountChecked(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Private Sub OnLinkSortByDepthChecked(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles RadioButtonL階層.CheckedChanged
 
         If Me.RadioButtonL階層.Checked = False Then Exit Sub
@@ -947,7 +947,7 @@ ShrinkNameFont:
         targetY = AppState.LinkScrollOffset
         AppState.LinkSortMode = 5
 
-        Me.AnimateVerticalScroll(startY, targetY)
+        Me.AnimateLinkScroll(startY, targetY)
     End Sub
 
 End Class

@@ -15,7 +15,7 @@ Partial Public Class MainForm
     End Sub
 
     'メニューオープン開始
-    Private Sub UpdateSelectionView(sender As Object, e As CancelEventArgs) Handles ContextMenuStripLink.Opening
+    Private Sub OnLinkMenuOpening(sender As Object, e As CancelEventArgs) Handles ContextMenuStripLink.Opening
         Dim linkkoumoku As String
         Dim namedestination As String
         Dim linkdir As String
@@ -134,7 +134,7 @@ Partial Public Class MainForm
     End Sub
 
     'リンクファイルのある場所を開く
-    Private Sub ShowTargetInExplorer(sender As Object, e As EventArgs) Handles ToolStripMenuItemリンクフォルダを開く.Click
+    Private Sub ShowLinkFileInExplorer(sender As Object, e As EventArgs) Handles ToolStripMenuItemリンクフォルダを開く.Click
         Threading.Thread.Sleep(500)
         Dim strq As String
         strq = Chr(34)
@@ -143,7 +143,7 @@ Partial Public Class MainForm
     End Sub
 
     'リンク先のある場所を開く
-    Private Sub OpenLinkTarget(sender As Object, e As EventArgs) Handles ToolStripMenuItemファイルフォルダを開く.Click
+    Private Sub ShowLinkTargetInExplorer(sender As Object, e As EventArgs) Handles ToolStripMenuItemファイルフォルダを開く.Click
         Dim strq As String
         strq = Chr(34)
         If File.Exists(AppState.ContextTargetPath) = True Or Directory.Exists(AppState.ContextTargetPath) = True Then
@@ -160,7 +160,7 @@ Partial Public Class MainForm
     End Sub
 
     '選択している項目の場所を開く
-    Private Sub ShowSelectedInExplorer(sender As Object, e As EventArgs) Handles ToolStripMenuItemアイコンフォルダ開く_リンクから.Click
+    Private Sub ShowLinkIconInExplorer(sender As Object, e As EventArgs) Handles ToolStripMenuItemアイコンフォルダ開く_リンクから.Click
         Dim linkmeiindex1 As Integer
         Dim namepathlinkordinal1 As String
         linkmeiindex1 = AppState.LinkItems(AppState.LinkSelectedIndex).IconIndex
@@ -169,7 +169,7 @@ Partial Public Class MainForm
     End Sub
 
     '表示位置の項目の場所を開く
-    Private Sub ShowIndexedInExplorer(sender As Object, e As EventArgs) Handles アイコンのあるフォルダ開くToolStripMenuItemアイコンから.Click
+    Private Sub ShowSelectedIconInExplorer(sender As Object, e As EventArgs) Handles アイコンのあるフォルダ開くToolStripMenuItemアイコンから.Click
         Dim namepathlinkordinal1 As String
         namepathlinkordinal1 = AppState.IconItems(AppState.IconSelectedIndex).Path
         ShowPathInExplorer(namepathlinkordinal1)
@@ -215,7 +215,7 @@ Partial Public Class MainForm
     End Sub
 
     '詳細情報を表示
-    Private Sub LaunchShortcut(sender As Object, e As EventArgs) Handles ToolStripMenuItemファイルの詳細情報.Click
+    Private Sub ShowLinkFileDetails(sender As Object, e As EventArgs) Handles ToolStripMenuItemファイルの詳細情報.Click
         Dim koumoku As String
         koumoku = AppState.ContextLinkPath
         ' When the shortcut file is missing, details are shown for the target instead.
@@ -499,7 +499,7 @@ Partial Public Class MainForm
         AppState.LinkScrollOffset = AppState.LinkSelectedRow * AppState.LinkRowHeight
         indexafter = AppState.LinkScrollOffset
 
-        AnimateVerticalScroll(indexbefore, indexafter)
+        AnimateLinkScroll(indexbefore, indexafter)
 
         AppState.ProgressWindow.Hide()
         PictureBoxFile.Enabled = True
@@ -896,7 +896,7 @@ Partial Public Class MainForm
         ReDim Preserve AppState.LinkItems(_linkCount)
         If _linkCount < 0 Then
             Threading.Thread.Sleep(2000)
-            StartDelayedTimer()
+            ScheduleForcedExit()
             MsgBox("初期設定選択フォルダ内のリンクが全て削除されたので強制終了します")
             End
         End If

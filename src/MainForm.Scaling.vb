@@ -49,7 +49,7 @@ Partial Public Class MainForm
         If _isStartingUp = True Then Exit Sub
         ArrangeWindowOnResize()
     End Sub
-    Private Sub OnIdleTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub OnFormResize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
         If _isStartingUp = True Then Exit Sub
     End Sub
     Private Sub UpdateShortcutCountLabel()
@@ -343,7 +343,7 @@ Partial Public Class MainForm
         m_now = Now
         同時処理防止フラグ = False
     End Sub
-    Private Sub OnZoomTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonLine幅.Click
+    Private Sub OnZoomButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonLine幅.Click
         ' These are taken before LinkRowHeight changes, so LinkScrollOffset and TargetScrollOffset keep their
         ' per-row multiples, truncated to whole numbers, at the new zoom. LinkRowHeight and
         ' TargetAndIconRowHeight must be nonzero here.
@@ -387,7 +387,7 @@ Partial Public Class MainForm
     End Sub
     Private Sub OnZoomTrackChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar大きさ.Scroll
         TrackBar大きさ.Refresh()
-        ' This follows the same order as OnZoomTick. IconScrollOffset is also rescaled, so TargetAndIconRowHeight must
+        ' This follows the same order as OnZoomButtonClick. IconScrollOffset is also rescaled, so TargetAndIconRowHeight must
         ' be nonzero.
         Dim icon_s1 As Integer = CInt(Int(AppState.LinkScrollOffset / AppState.LinkRowHeight))
         Dim icon_s2 As Integer = CInt(Int(AppState.TargetScrollOffset / AppState.TargetAndIconRowHeight))
@@ -409,7 +409,7 @@ Partial Public Class MainForm
         AppState.TargetAndIconFontSize = CInt(20 * AppState.TargetAndIconRowHeight / 25)
         PictureBoxIcon.Refresh()
     End Sub
-    Private Sub OnZoomLabelClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ButtonLine幅.MouseMove
+    Private Sub OnZoomButtonMouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ButtonLine幅.MouseMove
         ' This splits the button into halves so a click on the right zooms in and on the left
         ' zooms out.
         If e.X > (ButtonLine幅.Width) / 2 Then

@@ -91,7 +91,7 @@ Partial Public Class MainForm
         Next
         If _entryPaths.Length = 0 Then
             AppState.ProgressWindow.Close()
-            StartDelayedTimer()
+            ScheduleForcedExit()
             MsgBox("選択フォルダ内にリンクが見つかりませんでした.強制終了します")
             EndApplication()
         End If

@@ -168,7 +168,7 @@ Partial Public Class MainForm
         ' Read before LinkScrollOffset is overwritten, so the scroll animates from the old position to the
         ' new one.
         BasePOS = AppState.LinkScrollOffset
-        ' LinkSelectedIndex holds the hit item's index, which ShowSelectedDetails and RefreshPathStatus read
+        ' LinkSelectedIndex holds the hit item's index, which FillSearchFromSelectedLink and RefreshPathStatus read
         ' later.
         AppState.LinkSelectedIndex = StartIndex
         AppState.LinkSelectedRow = LineID
@@ -178,11 +178,11 @@ Partial Public Class MainForm
 
         FocsToIndex = AppState.LinkScrollOffset
 
-        AnimateVerticalScroll(BasePOS, FocsToIndex)
+        AnimateLinkScroll(BasePOS, FocsToIndex)
         AppState.LinkScrollSpeed = 0
     End Sub
 
-    Private Sub ShowSelectedDetails(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button選択行からもらう.Click
+    Private Sub FillSearchFromSelectedLink(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button選択行からもらう.Click
         'ヒット中の行を編集したいという
         Dim LinID As Integer
 
@@ -587,7 +587,7 @@ Partial Public Class MainForm
 
 EXITIH:
         '#####必要なファイルがない
-        StartDelayedTimer()
+        ScheduleForcedExit()
         ' Reached when the manual or either helper file is missing. The app shows the name and
         ' ends.
         MsgBox("実行に必要なファイルが見つかりません" & vbCrLf & vbCrLf & Fn)

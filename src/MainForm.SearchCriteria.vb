@@ -129,11 +129,11 @@ Partial Public Class MainForm
             ' The timer is started before the message box so that its Tick, which ends the
             ' process, still fires about 7 seconds later. This happens while the modal box is
             ' open, whether or not the user answers.
-            StartDelayedTimer()
+            ScheduleForcedExit()
             MsgBox("初期設定選択フォルダ内のリンクが全て削除されたので強制終了します")
             EndApplication()
         End If
-        If AppState.IconSurveyEnabled = True Then LoadFileList()
+        If AppState.IconSurveyEnabled = True Then BuildIconList()
         SortLinks()
         SortFiles()
         If AppState.IconSurveyEnabled = True Then ApplyAllSortOrders()
@@ -211,7 +211,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' RefreshTimer's Tick ends the process, so starting it schedules termination 7 seconds later.
     ''' </summary>
-    Sub StartDelayedTimer()
+    Sub ScheduleForcedExit()
         RefreshTimer.Interval = 7000
         RefreshTimer.Enabled = True
     End Sub
@@ -237,7 +237,7 @@ Partial Public Class MainForm
     ''' matches are marked. ToolStripMenuItem消したい候補を全て削除 is enabled when anything matched and is otherwise left as
     ''' it was.
     ''' </summary>
-    Private Sub SelectSameNameItems(ByVal sender As Object, ByVal e As System.EventArgs) Handles _削除候補に追加ToolStripMenuItem.Click
+    Private Sub MarkLinksWithSameTarget(ByVal sender As Object, ByVal e As System.EventArgs) Handles _削除候補に追加ToolStripMenuItem.Click
         Dim matchCount As Integer
         Dim target As String
         target = AppState.LinkItems(AppState.LinkSelectedIndex).Target
@@ -260,7 +260,7 @@ Partial Public Class MainForm
     ''' Clears marks on every link with the same target, expanded or not. It then recounts all marks
     ''' so ToolStripMenuItem消したい候補を全て削除 stays enabled only while at least one link is marked.
     ''' </summary>
-    Private Sub DeselectSameNameItems(ByVal sender As Object, ByVal e As System.EventArgs) Handles _削除候補から除外ToolStripMenuItem.Click
+    Private Sub UnmarkLinksWithSameTarget(ByVal sender As Object, ByVal e As System.EventArgs) Handles _削除候補から除外ToolStripMenuItem.Click
         Dim selectedCount As Integer
         Dim target As String
         target = AppState.LinkItems(AppState.LinkSelectedIndex).Target
@@ -379,7 +379,7 @@ Partial Public Class MainForm
         End If
         ToolStripMenuItemFファイル名.Text = kind & " : " & fileName
     End Sub
-    Private Sub OpenSelectedPath(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemFファイルの詳細情報.Click
+    Private Sub ShowTargetFileDetails(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemFファイルの詳細情報.Click
         Dim quote As String
         quote = Chr(&H22)
         ' Passes the path in double quotes so spaces in it stay one argument.
@@ -622,7 +622,7 @@ Partial Public Class MainForm
         UpdateSearchConditionLabel()
     End Sub
 
-    Private Sub OnDateValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxK短切名.TextChanged
+    Private Sub OnShortcutNameTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxK短切名.TextChanged
         If _isStartingUp = True Then Exit Sub
         UpdateSearchConditionLabel()
     End Sub

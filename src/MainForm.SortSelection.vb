@@ -32,7 +32,7 @@ Partial Public Class MainForm
         ' LinkSortMode records which sort order is shown, 6 here. Each sort handler writes its own
         ' number.
         AppState.LinkSortMode = 6
-        AnimateVerticalScroll(i2, i)
+        AnimateLinkScroll(i2, i)
     End Sub
 
     Private Sub OnViewStyle7Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonLリンク先ファイル.CheckedChanged
@@ -59,7 +59,7 @@ Partial Public Class MainForm
         AppState.LinkScrollOffset = AppState.LinkSelectedRow * AppState.LinkRowHeight
         i = AppState.LinkScrollOffset
         AppState.LinkSortMode = 7
-        AnimateVerticalScroll(i2, i)
+        AnimateLinkScroll(i2, i)
     End Sub
 
     '短切り＿＿＿＿
@@ -89,7 +89,7 @@ Partial Public Class MainForm
         AppState.LinkScrollOffset = AppState.LinkSelectedRow * AppState.LinkRowHeight
         i = AppState.LinkScrollOffset
         AppState.LinkSortMode = 8
-        AnimateVerticalScroll(i2, i)
+        AnimateLinkScroll(i2, i)
     End Sub
     Private Sub OnViewStyle10Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonLオプション.CheckedChanged
 
@@ -117,7 +117,7 @@ Partial Public Class MainForm
         AppState.LinkScrollOffset = AppState.LinkSelectedRow * AppState.LinkRowHeight
         i = AppState.LinkScrollOffset
         AppState.LinkSortMode = 10
-        AnimateVerticalScroll(i2, i)
+        AnimateLinkScroll(i2, i)
     End Sub
     Private Sub OnViewStyle11Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonL短切キー.CheckedChanged
 
@@ -144,7 +144,7 @@ Partial Public Class MainForm
         AppState.LinkScrollOffset = AppState.LinkSelectedRow * AppState.LinkRowHeight
         i = AppState.LinkScrollOffset
         AppState.LinkSortMode = 11
-        AnimateVerticalScroll(i2, i)
+        AnimateLinkScroll(i2, i)
 
     End Sub
     Private Sub OnViewStyle9Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonLファイルサイズ上Pic.CheckedChanged
@@ -167,13 +167,13 @@ Partial Public Class MainForm
         AppState.LinkScrollOffset = AppState.LinkSelectedRow * AppState.LinkRowHeight
         i = AppState.LinkScrollOffset
         AppState.LinkSortMode = 9
-        AnimateVerticalScroll(i2, i)
+        AnimateLinkScroll(i2, i)
     End Sub
     Private Sub OnPageIndex0Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonフォルダ.CheckedChanged
         If RadioButtonフォルダ.Checked = False Then Exit Sub
         ' IconListShown picks the data set. False uses TargetItems, TargetSortOrders, TargetSelectedRow and TargetScrollOffset with
-        ' AnimateHorizontalScroll. True uses IconItems, IconSortOrders, IconSelectedRow and IconScrollOffset with
-        ' AnimateScrollTo.
+        ' AnimateTargetScroll. True uses IconItems, IconSortOrders, IconSelectedRow and IconScrollOffset with
+        ' AnimateIconScroll.
         Dim i2, i, j As Integer
         Dim rid As Integer
 
@@ -197,7 +197,7 @@ Partial Public Class MainForm
             ' TargetSortMode already holds 0 while the animation repaints. It and IconSortMode are set
             ' again after the If, so both end at 0 on either branch.
             AppState.TargetSortMode = 0
-            AnimateHorizontalScroll(i2, i)
+            AnimateTargetScroll(i2, i)
         Else
             i2 = AppState.IconScrollOffset
             Dim rid2 As Integer
@@ -215,7 +215,7 @@ Partial Public Class MainForm
             AppState.IconScrollOffset = AppState.IconSelectedRow * AppState.TargetAndIconRowHeight
             i = AppState.IconScrollOffset
             AppState.IconSortMode = 0
-            AnimateScrollTo(i2, i)
+            AnimateIconScroll(i2, i)
         End If
 
         AppState.TargetSortMode = 0
@@ -244,7 +244,7 @@ Partial Public Class MainForm
             AppState.TargetSortMode = 1
             AppState.TargetScrollOffset = AppState.TargetSelectedRow * AppState.TargetAndIconRowHeight
             i = AppState.TargetScrollOffset
-            AnimateHorizontalScroll(i2, i)
+            AnimateTargetScroll(i2, i)
         Else 'ソート表示中
             i2 = AppState.IconScrollOffset
             Dim rid2 As Integer
@@ -261,7 +261,7 @@ Partial Public Class MainForm
             i = AppState.IconScrollOffset
 
             AppState.IconSortMode = 1
-            AnimateScrollTo(i2, i)
+            AnimateIconScroll(i2, i)
         End If
 
         AppState.TargetSortMode = 1
@@ -289,7 +289,7 @@ Partial Public Class MainForm
             AppState.TargetScrollOffset = AppState.TargetSelectedRow * AppState.TargetAndIconRowHeight
             i = AppState.TargetScrollOffset
             AppState.TargetSortMode = 2
-            AnimateHorizontalScroll(i2, i)
+            AnimateTargetScroll(i2, i)
         Else
             Dim rid2 As Integer
             i2 = AppState.IconScrollOffset
@@ -305,7 +305,7 @@ Partial Public Class MainForm
             AppState.IconScrollOffset = AppState.IconSelectedRow * AppState.TargetAndIconRowHeight
             i = AppState.IconScrollOffset
             AppState.IconSortMode = 2
-            AnimateScrollTo(i2, i)
+            AnimateIconScroll(i2, i)
         End If
 
 
@@ -333,7 +333,7 @@ Partial Public Class MainForm
             i = AppState.TargetScrollOffset
             AppState.TargetSortMode = 4
             CheckBox時間と回数表示.Checked = True
-            AnimateHorizontalScroll(i2, i)
+            AnimateTargetScroll(i2, i)
         Else
             'ランキングソート中
             Dim rid2 As Integer
@@ -350,7 +350,7 @@ Partial Public Class MainForm
             AppState.IconScrollOffset = AppState.IconSelectedRow * AppState.TargetAndIconRowHeight
             i = AppState.IconScrollOffset
             AppState.IconSortMode = 4
-            AnimateScrollTo(i2, i)
+            AnimateIconScroll(i2, i)
         End If
 
         AppState.TargetSortMode = 4
@@ -380,7 +380,7 @@ Partial Public Class MainForm
             i = AppState.TargetScrollOffset
             AppState.TargetSortMode = 3
             CheckBox時間と回数表示.Checked = True
-            AnimateHorizontalScroll(i2, i)
+            AnimateTargetScroll(i2, i)
         Else
             'ランキングソート中
             Dim rid2 As Integer
@@ -397,7 +397,7 @@ Partial Public Class MainForm
             AppState.IconScrollOffset = AppState.IconSelectedRow * AppState.TargetAndIconRowHeight
             i = AppState.IconScrollOffset
             AppState.IconSortMode = 3
-            AnimateScrollTo(i2, i)
+            AnimateIconScroll(i2, i)
         End If
 
 
@@ -427,7 +427,7 @@ Partial Public Class MainForm
             AppState.TargetScrollOffset = AppState.TargetSelectedRow * AppState.TargetAndIconRowHeight
             i = AppState.TargetScrollOffset
             AppState.TargetSortMode = 5
-            AnimateHorizontalScroll(i2, i)
+            AnimateTargetScroll(i2, i)
         Else
             Dim rid2 As Integer
             i2 = AppState.IconScrollOffset
@@ -443,7 +443,7 @@ Partial Public Class MainForm
             AppState.IconScrollOffset = AppState.IconSelectedRow * AppState.TargetAndIconRowHeight
             i = AppState.IconScrollOffset
             AppState.IconSortMode = 5
-            AnimateScrollTo(i2, i)
+            AnimateIconScroll(i2, i)
         End If
 
         AppState.TargetSortMode = 5
@@ -472,7 +472,7 @@ Partial Public Class MainForm
             AppState.TargetScrollOffset = AppState.TargetSelectedRow * AppState.TargetAndIconRowHeight
             i = AppState.TargetScrollOffset
             AppState.TargetSortMode = 6
-            AnimateHorizontalScroll(i2, i)
+            AnimateTargetScroll(i2, i)
         Else
             Dim rid2 As Integer
             i2 = AppState.IconScrollOffset
@@ -489,7 +489,7 @@ Partial Public Class MainForm
             i = AppState.IconScrollOffset
 
             AppState.IconSortMode = 6
-            AnimateScrollTo(i2, i)
+            AnimateIconScroll(i2, i)
 
         End If
         AppState.TargetSortMode = 6
@@ -524,7 +524,7 @@ Partial Public Class MainForm
             AppState.TargetScrollOffset = AppState.TargetSelectedRow * AppState.TargetAndIconRowHeight
             i = AppState.TargetScrollOffset
             AppState.TargetSortMode = 9
-            AnimateHorizontalScroll(i2, i)
+            AnimateTargetScroll(i2, i)
         Else
             Dim rid2 As Integer
             i2 = AppState.IconScrollOffset
@@ -540,7 +540,7 @@ Partial Public Class MainForm
             AppState.IconScrollOffset = AppState.IconSelectedRow * AppState.TargetAndIconRowHeight
             i = AppState.IconScrollOffset
             AppState.IconSortMode = 9
-            AnimateScrollTo(i2, i)
+            AnimateIconScroll(i2, i)
         End If
 
         AppState.TargetSortMode = 9
@@ -548,7 +548,7 @@ Partial Public Class MainForm
     End Sub
 
     '____ランキングソフトスクロールハンドル
-    Public Sub AnimateHorizontalScroll(ByVal i2 As Integer, ByVal i As Integer)
+    Public Sub AnimateTargetScroll(ByVal i2 As Integer, ByVal i As Integer)
         ' Moves TargetScrollOffset from i2 to i in easing steps, repainting PictureBoxFile after each.
         ' TargetScrollOffset ends equal to i on every path.
         If i2 = i Then  '動かす必要は無い
@@ -627,8 +627,8 @@ SCROLL2:
         CheckBoxスクロール.BackColor = Control.DefaultBackColor
         CheckBoxスクロール.Refresh()
     End Sub
-    Public Sub AnimateVerticalScroll(ByVal i2 As Integer, ByVal i As Integer)
-        ' Same easing as AnimateHorizontalScroll, applied to LinkScrollOffset and PictureBoxLink, with
+    Public Sub AnimateLinkScroll(ByVal i2 As Integer, ByVal i As Integer)
+        ' Same easing as AnimateTargetScroll, applied to LinkScrollOffset and PictureBoxLink, with
         ' LinkScrollAnimating as the in-progress flag. Keep the two in step when changing either.
         If i2 = i Then  '動かす必要は無い
         Else 'スクロールが必要
@@ -728,14 +728,14 @@ SCROLL2:
         End If
         box.Refresh()
     End Sub
-    Private Sub OnHorizontalScrolled(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBarFileX.Scroll
+    Private Sub OnTargetHScrollBarScroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBarFileX.Scroll
         '___ランキングによる移動量設定再描画
         AppState.TargetAndIconTextScroll = HScrollBarFileX.Value
         PictureBoxFile.Refresh()
         PictureBoxIcon.Refresh()
     End Sub
 
-    Private Sub OnVerticalScrolled(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBarLinkX.Scroll
+    Private Sub OnLinkHScrollBarScroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBarLinkX.Scroll
         'リンクによる移動量設定再描画
         AppState.LinkTextScroll = HScrollBarLinkX.Value '移動位置設定
         PictureBoxLink.Refresh() '再描画

@@ -76,7 +76,7 @@ Partial Public Class MainForm
 
         Call CreateMarkImages()
 
-        ' LoadDrives must run before ScanSpecialFolders, which reads AppState.DrivePaths to add
+        ' LoadDrives must run before ListDefaultScanFolders, which reads AppState.DrivePaths to add
         ' the other drives.
         Call LoadDrives()
         Call EnsureStorageFolder()
@@ -85,7 +85,7 @@ Partial Public Class MainForm
         ReDim _entryPaths(-1)
 
         ReDim AppState.LinkSortOrders(-1)
-        Call ScanSpecialFolders()
+        Call ListDefaultScanFolders()
         Call ShowFolderSelection()
 
         AppState.ProgressWindow.Show()
@@ -98,7 +98,7 @@ Partial Public Class MainForm
         Call InitializeEntries()
         '-------------------
         If AppState.IconSurveyEnabled Then
-            Call LoadFileList()
+            Call BuildIconList()
         End If
         Call SortFiles()
 
@@ -156,7 +156,7 @@ Partial Public Class MainForm
 
         ' With no links found the tool ends; the timer is started before the modal message box.
         If AppState.LinkItems.Length <= 0 Then
-            StartDelayedTimer()
+            ScheduleForcedExit()
             MsgBox("選択フォルダ内にリンクが見つかりませんでした.強制終了します")
             Call EndApplication()
         End If
@@ -583,7 +583,7 @@ Partial Public Class MainForm
             End If
         Next
     End Sub
-    Private Sub ScanSpecialFolders()
+    Private Sub ListDefaultScanFolders()
 
         Dim candidates() As String
         Dim oneDriveFound As Boolean

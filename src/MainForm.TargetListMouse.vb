@@ -230,7 +230,7 @@ Partial Public Class MainForm
         ' Display position 7 with 5 visible rows gives 35.
         AppState.LinkScrollOffset = 表示位置 * AppState.LinkRowHeight
         Dim 移動先 As Integer = AppState.LinkScrollOffset
-        AnimateVerticalScroll(移動元, 移動先)
+        AnimateLinkScroll(移動元, 移動先)
         RefreshPathStatus()
 
     End Sub
@@ -316,7 +316,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Runs when the pointer enters the canvas, not on form load.
     ''' </summary>
-    Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxFile.MouseEnter
+    Private Sub OnTargetListMouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxFile.MouseEnter
 
         Panel全体.AutoScroll = False
         Panel全体.Refresh()
@@ -325,7 +325,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub HandleFormDeactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxFile.MouseLeave
+    Private Sub OnTargetListMouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxFile.MouseLeave
 
         AppState.PointerOverTargetList = False
 
@@ -357,7 +357,7 @@ Partial Public Class MainForm
                         ' The upper clamp keeps the scroll three rows short of the last folder.
                         If top > (AppState.TargetItems.Length - 3) * AppState.TargetAndIconRowHeight Then top = (AppState.TargetItems.Length - 3) * AppState.TargetAndIconRowHeight
 
-                        AnimateHorizontalScroll(AppState.TargetScrollOffset, top)
+                        AnimateTargetScroll(AppState.TargetScrollOffset, top)
 
                     End If
 
@@ -432,7 +432,7 @@ Partial Public Class MainForm
                 If top < 0 Then top = 0
                 If top > (AppState.TargetItems.Length - 3) * AppState.TargetAndIconRowHeight Then top = (AppState.TargetItems.Length - 3) * AppState.TargetAndIconRowHeight
 
-                AnimateHorizontalScroll(AppState.TargetScrollOffset, top)
+                AnimateTargetScroll(AppState.TargetScrollOffset, top)
                 AppState.TargetScrollSpeed = 0
 
                 Exit Sub

@@ -583,7 +583,7 @@ SrinkFont10:
             AppState.TargetScrollOffset = vw * AppState.TargetAndIconRowHeight
             Dim t2 As Integer
             t2 = AppState.TargetScrollOffset
-            AnimateHorizontalScroll(t1, t2)
+            AnimateTargetScroll(t1, t2)
 
             RefreshPathStatus()
 
@@ -607,7 +607,7 @@ SrinkFont10:
 
         Dim t3 As Integer
         t3 = AppState.IconScrollOffset
-        AnimateScrollTo(t11, t3)
+        AnimateIconScroll(t11, t3)
 
         AppState.TargetSelectedIndex = sw
         AppState.TargetSelectedRow = vw
@@ -615,7 +615,7 @@ SrinkFont10:
 
     End Sub
 
-    Private Sub HandleScrollTick(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxLink.Click
+    Private Sub OnLinkListClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxLink.Click
         If AppState.LinkScrollSpeed = 0 Then
             Exit Sub
         End If
@@ -863,7 +863,7 @@ SrinkFont10:
 
                         TimerRefresh.Enabled = False
 
-                        AnimateVerticalScroll(ay1, sh)
+                        AnimateLinkScroll(ay1, sh)
                         TimerRefresh.Enabled = True
 
                         _isMouseHandling = False
@@ -968,7 +968,7 @@ SrinkFont10:
                 Dim wc2 As Integer
                 wc2 = AppState.LinkScrollOffset
 
-                AnimateVerticalScroll(wc2, wcs)
+                AnimateLinkScroll(wc2, wcs)
                 AppState.LinkScrollSpeed = 0
                 Exit Sub
             End If
