@@ -871,7 +871,7 @@ Public Class LinkInfoForm
 
         End If
 
-        Call My.Forms.MainForm.ProcessEntry(AppState.LinkSelectedIndex)
+        Call My.Forms.MainForm.ReadLinkItem(AppState.LinkSelectedIndex)
 
         '    Ini書き込み
         '   --------------------------
@@ -899,7 +899,7 @@ Public Class LinkInfoForm
         My.Forms.MainForm.SortFiles()
 
         If AppState.IconSurveyEnabled = True Then
-            My.Forms.MainForm.ApplyAllSortOrders()
+            My.Forms.MainForm.SortIcons()
         End If
 
         AppState.ProgressWindow.Hide()
@@ -938,7 +938,7 @@ Public Class LinkInfoForm
 
             ' Finds the display row of the current item; setting the index past the end ends the
             ' loop. If no row matches, row 0 is used.
-            Dim 一時res As Integer = My.Forms.MainForm.GetSortValue(tangiri)
+            Dim 一時res As Integer = My.Forms.MainForm.GetLinkIndexAtRow(tangiri)
 
             If 一時res = 一時短切 Then
                 一時_バックで削除_結果 = tangiri
@@ -967,7 +967,7 @@ Public Class LinkInfoForm
         ' Positions the folder list on the target the item had before the edit, since tangiri番号
         ' was read before the change. If no row matches, tangiri2 stays 0.
         For tangiri1 As Integer = 0 To AppState.TargetItems.Length - 1
-            Dim 一時再現 As Integer = CInt(My.Forms.MainForm.GetItemValue(tangiri1))
+            Dim 一時再現 As Integer = CInt(My.Forms.MainForm.GetTargetIndexAtRow(tangiri1))
             If 一時再現 = 一時番号 Then
                 tangiri2 = tangiri1
                 tangiri1 = 100000

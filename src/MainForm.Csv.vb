@@ -50,9 +50,9 @@ Partial Public Class MainForm
         line += "," + quote + "フルパス" + quote
         PrintLine(fileNumber, line)
         For index = 0 To AppState.LinkItems.Length - 1
-            ' Rows follow the order GetSortValue returns. The 番号 column is the row position plus
+            ' Rows follow the order GetLinkIndexAtRow returns. The 番号 column is the row position plus
             ' one, not the item index.
-            itemIndex = GetSortValue(index)
+            itemIndex = GetLinkIndexAtRow(index)
             targetIndex = AppState.LinkItems(itemIndex).FolderIndex
             extension = AppState.TargetItems(targetIndex).Extension
             ' The checks run in this order, so a missing target shows 存在せず even when it is a
@@ -117,7 +117,7 @@ Partial Public Class MainForm
         line += "," + quote + "フルパス" + quote
         PrintLine(fileNumber, line)
         For index = 0 To AppState.TargetItems.Length - 1
-            targetIndex = CInt(GetItemValue(index))
+            targetIndex = CInt(GetTargetIndexAtRow(index))
             extension = AppState.TargetItems(targetIndex).Extension
             If AppState.TargetItems(targetIndex).IsFolder = True Then
                 extension = "フォルダ"
@@ -173,7 +173,7 @@ Partial Public Class MainForm
             line += "," + quote + "フルパス" + quote
             PrintLine(fileNumber, line)
             For index = 0 To AppState.IconItems.Length - 1
-                targetIndex = CInt(GetSortValue2(index))
+                targetIndex = CInt(GetIconIndexAtRow(index))
                 iconExtension = AppState.IconItems(targetIndex).Extension
                 If AppState.IconItems(targetIndex).Exists = False Then
                     iconExtension = "存在せず"
@@ -244,24 +244,24 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Each option checkbox copies its state into AppState and repaints the views that use it.
     ''' </summary>
-    Private Sub OnOptionOneCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox短切表示.CheckedChanged
+    Private Sub OnShowShortcutNamesCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox短切表示.CheckedChanged
         AppState.ShowShortcutNames = CheckBox短切表示.Checked
         PictureBoxLink.Refresh()
         PictureBoxFile.Refresh()
     End Sub
 
-    Private Sub OnOptionTwoCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBoxオプション前に.CheckedChanged
+    Private Sub OnArgumentsFirstCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBoxオプション前に.CheckedChanged
         AppState.ArgumentsFirst = CheckBoxオプション前に.Checked
         PictureBoxLink.Refresh()
     End Sub
 
-    Private Sub OnOptionThreeCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox時間と回数表示.CheckedChanged
+    Private Sub OnShowTimesAndCountsCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox時間と回数表示.CheckedChanged
         AppState.ShowTimesAndCounts = CheckBox時間と回数表示.Checked
         PictureBoxLink.Refresh()
         PictureBoxFile.Refresh()
     End Sub
 
-    Private Sub OnOptionFourCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox出し入れ自動.CheckedChanged
+    Private Sub OnAutoSlidePanelsCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox出し入れ自動.CheckedChanged
         AppState.AutoSlidePanels = CheckBox出し入れ自動.Checked
         CheckBox出し入れ自動.BackColor = Control.DefaultBackColor
     End Sub

@@ -98,7 +98,7 @@ Partial Public Class MainForm
             End If
 
             ' IconIndex holds the IconItems index of this link, or 0 for an empty path.
-            ' SelectNextMatch searches on it.
+            ' SelectNextLinkUsingIcon searches on it.
             AppState.LinkItems(i).IconIndex = matchIndex
             progressCounter += 1
             ' With an interval of 17, the status refreshes every 18 items. The counter carries
@@ -357,7 +357,7 @@ GETEND:
         CheckBoxスクロール.Refresh()
     End Sub
 
-    Public Function GetSortValue2(ByVal index As Integer) As Object
+    Public Function GetIconIndexAtRow(ByVal index As Integer) As Object
         Dim sortValue As Integer
 
         ' IconSortMode chooses the field used as the sort key. Any value not listed, such as 7 or
@@ -385,7 +385,7 @@ GETEND:
     End Function
 
 
-    Private Sub SelectNextMatch()
+    Private Sub SelectNextLinkUsingIcon()
 
         ' This is Static, so each call resumes after the last match, and repeated calls cycle
         ' through every link using the same entry.
@@ -427,7 +427,7 @@ GETEND:
 
         ' This finds the display row showing foundIndex. If none is found, rowIndex stays 0.
         For row = 0 To AppState.LinkItems.Length - 1
-            value = GetSortValue(row)
+            value = GetLinkIndexAtRow(row)
             If value = foundIndex Then
                 rowIndex = row
                 row = 100000
@@ -445,7 +445,7 @@ GETEND:
 
     End Sub
 
-    Private Sub OnListMouseDown(sender As Object, e As MouseEventArgs) Handles PictureBoxIcon.MouseDown
+    Private Sub OnIconListMouseDown(sender As Object, e As MouseEventArgs) Handles PictureBoxIcon.MouseDown
 
         _mouseDownX = e.X
         _mouseDownY = e.Y
@@ -479,7 +479,7 @@ GETEND:
             ' Two left clicks within 500 ms jump to the next link that uses the selected
             ' entry.
             If elapsed < 500 Then 'ミリ秒500を使用. 0.5秒以内ならFile/Folder名検索
-                SelectNextMatch() 'File名auto search
+                SelectNextLinkUsingIcon() 'File名auto search
             End If
 
             '■Scroll速度制限
@@ -503,7 +503,7 @@ GETEND:
                 If row > AppState.IconItems.Length - 1 Then row = AppState.IconItems.Length - 1 '■
 
                 AppState.IconSelectedRow = row
-                AppState.IconSelectedIndex = GetSortValue2(row)
+                AppState.IconSelectedIndex = GetIconIndexAtRow(row)
 
                 PictureBoxIcon.Refresh()
                 RefreshPathStatus()
@@ -511,7 +511,7 @@ GETEND:
         End If
     End Sub
 
-    Private Sub OnPanelEnter(sender As Object, e As EventArgs) Handles PictureBoxIcon.MouseEnter
+    Private Sub OnIconListMouseEnter(sender As Object, e As EventArgs) Handles PictureBoxIcon.MouseEnter
         Panel全体.AutoScroll = False
         Panel全体.Refresh()
         AppState.PointerOverIconList = True
@@ -519,11 +519,11 @@ GETEND:
         PictureBoxIcon.Focus() '■MOUSEホイールstop問題対策
     End Sub
 
-    Private Sub OnPanelLeave(sender As Object, e As EventArgs) Handles PictureBoxIcon.MouseLeave
+    Private Sub OnIconListMouseLeave(sender As Object, e As EventArgs) Handles PictureBoxIcon.MouseLeave
         AppState.PointerOverIconList = False
     End Sub
 
-    Private Sub OnListMouseMove(sender As Object, e As MouseEventArgs) Handles PictureBoxIcon.MouseMove
+    Private Sub OnIconListMouseMove(sender As Object, e As MouseEventArgs) Handles PictureBoxIcon.MouseMove
         Dim gy As Integer
         gy = e.Y
 
@@ -568,7 +568,7 @@ GETEND:
 
     End Sub
 
-    Private Sub OnListMouseUp(sender As Object, e As MouseEventArgs) Handles PictureBoxIcon.MouseUp
+    Private Sub OnIconListMouseUp(sender As Object, e As MouseEventArgs) Handles PictureBoxIcon.MouseUp
 
         _isMouseDown = False  'ボタンアップ時にFalse. スクロール中フラグ
 
@@ -612,7 +612,7 @@ GETEND:
                 If row < 0 Then row = 0
                 If row > AppState.IconItems.Length - 1 Then row = AppState.IconItems.Length - 1
                 AppState.IconSelectedRow = row
-                AppState.IconSelectedIndex = GetSortValue2(row)
+                AppState.IconSelectedIndex = GetIconIndexAtRow(row)
 
                 '■Sliderのレベルで中止（要素を持たないItemを選択した場合）
                 Dim noElement As Boolean = False

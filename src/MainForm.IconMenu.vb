@@ -215,7 +215,7 @@ Partial Public Class MainForm
         PictureBoxLink.Enabled = False
 
         '短切する
-        Me.SelectNextMatch()
+        Me.SelectNextLinkUsingIcon()
 
         '読込中にする
         AppState.IsReloadingLists = True
@@ -236,10 +236,10 @@ Partial Public Class MainForm
         System.Threading.Thread.Sleep(2000)
 
         '一覧表の再取得
-        Me.ApplyAllSortOrders()
+        Me.SortIcons()
         ' The loading flag set above is cleared here, before the selection and repaint run.
         AppState.IsReloadingLists = False
-        Me.SelectNextMatch()
+        Me.SelectNextLinkUsingIcon()
         PictureBoxIcon.Refresh()
         Me.UpdateIconCountLabel()
         PictureBoxIcon.Enabled = True
@@ -393,9 +393,9 @@ Partial Public Class MainForm
         Me.BuildIconList()
         Me.SortLinks()
 
-        ' ApplyAllSortOrders runs here only when IconSurveyEnabled is True.
+        ' SortIcons runs here only when IconSurveyEnabled is True.
         If AppState.IconSurveyEnabled = True Then
-            Me.ApplyAllSortOrders()
+            Me.SortIcons()
         End If
 
 
@@ -410,9 +410,9 @@ Partial Public Class MainForm
         AppState.IsReloadingLists = False
 
         '順序も作成
-        Me.SelectMatchingItem()
-        Me.ApplySelection()
-        Me.SelectMatchingItem()
+        Me.SelectNextLinkToTarget()
+        Me.JumpToSelectedLinkTarget()
+        Me.SelectNextLinkToTarget()
 
 
         Dim s_Msg As String
@@ -553,7 +553,7 @@ Partial Public Class MainForm
         I_Found = AppState.LinkSelectedRow
 
         For I_Cnt = AppState.LinkSelectedRow To I_End Step I_Step
-            I_Sort = GetSortValue(I_Cnt)
+            I_Sort = GetLinkIndexAtRow(I_Cnt)
             If AppState.ShowShortcutNames Then
                 s_Key2 = AppState.LinkItems(I_Sort).DisplayName
                 If s_Key = s_Key2 Then
@@ -597,8 +597,8 @@ Partial Public Class MainForm
             If AppState.LinkSelectedRow > AppState.LinkSortOrders.Length - 1 Then
                 AppState.LinkSelectedRow = AppState.LinkSortOrders.Length - 1
             End If
-            ' LinkSelectedIndex is always re-derived from LinkSelectedRow through GetSortValue so the two stay consistent.
-            AppState.LinkSelectedIndex = GetSortValue(AppState.LinkSelectedRow)
+            ' LinkSelectedIndex is always re-derived from LinkSelectedRow through GetLinkIndexAtRow so the two stay consistent.
+            AppState.LinkSelectedIndex = GetLinkIndexAtRow(AppState.LinkSelectedRow)
             PictureBoxLink.Refresh()
             Exit Sub
         End If
@@ -627,7 +627,7 @@ Partial Public Class MainForm
         If AppState.LinkSelectedRow > AppState.LinkSortOrders.Length - 1 Then
             AppState.LinkSelectedRow = AppState.LinkSortOrders.Length - 1
         End If
-        AppState.LinkSelectedIndex = GetSortValue(AppState.LinkSelectedRow)
+        AppState.LinkSelectedIndex = GetLinkIndexAtRow(AppState.LinkSelectedRow)
         PictureBoxLink.Refresh()
 
     End Sub

@@ -6,7 +6,7 @@ Partial Public Class MainForm
     ''' AppState.IconSortOrders. It runs on the UI thread and shows progress between and during the
     ''' sorts.
     ''' </summary>
-    Public Sub ApplyAllSortOrders()
+    Public Sub SortIcons()
         Dim fullPaths() As String
         Dim createdDates() As String
         Dim modifiedDates() As String
@@ -545,7 +545,7 @@ Partial Public Class MainForm
             fullPaths(i) = AppState.LinkItems(i).LinkPath
             fileNames(i) = System.IO.Path.GetFileName(AppState.LinkItems(i).LinkPath)
             ' GetExtension includes the leading dot and returns "" when there is no extension;
-            ' unlike in ApplyAllSortOrders, it is not lowercased. In .NET 4.0 GetFileName and
+            ' unlike in SortIcons, it is not lowercased. In .NET 4.0 GetFileName and
             ' GetExtension throw ArgumentException for paths with invalid characters.
             extensions(i) = System.IO.Path.GetExtension(AppState.LinkItems(i).LinkPath)
             ' FolderIndex must be a valid index into AppState.TargetItems. The dates and use count
@@ -554,7 +554,7 @@ Partial Public Class MainForm
             created = AppState.TargetItems(folderIndex).CreatedText
             modified = AppState.TargetItems(folderIndex).ModifiedText
             ' These dates are stored as given, without the century prefix that
-            ' ApplyAllSortOrders adds. They are not comparable with the prefixed dates built
+            ' SortIcons adds. They are not comparable with the prefixed dates built
             ' there.
             createdDates(i) = created
             modifiedDates(i) = modified

@@ -1,7 +1,7 @@
 Partial Public Class MainForm
     Inherits Form
 
-    Public Sub ProcessEntry(ByVal index As Integer)
+    Public Sub ReadLinkItem(ByVal index As Integer)
         AppState.ProgressCaption = "Link解析中"
 
         '名前からフルパスに変換
@@ -424,7 +424,7 @@ labelI:
     End Sub
 
     'ヘッダー幅のセット
-    Private Sub InitializeEntries()
+    Private Sub BuildTargetItems()
         Dim indexto As Integer
         indexto = 0
 
@@ -442,7 +442,7 @@ labelI:
         '汎用表
         For i = 0 To AppState.LinkItems.Length - 1
             ' Counts links per folder. Every FolderIndex must lie within TargetItems, so this runs
-            ' only after all ProcessEntry calls have filled TargetPaths.
+            ' only after all ReadLinkItem calls have filled TargetPaths.
             Dim ww = AppState.LinkItems(i).FolderIndex
             AppState.TargetItems(ww).UseCount = AppState.TargetItems(ww).UseCount + 1
         Next i
@@ -561,7 +561,7 @@ labelM:
 
         'コントロール -> フォルダ表示バグ 1） 
 labelC:
-        ' Matches the names ProcessEntry writes for special places. These get a fixed icon, label
+        ' Matches the names ReadLinkItem writes for special places. These get a fixed icon, label
         ' "###", rank 0 and the system flag.
         If istest = False Then
             Dim hit = False

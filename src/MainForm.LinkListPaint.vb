@@ -177,7 +177,7 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
             If itemIndex <= AppState.LinkItems.Length - 1 And itemIndex >= 0 Then
 
 
-                ' The numbering here must match GetSortValue: 3 is the update order and 4 is
+                ' The numbering here must match GetLinkIndexAtRow: 3 is the update order and 4 is
                 ' usage. Any LinkSortMode not listed leaves itemIndex equal to the screen position.
                 Select Case AppState.LinkSortMode
 
@@ -726,7 +726,7 @@ ShrinkNameFont:
     ''' <summary>
     ''' The value comes from TargetSortOrders, chosen by TargetSortMode. Modes not listed return 0.
     ''' </summary>
-    Public Function GetItemValue(ByVal index As Integer)
+    Public Function GetTargetIndexAtRow(ByVal index As Integer)
 
         Dim result As Integer
 
@@ -766,7 +766,7 @@ ShrinkNameFont:
     ''' <summary>
     ''' This must follow the same mode numbering as the paint loop. Modes not listed return 0.
     ''' </summary>
-    Public Function GetSortValue(ByVal index As Integer) As Integer
+    Public Function GetLinkIndexAtRow(ByVal index As Integer) As Integer
         Dim result As Integer
         Select Case AppState.LinkSortMode
 
@@ -823,11 +823,11 @@ ShrinkNameFont:
         Me.CheckBox時間と回数表示.Checked = False
 
         Dim currentValue As Integer = AppState.LinkSelectedRow
-        ' GetSortValue must run before LinkSortMode changes, because it reads the data index of the
+        ' GetLinkIndexAtRow must run before LinkSortMode changes, because it reads the data index of the
         ' selected row under the old order. The loop then finds the row holding that same data
         ' index under the new order. Setting index to 1000000 stops at the first match, and if
         ' nothing matches, LinkSelectedRow keeps its old value.
-        currentValue = Me.GetSortValue(AppState.LinkSelectedRow)
+        currentValue = Me.GetLinkIndexAtRow(AppState.LinkSelectedRow)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
             value = AppState.LinkSortOrders(index).FullPathOrder
@@ -850,7 +850,7 @@ ShrinkNameFont:
         Dim startY As Integer = AppState.LinkScrollOffset
         Me.CheckBox短切表示.Checked = False
         Dim currentValue As Integer = AppState.LinkSelectedRow
-        currentValue = Me.GetSortValue(AppState.LinkSelectedRow)
+        currentValue = Me.GetLinkIndexAtRow(AppState.LinkSelectedRow)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
             value = AppState.LinkSortOrders(index).FileNameOrder
@@ -869,7 +869,7 @@ ShrinkNameFont:
         Dim targetY As Integer
         Dim startY As Integer = AppState.LinkScrollOffset
         Dim currentValue As Integer = AppState.LinkSelectedRow
-        currentValue = Me.GetSortValue(AppState.LinkSelectedRow)
+        currentValue = Me.GetLinkIndexAtRow(AppState.LinkSelectedRow)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
             value = AppState.LinkSortOrders(index).ExtensionOrder
@@ -890,7 +890,7 @@ ShrinkNameFont:
         Dim targetY As Integer
         Dim startY As Integer = AppState.LinkScrollOffset
         Dim currentValue As Integer = AppState.LinkSelectedRow
-        currentValue = Me.GetSortValue(AppState.LinkSelectedRow)
+        currentValue = Me.GetLinkIndexAtRow(AppState.LinkSelectedRow)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
             value = AppState.LinkSortOrders(index).CreatedOrder
@@ -914,7 +914,7 @@ ShrinkNameFont:
         Dim targetY As Integer
         Dim startY As Integer = AppState.LinkScrollOffset
         Dim currentValue As Integer = AppState.LinkSelectedRow
-        currentValue = Me.GetSortValue(AppState.LinkSelectedRow)
+        currentValue = Me.GetLinkIndexAtRow(AppState.LinkSelectedRow)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
             value = AppState.LinkSortOrders(index).UpdatedOrder
@@ -937,7 +937,7 @@ ShrinkNameFont:
         Dim targetY As Integer
         Dim startY As Integer = AppState.LinkScrollOffset
         Dim currentValue As Integer = AppState.LinkSelectedRow
-        currentValue = Me.GetSortValue(AppState.LinkSelectedRow)
+        currentValue = Me.GetLinkIndexAtRow(AppState.LinkSelectedRow)
         For index As Integer = 0 To AppState.LinkItems.Length - 1
             Dim value As Integer
             value = AppState.LinkSortOrders(index).DepthOrder

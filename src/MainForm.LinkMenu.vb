@@ -6,7 +6,7 @@ Partial Public Class MainForm
 #Region "メニュー"
 
     'マウスが入ったら強調表示
-    Private Sub HighlightOnEnter(sender As Object, e As EventArgs) Handles Label動き検索.MouseEnter
+    Private Sub OnSearchPanelStripMouseEnter(sender As Object, e As EventArgs) Handles Label動き検索.MouseEnter
         ' Highlighting happens only while the keep-on-top setting is on.
         If AppState.AutoSlidePanels = False Then Exit Sub
         _resetSearchPanelGesture = True
@@ -453,13 +453,13 @@ Partial Public Class MainForm
             AppState.TargetItems(elian).UseCount = AppState.TargetItems(elian).UseCount + 1
         End If
 
-        ' Grows the list by one slot; _entryPaths must be resized to match before ProcessEntry
+        ' Grows the list by one slot; _entryPaths must be resized to match before ReadLinkItem
         ' fills that last index.
         ReDim Preserve AppState.LinkItems(AppState.LinkItems.Length)
         ReDim Preserve _entryPaths(AppState.LinkItems.Length - 1)
         _entryPaths(AppState.LinkItems.Length - 1) = sGetNewName
 
-        ProcessEntry(AppState.LinkItems.Length - 1)
+        ReadLinkItem(AppState.LinkItems.Length - 1)
         SortLinks()
         UpdateShortcutCountLabel()
         PictureBoxFile.Refresh()
@@ -482,7 +482,7 @@ Partial Public Class MainForm
         ' Finds the display position whose sort value points at the new entry; 100000 just ends
         ' the loop.
         For rvi2 = 0 To AppState.LinkItems.Length - 1
-            rvi3 = GetSortValue(rvi2)
+            rvi3 = GetLinkIndexAtRow(rvi2)
             If rvi3 = AppState.LinkSelectedIndex Then
                 AppState.LinkSelectedRow = rvi2
                 rvi2 = 100000
@@ -861,12 +861,12 @@ Partial Public Class MainForm
 
         PictureBoxFile.Enabled = False
         PictureBoxLink.Enabled = False
-        ApplySelection()
+        JumpToSelectedLinkTarget()
         AppState.IsReloadingLists = True
         AppState.ProgressWindow.Show()
         AppState.ProgressWindow.CenterOnScreen()
 
-        ' Shifts every later entry, and its path that ProcessEntry reads by the same index, down one
+        ' Shifts every later entry, and its path that ReadLinkItem reads by the same index, down one
         ' place over the removed one; the last slot is then a duplicate that the ReDim below drops.
         For rvi = AppState.LinkSelectedIndex To AppState.LinkItems.Length - 2
             AppState.LinkItems(rvi) = AppState.LinkItems(rvi + 1)
@@ -904,12 +904,12 @@ Partial Public Class MainForm
         SortLinks()
         SortFiles()
         If AppState.IconSurveyEnabled Then
-            ApplyAllSortOrders()
+            SortIcons()
         End If
         AppState.IsReloadingLists = False
-        SelectMatchingItem()
-        ApplySelection()
-        SelectMatchingItem()
+        SelectNextLinkToTarget()
+        JumpToSelectedLinkTarget()
+        SelectNextLinkToTarget()
         PictureBoxLink.Refresh()
         PictureBoxFile.Refresh()
         UpdateShortcutCountLabel()

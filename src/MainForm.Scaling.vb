@@ -418,7 +418,7 @@ Partial Public Class MainForm
             _isOnZoomInHalf = False
         End If
     End Sub
-    Private Sub OnCheckChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1改行.CheckedChanged
+    Private Sub OnMultiLineRowsCheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1改行.CheckedChanged
         _multiLineRows = CheckBox1改行.Checked
         PictureBoxFile.Refresh()
         PictureBoxLink.Refresh()

@@ -461,7 +461,7 @@ Fxox:
         ' One slot per stored path.
         ReDim AppState.LinkItems(_entryPaths.Length - 1)
         For fpc = 0 To _entryPaths.Length - 1
-            ProcessEntry(fpc)
+            ReadLinkItem(fpc)
         Next
         ' From here _linkCount holds the item count, not the last index.
         _linkCount = AppState.LinkItems.Length

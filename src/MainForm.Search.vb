@@ -149,12 +149,12 @@ Partial Public Class MainForm
             Exit Sub
         End If
 
-        ' StartIndex is an item index. GetSortValue(row) gives the item index shown at that row,
+        ' StartIndex is an item index. GetLinkIndexAtRow(row) gives the item index shown at that row,
         ' so this finds the display row to scroll to.
         For Add As Integer = 0 To AppState.LinkItems.Length - 1
             '該当有り
             '見つかった場所と同じ箇所を探す
-            HitLineIndex = GetSortValue(Add)
+            HitLineIndex = GetLinkIndexAtRow(Add)
             If HitLineIndex = StartIndex Then
                 '同じものがあった
                 LineID = Add
@@ -601,7 +601,7 @@ EXITIH:
         System.Diagnostics.Process.Start(AppState.HelpFileName)
     End Sub
 
-    Private Sub ToggleOption(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxスクロール.CheckedChanged
+    Private Sub OnAnimatedScrollCheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxスクロール.CheckedChanged
         'ctrl down 無視切り替え
         AppState.InstantScroll = Not CheckBoxスクロール.Checked
     End Sub

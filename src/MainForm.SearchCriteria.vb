@@ -75,7 +75,7 @@ Partial Public Class MainForm
             End If
         Next
 
-        ApplySelection()
+        JumpToSelectedLinkTarget()
         AppState.IsReloadingLists = True
         AppState.ProgressWindow.Show()
         AppState.ProgressWindow.CenterOnScreen()
@@ -136,13 +136,13 @@ Partial Public Class MainForm
         If AppState.IconSurveyEnabled = True Then BuildIconList()
         SortLinks()
         SortFiles()
-        If AppState.IconSurveyEnabled = True Then ApplyAllSortOrders()
+        If AppState.IconSurveyEnabled = True Then SortIcons()
 
         AppState.IsReloadingLists = False
 
-        SelectMatchingItem()
-        ApplySelection()
-        SelectMatchingItem()
+        SelectNextLinkToTarget()
+        JumpToSelectedLinkTarget()
+        SelectNextLinkToTarget()
         CheckBox消したい候補を全て削除.Checked = False
         CheckBox消したい.Checked = False
         AppState.ProgressWindow.Hide()
@@ -394,7 +394,7 @@ Partial Public Class MainForm
             End If
         Next
         UpdateShortcutCountLabel()
-        SelectMatchingItem()
+        SelectNextLinkToTarget()
     End Sub
 
     Private Sub UnmarkSameTarget(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemF削除候補から除外.Click
@@ -406,7 +406,7 @@ Partial Public Class MainForm
             End If
         Next
         UpdateShortcutCountLabel()
-        SelectMatchingItem()
+        SelectNextLinkToTarget()
     End Sub
     ''' <summary>
     ''' /select opens the parent folder with the item highlighted. A missing target falls back to
@@ -445,7 +445,7 @@ Partial Public Class MainForm
         If major = 6 And minor = 2 Then osName = "Windows8"
         AppState.WindowsVersionName = osName
     End Sub
-    Private Sub OnOptionToggled(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox通し番号表示Test.CheckedChanged
+    Private Sub OnShowIndexCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox通し番号表示Test.CheckedChanged
         _showIndex = CheckBox通し番号表示Test.Checked
         PictureBoxFile.Refresh()
         PictureBoxLink.Refresh()

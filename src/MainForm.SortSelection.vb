@@ -1,7 +1,7 @@
 Partial Public Class MainForm
     Inherits Form
 
-    Private Sub OnViewStyle6Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonL重複数.CheckedChanged
+    Private Sub OnLinkSortByUseCountChecked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonL重複数.CheckedChanged
         ' Unchecking a button also raises CheckedChanged, and only the newly checked button runs
         ' the rest.
         If RadioButtonL重複数.Checked = False Then Exit Sub
@@ -12,7 +12,7 @@ Partial Public Class MainForm
         gid = AppState.LinkSelectedRow
 
         'グループID本一覧
-        gid = GetSortValue(AppState.LinkSelectedRow)
+        gid = GetLinkIndexAtRow(AppState.LinkSelectedRow)
 
         ' Finds the index whose SortOrder6 equals the sort value of the current page and makes it
         ' current. If nothing matches, LinkSelectedRow keeps its old value and the view scrolls there.
@@ -35,7 +35,7 @@ Partial Public Class MainForm
         AnimateLinkScroll(i2, i)
     End Sub
 
-    Private Sub OnViewStyle7Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonLリンク先ファイル.CheckedChanged
+    Private Sub OnLinkSortByTargetChecked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonLリンク先ファイル.CheckedChanged
 
 
         If RadioButtonLリンク先ファイル.Checked = False Then Exit Sub
@@ -47,7 +47,7 @@ Partial Public Class MainForm
         gid = AppState.LinkSelectedRow
 
 
-        gid = GetSortValue(AppState.LinkSelectedRow)
+        gid = GetLinkIndexAtRow(AppState.LinkSelectedRow)
 
         For j = 0 To AppState.LinkItems.Length - 1 '並び番号が指定されているページを探す。
             Dim ID As Integer = AppState.LinkSortOrders(j).TargetPathOrder
@@ -64,7 +64,7 @@ Partial Public Class MainForm
 
     '短切り＿＿＿＿
 
-    Private Sub OnShortcutSortClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonL短切名.CheckedChanged
+    Private Sub OnLinkSortByShortcutNameChecked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonL短切名.CheckedChanged
 
         ' This runs before the Checked test, so ProgressMessage changes even when RadioButtonL短切名 is
         ' being unchecked.
@@ -77,7 +77,7 @@ Partial Public Class MainForm
         Dim i, j As Integer
         gid = AppState.LinkSelectedRow
 
-        gid = GetSortValue(AppState.LinkSelectedRow)
+        gid = GetLinkIndexAtRow(AppState.LinkSelectedRow)
 
         For j = 0 To AppState.LinkItems.Length - 1 '並び番号が指定されているページを探す。
             Dim ID As Integer = AppState.LinkSortOrders(j).ShortcutNameOrder
@@ -91,7 +91,7 @@ Partial Public Class MainForm
         AppState.LinkSortMode = 8
         AnimateLinkScroll(i2, i)
     End Sub
-    Private Sub OnViewStyle10Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonLオプション.CheckedChanged
+    Private Sub OnLinkSortByArgumentsChecked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonLオプション.CheckedChanged
 
         If RadioButtonLオプション.Checked = False Then Exit Sub
         Dim i2 As Integer
@@ -104,7 +104,7 @@ Partial Public Class MainForm
         Dim i, j As Integer
         gid = AppState.LinkSelectedRow
 
-        gid = GetSortValue(AppState.LinkSelectedRow)
+        gid = GetLinkIndexAtRow(AppState.LinkSelectedRow)
 
 
         For j = 0 To AppState.LinkItems.Length - 1
@@ -119,7 +119,7 @@ Partial Public Class MainForm
         AppState.LinkSortMode = 10
         AnimateLinkScroll(i2, i)
     End Sub
-    Private Sub OnViewStyle11Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonL短切キー.CheckedChanged
+    Private Sub OnLinkSortByHotkeyChecked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonL短切キー.CheckedChanged
 
         If RadioButtonL短切キー.Checked = False Then Exit Sub
 
@@ -132,7 +132,7 @@ Partial Public Class MainForm
         Dim i, j As Integer
         gid = AppState.LinkSelectedRow
 
-        gid = GetSortValue(AppState.LinkSelectedRow)
+        gid = GetLinkIndexAtRow(AppState.LinkSelectedRow)
 
         For j = 0 To AppState.LinkItems.Length - 1
             Dim ID As Integer = AppState.LinkSortOrders(j).HotkeyOrder
@@ -147,7 +147,7 @@ Partial Public Class MainForm
         AnimateLinkScroll(i2, i)
 
     End Sub
-    Private Sub OnViewStyle9Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonLファイルサイズ上Pic.CheckedChanged
+    Private Sub OnLinkSortBySizeChecked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonLファイルサイズ上Pic.CheckedChanged
         If RadioButtonLファイルサイズ上Pic.Checked = False Then Exit Sub
         Dim i2 As Integer
         Dim gid As Integer
@@ -155,7 +155,7 @@ Partial Public Class MainForm
         CheckBox時間と回数表示.Checked = True
         Dim i, j As Integer
         gid = AppState.LinkSelectedRow
-        gid = GetSortValue(AppState.LinkSelectedRow)
+        gid = GetLinkIndexAtRow(AppState.LinkSelectedRow)
 
         For j = 0 To AppState.LinkItems.Length - 1
             Dim ID As Integer = AppState.LinkSortOrders(j).SizeOrder
@@ -169,7 +169,7 @@ Partial Public Class MainForm
         AppState.LinkSortMode = 9
         AnimateLinkScroll(i2, i)
     End Sub
-    Private Sub OnPageIndex0Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonフォルダ.CheckedChanged
+    Private Sub OnTargetSortByFolderChecked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonフォルダ.CheckedChanged
         If RadioButtonフォルダ.Checked = False Then Exit Sub
         ' IconListShown picks the data set. False uses TargetItems, TargetSortOrders, TargetSelectedRow and TargetScrollOffset with
         ' AnimateTargetScroll. True uses IconItems, IconSortOrders, IconSelectedRow and IconScrollOffset with
@@ -182,7 +182,7 @@ Partial Public Class MainForm
         If AppState.IconListShown = False Then
             i2 = AppState.TargetScrollOffset
             rid = AppState.TargetSelectedRow
-            rid = GetItemValue(AppState.TargetSelectedRow)
+            rid = GetTargetIndexAtRow(AppState.TargetSelectedRow)
             ' The loop runs over TargetItems.Length but reads TargetSortOrders, so TargetSortOrders must be at least as
             ' long. A missing match leaves TargetSelectedRow unchanged.
             For j = 0 To AppState.TargetItems.Length - 1
@@ -202,7 +202,7 @@ Partial Public Class MainForm
             i2 = AppState.IconScrollOffset
             Dim rid2 As Integer
             rid2 = AppState.IconSelectedRow
-            rid2 = GetSortValue2(AppState.IconSelectedRow)
+            rid2 = GetIconIndexAtRow(AppState.IconSelectedRow)
             ' Same search over the cache set, so IconSortOrders must be at least as long as
             ' IconItems.
             For j = 0 To AppState.IconItems.Length - 1
@@ -221,7 +221,7 @@ Partial Public Class MainForm
         AppState.TargetSortMode = 0
         AppState.IconSortMode = 0
     End Sub
-    Private Sub OnPageIndex1Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonファイル.CheckedChanged
+    Private Sub OnTargetSortByFileNameChecked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonファイル.CheckedChanged
 
 
         If RadioButtonファイル.Checked = False Then Exit Sub
@@ -232,7 +232,7 @@ Partial Public Class MainForm
         'ソート表示中
         If AppState.IconListShown = False Then
             i2 = AppState.TargetScrollOffset
-            rid = GetItemValue(AppState.TargetSelectedRow)
+            rid = GetTargetIndexAtRow(AppState.TargetSelectedRow)
             For j = 0 To AppState.TargetItems.Length - 1
                 Dim ID As Integer = AppState.TargetSortOrders(j).FileNameOrder
                 If rid = ID Then
@@ -249,7 +249,7 @@ Partial Public Class MainForm
             i2 = AppState.IconScrollOffset
             Dim rid2 As Integer
             rid2 = AppState.IconSelectedRow
-            rid2 = GetSortValue2(AppState.IconSelectedRow)
+            rid2 = GetIconIndexAtRow(AppState.IconSelectedRow)
             For j = 0 To AppState.IconItems.Length - 1
                 Dim ID As Integer = AppState.IconSortOrders(j).FileNameOrder
                 If rid2 = ID Then
@@ -268,7 +268,7 @@ Partial Public Class MainForm
         AppState.IconSortMode = 1
 
     End Sub
-    Private Sub OnPageIndex2Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton拡張子.CheckedChanged
+    Private Sub OnTargetSortByExtensionChecked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton拡張子.CheckedChanged
 
         If RadioButton拡張子.Checked = False Then Exit Sub
 
@@ -278,7 +278,7 @@ Partial Public Class MainForm
         If AppState.IconListShown = False Then
             i2 = AppState.TargetScrollOffset
             rid = AppState.TargetSelectedRow
-            rid = GetItemValue(AppState.TargetSelectedRow)
+            rid = GetTargetIndexAtRow(AppState.TargetSelectedRow)
             For j = 0 To AppState.TargetItems.Length - 1
                 Dim ID As Integer = AppState.TargetSortOrders(j).ExtensionOrder
                 If rid = ID Then
@@ -294,7 +294,7 @@ Partial Public Class MainForm
             Dim rid2 As Integer
             i2 = AppState.IconScrollOffset
             rid2 = AppState.IconSelectedRow
-            rid2 = GetSortValue2(AppState.IconSelectedRow)
+            rid2 = GetIconIndexAtRow(AppState.IconSelectedRow)
             For j = 0 To AppState.IconItems.Length - 1
                 Dim ID As Integer = AppState.IconSortOrders(j).ExtensionOrder
                 If rid2 = ID Then
@@ -312,7 +312,7 @@ Partial Public Class MainForm
         AppState.TargetSortMode = 2
         AppState.IconSortMode = 2
     End Sub
-    Private Sub OnPageIndex4Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton作成日時.CheckedChanged
+    Private Sub OnTargetSortByCreatedChecked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton作成日時.CheckedChanged
         If RadioButton作成日時.Checked = False Then Exit Sub
         Dim i2 As Integer
         Dim i, j As Integer
@@ -321,7 +321,7 @@ Partial Public Class MainForm
             'ランキングソート中
             i2 = AppState.TargetScrollOffset
             rid = AppState.TargetSelectedRow
-            rid = GetItemValue(AppState.TargetSelectedRow)
+            rid = GetTargetIndexAtRow(AppState.TargetSelectedRow)
             For j = 0 To AppState.TargetItems.Length - 1
                 Dim ID As Integer = AppState.TargetSortOrders(j).CreatedOrder
                 If rid = ID Then
@@ -339,7 +339,7 @@ Partial Public Class MainForm
             Dim rid2 As Integer
             i2 = AppState.IconScrollOffset
             rid2 = AppState.IconSelectedRow
-            rid2 = GetSortValue2(AppState.IconSelectedRow)
+            rid2 = GetIconIndexAtRow(AppState.IconSelectedRow)
             For j = 0 To AppState.IconItems.Length - 1
                 Dim ID As Integer = AppState.IconSortOrders(j).CreatedOrder
                 If rid2 = ID Then
@@ -357,7 +357,7 @@ Partial Public Class MainForm
         AppState.IconSortMode = 4
     End Sub
 
-    Private Sub OnPageIndex3Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton更新日時.CheckedChanged
+    Private Sub OnTargetSortByUpdatedChecked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton更新日時.CheckedChanged
 
         If RadioButton更新日時.Checked = False Then Exit Sub
 
@@ -368,7 +368,7 @@ Partial Public Class MainForm
             'ランキングソート中
             i2 = AppState.TargetScrollOffset
             rid = AppState.TargetSelectedRow
-            rid = GetItemValue(AppState.TargetSelectedRow)
+            rid = GetTargetIndexAtRow(AppState.TargetSelectedRow)
             For j = 0 To AppState.TargetItems.Length - 1
                 Dim ID As Integer = AppState.TargetSortOrders(j).UpdatedOrder
                 If rid = ID Then
@@ -386,7 +386,7 @@ Partial Public Class MainForm
             Dim rid2 As Integer
             i2 = AppState.IconScrollOffset
             rid2 = AppState.IconSelectedRow
-            rid2 = GetSortValue2(AppState.IconSelectedRow)
+            rid2 = GetIconIndexAtRow(AppState.IconSelectedRow)
             For j = 0 To AppState.IconItems.Length - 1
                 Dim ID As Integer = AppState.IconSortOrders(j).UpdatedOrder
                 If rid2 = ID Then
@@ -405,7 +405,7 @@ Partial Public Class MainForm
         AppState.IconSortMode = 3
 
     End Sub
-    Private Sub OnPageIndex5Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton階層.CheckedChanged
+    Private Sub OnTargetSortByDepthChecked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton階層.CheckedChanged
 
         If RadioButton階層.Checked = False Then Exit Sub
 
@@ -416,7 +416,7 @@ Partial Public Class MainForm
         If AppState.IconListShown = False Then
             i2 = AppState.TargetScrollOffset
             rid = AppState.TargetSelectedRow
-            rid = GetItemValue(AppState.TargetSelectedRow)
+            rid = GetTargetIndexAtRow(AppState.TargetSelectedRow)
             For j = 0 To AppState.TargetItems.Length - 1
                 Dim ID As Integer = AppState.TargetSortOrders(j).DepthOrder
                 If rid = ID Then
@@ -432,7 +432,7 @@ Partial Public Class MainForm
             Dim rid2 As Integer
             i2 = AppState.IconScrollOffset
             rid2 = AppState.IconSelectedRow
-            rid2 = GetSortValue2(AppState.IconSelectedRow)
+            rid2 = GetIconIndexAtRow(AppState.IconSelectedRow)
             For j = 0 To AppState.IconItems.Length - 1
                 Dim ID As Integer = AppState.IconSortOrders(j).DepthOrder
                 If rid2 = ID Then
@@ -450,7 +450,7 @@ Partial Public Class MainForm
         AppState.IconSortMode = 5
     End Sub
 
-    Private Sub OnPageIndex6Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton重複数.CheckedChanged
+    Private Sub OnTargetSortByUseCountChecked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton重複数.CheckedChanged
 
         If RadioButton重複数.Checked = False Then Exit Sub
 
@@ -461,7 +461,7 @@ Partial Public Class MainForm
         If AppState.IconListShown = False Then
             i2 = AppState.TargetScrollOffset
             rid = AppState.TargetSelectedRow
-            rid = GetItemValue(AppState.TargetSelectedRow)
+            rid = GetTargetIndexAtRow(AppState.TargetSelectedRow)
             For j = 0 To AppState.TargetItems.Length - 1
                 Dim ID As Integer = AppState.TargetSortOrders(j).UseCountOrder
                 If rid = ID Then
@@ -477,7 +477,7 @@ Partial Public Class MainForm
             Dim rid2 As Integer
             i2 = AppState.IconScrollOffset
             rid2 = AppState.IconSelectedRow
-            rid2 = GetSortValue2(AppState.IconSelectedRow)
+            rid2 = GetIconIndexAtRow(AppState.IconSelectedRow)
             For j = 0 To AppState.IconItems.Length - 1
                 Dim ID As Integer = AppState.IconSortOrders(j).UseCountOrder
                 If rid2 = ID Then
@@ -498,7 +498,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub OnPageIndex9Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonファイルサイズ.CheckedChanged
+    Private Sub OnTargetSortBySizeChecked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonファイルサイズ.CheckedChanged
 
 
         If RadioButtonファイルサイズ.Checked = False Then Exit Sub
@@ -512,7 +512,7 @@ Partial Public Class MainForm
         If AppState.IconListShown = False Then
             i2 = AppState.TargetScrollOffset
             rid = AppState.TargetSelectedRow
-            rid = GetItemValue(AppState.TargetSelectedRow)
+            rid = GetTargetIndexAtRow(AppState.TargetSelectedRow)
             For j = 0 To AppState.TargetItems.Length - 1
                 Dim ID As Integer = AppState.TargetSortOrders(j).SizeOrder
                 If rid = ID Then
@@ -529,7 +529,7 @@ Partial Public Class MainForm
             Dim rid2 As Integer
             i2 = AppState.IconScrollOffset
             rid2 = AppState.IconSelectedRow
-            rid2 = GetSortValue2(AppState.IconSelectedRow)
+            rid2 = GetIconIndexAtRow(AppState.IconSelectedRow)
             For j = 0 To AppState.IconItems.Length - 1
                 Dim ID As Integer = AppState.IconSortOrders(j).SizeOrder
                 If rid2 = ID Then
@@ -827,7 +827,7 @@ SCROLL2:
         ix = iix
         iy = iiy
     End Sub
-    Private Sub OnDockMouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label動き.MouseMove
+    Private Sub OnFilePanelStripMouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label動き.MouseMove
 
 
         '***********移動速度の一致した時だけ表示するよう設定されている場合***********
@@ -905,10 +905,10 @@ SCROLL2:
 
     End Sub
 
-    Private Sub ApplyDockLayout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label動き.Click
+    Private Sub OnFilePanelStripClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label動き.Click
 
         ' A click docks without the gesture filter. Keep this placement identical to the end of
-        ' OnDockMouseMove.
+        ' OnFilePanelStripMouseMove.
         If AppState.FilePanelSlideState = 0 Then
             PanelFile.Left = Label動き.Left
             PanelFile.Top = Label動き.Top
@@ -922,7 +922,7 @@ SCROLL2:
         End If
 
     End Sub
-    Private Sub OnDockEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label動き.MouseEnter
+    Private Sub OnFilePanelStripMouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label動き.MouseEnter
 
 
         '連続した同じ座標記録型ならmouseenterで初期化廃止
@@ -933,7 +933,7 @@ SCROLL2:
     End Sub
 
 
-    Private Sub OnSecondDockMouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label動きLink.MouseMove
+    Private Sub OnLinkPanelStripMouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label動きLink.MouseMove
 
 
         '***********移動速度の一致した時だけ表示するよう設定されている場合***********
@@ -1002,9 +1002,9 @@ SCROLL2:
 
     End Sub
     ''' <summary>
-    ''' Same placement as the end of OnSecondDockMouseMove.
+    ''' Same placement as the end of OnLinkPanelStripMouseMove.
     ''' </summary>
-    Private Sub ApplySecondDockLayout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label動きLink.Click
+    Private Sub OnLinkPanelStripClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label動きLink.Click
         '横幅より小さければ
         If AppState.LinkPanelSlideState = 0 Then
             PanelLink.Left = Label動きLink.Left
@@ -1019,7 +1019,7 @@ SCROLL2:
         End If
 
     End Sub
-    Private Sub OnSecondDockEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label動きLink.MouseEnter
+    Private Sub OnLinkPanelStripMouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label動きLink.MouseEnter
 
 
         '連続した同じ座標記録型ならmouseenterで初期化廃止
@@ -1029,7 +1029,7 @@ SCROLL2:
         End If
     End Sub
 
-    Private Sub OnThirdDockMouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label動き検索.MouseMove
+    Private Sub OnSearchPanelStripMouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label動き検索.MouseMove
 
         '***********移動速度の一致した時だけ表示するよう設定されている場合***********
         'マウスダウンでない場合にだけ処理
@@ -1099,9 +1099,9 @@ SCROLL2:
 
     End Sub
     ''' <summary>
-    ''' Same placement as the end of OnThirdDockMouseMove.
+    ''' Same placement as the end of OnSearchPanelStripMouseMove.
     ''' </summary>
-    Private Sub ApplyThirdDockLayout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label動き検索.Click
+    Private Sub OnSearchPanelStripClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label動き検索.Click
         '横幅より小さければ
         If AppState.SearchPanelSlideState = 0 Then
             Panel検索.Left = Label動き検索.Left

@@ -95,7 +95,7 @@ Partial Public Class MainForm
         Call RemoveDuplicateLinks()
         Call ResolveLinks()
 
-        Call InitializeEntries()
+        Call BuildTargetItems()
         '-------------------
         If AppState.IconSurveyEnabled Then
             Call BuildIconList()
@@ -111,7 +111,7 @@ Partial Public Class MainForm
         End If
 
         If AppState.IconSurveyEnabled Then
-            Call ApplyAllSortOrders()
+            Call SortIcons()
         End If
 
         Call SortLinks()
@@ -174,7 +174,7 @@ Partial Public Class MainForm
         If linkIndex < 0 Then linkIndex = 0
 
         AppState.LinkSelectedRow = linkIndex
-        AppState.LinkSelectedIndex = GetSortValue(linkIndex)
+        AppState.LinkSelectedIndex = GetLinkIndexAtRow(linkIndex)
 
         AppState.TargetSortMode = 1
         folderIndex = Int((AppState.TargetScrollOffset + _mouseDownY
@@ -184,7 +184,7 @@ Partial Public Class MainForm
         If folderIndex > AppState.TargetItems.Length - 1 Then folderIndex = AppState.TargetItems.Length - 1
         AppState.TargetSelectedRow = folderIndex
 
-        AppState.TargetSelectedIndex = GetItemValue(folderIndex)
+        AppState.TargetSelectedIndex = GetTargetIndexAtRow(folderIndex)
 
         RadioButtonファイル.Checked = True
 
@@ -211,9 +211,9 @@ Partial Public Class MainForm
         AppState.LinkPanelSlideState = 2
         AppState.FilePanelSlideState = 2
         AppState.SearchPanelSlideState = 2
-        Me.OnSecondDockEnter(sender, e)
-        Me.OnDockEnter(sender, e)
-        Me.HighlightOnEnter(sender, e)
+        Me.OnLinkPanelStripMouseEnter(sender, e)
+        Me.OnFilePanelStripMouseEnter(sender, e)
+        Me.OnSearchPanelStripMouseEnter(sender, e)
 
         AppState.LinkPanelSlideState = 0
         AppState.FilePanelSlideState = 0

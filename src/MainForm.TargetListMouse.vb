@@ -183,7 +183,7 @@ Partial Public Class MainForm
         Return True
     End Function
 
-    Private Sub SelectMatchingItem()
+    Private Sub SelectNextLinkToTarget()
         Static _nextScanIndex As Integer = 0 '次に検索を始める項目の番号
 
         Dim 探す番号 As Integer = AppState.TargetSelectedIndex
@@ -217,7 +217,7 @@ Partial Public Class MainForm
         ' Maps the found list index to its display position. If it is not found, the position
         ' stays 0.
         For 並び As Integer = 0 To AppState.LinkItems.Length - 1
-            Dim 並び値 As Integer = GetSortValue(並び)
+            Dim 並び値 As Integer = GetLinkIndexAtRow(並び)
             If 並び値 = 見つかった位置 Then
                 表示位置 = 並び
                 並び = 100000
@@ -235,7 +235,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub HandleMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxFile.MouseDown
+    Private Sub OnTargetListMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxFile.MouseDown
 
         _mouseDownX = e.X '現在のマウス位置を記録
         _mouseDownY = e.Y
@@ -275,7 +275,7 @@ Partial Public Class MainForm
             _lastClickTime = 今 '内容を更新
 
             If 差 < 500 Then 'ダブルクリック間隔であった場合
-                SelectMatchingItem()
+                SelectNextLinkToTarget()
             End If
 
             If Math.Abs(AppState.TargetScrollSpeed) > 10 Then
@@ -301,7 +301,7 @@ Partial Public Class MainForm
                 If R下った数 < 0 Then R下った数 = 0
                 If R下った数 > AppState.TargetItems.Length - 1 Then R下った数 = AppState.TargetItems.Length - 1
                 AppState.TargetSelectedRow = R下った数
-                AppState.TargetSelectedIndex = Me.GetItemValue(R下った数)
+                AppState.TargetSelectedIndex = Me.GetTargetIndexAtRow(R下った数)
                 Dim Name As String = AppState.TargetItems(R下った数).Name
 
                 PictureBoxFile.Refresh()
@@ -331,7 +331,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub HandleMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxFile.MouseMove
+    Private Sub OnTargetListMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxFile.MouseMove
 
         Dim CNOW_X As Integer = e.X
         Dim CNOW_Y As Integer = e.Y
@@ -387,7 +387,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub HandleMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxFile.MouseUp
+    Private Sub OnTargetListMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxFile.MouseUp
         _isMouseDown = False
 
         ' A release at the press point with the list still drifting snaps it instead of selecting.
@@ -448,7 +448,7 @@ Partial Public Class MainForm
                 If R下った数 < 0 Then R下った数 = 0
                 If R下った数 > AppState.TargetItems.Length - 1 Then R下った数 = AppState.TargetItems.Length - 1
                 AppState.TargetSelectedRow = R下った数
-                AppState.TargetSelectedIndex = Me.GetItemValue(R下った数)
+                AppState.TargetSelectedIndex = Me.GetTargetIndexAtRow(R下った数)
                 Dim Name As String = AppState.TargetItems(R下った数).Name
                 PictureBoxFile.Refresh()
 

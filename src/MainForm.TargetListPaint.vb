@@ -529,7 +529,7 @@ SrinkFont10:
         a4.Dispose()
     End Sub
 
-    Private Sub ApplySelection()
+    Private Sub JumpToSelectedLinkTarget()
 
         ' LinkSelectedIndex is clamped to the last link so the lookups below stay in range.
         If AppState.LinkSelectedIndex >= AppState.LinkItems.Length - 1 Then
@@ -545,7 +545,7 @@ SrinkFont10:
         ' no match, vw stays 0.
         For i = 0 To AppState.TargetItems.Length - 1
             Dim ki As Integer
-            ki = CInt(GetItemValue(i))
+            ki = CInt(GetTargetIndexAtRow(i))
             If ki = sw Then
 
                 vw = i
@@ -562,7 +562,7 @@ SrinkFont10:
 
         For i = 0 To AppState.IconItems.Length - 1
             Dim fd As Integer
-            fd = CInt(GetSortValue2(i))
+            fd = CInt(GetIconIndexAtRow(i))
             If fd = sc Then
                 index = i
 
@@ -634,7 +634,7 @@ SrinkFont10:
                 hi = AppState.LinkItems.Length - 1
             End If
             AppState.LinkSelectedRow = hi
-            AppState.LinkSelectedIndex = GetSortValue(hi)
+            AppState.LinkSelectedIndex = GetLinkIndexAtRow(hi)
             Dim hlk As String
             hlk = AppState.LinkItems(AppState.LinkSelectedIndex).LinkPath
             PictureBoxFile.Refresh()
@@ -643,7 +643,7 @@ SrinkFont10:
         End If
     End Sub
 
-    Private Sub HandleMouseDown2(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxLink.MouseDown
+    Private Sub OnLinkListMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxLink.MouseDown
 
         ' MouseUp compares these values with the release point. Only an exact match counts as
         ' a click.
@@ -714,7 +714,7 @@ SrinkFont10:
 
                 '実行
                 My.Computer.Audio.PlaySystemSound(Media.SystemSounds.Asterisk)
-                ApplySelection()
+                JumpToSelectedLinkTarget()
             End If
 
             ' For left presses, a wider strip of 26 px from the right edge also counts as the
@@ -759,7 +759,7 @@ SrinkFont10:
                 End If
 
                 AppState.LinkSelectedRow = hi
-                AppState.LinkSelectedIndex = GetSortValue(hi)
+                AppState.LinkSelectedIndex = GetLinkIndexAtRow(hi)
                 Dim hlk As String
                 hlk = AppState.LinkItems(AppState.LinkSelectedIndex).LinkPath
                 AppState.SourcePath = AppState.LinkItems(AppState.LinkSelectedIndex).LinkPath
@@ -776,7 +776,7 @@ SrinkFont10:
         End If
     End Sub
 
-    Private Sub HandleEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxLink.MouseEnter
+    Private Sub OnLinkListMouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxLink.MouseEnter
 
         ' Turning AutoScroll off and focusing the preview sends wheel input to the preview. In
         ' Windows Forms, the wheel goes to the focused control.
@@ -790,13 +790,13 @@ SrinkFont10:
 
     End Sub
 
-    Private Sub HandleLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxLink.MouseLeave
+    Private Sub OnLinkListMouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxLink.MouseLeave
 
         AppState.PointerOverLinkList = False
 
     End Sub
 
-    Private Sub HandleMouseMove2(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxLink.MouseMove
+    Private Sub OnLinkListMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxLink.MouseMove
         '初期化
         Static _isMouseHandling As Boolean = False
 
@@ -904,7 +904,7 @@ SrinkFont10:
 
     End Sub
 
-    Private Sub HandleMouseUp2(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxLink.MouseUp
+    Private Sub OnLinkListMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxLink.MouseUp
 
         _isMouseDown = False
         ' A press in the handle band starts this path, which moves the selection instead of
@@ -996,7 +996,7 @@ SrinkFont10:
                         hi = AppState.LinkItems.Length - 1
                     End If
                     AppState.LinkSelectedRow = hi
-                    AppState.LinkSelectedIndex = GetSortValue(hi)
+                    AppState.LinkSelectedIndex = GetLinkIndexAtRow(hi)
                     hlk = AppState.LinkItems(hi).LinkPath
 
                     If AppState.LinkItems(AppState.LinkSelectedIndex).IsSpecial = False Then

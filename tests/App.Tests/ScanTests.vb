@@ -26,7 +26,7 @@ Public Class ScanTests
     Friend Shared Sub ScanAsTheStartDoes(ParamArray folders As String())
         Dim form As MainForm = App.My.MyProject.Forms.MainForm
         AppState.IncludedFolders = folders
-        RunPrivate(form, "CreateMarkImages", "StartScan", "RemoveDuplicateLinks", "ResolveLinks", "InitializeEntries")
+        RunPrivate(form, "CreateMarkImages", "StartScan", "RemoveDuplicateLinks", "ResolveLinks", "BuildTargetItems")
         form.SortFiles()
         form.SortLinks()
         ' The start ends by letting the search inputs' change handlers run.
@@ -145,7 +145,7 @@ Public Class ScanTests
         AppState.LinkSortMode = mode
         Dim rows(AppState.LinkItems.Length - 1) As String
         For row As Integer = 0 To rows.Length - 1
-            rows(row) = Path.GetFileName(AppState.LinkItems(Form.GetSortValue(row)).LinkPath)
+            rows(row) = Path.GetFileName(AppState.LinkItems(Form.GetLinkIndexAtRow(row)).LinkPath)
         Next
         Return rows
     End Function
@@ -204,7 +204,7 @@ Public Class ScanTests
         AppState.TargetSortMode = 9
         Dim sizes(AppState.TargetItems.Length - 1) As Long
         For row As Integer = 0 To sizes.Length - 1
-            sizes(row) = AppState.TargetItems(Form.GetItemValue(row)).Bytes
+            sizes(row) = AppState.TargetItems(Form.GetTargetIndexAtRow(row)).Bytes
         Next
         Assert.AreEqual(New Long() {-1, -1, 0, 10, 1200}, sizes)
     End Sub

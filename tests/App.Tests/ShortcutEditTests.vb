@@ -54,7 +54,7 @@ Public Class ShortcutEditTests
         Assert.AreEqual(newTarget, AppState.TargetItems(AppState.LinkItems(0).FolderIndex).Path)
         Dim shown(AppState.TargetItems.Length - 1) As Integer
         For row As Integer = 0 To shown.Length - 1
-            shown(row) = form.GetItemValue(row)
+            shown(row) = form.GetTargetIndexAtRow(row)
         Next
         Assert.Contains(AppState.LinkItems(0).FolderIndex, shown)
     End Sub
