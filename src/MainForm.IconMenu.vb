@@ -124,7 +124,7 @@ Partial Public Class MainForm
     ''' Turning the filter on clears ticks on hidden items so a batch delete cannot reach them.
     ''' Turning it off does not restore those ticks.
     ''' </summary>
-    Private Sub ToggleCheckFilter(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles VisualStudioのアイコンを無視するToolStripMenuItem.Click
+    Private Sub ToggleIgnoreVsIcons(ByVal 送り主 As Object, ByVal e As System.EventArgs) Handles VisualStudioのアイコンを無視するToolStripMenuItem.Click
         Dim I_CntH As Integer
 
         Me._ignoreVsIcons = Not Me._ignoreVsIcons

@@ -145,7 +145,7 @@ labelI:
                 ' The shell icon comes first. Image files then get a 48x48 thumbnail of
                 ' themselves, and any failure in the chain leaves a blank 16x16 bitmap.
                 AppState.LinkItems(index).Icon = GetFileIcon(startstr2)
-                LoadIconInto(startstr2, AppState.LinkItems(index).Icon)
+                LoadImageThumbnail(startstr2, AppState.LinkItems(index).Icon)
                 ApplyOutlineEffect(AppState.LinkItems(index).Icon)
             Catch ex As Exception
                 AppState.LinkItems(index).Icon = New Bitmap(16, 16)
@@ -372,7 +372,7 @@ labelI:
         Return _foundIndex
     End Function
 
-    Public Sub LoadIconInto(ByVal fileName As String, ByRef bmp As Drawing.Bitmap)
+    Public Sub LoadImageThumbnail(ByVal fileName As String, ByRef bmp As Drawing.Bitmap)
         ' Missing files and non-image extensions leave bmp unchanged, so the caller keeps its
         ' existing icon.
         If IO.File.Exists(fileName) = False Then
@@ -522,7 +522,7 @@ labelM:
             'icon
             Try
                 AppState.TargetItems(index).Thumbnail = GetFileIcon(fullpath)
-                LoadIconInto(fullpath, AppState.TargetItems(index).Thumbnail)
+                LoadImageThumbnail(fullpath, AppState.TargetItems(index).Thumbnail)
                 ApplyOutlineEffect(AppState.TargetItems(index).Thumbnail)
             Catch ex As Exception
                 AppState.TargetItems(index).Thumbnail = New Bitmap(16, 16)

@@ -100,7 +100,7 @@ Partial Public Class MainForm
             ToolStripMenuItemリンクをフォルダに保存.Enabled = False
         End If
 
-        ' Delete is offered only for entries that are pinned and not expanded.
+        ' Delete is offered only for entries whose .lnk exists and that are not special.
         If AppState.LinkItems(AppState.LinkSelectedIndex).IsSpecial Then
             ToolStripMenuItemリンクを削除.Enabled = False
         ElseIf AppState.LinkItems(AppState.LinkSelectedIndex).LinkExists = False Then

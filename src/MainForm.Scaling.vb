@@ -119,10 +119,10 @@ Partial Public Class MainForm
             End If
             Label全リンク先数.Text &= "  ✓選択 " & CStr(number_sum)
         End If
-        FitLinkLabelFont()
+        FitTargetCountLabelFont()
         _checkedIconCount = number_sum
     End Sub
-    Private Sub FitLinkLabelFont()
+    Private Sub FitTargetCountLabelFont()
         Dim sw As Single = Label全ショートカット数.Font.Size
         Dim font_name As String = Label全ショートカット数.Font.Name
         ' The font is reset to 12, scaled in ResolveFont, before measuring, so a font shrunk
@@ -325,7 +325,7 @@ Partial Public Class MainForm
         If UiScale < 0.05 Then UiScale = 0.2!
         Panel検索.Hide()
         ApplyInitialLayout()
-        FitLinkLabelFont()
+        FitTargetCountLabelFont()
         AppState.SearchPanelSlideState = 0
         Panel検索.Top = Label動き検索.Top - Panel検索.Height
         Dim str As String = "↓　　"
@@ -373,7 +373,7 @@ Partial Public Class MainForm
         AppState.TargetAndIconFontSize = CInt(20 * AppState.TargetAndIconRowHeight / 25)
         PictureBoxFile.Refresh()
     End Sub
-    Private Sub HidePopup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar大きさ.MouseEnter, Label大きさ文字.MouseEnter
+    Private Sub HideSizeHint(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar大きさ.MouseEnter, Label大きさ文字.MouseEnter
         ' The hint hides while the pointer is over the slider or the hint itself, and comes back
         ' on leaving the slider.
         Label大きさ文字.Visible = False
@@ -381,7 +381,7 @@ Partial Public Class MainForm
     Private Sub PaintMarker(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TrackBar大きさ.Paint
         e.Graphics.FillRectangle(System.Drawing.Brushes.Red, 0, 0, 100, 100)
     End Sub
-    Private Sub ShowPopup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar大きさ.MouseLeave
+    Private Sub ShowSizeHint(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar大きさ.MouseLeave
         TrackBar大きさ.Refresh()
         Label大きさ文字.Visible = True
     End Sub

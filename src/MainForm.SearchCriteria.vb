@@ -162,10 +162,10 @@ Partial Public Class MainForm
 
     End Sub
     ''' <summary>
-    ''' Marks every link that is not a folder, not expanded, and whose folder is not a system
-    ''' folder. Links already marked stay marked.
+    ''' Marks every link whose target was not found, unless the link or its target is a special
+    ''' place. Links already marked stay marked.
     ''' </summary>
-    Private Sub SelectAllDeletable(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxリンク先がない時チェック付け.CheckedChanged
+    Private Sub MarkLinksWithMissingTarget(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxリンク先がない時チェック付け.CheckedChanged
         If CheckBoxリンク先がない時チェック付け.Checked = False Then Exit Sub
         Dim index As Integer
         For index = 0 To AppState.LinkItems.Length - 1
@@ -190,7 +190,7 @@ Partial Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Marks pinned links that are not expanded and leaves all other marks as they are.
+    ''' Marks links whose .lnk exists and that are not special, and leaves all other marks as they are.
     ''' </summary>
     Private Sub SelectAllCandidates(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox全部.CheckedChanged
         If CheckBox全部.Checked = False Then Exit Sub
@@ -257,7 +257,7 @@ Partial Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Clears marks on every link with the same target, expanded or not. It then recounts all marks
+    ''' Clears marks on every link with the same target, special or not. It then recounts all marks
     ''' so ToolStripMenuItem消したい候補を全て削除 stays enabled only while at least one link is marked.
     ''' </summary>
     Private Sub UnmarkLinksWithSameTarget(ByVal sender As Object, ByVal e As System.EventArgs) Handles _削除候補から除外ToolStripMenuItem.Click

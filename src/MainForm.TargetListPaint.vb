@@ -982,7 +982,7 @@ SrinkFont10:
                     Dim hi As Integer
                     Dim hlk As String
 
-                    ' LinkSelectedIndex is saved before the hit test, so the pin can be toggled only on an
+                    ' LinkSelectedIndex is saved before the hit test, so the mark can be toggled only on an
                     ' item that was already selected.
                     vw = AppState.LinkSelectedIndex
 
