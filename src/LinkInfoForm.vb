@@ -8,14 +8,14 @@ Public Class LinkInfoForm
 
     Public LinkPath As String
     Public TargetPath As String               'リンク先フルパス
-    Public LinkName As String
+    Public Arguments As String
     Public TargetFilePath As String
     Public IconPath As String
     Public WorkFolder As String
     Public WindowStyleValue As Integer
     Public Comment As String
     Public ShortcutKeys As String
-    Public EditedName As String
+    Public EditedArguments As String
     Public EditedTargetPath As String
     Public EditedIconPath As String
     Public EditedWorkFolder As String
@@ -219,7 +219,7 @@ Public Class LinkInfoForm
         Dim オプション As String
         オプション = AppState.LinkItems(AppState.LinkSelectedIndex).Arguments
         OptionsTextBox.Text = オプション
-        LinkName = オプション
+        Arguments = オプション
 
         '作成日時、更新日時、円数、重複数
 
@@ -457,7 +457,7 @@ Public Class LinkInfoForm
         ' run for the boxes filled above. A freshly loaded form therefore shows every field as
         ' unchanged, while the validity flags those handlers computed are kept.
         EditedTargetPath = TargetFilePath
-        EditedName = LinkName
+        EditedArguments = Arguments
         EditedIconPath = IconPath
         EditedWorkFolder = WorkFolder
         EditedWindowStyle = WindowStyleValue
@@ -580,7 +580,7 @@ Public Class LinkInfoForm
                     tangiriオプション = Mid(tangiriオプション, 1, i - 1)
                     i = 10000
                     ' Assigning Text raises this handler again with the trimmed value, and that
-                    ' pass records EditedName, so this pass exits. Only the first line is kept,
+                    ' pass records EditedArguments, so this pass exits. Only the first line is kept,
                     ' e.g. "ab" CR LF "c" becomes "ab".
                     OptionsTextBox.Text = tangiriオプション
                     'ボタン色更新
@@ -591,7 +591,7 @@ Public Class LinkInfoForm
         End If
 
 
-        EditedName = tangiriオプション
+        EditedArguments = tangiriオプション
         Call 書き換えマーク()
 
         'ボタン色更新
@@ -647,7 +647,7 @@ Public Class LinkInfoForm
             r = False
         End If
 
-        stu_moji_suu = Me.CountQuotes(EditedName)
+        stu_moji_suu = Me.CountQuotes(EditedArguments)
 
         If stu_moji_suu Mod 2 = 1 Then
             r = False
@@ -666,7 +666,7 @@ Public Class LinkInfoForm
         End If
 
         '変更がない場合は書き換え不可
-        If LinkName = EditedName Then
+        If Arguments = EditedArguments Then
             ' All seven pairs equal means nothing was edited.
             If TargetFilePath = EditedTargetPath Then
                 If IconPath = EditedIconPath Then
@@ -753,7 +753,7 @@ Public Class LinkInfoForm
 
         '変更内容を保存する
 
-        AppState.ShortcutArguments = EditedName
+        AppState.ShortcutArguments = EditedArguments
 
         ' The edited values are staged on AppState. The item fields below are copied from these,
         ' not from the Edited fields directly.
@@ -837,7 +837,7 @@ Public Class LinkInfoForm
         Dim 短切オリジナル_オプション As String = AppState.LinkItems(AppState.LinkSelectedIndex).Arguments       'オプション
 
         '------------------------------------
-        AppState.LinkItems(AppState.LinkSelectedIndex).Arguments = EditedName
+        AppState.LinkItems(AppState.LinkSelectedIndex).Arguments = EditedArguments
 
         AppState.LinkItems(AppState.LinkSelectedIndex).Target = EditedTargetPath
         AppState.LinkItems(AppState.LinkSelectedIndex).IconLocation = EditedIconPath
@@ -1412,7 +1412,7 @@ ExitTo:
             Dim t As Integer
 
             'オプション
-            If EditedName = LinkName Then
+            If EditedArguments = Arguments Then
                 pen = unchangedPen
             Else
                 pen = changedPen
