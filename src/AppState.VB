@@ -108,8 +108,8 @@ Module AppState
     End Structure
 
     Public Structure PageEntry
-        Dim Url As String
-        Dim IsVisited As Boolean
+        Dim DrivePath As String
+        Dim IsRemovable As Boolean
     End Structure
 
     Public IconSurveyTestMode As Boolean = False
@@ -117,7 +117,7 @@ Module AppState
     Public RecycleBin As New LinkForm
     Public IconSurveyEnabled As Boolean = False
     Public DrivePaths(0) As String
-    Public Pages(0) As PageEntry
+    Public DriveEntries(0) As PageEntry
     Public Cursor As Integer = 0
 
     Public TargetItems(0) As FolderItem

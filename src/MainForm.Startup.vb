@@ -293,9 +293,9 @@ Partial Public Class MainForm
             End Try
         Next
 
-        ' Pages has the same length and order as DrivePaths, so an index in one matches the
+        ' DriveEntries has the same length and order as DrivePaths, so an index in one matches the
         ' other.
-        ReDim AppState.Pages(AppState.DrivePaths.Length - 1)
+        ReDim AppState.DriveEntries(AppState.DrivePaths.Length - 1)
 
         ' These are the first three characters of the startup path, such as "D:\", in the same
         ' form as the roots from GetLogicalDrives.
@@ -304,19 +304,19 @@ Partial Public Class MainForm
         For pathIndex = 0 To AppState.DrivePaths.Length - 1
 
             drivePath = AppState.DrivePaths(pathIndex)
-            AppState.Pages(pathIndex).Url = drivePath
+            AppState.DriveEntries(pathIndex).DrivePath = drivePath
             If drivePath <> "" Then
                 driveKind = My.Computer.FileSystem.GetDriveInfo(drivePath).DriveType
 
                 ' The startup drive is tested first, so it gets False even when it is removable.
                 ' Fixed and other drive types keep their default.
                 If drivePath = startupDrive Then
-                    AppState.Pages(pathIndex).IsVisited = False
+                    AppState.DriveEntries(pathIndex).IsRemovable = False
                 ElseIf driveKind.ToString = "Removable" Then
 
-                    AppState.Pages(pathIndex).IsVisited = True
+                    AppState.DriveEntries(pathIndex).IsRemovable = True
                 ElseIf driveKind.ToString = "CDRom" Then
-                    AppState.Pages(pathIndex).IsVisited = True
+                    AppState.DriveEntries(pathIndex).IsRemovable = True
                 End If
             End If
         Next
